@@ -1,0 +1,55 @@
+Partial Class ContractForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents KryptonLabel192 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents autofakrgpicker5 As ComponentFactory.Krypton.Toolkit.KryptonDateTimePicker
+    Friend WithEvents KryptonTextBox39 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents KryptonLabel193 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KryptonGroupBox39 As ComponentFactory.Krypton.Toolkit.KryptonGroupBox
+    Friend WithEvents autofakinhaberlab As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents autofakinhabertb As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents autofakbanklab As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents autofakbanktb As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents autofakblzlab As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents BankCodeBox As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents autofakktonrlab As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents AccountNumberBox As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents DirectDebitCheckBox As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents autofaklsradio As ComponentFactory.Krypton.Toolkit.KryptonRadioButton
+    Friend WithEvents autofakrgradio As ComponentFactory.Krypton.Toolkit.KryptonRadioButton
+    Friend WithEvents KryptonGroupBox40 As ComponentFactory.Krypton.Toolkit.KryptonGroupBox
+    Friend WithEvents KryptonLabel198 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KryptonLabel199 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents stammskontoprozenttb As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents KryptonLabel200 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents stammskontotagetb As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents KryptonGroupBox41 As ComponentFactory.Krypton.Toolkit.KryptonGroupBox
+    Friend WithEvents autofakskontolab2 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents autofakskontoprozenttb As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents autofakskontoradio As ComponentFactory.Krypton.Toolkit.KryptonRadioButton
+    Friend WithEvents autofaknoskontoradio As ComponentFactory.Krypton.Toolkit.KryptonRadioButton
+    Friend WithEvents autofakskontolab1 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents autofakskontotagetb As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents autofakskontolab3 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents autofakbankdatenbutton As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents KryptonLabel205 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents autofakfussbox As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents KryptonLabel203 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents fakrgautoposgrid As ComponentFactory.Krypton.Toolkit.KryptonDataGridView
+    Friend WithEvents KryptonButton71 As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents autofakpostb5 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents autofakposlab12 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents autofakposlab10 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents autofakpostb4 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents autofakposlab8 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents autofakpostb3 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents autofakposlab6 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents autofakpostb2 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents autofakposlab5 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents autofakpostb1 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents autofakposlab4 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents autofakposlab14 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents autofakpostb6 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents autofakposlab13 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents autofakposlab7 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+End Class

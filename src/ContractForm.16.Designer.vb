@@ -1,0 +1,62 @@
+Partial Class ContractForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents rwngrid As ComponentFactory.Krypton.Toolkit.KryptonDataGridView
+    Friend WithEvents rwnsuchbox As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents rwnsinglegroup As ComponentFactory.Krypton.Toolkit.KryptonGroupBox
+    Friend WithEvents rwnstornobutton As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents rwnmahnbutton As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents DebitPayButton As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents InvoicePrintButton As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents rwnstornofiltercb As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents rwnbispicker As ComponentFactory.Krypton.Toolkit.KryptonDateTimePicker
+    Friend WithEvents ToCheckBox2 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents rwnvonpicker As ComponentFactory.Krypton.Toolkit.KryptonDateTimePicker
+    Friend WithEvents FromCheckBox2 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents rwnlastschriftfiltercb As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents rwnlistedruckenbutton As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents rwnmultigroup As ComponentFactory.Krypton.Toolkit.KryptonGroupBox
+    Friend WithEvents rwnerledigtbutton As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents rwnruecklastschriftbutton As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents rwnbetragbox As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents rwnmarkiertbox As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents CountBox As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents rwnoffenbox As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents rwnlastschriftbutton As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents rwnbuchenbutton As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents rwngesperrtbox As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents rwnerledigtcb As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents rwnstornocb As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents rwninkassoradio As ComponentFactory.Krypton.Toolkit.KryptonRadioButton
+    Friend WithEvents rwnms2radio As ComponentFactory.Krypton.Toolkit.KryptonRadioButton
+    Friend WithEvents rwnms1radio As ComponentFactory.Krypton.Toolkit.KryptonRadioButton
+    Friend WithEvents rwnms0radio As ComponentFactory.Krypton.Toolkit.KryptonRadioButton
+    Friend WithEvents rwnanschriftlab As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents rwnnamelab As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents InvoiceNoLabel As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents rwnortlab As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents rwnemaillab As ComponentFactory.Krypton.Toolkit.KryptonLinkLabel
+    Friend WithEvents rwntellab As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents rwnskontowirksamcb As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents rwnskontolab As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents rwninhaberbox As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents rwnlastschriftcb As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents rwnbanklab As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents BankCodeLabel As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents rwnktolab As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents rwninhaberlab As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents BankCodeBox3 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents AccountNoBox As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents rwnruecklastschriftcb As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents PaymentDueLabel As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KryptonLabel228 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KryptonLabel227 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KryptonLabel225 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KryptonLabel224 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KryptonLabel223 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KryptonLabel222 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents DunningFeeBox As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents rwnbankgeblab As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents rwnbetraglab As ComponentFactory.Krypton.Toolkit.KryptonLabel
+
+End Class

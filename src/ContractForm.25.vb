@@ -1,0 +1,307 @@
+Imports App.Resources
+Imports ComponentFactory.Krypton.Toolkit
+
+Partial Class ContractForm
+    Inherits System.Windows.Forms.Form
+
+    Public Sub LoadArticleSelection(ByVal sender As Object, ByVal e As System.EventArgs)
+        AutoRefresh = False
+        Dim artikelnummer As String
+        Dim gefunden As Boolean
+        Dim bild As ChainedPictureBox = CType(sender, ChainedPictureBox)
+        gefunden = False
+        FormDataLoader.LoadArticleDetails(bild.Ticks)
+        artikelnummer = artikelneuartikelnummertb.Text
+        For Each zeile As DataGridViewRow In artikelneugrid.Rows
+            If zeile.Cells(1).Value.ToString() = artikelnummer Then
+                gefunden = True
+                zeile.Selected = True
+            End If
+        Next
+        If gefunden = False Then
+            artikelneulistegruppecb.SelectedItem = artikelneugaleriegruppecb.SelectedItem
+            artikelneulisteaktivcb.CheckState = artikelneugalerieaktivcb.CheckState
+            FormDataLoader.LoadArticleGrid()
+        End If
+        For Each zeile As DataGridViewRow In artikelneugrid.Rows
+            If zeile.Cells(1).Value.ToString() = artikelnummer Then
+                zeile.Selected = True
+            End If
+        Next
+        AutoRefresh = True
+    End Sub
+
+    Private Sub OnSearchTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles artikelneugaleriegruppecb.SelectedIndexChanged
+        If AutoRefresh = True Then
+            FormDataLoader.RefreshArticleGallery()
+        End If
+    End Sub
+
+    Private Sub OnSearchRefresh(ByVal sender As Object, ByVal e As System.EventArgs) Handles artikelneugalerieaktivcb.CheckStateChanged
+        If AutoRefresh = True Then
+            FormDataLoader.RefreshArticleGallery()
+        End If
+    End Sub
+
+    Private Sub SaveArticle2(ByVal sender As Object, ByVal e As System.EventArgs) Handles artikelneuneubutton.Click
+        FormDataLoader.ResetSearchBox()
+        If artikelneuneubutton.Text.Trim = StringDecoder.Decode("mŧɴ") Then
+
+            artikelneuloeschenbutton.Visible = False
+            artikelneuaendernbutton.Text = StringDecoder.Decode("")
+            artikelneuaendernbutton.Values.Image = Resources2.cross
+            artikelneuneubutton.Text = StringDecoder.Decode("")
+            artikelneuneubutton.Values.Image = Resources2.disk
+            artikelneuaendernbutton.Visible = True
+            artikelneugroup.Visible = True
+            artikelneuartikelnummertb.Text = ""
+            artikelneuaktivcb.Checked = True
+            artikelneunametb.Text = ""
+            artikelneubeschreibungtb.Text = ""
+            artikelneupreistb.Text = StringDecoder.Decode("4įȲ̱")
+            artikelneunettoradio.Checked = True
+            artikelneumengetb.Text = StringDecoder.Decode("0")
+            artikelneuversandtb.Text = StringDecoder.Decode("4įȲ̱")
+            artikelneuartikelgruppecb.SelectedIndex = 0
+            NewArticleVatGroupComboBox.SelectedIndex = 2
+            artikelneuversandgruppecb.SelectedItem = ""
+            artikelneulaufzeitgruppecb.SelectedItem = ""
+            artikelneubildpb.Image = Resources2.keinbild
+            artikelneubildpb.AccessibleDescription = StringDecoder.Decode("JŖɎ͍")
+            KryptonNavigator15.Visible = False
+            artikelneustdrglegungscombo.SelectedIndex = 0
+            artikelneustdzahlweisecombo.SelectedIndex = 0
+        Else
+            Try
+
+                Dim conn As New SqlClient.SqlConnection()
+                Dim zeile As DataGridViewRow
+                Dim zeilennummerneue As Long
+                Dim gefunden As Boolean
+
+                Dim conStringBuilder As New SqlClient.SqlConnectionStringBuilder()
+                conStringBuilder.DataSource = ServerName
+                conStringBuilder.InitialCatalog = DatabaseName
+                conStringBuilder.IntegratedSecurity = False
+                conStringBuilder.UserID = UserName
+                conStringBuilder.Password = Password
+                conn.ConnectionString = conStringBuilder.ConnectionString
+                conn.Open()
+                Dim cmdArtikelNr As New SqlClient.SqlCommand(StringDecoder.Decode("") & artikelneuartikelnummertb.Text & StringDecoder.Decode("&"), conn)
+                If cmdArtikelNr.ExecuteScalar > 0 Then
+                    KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.OK)
+                ElseIf artikelneuartikelnummertb.Text = StringDecoder.Decode("") Then
+                    KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.OK)
+                ElseIf artikelneunametb.Text = StringDecoder.Decode("") Then
+                    KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.OK)
+                Else
+                    Dim neueid As String = StringDecoder.Decode("") & artikelneuartikelnummertb.Text & StringDecoder.Decode("$ĮȦ") & artikelneunametb.Text & StringDecoder.Decode("$ĮȦ") & artikelneubeschreibungtb.Text & StringDecoder.Decode("%ĭ") & FormDataLoader.ReplaceDashesWithSlash(artikelneupreistb.Text) & StringDecoder.Decode("-") & FormDataLoader.ReplaceDashesWithSlash(artikelneuversandtb.Text) & StringDecoder.Decode("-")
+                    If artikelneuaktivcb.Checked = True Then
+                        neueid = neueid & StringDecoder.Decode("")
+                    Else
+                        neueid = neueid & StringDecoder.Decode("")
+                    End If
+                    Dim CmdLookUp2 As New SqlClient.SqlCommand(StringDecoder.Decode("") + artikelneulaufzeitgruppecb.SelectedItem + StringDecoder.Decode("&"), conn)
+                    neueid = neueid & CmdLookUp2.ExecuteScalar.ToString & StringDecoder.Decode("-")
+                    Dim CmdLookUp As New SqlClient.SqlCommand(StringDecoder.Decode("") + NewArticleVatGroupComboBox.SelectedItem + StringDecoder.Decode("&"), conn)
+                    neueid = neueid & CmdLookUp.ExecuteScalar.ToString & StringDecoder.Decode("-")
+                    Dim CmdLookUp3 As New SqlClient.SqlCommand(StringDecoder.Decode("") + artikelneuartikelgruppecb.SelectedItem + StringDecoder.Decode("&"), conn)
+                    neueid = neueid & CmdLookUp3.ExecuteScalar.ToString & StringDecoder.Decode("-")
+                    Dim CmdLookUp4 As New SqlClient.SqlCommand(StringDecoder.Decode("") + artikelneuversandgruppecb.SelectedItem + StringDecoder.Decode("&"), conn)
+                    neueid = neueid & CmdLookUp4.ExecuteScalar.ToString & StringDecoder.Decode("-")
+                    If artikelneunettoradio.Checked = True Then
+                        neueid = neueid & StringDecoder.Decode("")
+                    Else
+                        neueid = neueid & StringDecoder.Decode("")
+                    End If
+                    neueid = neueid & FormDataLoader.ReplaceDashesWithSlash(artikelneumengetb.Text) & StringDecoder.Decode("-")  ' Menge
+                    neueid = neueid & artikelneustdrglegungscombo.SelectedIndex + 1 & StringDecoder.Decode("-") & artikelneustdzahlweisecombo.SelectedIndex + 1
+                    neueid = neueid & StringDecoder.Decode("(")
+                    Dim cmd As New SqlClient.SqlCommand(neueid, conn)
+                    neueid = cmd.ExecuteNonQuery
+                    Dim cmdlastid As New SqlClient.SqlCommand(StringDecoder.Decode(""), conn)
+                    Dim lastid As Long
+                    lastid = cmdlastid.ExecuteScalar
+                    If artikelneubildpb.AccessibleDescription = StringDecoder.Decode("JŖɎ͍") Then
+                        cmd = New SqlClient.SqlCommand(StringDecoder.Decode("") & lastid.ToString, conn)
+                    Else
+                        Dim data As Byte() = FormDataLoader.ImageToBytes(artikelneubildpb.Image, Drawing.Imaging.ImageFormat.Bmp)
+                        cmd = New SqlClient.SqlCommand(StringDecoder.Decode("") & lastid.ToString, conn)
+                        cmd.Parameters.Add(StringDecoder.Decode(""), SqlDbType.Image, data.Length).Value = data
+                    End If
+                    neueid = cmd.ExecuteNonQuery()
+                    Dim artikelgruppecb As String = artikelneuartikelgruppecb.SelectedItem
+                    Dim aktivcb As Boolean = artikelneuaktivcb.Checked
+                    FormDataLoader.LoadArticleGrid()
+                    artikelneugaleriegruppecb.SelectedItem = artikelneulistegruppecb.SelectedItem
+                    artikelneugalerieaktivcb.CheckState = artikelneulisteaktivcb.CheckState
+                    FormDataLoader.RefreshArticleGallery()
+                    gefunden = False
+                    AutoRefresh = False
+                    For Each zeile In artikelneugrid.Rows
+                        If CLng(zeile.Cells(0).Value) = lastid Then
+                            gefunden = True
+                            zeile.Selected = True
+                        End If
+                    Next
+                    If gefunden = False Then
+                        artikelneulistegruppecb.SelectedItem = artikelgruppecb
+                        artikelneulisteaktivcb.Checked = aktivcb
+                        artikelneugaleriegruppecb.SelectedItem = artikelneulistegruppecb.SelectedItem
+                        artikelneugalerieaktivcb.CheckState = artikelneulisteaktivcb.CheckState
+                        FormDataLoader.LoadArticleGrid()
+                        For Each zeile In artikelneugrid.Rows
+                            If CLng(zeile.Cells(0).Value) = lastid Then
+                                zeile.Selected = True
+                            End If
+                        Next
+                    End If
+                    zeilennummerneue = artikelneugrid.SelectedCells(0).Value
+                    FormDataLoader.LoadArticleDetails(zeilennummerneue)
+                    AutoRefresh = True
+                    KryptonNavigator15.Visible = True
+                End If
+                conn.Close()
+            Catch exp As Exception
+                FormDataLoader.ReportError(exp)
+            End Try
+        End If
+    End Sub
+
+    Private Sub FocusArticleGrid(ByVal sender As Object, ByVal e As System.EventArgs) Handles artikelneugrid.MouseHover
+        artikelneugrid.Focus()
+
+    End Sub
+
+    Private Sub DeleteArticle(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles artikelneuloeschenbutton.Click
+
+        FormDataLoader.ResetSearchBox()
+
+        Try
+
+            Dim zeilennummer As Long
+            Dim idsh As String
+            Dim InsertCommand As String
+            Dim conn As New SqlClient.SqlConnection()
+            Dim conStringBuilder As New SqlClient.SqlConnectionStringBuilder()
+
+
+            zeilennummer = artikelneugrid.SelectedCells(0).Value
+            idsh = FormDataLoader.QueryStringById(zeilennummer)
+            conStringBuilder.DataSource = ServerName
+            conStringBuilder.InitialCatalog = DatabaseName
+            conStringBuilder.IntegratedSecurity = False
+            conStringBuilder.UserID = UserName
+            conStringBuilder.Password = Password
+            conn.ConnectionString = conStringBuilder.ConnectionString
+            conn.Open()
+
+            Dim cmd As New SqlClient.SqlCommand(StringDecoder.Decode("") & zeilennummer, conn)
+            If cmd.ExecuteScalar > 0 Then
+                KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.OK)
+            Else
+                cmd = New SqlClient.SqlCommand("SELECT COUNT(*) FROM Kassenjournal WHERE Artikel_ID = " & zeilennummer, conn)
+                If cmd.ExecuteScalar > 0 Then
+                    KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.OK)
+                Else
+                    cmd = New SqlClient.SqlCommand("SELECT COUNT(*) FROM Kassenjournal_Rechnung WHERE Artikel_ID = " & zeilennummer, conn)
+                    If cmd.ExecuteScalar > 0 Then
+                        KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.OK)
+                    Else
+                        cmd = New SqlClient.SqlCommand("SELECT COUNT(*) FROM Kassenjournal_Rechnung_Gedruckt WHERE Artikel_ID = '" & idsh & StringDecoder.Decode("&"), conn)
+                        If cmd.ExecuteScalar > 0 Then
+                            KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.OK)
+                        Else
+                            cmd = New SqlClient.SqlCommand("SELECT COUNT(*) FROM Kassenjournal_Rechnung_Gedruckt_Geloescht WHERE Artikel_ID = '" & idsh & StringDecoder.Decode("&"), conn)
+                            If cmd.ExecuteScalar > 0 Then
+                                KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.OK)
+                            Else
+                                cmd = New SqlClient.SqlCommand("SELECT COUNT(*) FROM Kassenjournal_Rechnung_GedruckteAngebote WHERE Artikel_ID = '" & idsh & StringDecoder.Decode("&"), conn)
+                                If cmd.ExecuteScalar > 0 Then
+                                    KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.OK)
+                                ElseIf KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.YesNo) = DialogResult.Yes Then
+                                    cmd = New SqlClient.SqlCommand(StringDecoder.Decode("") & zeilennummer, conn)
+                                    InsertCommand = cmd.ExecuteNonQuery
+                                    FormDataLoader.RefreshArticleGallery()
+                                    FormDataLoader.LoadArticleGrid()
+                                    KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.OK)
+                                End If
+                            End If
+                        End If
+                    End If
+                End If
+            End If
+            conn.Close()
+
+        Catch ex As Exception
+            FormDataLoader.ReportError(ex)
+        End Try
+
+    End Sub
+
+    Private Sub ValidateArticleNumber(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles artikelneuartikelnummertb.TextChanged
+        If AutoRefresh = True Then
+            If artikelneuartikelnummertb.Text.Length > 7 Then
+                artikelneuartikelnummertb.Text = artikelneuartikelnummertb.Text.Substring(0, 7)
+            End If
+            artikelneuaendernbutton.Visible = True
+        End If
+    End Sub
+    Private Sub FormatArticleNumber(ByVal sender As Object, ByVal e As System.EventArgs) Handles artikelneuartikelnummertb.Leave
+        artikelneuartikelnummertb.Text = FormDataLoader.IntersectUpperCase(artikelneuartikelnummertb.Text)
+    End Sub
+
+    Private Sub OnArticleNameChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles artikelneuaktivcb.CheckedChanged
+        If AutoRefresh = True Then
+            artikelneuaendernbutton.Visible = True
+        End If
+    End Sub
+
+    Private Sub OnDescriptionChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles artikelneunettoradio.CheckedChanged
+        If AutoRefresh = True Then
+            artikelneuaendernbutton.Visible = True
+        End If
+    End Sub
+
+    Private Sub OnPriceChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles artikelneubruttoradio.CheckedChanged
+        If AutoRefresh = True Then
+            artikelneuaendernbutton.Visible = True
+        End If
+    End Sub
+
+    Private Sub OnShippingChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles artikelneuartikelgruppecb.SelectedIndexChanged
+        If AutoRefresh = True Then
+            artikelneuaendernbutton.Visible = True
+        End If
+    End Sub
+
+    Private Sub OnQuantityChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewArticleVatGroupComboBox.SelectedIndexChanged
+        If AutoRefresh = True Then
+            artikelneuaendernbutton.Visible = True
+        End If
+    End Sub
+
+    Private Sub OnActiveToggled(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles artikelneuversandgruppecb.SelectedIndexChanged
+        If AutoRefresh = True Then
+            artikelneuaendernbutton.Visible = True
+        End If
+    End Sub
+
+    Private Sub OnNetToggled(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles artikelneulaufzeitgruppecb.SelectedIndexChanged
+        If AutoRefresh = True Then
+            artikelneuaendernbutton.Visible = True
+        End If
+    End Sub
+
+    Private Sub OnCategoryChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles artikelneunametb.TextChanged
+        If AutoRefresh = True Then
+            artikelneuaendernbutton.Visible = True
+        End If
+    End Sub
+
+    Private Sub OnStockGroupChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles artikelneubeschreibungtb.TextChanged
+        If AutoRefresh = True Then
+            artikelneuaendernbutton.Visible = True
+        End If
+    End Sub
+End Class

@@ -1,0 +1,53 @@
+Partial Class ContractForm
+	Inherits System.Windows.Forms.Form
+
+	Friend WithEvents GroupATextBox3 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+	Friend WithEvents GroupATextBox8 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+	Friend WithEvents GroupATextBox6 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+	Friend WithEvents GroupATextBox5 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+	Friend WithEvents GroupATextBox4 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+	Friend WithEvents GroupATextBox2 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+	Friend WithEvents GroupATextBox1 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+	Friend WithEvents GroupATextBox7 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+	Friend WithEvents KryptonLabel291 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+	Friend WithEvents KryptonLabel292 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+	Friend WithEvents GroupACheckBox6 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+	Friend WithEvents GroupACheckBox5 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+	Friend WithEvents GroupACheckBox4 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+	Friend WithEvents GroupACheckBox3 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+	Friend WithEvents GroupACheckBox2 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+	Friend WithEvents KryptonLabel293 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+	Friend WithEvents KryptonLabel294 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+	Friend WithEvents dvabs2pb As System.Windows.Forms.PictureBox
+	Friend WithEvents dvabs1pb As System.Windows.Forms.PictureBox
+	Public WithEvents GroupACheckBox1 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+	Friend WithEvents dvlsspeichernbutton As ComponentFactory.Krypton.Toolkit.KryptonButton
+	Friend WithEvents dvlslabel12 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+	Friend WithEvents dvlslabel11 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+	Friend WithEvents dvlslabel10 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+	Friend WithEvents dvlslabel9 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+	Friend WithEvents ListTextBox12 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+	Friend WithEvents ListTextBox10 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+	Friend WithEvents ListTextBox9 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+	Friend WithEvents ListTextBox11 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+	Friend WithEvents KryptonLabel275 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+	Friend WithEvents KryptonLabel276 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+	Friend WithEvents ListCheckBox10 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+	Friend WithEvents ListCheckBox9 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+	Friend WithEvents dvlslabel8 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+	Friend WithEvents dvlslabel7 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+	Friend WithEvents dvlslabel6 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+	Friend WithEvents dvlslabel5 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+	Friend WithEvents dvlslabel4 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+	Friend WithEvents dvlslabel1 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+	Friend WithEvents dvlslabel2 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+	Friend WithEvents ListTextBox8 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+	Friend WithEvents ListTextBox6 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+	Friend WithEvents ListTextBox5 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+	Friend WithEvents ListTextBox4 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+	Friend WithEvents ListTextBox2 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+	Friend WithEvents ListTextBox1 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+	Friend WithEvents ListTextBox7 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+	Public WithEvents ListCheckBox1 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+	Friend WithEvents KryptonLabel297 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+End Class

@@ -1,0 +1,56 @@
+Partial Class ContractForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents MeasureTextBox6 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents MeasureTextBox2 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents MeasureTextBox1 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents MeasureTextBox7 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Public WithEvents MeasureCheckBox1 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents KryptonLabel311 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents MeasureCheckBox6 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents MeasureCheckBox2 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents MeasureSeries1Picture As System.Windows.Forms.PictureBox
+    Friend WithEvents dvrglabel13 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents RangeTextBox13 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents RangeCheckBox13 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents KryptonLabel269 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents dvagvlabel6 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents dvagvlabel5 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents dvagvlabel4 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents dvagvlabel1 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents dvagvlabel2 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents dvagvlabel3 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents AverageTextBox3 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents AverageTextBox6 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents AverageTextBox5 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents AverageTextBox4 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents AverageTextBox2 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents AverageTextBox1 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents AverageTextBox7 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents AverageCheckBox1 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents KryptonLabel290 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents AverageCheckBox6 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents AverageCheckBox5 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents AverageCheckBox4 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents AverageCheckBox3 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents AverageCheckBox2 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents dvagvspeichernbutton As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents AverageSeries1Picture As System.Windows.Forms.PictureBox
+    Friend WithEvents DetailPage03 As ComponentFactory.Krypton.Navigator.KryptonPage
+    Friend WithEvents DiagramCheckBox02 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents DiagramCheckBox01 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents DiagramAverageCheckBox As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents DiagramValuesCheckBox As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents KryptonLabel270 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents DiagramBreedingCheckBox As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents DiagramCaptionLabel As System.Windows.Forms.Label
+    Friend WithEvents KryptonLabel271 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents diagbkhintergrundlab As System.Windows.Forms.Label
+    Friend WithEvents diagbkbalken1lab As System.Windows.Forms.Label
+    Friend WithEvents KryptonLabel280 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents DiagramPicture As System.Windows.Forms.PictureBox
+    Friend WithEvents diagbkdruckenbutton As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents KryptonLabel281 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents diagbkbispicker As ComponentFactory.Krypton.Toolkit.KryptonDateTimePicker
+    Friend WithEvents KryptonLabel289 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+End Class

@@ -1,0 +1,56 @@
+Partial Class ContractForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents KryptonRibbonGroupTriple3 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupTriple
+    Friend WithEvents ribbastelhilfe As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KryptonRibbonGroupTriple7 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupTriple
+    Friend WithEvents ribinfo As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents nutzerpanel As ComponentFactory.Krypton.Toolkit.KryptonHeaderGroup
+    Friend WithEvents ButtonSpecHeaderGroup20 As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Friend WithEvents nvgrid As ComponentFactory.Krypton.Toolkit.KryptonDataGridView
+    Friend WithEvents nvspeichernbutton As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents KryptonLabel341 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents nvneubutton As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents nvlogintb As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents ActiveCheckBox3 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents nvloeschenbutton As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents KryptonLabel372 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents PasswordTextBox As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents KryptonLabel370 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents FirstNameTextBox As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents KryptonLabel369 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents LastNameTextBox As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents KryptonLabel368 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents nvntlogintb As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents DataGridViewTextBoxColumn116 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn117 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn118 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column31 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewCheckBoxColumn2 As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents KryptonLabel392 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents ConfirmPasswordTextBox As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents nvabbrechenbutton As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents nvrechtegroup As ComponentFactory.Krypton.Toolkit.KryptonGroupBox
+    Friend WithEvents PermissionCheckBox29 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents PermissionCheckBox28 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents PermissionCheckBox27 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents PermissionCheckBox26 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents PermissionCheckBox25 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents PermissionCheckBox24 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents PermissionCheckBox23 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents PermissionCheckBox22 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents PermissionCheckBox21 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents PermissionCheckBox20 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents PermissionCheckBox19 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents PermissionCheckBox18 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents PermissionCheckBox17 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents PermissionCheckBox16 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents PermissionCheckBox15 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents PermissionCheckBox14 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents PermissionCheckBox13 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents PermissionCheckBox12 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents PermissionCheckBox11 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents PermissionCheckBox10 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents PermissionCheckBox09 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents PermissionCheckBox08 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+End Class

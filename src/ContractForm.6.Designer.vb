@@ -1,0 +1,57 @@
+Partial Class ContractForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents KryptonTextBox57 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents KryptonTextBox38 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents KryptonGroupBox23 As ComponentFactory.Krypton.Toolkit.KryptonGroupBox
+    Friend WithEvents artikelaltlaufzeitloeschenbutton As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents artikelaltlaufzeitaendernbutton As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents artikelaltlaufzeitneubutton As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents artikelaltlaufzeitdauerbox As ComponentFactory.Krypton.Toolkit.KryptonComboBox
+    Friend WithEvents KryptonLabel98 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KryptonLabel97 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents artikelaltlaufzeitpausetb As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents artikelaltlaufzeitautocb As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents KryptonLabel96 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KryptonLabel95 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents artikelaltlaufzeitnametb As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents artikelaltlaufzeitgrid As ComponentFactory.Krypton.Toolkit.KryptonDataGridView
+    Friend WithEvents KryptonGroupBox22 As ComponentFactory.Krypton.Toolkit.KryptonGroupBox
+    Friend WithEvents artikelaltversandbundzettelcb As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents artikelaltversandloeschenbutton As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents artikelaltversandaendernbutton As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents artikelaltversandneubutton As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents artikelaltversand12cb As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents artikelaltversand11cb As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents artikelaltversand10cb As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents artikelaltversand09cb As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents artikelaltversand08cb As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents artikelaltversand07cb As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents artikelaltversand06cb As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents artikelaltversand05cb As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents artikelaltversand04cb As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents artikelaltversand03cb As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents artikelaltversand02cb As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents artikelaltversand01cb As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents KryptonLabel89 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents artikelaltversandbeschreibungtb As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents KryptonLabel88 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents artikelaltversandnametb As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents artikelaltversandgruppengrid As ComponentFactory.Krypton.Toolkit.KryptonDataGridView
+    Friend WithEvents KryptonRibbonGroupTriple11 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupTriple
+    Friend WithEvents KryptonGroupBox26 As ComponentFactory.Krypton.Toolkit.KryptonGroupBox
+    Friend WithEvents via02cb As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents via03cb As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents via01cb As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents KryptonCheckBox20 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents KryptonCheckBox21 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents KryptonGroupBox27 As ComponentFactory.Krypton.Toolkit.KryptonGroupBox
+    Friend WithEvents KryptonCheckBox32 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents KryptonCheckBox31 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents KryptonCheckBox28 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents KryptonCheckBox29 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents KryptonCheckBox30 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents KryptonCheckBox25 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents KryptonCheckBox26 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents KryptonCheckBox27 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+End Class

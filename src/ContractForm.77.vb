@@ -1,0 +1,455 @@
+Imports Microsoft.Win32
+Imports System.Drawing.Printing
+Imports System.Drawing.Text
+Imports ComponentFactory.Krypton.Toolkit
+
+Partial Public Class ContractForm
+    Inherits System.Windows.Forms.Form
+
+#Region " anlagegehölze "
+
+    ''' <summary>
+    ''' Runs when focus leaves the cell-1 box. It writes the box to cell 1 and refreshes every box
+    ''' from the grid, then recalculates cells 4 and 5. The other Leave handlers below use the same
+    ''' steps and differ only in which box and cell they write first.
+    ''' </summary>
+    Private Sub HandleEntryPriceChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles EntryPriceTextBox.Leave
+        ' IsReady is the re-entry guard. Setting it False stops the rewrites below from firing the
+        ' TextChanged handlers, so reformatting alone never shows the save button. If a step
+        ' throws before the last line, the flag stays False and every handler here stays inactive.
+        If IsReady = True Then
+            IsReady = False
+            EntryPriceTextBox.Text = FormDataLoader.FormatCodeTrimmed(EntryPriceTextBox.Text, 5, 3)
+            ' SelectedCells is indexed by position in the collection, not by column index, so all
+            ' reads and writes assume one whole row is selected in a fixed cell order.
+            PositionGrid.SelectedCells(1).Value = EntryPriceTextBox.Text
+
+            ' The value is read back from the cell rather than from the box, so later steps use
+            ' what the grid actually holds after the implicit string-to-Decimal conversion.
+            Dim b As Decimal = PositionGrid.SelectedCells(1).Value
+
+            EntryPriceTextBox.Text = FormDataLoader.FormatCodeTrimmed(b, 5, 3)
+
+            Dim d As Decimal = PositionGrid.SelectedCells(12).Value
+            Dim b2 As String = FormDataLoader.FormatCodeWithComma(d, 5, 2)
+            PositionTextBox2.Text = b2
+
+
+            Dim a As Decimal = PositionGrid.SelectedCells(10).Value
+            DiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(a, 5, 2)
+
+            Dim ba As Decimal = PositionGrid.SelectedCells(11).Value
+
+            PositionTextBox4.Text = FormDataLoader.FormatCodeWithComma(ba, 5, 2)
+
+            Dim be As Decimal = PositionGrid.SelectedCells(9).Value
+            FeePercentTextBox.Text = FormDataLoader.FormatCodeWithComma(be, 5, 2)
+
+            Dim bi As Decimal = PositionGrid.SelectedCells(8).Value
+            MarginPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(bi, 5, 2)
+
+
+            ' Net = cell 1 × cell 12, for example 2 × 50 = 100.
+            d = b * d
+            ' The three deductions compound, so their order has no effect. With 10 %, 5 % and 0 %:
+            ' 100 → 90 → 85.5 → 85.5, a total cut of 14.5 %, not 15 %.
+            d = d - (d * a / 100)
+            d = d - (d * ba / 100)
+            d = d - (d * be / 100)
+
+            Dim c As Decimal
+            ' Gross = net × (1 + cell 8 / 100). For example 85.5 × 1.19 = 101.745.
+            c = d * (New Decimal(1) + (bi / 100))
+            ' Math.Round with no mode rounds a midpoint to the even digit, so 101.745 becomes
+            ' 101.74, not 101.75.
+            c = Math.Round(c, 2)
+            NetTotalTextBox.Text = FormDataLoader.FormatCodeWithComma(c, 6, 2)
+
+            ' Cell 4 is the net rounded to 2 places. Cell 5 is computed from the unrounded net, so
+            ' it need not equal cell 4 × (1 + cell 8 / 100) exactly.
+            PositionGrid.SelectedCells(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(d, 2), 6, 2)
+            PositionGrid.SelectedCells(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(c, 2), 6, 2)
+            IsReady = True
+
+        End If
+    End Sub
+    ''' <summary>
+    ''' A typed change arrives while IsReady is True and shows the save button. The handler's own
+    ''' rewrites happen while IsReady is False and do not show it.
+    ''' </summary>
+    Private Sub ShowSaveOnEntryPriceChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles PositionTextBox2.TextChanged
+        If IsReady = True Then agkspeichernbutton.Visible = True
+    End Sub
+    ''' <summary>
+    ''' Same steps as HandleEntryPriceChanged, except that this box is written to cell 12 first.
+    ''' </summary>
+    Private Sub HandleValueChanged2(ByVal sender As Object, ByVal e As System.EventArgs) Handles PositionTextBox2.Leave
+        If IsReady = True Then
+            IsReady = False
+            Dim d As Decimal
+            PositionTextBox2.Text = FormDataLoader.FormatCodeTrimmed(PositionTextBox2.Text, 6, 2)
+            PositionGrid.SelectedCells(12).Value = PositionTextBox2.Text
+
+            Dim b As Decimal = PositionGrid.SelectedCells(1).Value
+            EntryPriceTextBox.Text = FormDataLoader.FormatCodeTrimmed(b, 5, 3)
+
+            d = PositionGrid.SelectedCells(12).Value
+            Dim b2 As String = FormDataLoader.FormatCodeWithComma(d, 5, 2)
+            PositionTextBox2.Text = b2
+
+
+            Dim a As Decimal = PositionGrid.SelectedCells(10).Value
+            DiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(a, 5, 2)
+
+            Dim ba As Decimal = PositionGrid.SelectedCells(11).Value
+
+            PositionTextBox4.Text = FormDataLoader.FormatCodeWithComma(ba, 5, 2)
+
+            Dim be As Decimal = PositionGrid.SelectedCells(9).Value
+            FeePercentTextBox.Text = FormDataLoader.FormatCodeWithComma(be, 5, 2)
+
+            Dim bi As Decimal = PositionGrid.SelectedCells(8).Value
+            MarginPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(bi, 5, 2)
+
+
+            d = b * d
+            d = d - (d * a / 100)
+            d = d - (d * ba / 100)
+            d = d - (d * be / 100)
+
+            Dim c As Decimal
+            c = d * (New Decimal(1) + (bi / 100))
+            c = Math.Round(c, 2)
+            NetTotalTextBox.Text = FormDataLoader.FormatCodeWithComma(c, 6, 2)
+
+            PositionGrid.SelectedCells(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(d, 2), 6, 2)
+            PositionGrid.SelectedCells(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(c, 2), 6, 2)
+            IsReady = True
+
+        End If
+    End Sub
+    Private Sub ShowSaveOnValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DiscountPercentTextBox.TextChanged
+        If IsReady = True Then agkspeichernbutton.Visible = True
+    End Sub
+    ''' <summary>
+    ''' Same steps as HandleEntryPriceChanged, except that this box is written to cell 10 first.
+    ''' </summary>
+    Private Sub HandleDiscountChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DiscountPercentTextBox.Leave
+        If IsReady = True Then
+            IsReady = False
+            Dim d As Decimal
+            DiscountPercentTextBox.Text = FormDataLoader.FormatCodeTrimmed(DiscountPercentTextBox.Text, 3, 2)
+            PositionGrid.SelectedCells(10).Value = DiscountPercentTextBox.Text
+
+            Dim b As Decimal = PositionGrid.SelectedCells(1).Value
+            EntryPriceTextBox.Text = FormDataLoader.FormatCodeTrimmed(b, 5, 3)
+
+            d = PositionGrid.SelectedCells(12).Value
+            Dim b2 As String = FormDataLoader.FormatCodeWithComma(d, 5, 2)
+            PositionTextBox2.Text = b2
+
+
+            Dim a As Decimal = PositionGrid.SelectedCells(10).Value
+            DiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(a, 5, 2)
+
+            Dim ba As Decimal = PositionGrid.SelectedCells(11).Value
+
+            PositionTextBox4.Text = FormDataLoader.FormatCodeWithComma(ba, 5, 2)
+
+            Dim be As Decimal = PositionGrid.SelectedCells(9).Value
+            FeePercentTextBox.Text = FormDataLoader.FormatCodeWithComma(be, 5, 2)
+
+            Dim bi As Decimal = PositionGrid.SelectedCells(8).Value
+            MarginPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(bi, 5, 2)
+
+
+            d = b * d
+            d = d - (d * a / 100)
+            d = d - (d * ba / 100)
+            d = d - (d * be / 100)
+
+            Dim c As Decimal
+            c = d * (New Decimal(1) + (bi / 100))
+            c = Math.Round(c, 2)
+            NetTotalTextBox.Text = FormDataLoader.FormatCodeWithComma(c, 6, 2)
+
+            PositionGrid.SelectedCells(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(d, 2), 6, 2)
+            PositionGrid.SelectedCells(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(c, 2), 6, 2)
+            IsReady = True
+
+        End If
+    End Sub
+    Private Sub ShowSaveOnDiscountChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles PositionTextBox4.TextChanged
+        If IsReady = True Then agkspeichernbutton.Visible = True
+    End Sub
+    ''' <summary>
+    ''' Same steps as HandleEntryPriceChanged, except that this box is written to cell 11 first.
+    ''' </summary>
+    Private Sub HandleTaxChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles PositionTextBox4.Leave
+        If IsReady = True Then
+            IsReady = False
+            Dim d As Decimal
+            PositionTextBox4.Text = FormDataLoader.FormatCodeTrimmed(PositionTextBox4.Text, 3, 2)
+            PositionGrid.SelectedCells(11).Value = PositionTextBox4.Text
+
+            Dim b As Decimal = PositionGrid.SelectedCells(1).Value
+            EntryPriceTextBox.Text = FormDataLoader.FormatCodeTrimmed(b, 5, 3)
+
+            d = PositionGrid.SelectedCells(12).Value
+            Dim b2 As String = FormDataLoader.FormatCodeWithComma(d, 5, 2)
+            PositionTextBox2.Text = b2
+
+
+            Dim a As Decimal = PositionGrid.SelectedCells(10).Value
+            DiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(a, 5, 2)
+
+            Dim ba As Decimal = PositionGrid.SelectedCells(11).Value
+
+            PositionTextBox4.Text = FormDataLoader.FormatCodeWithComma(ba, 5, 2)
+
+            Dim be As Decimal = PositionGrid.SelectedCells(9).Value
+            FeePercentTextBox.Text = FormDataLoader.FormatCodeWithComma(be, 5, 2)
+
+            Dim bi As Decimal = PositionGrid.SelectedCells(8).Value
+            MarginPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(bi, 5, 2)
+
+
+            d = b * d
+            d = d - (d * a / 100)
+            d = d - (d * ba / 100)
+            d = d - (d * be / 100)
+
+            Dim c As Decimal
+            c = d * (New Decimal(1) + (bi / 100))
+            c = Math.Round(c, 2)
+            NetTotalTextBox.Text = FormDataLoader.FormatCodeWithComma(c, 6, 2)
+
+            PositionGrid.SelectedCells(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(d, 2), 6, 2)
+            PositionGrid.SelectedCells(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(c, 2), 6, 2)
+            IsReady = True
+
+        End If
+    End Sub
+    Private Sub ShowSaveOnTaxChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles FeePercentTextBox.TextChanged
+        If IsReady = True Then agkspeichernbutton.Visible = True
+    End Sub
+    ''' <summary>
+    ''' Same steps as HandleEntryPriceChanged, except that this box is written to cell 9 first.
+    ''' </summary>
+    Private Sub HandleFeeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles FeePercentTextBox.Leave
+        If IsReady = True Then
+            IsReady = False
+            Dim d As Decimal
+            FeePercentTextBox.Text = FormDataLoader.FormatCodeTrimmed(FeePercentTextBox.Text, 3, 2)
+            PositionGrid.SelectedCells(9).Value = FeePercentTextBox.Text
+
+            Dim b As Decimal = PositionGrid.SelectedCells(1).Value
+            EntryPriceTextBox.Text = FormDataLoader.FormatCodeTrimmed(b, 5, 3)
+
+            d = PositionGrid.SelectedCells(12).Value
+            Dim b2 As String = FormDataLoader.FormatCodeWithComma(d, 5, 2)
+            PositionTextBox2.Text = b2
+
+
+            Dim a As Decimal = PositionGrid.SelectedCells(10).Value
+            DiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(a, 5, 2)
+
+            Dim ba As Decimal = PositionGrid.SelectedCells(11).Value
+
+            PositionTextBox4.Text = FormDataLoader.FormatCodeWithComma(ba, 5, 2)
+
+            Dim be As Decimal = PositionGrid.SelectedCells(9).Value
+            FeePercentTextBox.Text = FormDataLoader.FormatCodeWithComma(be, 5, 2)
+
+            Dim bi As Decimal = PositionGrid.SelectedCells(8).Value
+            MarginPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(bi, 5, 2)
+
+
+            d = b * d
+            d = d - (d * a / 100)
+            d = d - (d * ba / 100)
+            d = d - (d * be / 100)
+
+            Dim c As Decimal
+            c = d * (New Decimal(1) + (bi / 100))
+            c = Math.Round(c, 2)
+            NetTotalTextBox.Text = FormDataLoader.FormatCodeWithComma(c, 6, 2)
+
+            PositionGrid.SelectedCells(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(d, 2), 6, 2)
+            PositionGrid.SelectedCells(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(c, 2), 6, 2)
+            IsReady = True
+
+        End If
+    End Sub
+    Private Sub ShowSaveOnFeeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MarginPercentTextBox.TextChanged
+        If IsReady = True Then agkspeichernbutton.Visible = True
+    End Sub
+
+    ''' <summary>
+    ''' Same steps as HandleEntryPriceChanged, except that this box is written to cell 8 first.
+    ''' </summary>
+    Private Sub HandleMarginChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MarginPercentTextBox.Leave
+        If IsReady = True Then
+            IsReady = False
+            Dim d As Decimal
+            MarginPercentTextBox.Text = FormDataLoader.FormatCodeTrimmed(MarginPercentTextBox.Text, 3, 2)
+            PositionGrid.SelectedCells(8).Value = MarginPercentTextBox.Text
+
+            Dim b As Decimal = PositionGrid.SelectedCells(1).Value
+            EntryPriceTextBox.Text = FormDataLoader.FormatCodeTrimmed(b, 5, 3)
+
+            d = PositionGrid.SelectedCells(12).Value
+            Dim b2 As String = FormDataLoader.FormatCodeWithComma(d, 5, 2)
+            PositionTextBox2.Text = b2
+
+
+            Dim a As Decimal = PositionGrid.SelectedCells(10).Value
+            DiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(a, 5, 2)
+
+            Dim ba As Decimal = PositionGrid.SelectedCells(11).Value
+
+            PositionTextBox4.Text = FormDataLoader.FormatCodeWithComma(ba, 5, 2)
+
+            Dim be As Decimal = PositionGrid.SelectedCells(9).Value
+            FeePercentTextBox.Text = FormDataLoader.FormatCodeWithComma(be, 5, 2)
+
+            Dim bi As Decimal = PositionGrid.SelectedCells(8).Value
+            MarginPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(bi, 5, 2)
+
+
+            d = b * d
+            d = d - (d * a / 100)
+            d = d - (d * ba / 100)
+            d = d - (d * be / 100)
+
+            Dim c As Decimal
+            c = d * (New Decimal(1) + (bi / 100))
+            c = Math.Round(c, 2)
+            NetTotalTextBox.Text = FormDataLoader.FormatCodeWithComma(c, 6, 2)
+
+            PositionGrid.SelectedCells(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(d, 2), 6, 2)
+            PositionGrid.SelectedCells(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(c, 2), 6, 2)
+            IsReady = True
+
+        End If
+    End Sub
+    Private Sub ShowSaveOnMarginChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NetTotalTextBox.TextChanged
+        If IsReady = True Then agkspeichernbutton.Visible = True
+    End Sub
+
+    ''' <summary>
+    ''' Works backwards from a typed gross to the cell-12 value, then runs the forward calculation
+    ''' so every box and cells 4 and 5 agree with the new cell 12.
+    ''' </summary>
+    Private Sub HandleNetTotalChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NetTotalTextBox.Leave
+        If IsReady = True Then
+            IsReady = False
+            NetTotalTextBox.Text = FormDataLoader.FormatCodeTrimmed(NetTotalTextBox.Text, 7, 2)
+
+            Dim d, netto, b As Decimal
+            Dim a As Decimal = PositionGrid.SelectedCells(10).Value
+            Dim ba As Decimal = PositionGrid.SelectedCells(11).Value
+
+            Dim be As Decimal = PositionGrid.SelectedCells(9).Value
+            Dim bi As Decimal = PositionGrid.SelectedCells(8).Value
+            d = PositionGrid.SelectedCells(1).Value
+
+
+            ' Dividing by cell 1 gives the gross for one unit of cell 1. A zero in cell 1 makes
+            ' this Decimal division throw DivideByZeroException.
+            netto = CDec(NetTotalTextBox.Text) / d
+
+            ' This undoes the gross factor. For example 101.74 / 2 = 50.87, and 50.87 / 1.19 ≈
+            ' 42.748.
+            b = netto / (New Decimal(1) + (bi / 100))
+            ' This undoes the three compounding deductions by dividing by their product. With 10
+            ' %, 5 % and 0 %: 0.9 × 0.95 × 1 = 0.855, so 42.748 / 0.855 ≈ 49.998. If any deduction
+            ' is 100 %, the divisor is zero and this throws.
+            b = b / ((New Decimal(1) - (be / 100)) * (New Decimal(1) - (a / 100)) * (New Decimal(1) - (ba / 100)))
+
+
+
+            ' Cell 12 is stored unrounded, so the forward step below reproduces the typed gross as
+            ' closely as the stored value allows.
+            PositionGrid.SelectedCells(12).Value = CStr(b)
+
+            ' From here on, d holds cell 1 and b holds cell 12, which is the reverse of their
+            ' roles in the other handlers.
+            d = PositionGrid.SelectedCells(1).Value
+            EntryPriceTextBox.Text = FormDataLoader.FormatCodeTrimmed(d, 5, 3)
+
+            b = PositionGrid.SelectedCells(12).Value
+            Dim b2 As String = FormDataLoader.FormatCodeWithComma(b, 5, 2)
+            PositionTextBox2.Text = b2
+
+
+            a = PositionGrid.SelectedCells(10).Value
+            DiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(a, 5, 2)
+
+            ba = PositionGrid.SelectedCells(11).Value
+
+            PositionTextBox4.Text = FormDataLoader.FormatCodeWithComma(ba, 5, 2)
+
+            be = PositionGrid.SelectedCells(9).Value
+            FeePercentTextBox.Text = FormDataLoader.FormatCodeWithComma(be, 5, 2)
+
+            bi = PositionGrid.SelectedCells(8).Value
+            MarginPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(bi, 5, 2)
+
+
+            b = d * b
+            b = b - (b * a / 100)
+            b = b - (b * ba / 100)
+            b = b - (b * be / 100)
+
+            Dim c As Decimal
+            c = b * (New Decimal(1) + (bi / 100))
+            c = Math.Round(c, 2)
+            ' The typed gross is replaced by the recomputed and rounded one.
+            NetTotalTextBox.Text = FormDataLoader.FormatCodeWithComma(c, 6, 2)
+
+            PositionGrid.SelectedCells(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(b, 2), 6, 2)
+            PositionGrid.SelectedCells(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(c, 2), 6, 2)
+            IsReady = True
+
+        End If
+    End Sub
+    Private Sub ShowSaveOnNetTotalChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NameTextBox.TextChanged
+        If IsReady = True Then agkspeichernbutton.Visible = True
+    End Sub
+
+    Private Sub ShowSaveOnCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles agkposbeschreibungtb.TextChanged
+        If IsReady = True Then agkspeichernbutton.Visible = True
+    End Sub
+
+    ''' <summary>
+    ''' This handler only cleans the text and copies it to cell 3, with no recalculation. IsReady is
+    ''' cleared so that writing the cleaned text back does not fire the save-button handler.
+    ''' </summary>
+    Private Sub HandleNameChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NameTextBox.Leave
+        If IsReady = True Then
+            IsReady = False
+            NameTextBox.Text = FormDataLoader.RemoveAmpersands(NameTextBox.Text)
+            PositionGrid.SelectedCells(3).Value = NameTextBox.Text
+            IsReady = True
+
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Same as HandleNameChanged, but for the description box and cell 7.
+    ''' </summary>
+    Private Sub HandleDescriptionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles agkposbeschreibungtb.Leave
+        If IsReady = True Then
+            IsReady = False
+            agkposbeschreibungtb.Text = FormDataLoader.RemoveAmpersands(agkposbeschreibungtb.Text)
+            PositionGrid.SelectedCells(7).Value = agkposbeschreibungtb.Text
+            IsReady = True
+
+        End If
+    End Sub
+
+
+#End Region
+
+End Class

@@ -1,0 +1,329 @@
+Imports System.Data.SqlClient
+Imports ComponentFactory.Krypton.Toolkit
+
+Partial Class ContractForm
+    Inherits System.Windows.Forms.Form
+
+    Private Sub OnCreateContractsClick(sender As Object, e As EventArgs) Handles agkaberzeugenbutton.Click
+        FormDataLoader.ResetSearchBox()
+
+        If KryptonMessageBox.Show("Gutschrift wirklich erzeugen ?", StringDecoder.Decode("!"), MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
+
+            Try
+
+                Dim connection_us1 As New SqlClient.SqlConnection
+                Dim connection_us2 As New SqlClient.SqlConnection
+                Dim sqlconnstringbuild As New SqlClient.SqlConnectionStringBuilder
+
+
+                sqlconnstringbuild.DataSource = ServerName
+                sqlconnstringbuild.InitialCatalog = DatabaseName
+                sqlconnstringbuild.IntegratedSecurity = False
+                sqlconnstringbuild.UserID = UserName
+                sqlconnstringbuild.Password = Password
+
+
+                connection_us1.ConnectionString = sqlconnstringbuild.ConnectionString
+                connection_us1.Open()
+                connection_us2.ConnectionString = sqlconnstringbuild.ConnectionString
+                connection_us2.Open()
+
+
+                Dim nummer As Long
+                Dim nummer2 As Long
+
+                For Each row As DataGridViewRow In agkgrid.SelectedRows
+
+                    nummer = row.Cells(0).Value
+
+                    Dim query1 As New SqlClient.SqlCommand(StringDecoder.Decode("") & nummer.ToString, connection_us1)
+                    Dim dataread As SqlClient.SqlDataReader
+                    dataread = query1.ExecuteReader
+
+
+                    Dim versicherungid As Long
+
+                    While dataread.Read = True
+
+                        versicherungid = dataread(StringDecoder.Decode(""))
+
+                        Dim userquery As String = ""
+                        userquery = userquery & StringDecoder.Decode("&") & Date.Now.ToString.Substring(0, 10) & StringDecoder.Decode("%ĭ") & versicherungid & StringDecoder.Decode("") & nummer.ToString & StringDecoder.Decode("") & FormDataLoader.ReplaceDashesWithSlash(CStr(dataread(StringDecoder.Decode("")))) & StringDecoder.Decode("-") & CStr(dataread(StringDecoder.Decode(""))) & StringDecoder.Decode("(")
+
+                        Dim sqlcommand As SqlClient.SqlCommand = New SqlClient.SqlCommand(userquery, connection_us2)
+                        Dim count As String = sqlcommand.ExecuteNonQuery()
+
+                        Dim query121 As New SqlClient.SqlCommand(StringDecoder.Decode(""), connection_us2)
+                        nummer2 = query121.ExecuteScalar
+
+
+                    End While
+                    dataread.Close()
+
+
+                    query1 = New SqlClient.SqlCommand(StringDecoder.Decode("") & nummer.ToString, connection_us1)
+                    dataread = query1.ExecuteReader
+
+                    Dim finalstring As String
+
+
+                    While dataread.Read = True
+
+                        finalstring = StringDecoder.Decode("")
+                        finalstring += FormDataLoader.ReplaceDashesWithSlash(dataread(StringDecoder.Decode("hšɭͥѤ")).ToString) + StringDecoder.Decode(".Ħ") + dataread(StringDecoder.Decode("")) + StringDecoder.Decode("$ĮȦ") + dataread(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode("$ĮȦ") + dataread(StringDecoder.Decode("")) + StringDecoder.Decode("%ĭ")
+
+                        finalstring &= FormDataLoader.ReplaceDashesWithSlash(dataread(StringDecoder.Decode("")).ToString) & StringDecoder.Decode("-") & FormDataLoader.ReplaceDashesWithSlash(dataread(StringDecoder.Decode("")).ToString) & StringDecoder.Decode("-") & FormDataLoader.ReplaceDashesWithSlash(dataread(StringDecoder.Decode("")).ToString) & StringDecoder.Decode("-")
+
+                        finalstring &= FormDataLoader.ReplaceDashesWithSlash(dataread(StringDecoder.Decode("")).ToString) & StringDecoder.Decode("-") & FormDataLoader.ReplaceDashesWithSlash(dataread(StringDecoder.Decode("")).ToString) & StringDecoder.Decode("-") & nummer.ToString & StringDecoder.Decode("-") & nummer2.ToString & StringDecoder.Decode("(")
+
+                        Dim sqlcommand As SqlClient.SqlCommand = New SqlClient.SqlCommand(finalstring, connection_us2)
+
+
+                        Dim count As String = sqlcommand.ExecuteNonQuery()
+                    End While
+                    dataread.Close()
+
+                Next
+
+                connection_us2.Close()
+                connection_us1.Close()
+
+                If agkgrid.SelectedRows.Count = 1 Then
+                    KryptonMessageBox.Show("Gutschrift erzeugt.", StringDecoder.Decode("!"), MessageBoxButtons.OK)
+                Else
+
+                    KryptonMessageBox.Show(agkgrid.SelectedRows.Count.ToString & " Gutschriften erzeugt.", StringDecoder.Decode("!"), MessageBoxButtons.OK)
+                End If
+
+                FormDataLoader.LoadInvoices()
+                FormDataLoader.LoadOrderGrid()
+
+            Catch ex As Exception
+                FormDataLoader.ReportError(ex)
+            End Try
+
+        End If
+
+    End Sub
+
+    Private Sub OnCreateContractsWithTotalClick(sender As Object, e As EventArgs) Handles agklserzeugenbutton.Click
+        FormDataLoader.ResetSearchBox()
+
+        If KryptonMessageBox.Show("Gutschrift wirklich erzeugen ?", StringDecoder.Decode("!"), MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
+
+
+            Try
+
+                Dim connection_us1 As New SqlClient.SqlConnection
+                Dim connection_us2 As New SqlClient.SqlConnection
+                Dim sqlconnstringbuild As New SqlClient.SqlConnectionStringBuilder
+
+
+                sqlconnstringbuild.DataSource = ServerName
+                sqlconnstringbuild.InitialCatalog = DatabaseName
+                sqlconnstringbuild.IntegratedSecurity = False
+                sqlconnstringbuild.UserID = UserName
+                sqlconnstringbuild.Password = Password
+
+                connection_us1.ConnectionString = sqlconnstringbuild.ConnectionString
+                connection_us1.Open()
+
+
+                connection_us2.ConnectionString = sqlconnstringbuild.ConnectionString
+                connection_us2.Open()
+
+                Dim query12 As New SqlClient.SqlCommand(StringDecoder.Decode(""), connection_us1)
+                Dim nummer2 As Long = query12.ExecuteScalar
+
+
+                Dim nummer As Long
+                Dim nummer21 As Long
+
+                For Each row As DataGridViewRow In agkgrid.SelectedRows
+
+
+                    nummer = row.Cells(0).Value
+
+                    Dim query1 As New SqlClient.SqlCommand(StringDecoder.Decode("") & nummer.ToString, connection_us1)
+                    Dim dataread As SqlClient.SqlDataReader
+                    dataread = query1.ExecuteReader
+
+
+                    While dataread.Read = True
+
+                        Dim query As New SqlClient.SqlCommand(StringDecoder.Decode("") & dataread(StringDecoder.Decode("")).ToString & StringDecoder.Decode(""), connection_us2)
+                        Dim maxnummer As Long
+                        maxnummer = query.ExecuteScalar
+
+                        Dim useroarty As String = ""
+                        useroarty = useroarty & StringDecoder.Decode("&") & Date.Now.ToString.Substring(0, 10) & StringDecoder.Decode("""ĨȤ̥Э") & maxnummer & StringDecoder.Decode("")
+                        Dim sqlcommand As SqlClient.SqlCommand = New SqlClient.SqlCommand(useroarty, connection_us2)
+                        Dim count As String = sqlcommand.ExecuteNonQuery()
+
+                        Dim query11 As New SqlClient.SqlCommand(StringDecoder.Decode(""), connection_us2)
+                        nummer21 = query11.ExecuteScalar
+
+
+                        If nummer2 = 2 Then
+                            useroarty = StringDecoder.Decode("") & Date.Now.ToString.Substring(0, 10) & StringDecoder.Decode("#įȱ̭") & nummer21.ToString & StringDecoder.Decode("(")
+                            sqlcommand = New SqlClient.SqlCommand(useroarty, connection_us2)
+                            count = sqlcommand.ExecuteNonQuery()
+
+
+                            sqlcommand = New SqlClient.SqlCommand(StringDecoder.Decode("") & nummer21.ToString, connection_us2)
+                            count = sqlcommand.ExecuteNonQuery()
+
+
+                        End If
+
+
+                    End While
+                    dataread.Close()
+
+
+                    query1 = New SqlClient.SqlCommand(StringDecoder.Decode("") & nummer.ToString, connection_us1)
+                    dataread = query1.ExecuteReader
+
+
+                    Dim finalstring As String
+
+                    While dataread.Read = True
+
+
+                        finalstring = StringDecoder.Decode("") + FormDataLoader.ReplaceDashesWithSlash(dataread(StringDecoder.Decode("hšɭͥѤ")).ToString) + StringDecoder.Decode(".Ħ") + dataread(StringDecoder.Decode("")) + StringDecoder.Decode("$ĮȦ") + dataread(StringDecoder.Decode("")) + StringDecoder.Decode("$ĮȦ") + dataread(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode("%ĭ") + CStr(nummer) + StringDecoder.Decode("-") + CStr(nummer21) + StringDecoder.Decode("(")
+
+                        Dim sqlcommand As SqlClient.SqlCommand = New SqlClient.SqlCommand(finalstring, connection_us2)
+                        Dim count As String = sqlcommand.ExecuteNonQuery()
+                    End While
+                    dataread.Close()
+
+                Next
+
+
+                connection_us2.Close()
+                connection_us1.Close()
+
+                If agkgrid.SelectedRows.Count = 1 Then
+                    KryptonMessageBox.Show("Gutschrift erzeugt.", StringDecoder.Decode("!"), MessageBoxButtons.OK)
+                Else
+
+                    KryptonMessageBox.Show(agkgrid.SelectedRows.Count.ToString & " Gutschriften erzeugt.", StringDecoder.Decode("!"), MessageBoxButtons.OK)
+                End If
+
+                FormDataLoader.RefreshRibbonCounts()
+                FormDataLoader.LoadInvoices()
+                FormDataLoader.LoadDeliveryNotes()
+
+            Catch ex As Exception
+                FormDataLoader.ReportError(ex)
+            End Try
+
+        End If
+
+    End Sub
+
+    Private Sub OnCloseEditCheck(sender As Object, e As EventArgs) Handles agvvertragerzeugtcb.CheckStateChanged
+        If AutoRefresh = True Then
+            FormDataLoader.FillContractGrid()
+        End If
+    End Sub
+
+    Private Sub OnValidatingEdit(sender As Object, e As EventArgs) Handles agvvonpicker.ValueChanged
+        If AutoRefresh = True Then
+            FormDataLoader.FillContractGrid()
+        End If
+    End Sub
+
+    Private Sub OnDirtyStateCheck(sender As Object, e As EventArgs) Handles agvbispicker.ValueChanged
+        If AutoRefresh = True Then
+            FormDataLoader.FillContractGrid()
+        End If
+    End Sub
+
+    Private Sub OnSelectionChanged(sender As Object, e As EventArgs) Handles ContractGrid.SelectionChanged
+
+
+        agvspeichernbutton.Visible = False
+        If ContractGrid.SelectedRows.Count = 0 Then
+            KryptonNavigator19.Visible = False
+            agvdruckenbutton.Visible = False
+            agvloeschenbutton.Visible = False
+            agvvertragerzeugenbutton.Visible = False
+        Else
+            If ContractGrid.SelectedRows.Count = 1 Then
+                KryptonNavigator19.Visible = True
+                agvdruckenbutton.Visible = True
+                agvloeschenbutton.Visible = True
+                agvvertragerzeugenbutton.Visible = True
+                FormDataLoader.LoadInvoice2(ContractGrid.SelectedCells(0).Value)
+            Else
+                KryptonNavigator19.Visible = False
+                agvdruckenbutton.Visible = True
+                agvloeschenbutton.Visible = True
+                agvvertragerzeugenbutton.Visible = True
+            End If
+        End If
+
+
+    End Sub
+
+    Private Sub OnTextChangedShowSave(sender As Object, e As EventArgs) Handles agvdatumpicker.ValueChanged
+        If AutoRefresh = True Then
+            agvspeichernbutton.Visible = True
+        End If
+    End Sub
+
+    Private Sub OnValueChangedShowSave(sender As Object, e As EventArgs) Handles agvbemerkungentb.TextChanged
+        If AutoRefresh = True Then
+            agvspeichernbutton.Visible = True
+        End If
+    End Sub
+
+    Private Sub OnRowChangedShowSave(sender As Object, e As EventArgs) Handles ContentTextBox.TextChanged
+        If AutoRefresh = True Then
+            agvspeichernbutton.Visible = True
+        End If
+    End Sub
+
+    Private Sub OnNoteTextLeave(sender As Object, e As EventArgs) Handles ContentTextBox.Leave
+        ContentTextBox.Text = FormDataLoader.RemoveAmpersands(ContentTextBox.Text)
+    End Sub
+
+    Private Sub OnRemarksTextLeave(sender As Object, e As EventArgs) Handles agvbemerkungentb.Leave
+        agvbemerkungentb.Text = FormDataLoader.RemoveAmpersands(agvbemerkungentb.Text)
+    End Sub
+
+    Private Sub OnSearchOpenClick(sender As Object, e As EventArgs) Handles agvkundeaendernbutton.Click
+        FormDataLoader.ResetSearchBox()
+        Me.Enabled = False
+        My.Forms.suche9.Show()
+    End Sub
+
+    Private Sub OnSearchTextChanged2(sender As Object, e As EventArgs) Handles SearchBox2.TextChanged
+        Dim searchtext As String = SearchBox2.Text.ToLower
+        Dim rowtext As String = StringDecoder.Decode("")
+        Dim scrolled As Boolean = False
+
+        If searchtext <> StringDecoder.Decode("") Then
+            For Each row As DataGridViewRow In ContractGrid.Rows
+                row.Selected = False
+                rowtext = (row.Cells(2).Value.ToString & StringDecoder.Decode("/") & row.Cells(4).Value.ToString).ToLower
+                If rowtext.Contains(searchtext) Then row.Selected = True
+            Next
+        Else
+            For Each row As DataGridViewRow In ContractGrid.Rows
+                row.Selected = False
+            Next
+            If ContractGrid.RowCount > 0 Then ContractGrid.Rows(0).Selected = True
+        End If
+
+        If ContractGrid.SelectedRows.Count > 0 Then
+            For Each row As DataGridViewRow In ContractGrid.SelectedRows
+                If Not scrolled Then
+                    scrolled = True
+                    ContractGrid.FirstDisplayedScrollingRowIndex = row.Index
+                End If
+            Next
+        End If
+    End Sub
+End Class

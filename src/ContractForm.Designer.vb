@@ -1,0 +1,66 @@
+Partial Class ContractForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents verlagspanel As ComponentFactory.Krypton.Toolkit.KryptonHeaderGroup
+    Friend WithEvents KryptonRibbon1 As ComponentFactory.Krypton.Ribbon.KryptonRibbon
+    Friend WithEvents KryptonRibbonTab2 As ComponentFactory.Krypton.Ribbon.KryptonRibbonTab
+    Friend WithEvents KryptonRibbonGroup3 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroup
+    Friend WithEvents KryptonRibbonGroupTriple2 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupTriple
+    Friend WithEvents ribkunden As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KryptonRibbonTab6 As ComponentFactory.Krypton.Ribbon.KryptonRibbonTab
+    Friend WithEvents KryptonRibbonGroup6 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroup
+    Friend WithEvents KryptonRibbonGroupTriple5 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupTriple
+    Friend WithEvents riblog As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents ButtonSpecHeaderGroup1 As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Friend WithEvents ButtonSpecHeaderGroup2 As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Friend WithEvents kundenpanel As ComponentFactory.Krypton.Toolkit.KryptonHeaderGroup
+    Friend WithEvents ButtonSpecHeaderGroup3 As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Friend WithEvents logpanel As ComponentFactory.Krypton.Toolkit.KryptonHeaderGroup
+    Friend WithEvents ButtonSpecHeaderGroup4 As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Friend WithEvents errorgrid As ComponentFactory.Krypton.Toolkit.KryptonDataGridView
+    Friend WithEvents KryptonButton2 As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents KryptonButton1 As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents errorrtb As ComponentFactory.Krypton.Toolkit.KryptonRichTextBox
+    Friend WithEvents KryptonPalette1 As ComponentFactory.Krypton.Toolkit.KryptonPalette
+    Friend WithEvents KryptonManager1 As ComponentFactory.Krypton.Toolkit.KryptonManager
+    Friend WithEvents KryptonNavigator1 As ComponentFactory.Krypton.Navigator.KryptonNavigator
+    Friend WithEvents kdstammdatenpage As ComponentFactory.Krypton.Navigator.KryptonPage
+    Friend WithEvents kdvertraegepage As ComponentFactory.Krypton.Navigator.KryptonPage
+    Friend WithEvents kdrechnungenpage As ComponentFactory.Krypton.Navigator.KryptonPage
+    Friend WithEvents kdnotizenpage As ComponentFactory.Krypton.Navigator.KryptonPage
+    Friend WithEvents KryptonRibbonGroupTriple1 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupTriple
+    Friend WithEvents ribartikel As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KryptonRibbonGroupTriple6 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupTriple
+    Friend WithEvents ribfakturierung As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KryptonRibbonGroupTriple8 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupTriple
+    Friend WithEvents ribstammdaten As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KryptonRibbonGroupTriple9 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupTriple
+    Friend WithEvents ribimport As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents ribpasswort As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents importpanel As ComponentFactory.Krypton.Toolkit.KryptonHeaderGroup
+    Friend WithEvents ButtonSpecHeaderGroup5 As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Friend WithEvents KryptonNavigator2 As ComponentFactory.Krypton.Navigator.KryptonNavigator
+    Friend WithEvents KryptonPage5 As ComponentFactory.Krypton.Navigator.KryptonPage
+    Friend WithEvents KryptonPage6 As ComponentFactory.Krypton.Navigator.KryptonPage
+    Friend WithEvents KryptonPage7 As ComponentFactory.Krypton.Navigator.KryptonPage
+    Friend WithEvents KryptonPage8 As ComponentFactory.Krypton.Navigator.KryptonPage
+    Friend WithEvents blzbutton As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents importrtb As ComponentFactory.Krypton.Toolkit.KryptonRichTextBox
+    Friend WithEvents ProgressBar1 As System.Windows.Forms.ProgressBar
+    Friend WithEvents KryptonRibbonGroupTriple10 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupTriple
+    Friend WithEvents ribauswertungen As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents einstellungspanel As ComponentFactory.Krypton.Toolkit.KryptonHeaderGroup
+    Friend WithEvents ButtonSpecHeaderGroup6 As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Friend WithEvents KryptonGroupBox1 As ComponentFactory.Krypton.Toolkit.KryptonGroupBox
+    Friend WithEvents KryptonLabel42 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KryptonLabel41 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KryptonTextBox42 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents KryptonTextBox41 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents optionenspeichernbutton As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents auswertungspanel As ComponentFactory.Krypton.Toolkit.KryptonHeaderGroup
+    Friend WithEvents ButtonSpecHeaderGroup7 As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Friend WithEvents KryptonNavigator3 As ComponentFactory.Krypton.Navigator.KryptonNavigator
+    Friend WithEvents diagpage As ComponentFactory.Krypton.Navigator.KryptonPage
+
+End Class

@@ -1,0 +1,220 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class CustomerSearchForm4
+    Inherits System.Windows.Forms.Form
+
+    'Das Formular überschreibt den Löschvorgang, um die Komponentenliste zu bereinigen.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Wird vom Windows Form-Designer benötigt.
+    Private components As System.ComponentModel.IContainer
+
+    'Hinweis: Die folgende Prozedur ist für den Windows Form-Designer erforderlich.
+    'Das Bearbeiten ist mit dem Windows Form-Designer möglich.  
+    'Das Bearbeiten mit dem Code-Editor ist nicht möglich.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container
+        Me.KryptonHeaderGroup1 = New ComponentFactory.Krypton.Toolkit.KryptonHeaderGroup
+        Me.ButtonSpecHeaderGroup1 = New ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+        Me.kdgv1 = New ComponentFactory.Krypton.Toolkit.KryptonDataGridView
+        Me.Column1 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.Column2 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.Column3 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.Column4 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.Column5 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.Ort = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.Email = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.Notizen = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.KryptonLabel2 = New ComponentFactory.Krypton.Toolkit.KryptonLabel
+        Me.KryptonLabel1 = New ComponentFactory.Krypton.Toolkit.KryptonLabel
+        Me.KryptonTextBox1 = New ComponentFactory.Krypton.Toolkit.KryptonTextBox
+        Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
+        CType(Me.KryptonHeaderGroup1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.KryptonHeaderGroup1.Panel, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.KryptonHeaderGroup1.Panel.SuspendLayout()
+        Me.KryptonHeaderGroup1.SuspendLayout()
+        CType(Me.kdgv1, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'KryptonHeaderGroup1
+        '
+        Me.KryptonHeaderGroup1.ButtonSpecs.AddRange(New ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup() {Me.ButtonSpecHeaderGroup1})
+        Me.KryptonHeaderGroup1.HeaderStylePrimary = ComponentFactory.Krypton.Toolkit.HeaderStyle.Secondary
+        Me.KryptonHeaderGroup1.HeaderVisibleSecondary = False
+        Me.KryptonHeaderGroup1.Location = New System.Drawing.Point(0, 0)
+        Me.KryptonHeaderGroup1.Name = ""
+        '
+        'KryptonHeaderGroup1.Panel
+        '
+        Me.KryptonHeaderGroup1.Panel.Controls.Add(Me.kdgv1)
+        Me.KryptonHeaderGroup1.Panel.Controls.Add(Me.KryptonLabel2)
+        Me.KryptonHeaderGroup1.Panel.Controls.Add(Me.KryptonLabel1)
+        Me.KryptonHeaderGroup1.Panel.Controls.Add(Me.KryptonTextBox1)
+        Me.KryptonHeaderGroup1.Size = New System.Drawing.Size(1000, 700)
+        Me.KryptonHeaderGroup1.StateNormal.Back.Color1 = System.Drawing.Color.FromArgb(CType(CType(200, Byte), Integer), CType(CType(210, Byte), Integer), CType(CType(228, Byte), Integer))
+        Me.KryptonHeaderGroup1.StateNormal.Back.Color2 = System.Drawing.Color.FromArgb(CType(CType(175, Byte), Integer), CType(CType(195, Byte), Integer), CType(CType(220, Byte), Integer))
+        Me.KryptonHeaderGroup1.StateNormal.Back.ColorStyle = CType(26, ComponentFactory.Krypton.Toolkit.PaletteColorStyle)
+        Me.KryptonHeaderGroup1.StateNormal.Back.Draw = ComponentFactory.Krypton.Toolkit.InheritBool.[True]
+        Me.KryptonHeaderGroup1.StateNormal.HeaderPrimary.Back.Color1 = System.Drawing.Color.FromArgb(CType(CType(215, Byte), Integer), CType(CType(225, Byte), Integer), CType(CType(250, Byte), Integer))
+        Me.KryptonHeaderGroup1.StateNormal.HeaderPrimary.Back.Color2 = System.Drawing.Color.FromArgb(CType(CType(175, Byte), Integer), CType(CType(195, Byte), Integer), CType(CType(220, Byte), Integer))
+        Me.KryptonHeaderGroup1.StateNormal.HeaderPrimary.Back.ColorStyle = CType(1, ComponentFactory.Krypton.Toolkit.PaletteColorStyle)
+        Me.KryptonHeaderGroup1.TabIndex = 0
+        Me.KryptonHeaderGroup1.ValuesPrimary.Heading = ""
+        Me.KryptonHeaderGroup1.ValuesPrimary.Image = Global.App.Resources.Resources2.magnifier
+        '
+        'ButtonSpecHeaderGroup1
+        '
+        Me.ButtonSpecHeaderGroup1.Type = ComponentFactory.Krypton.Toolkit.PaletteButtonSpecStyle.Close
+        Me.ButtonSpecHeaderGroup1.UniqueName = ""
+        '
+        'kdgv1
+        '
+        Me.kdgv1.AllowUserToAddRows = False
+        Me.kdgv1.AllowUserToDeleteRows = False
+        Me.kdgv1.AllowUserToOrderColumns = True
+        Me.kdgv1.AllowUserToResizeRows = False
+        Me.kdgv1.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.Column1, Me.Column2, Me.Column3, Me.Column4, Me.Column5, Me.Ort, Me.Email, Me.Notizen})
+        Me.kdgv1.GridStyles.Style = CType(3, ComponentFactory.Krypton.Toolkit.DataGridViewStyle)
+        Me.kdgv1.GridStyles.StyleBackground = CType(34, ComponentFactory.Krypton.Toolkit.PaletteBackStyle)
+        Me.kdgv1.Location = New System.Drawing.Point(22, 90)
+        Me.kdgv1.MultiSelect = False
+        Me.kdgv1.Name = ""
+        Me.kdgv1.ReadOnly = True
+        Me.kdgv1.RowHeadersVisible = False
+        Me.kdgv1.RowTemplate.ReadOnly = True
+        Me.kdgv1.RowTemplate.Resizable = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.kdgv1.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
+        Me.kdgv1.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
+        Me.kdgv1.Size = New System.Drawing.Size(955, 547)
+        Me.kdgv1.TabIndex = 4
+        '
+        'Column1
+        '
+        Me.Column1.HeaderText = ""
+        Me.Column1.Name = ""
+        Me.Column1.ReadOnly = True
+        Me.Column1.Width = 75
+        '
+        'Column2
+        '
+        Me.Column2.HeaderText = "JŢɯͤ"
+        Me.Column2.Name = ""
+        Me.Column2.ReadOnly = True
+        Me.Column2.Width = 120
+        '
+        'Column3
+        '
+        Me.Column3.HeaderText = ""
+        Me.Column3.Name = ""
+        Me.Column3.ReadOnly = True
+        '
+        'Column4
+        '
+        Me.Column4.HeaderText = ""
+        Me.Column4.Name = ""
+        Me.Column4.ReadOnly = True
+        Me.Column4.Width = 140
+        '
+        'Column5
+        '
+        Me.Column5.HeaderText = "SŎɛ"
+        Me.Column5.Name = ""
+        Me.Column5.ReadOnly = True
+        Me.Column5.Width = 50
+        '
+        'Ort
+        '
+        Me.Ort.HeaderText = "LŰɵ"
+        Me.Ort.Name = "LŰɵ"
+        Me.Ort.ReadOnly = True
+        Me.Ort.Width = 140
+        '
+        'Email
+        '
+        Me.Email.HeaderText = "@ũɢͫѭ"
+        Me.Email.Name = "@ũɢͫѭ"
+        Me.Email.ReadOnly = True
+        Me.Email.Width = 140
+        '
+        'Notizen
+        '
+        Me.Notizen.HeaderText = ""
+        Me.Notizen.Name = ""
+        Me.Notizen.ReadOnly = True
+        Me.Notizen.Width = 170
+        '
+        'KryptonLabel2
+        '
+        Me.KryptonLabel2.Location = New System.Drawing.Point(45, 34)
+        Me.KryptonLabel2.Name = ""
+        Me.KryptonLabel2.Size = New System.Drawing.Size(243, 17)
+        Me.KryptonLabel2.TabIndex = 3
+        Me.KryptonLabel2.Values.Text = ""
+        '
+        'KryptonLabel1
+        '
+        Me.KryptonLabel1.AutoSize = False
+        Me.KryptonLabel1.Location = New System.Drawing.Point(868, 643)
+        Me.KryptonLabel1.Name = ""
+        Me.KryptonLabel1.Size = New System.Drawing.Size(109, 24)
+        Me.KryptonLabel1.StateNormal.ShortText.TextH = CType(1, ComponentFactory.Krypton.Toolkit.PaletteRelativeAlign)
+        Me.KryptonLabel1.TabIndex = 2
+        Me.KryptonLabel1.Values.Text = ""
+        '
+        'KryptonTextBox1
+        '
+        Me.KryptonTextBox1.Location = New System.Drawing.Point(295, 32)
+        Me.KryptonTextBox1.Name = ""
+        Me.KryptonTextBox1.Size = New System.Drawing.Size(628, 21)
+        Me.KryptonTextBox1.TabIndex = 1
+        '
+        'Timer1
+        '
+        Me.Timer1.Enabled = True
+        Me.Timer1.Interval = 10
+        '
+        'CustomerSearchForm4
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(1000, 700)
+        Me.Controls.Add(Me.KryptonHeaderGroup1)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
+        Me.Name = ""
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "vűɠͪѤ"
+        CType(Me.KryptonHeaderGroup1.Panel, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.KryptonHeaderGroup1.Panel.ResumeLayout(False)
+        Me.KryptonHeaderGroup1.Panel.PerformLayout()
+        CType(Me.KryptonHeaderGroup1, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.KryptonHeaderGroup1.ResumeLayout(False)
+        CType(Me.kdgv1, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents KryptonHeaderGroup1 As ComponentFactory.Krypton.Toolkit.KryptonHeaderGroup
+    Friend WithEvents KryptonTextBox1 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents KryptonLabel1 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KryptonLabel2 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents ButtonSpecHeaderGroup1 As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Friend WithEvents kdgv1 As ComponentFactory.Krypton.Toolkit.KryptonDataGridView
+    Friend WithEvents Column1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column3 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column4 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column5 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Ort As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Email As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Notizen As System.Windows.Forms.DataGridViewTextBoxColumn
+End Class

@@ -1,0 +1,3 @@
+Public Class DatePickerForm
+
+End Class

@@ -1,0 +1,204 @@
+Imports System.IO
+Imports System.Data.SqlClient
+Imports ComponentFactory.Krypton.Toolkit
+
+Partial Module FormDataLoader
+
+    Public Sub ImportInvoices()
+        Dim maxbaris As Integer
+        Try
+
+        Dim pr As New Process
+        Dim ofd As New OpenFileDialog
+        ofd.Filter = ""
+        ofd.Title = ""
+        Dim csb As New SqlConnectionStringBuilder
+        Dim cmd As SqlClient.SqlCommand
+        Dim addOn As SqlClient.SqlConnection
+        Dim addOnup As SqlClient.SqlConnection
+        Dim reader As SqlDataReader
+        addOn = New SqlConnection
+        addOnup = New SqlConnection
+
+        Dim cmdselekt As SqlClient.SqlCommand
+
+        Dim sql As String
+        Dim hasil As String
+        Dim select5 As String
+        Dim f(13) As String
+        Dim k As Integer
+        Dim lastRecord As String
+
+            csb.DataSource = My.Forms.zeefaktur.DatabaseServer
+        csb.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+        csb.IntegratedSecurity = False
+        csb.UserID = My.Forms.zeefaktur.DatabaseUser
+        csb.Password = My.Forms.zeefaktur.DatabasePassword
+
+        addOn.ConnectionString = csb.ConnectionString
+        addOn.Open()
+
+        addOnup.ConnectionString = csb.ConnectionString
+        addOnup.Open()
+
+
+        If ofd.ShowDialog = Windows.Forms.DialogResult.OK Then
+            If KryptonMessageBox.Show("", "!", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
+                sql = "truncate table temp_ctl"
+                cmdselekt = New SqlClient.SqlCommand(sql, addOn)
+                select5 = cmdselekt.ExecuteNonQuery
+
+
+                LineBuffer.LoadLines(ofd.FileName)
+                maxbaris = CInt(LineBuffer.LineCount)
+                My.Forms.zeefaktur.ProgressBar1.Maximum = maxbaris
+                My.Forms.zeefaktur.ProgressBar1.Visible = True
+                My.Forms.zeefaktur.KryptonLabel29.Visible = True
+                My.Forms.zeefaktur.importrtb.Clear()
+
+                AppendColoredLine("", Color.Lime, My.Forms.zeefaktur.importrtb)
+
+                For k = 1 To maxbaris
+                    If LineBuffer.Lines(k) <> "" Then
+
+                        f(1) = LineBuffer.Lines(k).Substring(0, 8) 'BAPEBOARU '8 digit
+                        f(2) = LineBuffer.Lines(k).Substring(8, 1) 'BABALIBARU '1 digit
+                        f(3) = LineBuffer.Lines(k).Substring(9, 58) 'nm-pelanggan '58 digit
+                        f(4) = LineBuffer.Lines(k).Substring(67, 5) 'PAMBACAAN baru '5 digit
+                        f(5) = LineBuffer.Lines(k).Substring(72, 35)
+                        f(6) = LineBuffer.Lines(k).Substring(107, 27)
+                        f(7) = LineBuffer.Lines(k).Substring(135, 5) 'PEMBACAAN baru '5 digit
+                        f(8) = LineBuffer.Lines(k).Substring(139, 11)
+                        f(9) = LineBuffer.Lines(k).Substring(150, 2) 'BALIS
+                        f(10) = LineBuffer.Lines(k).Substring(152, 6) 'BATAGIHAN
+                        f(11) = LineBuffer.Lines(k).Substring(158, 1) 'BAKUNSUMSI '1 digit
+                        f(12) = LineBuffer.Lines(k).Substring(159, 1) 'BAKUBELI '1 digit
+                        f(13) = LineBuffer.Lines(k).Substring(160, 8) 'METER STAND
+
+                        sql = ""
+                        sql += "'"
+                        sql = sql + f(1) + "$ĮȦ"
+                        sql = sql + f(3) + "$ĮȦ"
+                        sql = sql + f(4) + "$ĮȦ"
+                        sql = sql + f(5) + "$ĮȦ"
+                        sql = sql + f(6) + "$ĮȦ"
+                        sql = sql + f(7) + "$ĮȦ"
+                        sql = sql + f(8) + "$ĮȦ"
+                        sql = sql + f(9) + "$ĮȦ"
+                        sql = sql + f(11) + "$ĮȦ"
+                        sql = sql + f(12) + "$ĮȦ"
+                        sql = sql + f(13) + "$ĮȦ"
+                        sql = sql + f(2) + "%Ĩ"
+
+                        cmd = New SqlClient.SqlCommand(sql, addOn)
+                        hasil = cmd.ExecuteNonQuery
+
+                        My.Forms.zeefaktur.ProgressBar1.Value = k
+                        AppendColoredLine(f(1) + "#Ģȡ" + f(3) + "#Ģȡ" + f(4) + "#Ģȡ" + f(5), Color.Lime, My.Forms.zeefaktur.importrtb)
+
+                        My.Forms.zeefaktur.KryptonLabel29.Values.Text = (k - 1).ToString + "#ĭȡ" + (maxbaris - 1).ToString + "#Ģȩ" + CInt((k - 1) / (maxbaris - 1) * 100).ToString + "#ħȨ"
+                        System.Windows.Forms.Application.DoEvents()
+
+                    End If
+
+
+                Next
+
+                AppendColoredLine((maxbaris - 1).ToString + "", Color.Lime, My.Forms.zeefaktur.importrtb)
+
+                KryptonMessageBox.Show((maxbaris - 1).ToString + "", "", MessageBoxButtons.OK)
+
+                My.Forms.zeefaktur.ProgressBar1.Visible = False
+                My.Forms.zeefaktur.KryptonLabel29.Visible = False
+                 If KryptonMessageBox.Show("cek duplikat", "!", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
+                System.Windows.Forms.Application.DoEvents()
+                sql = "DELETE FROM temp_ctl WHERE IDPEL=" + My.Forms.zeefaktur.CurrentImportId.ToString
+                cmdselekt = New SqlClient.SqlCommand(sql, addOn)
+                select5 = cmdselekt.ExecuteNonQuery
+
+                sql = "select IDPEL from temp_ctl "
+                cmdselekt = New SqlClient.SqlCommand(sql, addOn)
+                reader = cmdselekt.ExecuteReader
+
+                While (reader.Read)
+                    lastRecord = reader("aŮɻ").ToString
+
+                    Dim cmddu As New SqlClient.SqlCommand("SELECT COUNT(IDPEL) FROM CUSTOMER WHERE IDPEL='" + lastRecord + "&", addOnup)
+                    If cmddu.ExecuteScalar = 0 Then
+                            sql = "DELETE FROM temp_ctl WHERE IDPEL='" + lastRecord + "%ĭ" + My.Forms.zeefaktur.CurrentImportId.ToString + "("
+                        Dim cmddu2 As New SqlClient.SqlCommand(sql, addOnup)
+                        select5 = cmddu2.ExecuteNonQuery
+                    End If
+
+                End While
+
+                reader.Close()
+
+                ' menampilkan baris terahir
+                LineBuffer.Lines(1) = ""
+                LineBuffer.Lines(2) = ""
+                LineBuffer.Lines(3) = ""
+                LineBuffer.Lines(4) = ""
+                LineBuffer.Lines(5) = ""
+
+                cmdselekt = New SqlClient.SqlCommand("", addOn)
+                LineBuffer.Lines(6) = "" + cmdselekt.ExecuteScalar.ToString
+
+                cmdselekt = New SqlClient.SqlCommand("" + My.Forms.zeefaktur.CurrentImportId.ToString, addOn)
+                LineBuffer.Lines(7) = "" + cmdselekt.ExecuteScalar.ToString
+
+                LineBuffer.Lines(8) = ""
+                LineBuffer.Lines(9) = ""
+                LineBuffer.Lines(10) = ""
+                LineBuffer.Lines(11) = ""
+                Dim ctre As Integer = 11
+
+                cmdselekt = New SqlClient.SqlCommand("" + My.Forms.zeefaktur.CurrentImportId.ToString + "order by id desc", addOn)
+                reader = cmdselekt.ExecuteReader
+                While (reader.Read)
+
+
+                    ctre = ctre + 1
+                    LineBuffer.Lines(ctre) = reader("Nama") + ".ġ" + reader("jŢɯͤ") + ".ġ" + reader("STR") + ".ġ" + reader("aŮɻ")
+
+                End While
+
+                reader.Close()
+
+
+
+                Try
+                    System.IO.File.Delete(My.Forms.zeefaktur.WorkingFolder + "\import1.txt")
+                Catch ex As Exception
+
+                End Try
+
+                LineBuffer.LineCount = ctre
+
+                LineBuffer.SaveLines(My.Forms.zeefaktur.WorkingFolder + "\import1.txt")
+                Try
+                    pr.StartInfo.FileName = ""
+                    pr.StartInfo.Arguments = My.Forms.zeefaktur.WorkingFolder + "\import1.txt"
+                    pr.Start()
+                    KryptonMessageBox.Show("", "", MessageBoxButtons.OK)
+                Catch ex As Exception
+
+                End Try
+
+                End If
+
+            End If
+
+            End If
+
+        addOn.Close()
+        addOnup.Close()
+
+            InsertLogEntry((maxbaris - 1).ToString + "baris")
+
+        Catch ex As Exception
+            KryptonMessageBox.Show("" + Environment.NewLine + Environment.NewLine + ex.ToString, "", MessageBoxButtons.OK)
+        End Try
+    End Sub
+
+End Module

@@ -1,0 +1,386 @@
+Imports System.Data.SqlClient
+Imports System.Security.Cryptography
+Imports System.Drawing.Printing
+Imports PdfSharp
+Imports PdfSharp.Drawing
+Imports PdfSharp.Pdf
+Imports System.Net.Mail
+
+Partial Module FormDataLoader
+
+#Region "kTheme5 errorhandling"
+
+    Public Sub ReportError(ByVal fe As Exception)
+
+        Dim zei As Long = 0
+        Dim fullerror As String = StringDecoder.Decode("")
+        Dim msgendrealo As String
+        Dim msgstartrealo As String
+        Dim msgline As String
+        Dim error_line As Long = 0
+        Dim time As DateTime = DateTime.Now
+        Dim error_type As String
+        Dim error_funk As String
+        Dim error_inner As String
+        msgline = StringDecoder.Decode("")
+        error_type = StringDecoder.Decode("")
+        error_funk = StringDecoder.Decode("")
+        zei = 0
+        error_line = 0
+        msgendrealo = fe.ToString
+
+        Try
+            msgstartrealo = fe.InnerException.ToString
+        Catch ex As Exception
+            msgstartrealo = StringDecoder.Decode("")
+        End Try
+
+        zei = msgendrealo.Length - 2
+
+        Do Until msgendrealo.Substring(zei, 1) = StringDecoder.Decode(";")
+            msgline = msgendrealo.Substring(zei, 1) + msgline
+            zei = zei - 1
+        Loop
+
+        Try
+            error_line = CInt(msgline.Substring(5, msgline.Length - 5))
+            zei = zei - 1
+
+            Do Until msgendrealo.Substring(zei, 1) = StringDecoder.Decode("]")
+                error_type = msgendrealo.Substring(zei, 1) + error_type
+                zei = zei - 1
+            Loop
+
+            zei = 0
+
+            Do Until msgendrealo.Substring(zei, 1) = StringDecoder.Decode(vbFormFeed)
+                error_funk = error_funk + msgendrealo.Substring(zei, 1)
+                zei = zei + 1
+            Loop
+        Catch FehlerFehler As Exception
+            error_line = 0
+        End Try
+        If My.Forms.zeefaktur.ErrorOutputMode = 1 Then
+            error_inner = StringDecoder.Decode("")
+        Else
+            error_inner = StringDecoder.Decode("")
+        End If
+        If My.Forms.zeefaktur.ErrorOutputMode = 2 Or My.Forms.zeefaktur.ErrorOutputMode = 3 Then
+
+            Try
+                ' DB verbinden
+
+                Dim objConnExists As New SqlConnection
+
+                Dim objBuilder As New SqlConnectionStringBuilder
+
+                objBuilder.DataSource = My.Forms.zeefaktur.DatabaseServer
+                objBuilder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+                objBuilder.IntegratedSecurity = False
+                objBuilder.UserID = My.Forms.zeefaktur.DatabaseUser
+                objBuilder.Password = My.Forms.zeefaktur.DatabasePassword
+
+                objConnExists.ConnectionString = objBuilder.ConnectionString
+                objConnExists.Open()
+
+                Dim tabelle As String = StringDecoder.Decode("")
+                Dim kalk As SqlCommand
+                Dim errorsolved As String
+
+                kalk = New SqlCommand(tabelle + time.AddDays(-My.Forms.zeefaktur.LogRetentionDays).ToString + StringDecoder.Decode("&"), objConnExists)
+
+                errorsolved = CType(kalk.ExecuteNonQuery, String)
+                kalk = New SqlCommand(StringDecoder.Decode("") + time.ToString + StringDecoder.Decode("$ĮȦ") + RemoveAmpersands(msgendrealo) + StringDecoder.Decode("$ĮȦ") + RemoveAmpersands(msgstartrealo) + StringDecoder.Decode("$ĮȦ") + RemoveAmpersands(error_type) + StringDecoder.Decode("%ĭ") + CStr(error_line) + StringDecoder.Decode(".Ħ") + RemoveAmpersands(error_funk) + StringDecoder.Decode("$ĮȦ") + My.Settings.version + StringDecoder.Decode("$ĮȦ") + My.Forms.zeefaktur.FullVersion.ToString + StringDecoder.Decode("%Ĩ"), objConnExists)
+                errorsolved = CType(kalk.ExecuteNonQuery, String)
+
+                objConnExists.Close()
+
+            Catch ex As Exception
+                fullerror = StringDecoder.Decode("")
+                fullerror = fullerror + StringDecoder.Decode("") + msgendrealo
+
+
+            End Try
+
+        End If
+
+        If My.Forms.zeefaktur.ErrorOutputMode = 1 Or My.Forms.zeefaktur.ErrorOutputMode = 3 Then
+            My.Forms.errorwindow.Show()
+            My.Forms.zeefaktur.Enabled = False
+            fullerror = error_funk + System.Environment.NewLine
+            fullerror = fullerror + StringDecoder.Decode("Iŷɰ̣иԡ") + error_type + System.Environment.NewLine
+            fullerror = fullerror + StringDecoder.Decode("") + CStr(error_line) + System.Environment.NewLine
+            fullerror = fullerror + StringDecoder.Decode("") + time.ToString + System.Environment.NewLine
+            fullerror = fullerror + StringDecoder.Decode("") + My.Settings.version + System.Environment.NewLine
+            fullerror = fullerror + StringDecoder.Decode("") + My.Forms.zeefaktur.FullVersion.ToString + System.Environment.NewLine
+            fullerror = fullerror + error_inner + System.Environment.NewLine + System.Environment.NewLine
+            fullerror = fullerror + msgendrealo + System.Environment.NewLine + System.Environment.NewLine + msgstartrealo
+
+            My.Forms.errorwindow.fehlerbox.Text = fullerror
+        End If
+    End Sub
+
+    Public Sub LogEntry(ByVal error_msg As String)
+        Try
+
+            ' DB verbinden
+
+            Dim kalk As SqlCommand
+            Dim zeit2 As DateTime = DateTime.Now
+            Dim objConnExists As New SqlConnection
+
+            Dim objBuilder As New SqlConnectionStringBuilder
+
+            objBuilder.DataSource = My.Forms.zeefaktur.DatabaseServer
+            objBuilder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            objBuilder.IntegratedSecurity = False
+            objBuilder.UserID = My.Forms.zeefaktur.DatabaseUser
+            objBuilder.Password = My.Forms.zeefaktur.DatabasePassword
+
+            objConnExists.ConnectionString = objBuilder.ConnectionString
+            objConnExists.Open()
+
+            Dim errorsolved As String
+
+            kalk = New SqlCommand(StringDecoder.Decode("") + zeit2.AddDays(-My.Forms.zeefaktur.LogRetentionDays).ToString + StringDecoder.Decode("&"), objConnExists)
+
+            errorsolved = CType(kalk.ExecuteNonQuery, String)
+            kalk = New SqlCommand(StringDecoder.Decode("") + zeit2.ToString + StringDecoder.Decode("") + error_msg + StringDecoder.Decode("%Ĩ"), objConnExists)
+            errorsolved = CType(kalk.ExecuteNonQuery, String)
+            objConnExists.Close()
+
+        Catch ex As Exception
+
+            ReportError(ex)
+
+        End Try
+
+    End Sub
+
+    Public Sub AppendColoredLine(ByVal texts As String, ByVal farbe As System.Drawing.Color, ByVal Krypton01 As ComponentFactory.Krypton.Toolkit.KryptonRichTextBox)
+        Dim zeile As Integer
+        zeile = Krypton01.Lines.Length - 1
+        Dim von As Integer
+        Dim bis As Integer
+        Dim dakont As Color
+
+
+        If zeile = -1 Then
+            zeile = 0
+        End If
+
+        If zeile = 33 Then
+            von = Krypton01.GetFirstCharIndexFromLine(0)
+            bis = Krypton01.GetFirstCharIndexFromLine(1)
+            Krypton01.SelectionStart = von
+            Krypton01.SelectionLength = bis - von
+            Krypton01.SelectedText = StringDecoder.Decode("")
+            zeile = 32
+        End If
+
+        Krypton01.AppendText(StringDecoder.Decode(vbFormFeed))
+        zeile = zeile + 1
+        Krypton01.AppendText(texts)
+        Krypton01.SelectionStart = Krypton01.GetFirstCharIndexFromLine(zeile)
+        Krypton01.SelectionLength = Krypton01.Lines(zeile).Length
+        Krypton01.SelectionColor = farbe
+
+        Krypton01.SelectionStart = Krypton01.Text.Length
+        Krypton01.ScrollToCaret()
+
+    End Sub
+
+    Public Sub SaveSettings()
+
+        Try
+            Dim kalk As SqlCommand
+            Dim objBuilder As New SqlConnectionStringBuilder
+            Dim objConnExists As New SqlConnection
+            ' DB verbinden
+            objBuilder.DataSource = My.Forms.zeefaktur.DatabaseServer
+            objBuilder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            objBuilder.IntegratedSecurity = False
+            objBuilder.UserID = My.Forms.zeefaktur.DatabaseUser
+            objBuilder.Password = My.Forms.zeefaktur.DatabasePassword
+
+            objConnExists.ConnectionString = objBuilder.ConnectionString
+            objConnExists.Open()
+
+
+            Dim tabelle As String
+            tabelle = StringDecoder.Decode("")
+
+            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.zeefaktur.KryptonTextBox41.Text
+            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.zeefaktur.KryptonTextBox42.Text
+
+            If My.Forms.zeefaktur.via01cb.Checked = False Then
+                tabelle = tabelle + StringDecoder.Decode("")
+            Else
+                tabelle = tabelle + StringDecoder.Decode("")
+            End If
+
+            If My.Forms.zeefaktur.via02cb.Checked = False Then
+                tabelle = tabelle + StringDecoder.Decode("")
+            Else
+                tabelle = tabelle + StringDecoder.Decode("")
+            End If
+            If My.Forms.zeefaktur.via03cb.Checked = False Then
+                tabelle = tabelle + StringDecoder.Decode("")
+            Else
+                tabelle = tabelle + StringDecoder.Decode("")
+            End If
+
+            If My.Forms.zeefaktur.KryptonCheckBox30.Checked = True Then
+                tabelle = tabelle + StringDecoder.Decode("")
+            Else
+                tabelle = tabelle + StringDecoder.Decode("")
+            End If
+            If My.Forms.zeefaktur.KryptonCheckBox28.Checked = True Then
+                tabelle = tabelle + StringDecoder.Decode("")
+            Else
+                tabelle = tabelle + StringDecoder.Decode("")
+            End If
+            If My.Forms.zeefaktur.KryptonCheckBox29.Checked = True Then
+                tabelle = tabelle + StringDecoder.Decode("")
+            Else
+                tabelle = tabelle + StringDecoder.Decode("")
+            End If
+
+            If My.Forms.zeefaktur.KryptonCheckBox31.Checked = True Then
+                tabelle = tabelle + StringDecoder.Decode("")
+            Else
+                tabelle = tabelle + StringDecoder.Decode("")
+            End If
+            If My.Forms.zeefaktur.KryptonCheckBox32.Checked = True Then
+                tabelle = tabelle + StringDecoder.Decode("")
+            Else
+                tabelle = tabelle + StringDecoder.Decode("")
+            End If
+            If My.Forms.zeefaktur.KryptonCheckBox36.Checked = True Then
+                tabelle = tabelle + StringDecoder.Decode("")
+            Else
+                tabelle = tabelle + StringDecoder.Decode("")
+            End If
+
+            If My.Forms.zeefaktur.vik01cb.Checked = False Then
+                tabelle = tabelle + StringDecoder.Decode("")
+            Else
+                tabelle = tabelle + StringDecoder.Decode("")
+            End If
+            If My.Forms.zeefaktur.vik02cb.Checked = False Then
+                tabelle = tabelle + StringDecoder.Decode("")
+            Else
+                tabelle = tabelle + StringDecoder.Decode("")
+            End If
+            If My.Forms.zeefaktur.vik03cb.Checked = False Then
+                tabelle = tabelle + StringDecoder.Decode("")
+            Else
+                tabelle = tabelle + StringDecoder.Decode("")
+            End If
+
+            If My.Forms.zeefaktur.vik04cb.Checked = True Then
+                tabelle = tabelle + StringDecoder.Decode("")
+            Else
+                tabelle = tabelle + StringDecoder.Decode("")
+            End If
+
+            If My.Forms.zeefaktur.vgk01cb.Checked = False Then
+                tabelle = tabelle + StringDecoder.Decode("")
+            Else
+                tabelle = tabelle + StringDecoder.Decode("")
+            End If
+            If My.Forms.zeefaktur.vgk02cb.Checked = False Then
+                tabelle = tabelle + StringDecoder.Decode("")
+            Else
+                tabelle = tabelle + StringDecoder.Decode("")
+            End If
+
+            If My.Forms.zeefaktur.optlslvrgradio.Checked = True Then
+                tabelle = tabelle + StringDecoder.Decode("")
+            Else
+                tabelle = tabelle + StringDecoder.Decode("")
+            End If
+            If My.Forms.zeefaktur.lvakcb.Checked = True Then
+                tabelle = tabelle + StringDecoder.Decode("")
+            Else
+                tabelle = tabelle + StringDecoder.Decode("")
+            End If
+            If My.Forms.zeefaktur.lvaacb.Checked = True Then
+                tabelle = tabelle + StringDecoder.Decode("")
+            Else
+                tabelle = tabelle + StringDecoder.Decode("")
+            End If
+            If My.Forms.zeefaktur.lvukcb.Checked = True Then
+                tabelle = tabelle + StringDecoder.Decode("")
+            Else
+                tabelle = tabelle + StringDecoder.Decode("")
+            End If
+            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.zeefaktur.aggueltigkeittb.Text
+            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.zeefaktur.maxrgtb.Text
+            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.zeefaktur.cpfadtb.Text + StringDecoder.Decode("&")
+            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.zeefaktur.spfadtb.Text + StringDecoder.Decode("&")
+            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.zeefaktur.cwordvorlagetb.Text + StringDecoder.Decode("&")
+            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.zeefaktur.cmailservertb.Text + StringDecoder.Decode("&")
+            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.zeefaktur.cmailusertb.Text + StringDecoder.Decode("&")
+            tabelle = tabelle + StringDecoder.Decode("") + MapAndReverse(My.Forms.zeefaktur.cmailpasswordtb.Text, True) + StringDecoder.Decode("&")
+            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.zeefaktur.cmailsendertb.Text + StringDecoder.Decode("&")
+            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.zeefaktur.standardversandcombo.SelectedIndex.ToString
+
+            If My.Forms.zeefaktur.sdls0rb.Checked = True Then
+                tabelle = tabelle + StringDecoder.Decode("")
+            End If
+            If My.Forms.zeefaktur.sdls1rb.Checked = True Then
+                tabelle = tabelle + StringDecoder.Decode("")
+            End If
+            If My.Forms.zeefaktur.sdls2rb.Checked = True Then
+                tabelle = tabelle + StringDecoder.Decode("")
+            End If
+
+            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.zeefaktur.srkundetb.Text + StringDecoder.Decode("&")
+            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.zeefaktur.srrabatttb.Text + StringDecoder.Decode("&")
+
+            kalk = New SqlCommand(tabelle, objConnExists)
+
+            tabelle = CType(kalk.ExecuteNonQuery, String)
+
+            kalk = New SqlCommand(StringDecoder.Decode("") + My.Forms.zeefaktur.ctempdirtb.Text + StringDecoder.Decode("&"), objConnExists)
+            tabelle = CType(kalk.ExecuteNonQuery, String)
+
+            My.Forms.zeefaktur.TempDirectory = My.Forms.zeefaktur.ctempdirtb.Text
+            My.Forms.zeefaktur.MailServer = My.Forms.zeefaktur.cmailservertb.Text
+            My.Forms.zeefaktur.MailUser = My.Forms.zeefaktur.cmailusertb.Text
+
+            My.Forms.zeefaktur.MailPassword = My.Forms.zeefaktur.cmailpasswordtb.Text
+            My.Forms.zeefaktur.MailSender = My.Forms.zeefaktur.cmailsendertb.Text
+            My.Forms.zeefaktur.LsLvRgOption = My.Forms.zeefaktur.optlslvrgradio.Checked
+
+            objConnExists.Close()
+
+
+            InsertLogEntry(StringDecoder.Decode(""))
+
+            'spezialkunden und gruppen bearbeitung
+            My.Forms.zeefaktur.spezialkundenbox.Text = My.Forms.zeefaktur.srkundetb.Text
+            My.Forms.zeefaktur.KryptonLabel141.Text = My.Forms.zeefaktur.srrabatttb.Text
+            My.Forms.zeefaktur.autofakposlab8.Text = StringDecoder.Decode("&Ģȡ") + My.Forms.zeefaktur.srrabatttb.Text
+            My.Forms.zeefaktur.manfakposlab8.Text = StringDecoder.Decode("&Ģȡ") + My.Forms.zeefaktur.srrabatttb.Text
+            My.Forms.zeefaktur.KryptonLabel379.Text = StringDecoder.Decode("&Ģȡ") + My.Forms.zeefaktur.srrabatttb.Text
+            My.Forms.zeefaktur.KryptonLabel406.Text = My.Forms.zeefaktur.srrabatttb.Text
+            My.Forms.zeefaktur.KryptonLabel361.Text = StringDecoder.Decode("&Ģȡ") + My.Forms.zeefaktur.srrabatttb.Text
+            My.Forms.zeefaktur.artikelaltartikelgruppenarabattcb.Text = My.Forms.zeefaktur.srrabatttb.Text
+            My.Forms.zeefaktur.KryptonGroupBox46.Text = My.Forms.zeefaktur.srrabatttb.Text
+            My.Forms.zeefaktur.KryptonGroupBox46.Values.Heading = My.Forms.zeefaktur.srrabatttb.Text
+            My.Forms.zeefaktur.KryptonLabel195.Text = My.Forms.zeefaktur.srrabatttb.Text
+            My.Forms.zeefaktur.bdklagenturcb.Text = My.Forms.zeefaktur.srkundetb.Text
+            'spezialkunden und gruppen bearbeitung
+
+        Catch ex As Exception
+            'fehlermeldung
+            ReportError(ex)
+        End Try
+
+    End Sub
+
+#End Region
+
+End Module

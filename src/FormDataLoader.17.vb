@@ -1,0 +1,272 @@
+Imports System.Data.SqlClient
+Imports ComponentFactory.Krypton.Toolkit
+
+Partial Module FormDataLoader
+
+    Public Sub RefreshFormFields()
+
+        Dim highestYear As Long = 0
+
+        Dim record = My.Forms.zeefaktur.CurrentRecord
+
+        Do While Not IsNothing(record.Previous)
+            record = record.Previous
+        Loop
+        highestYear = record.Year
+        Do While Not IsNothing(record.[Next])
+            record = record.[Next]
+            If (highestYear < record.Year) Then highestYear = record.Year
+        Loop
+
+        My.Forms.zeefaktur.KryptonLabel90.Text = My.Forms.zeefaktur.CurrentRecord.Year.ToString + StringDecoder.Decode("#ĭȡ") & highestYear
+
+        If (My.Forms.zeefaktur.CurrentRecord.Notes = StringDecoder.Decode("L")) Then
+            My.Forms.zeefaktur.laanredeBox.SelectedItem = StringDecoder.Decode("LŦɰͳ")
+        End If
+        If (My.Forms.zeefaktur.CurrentRecord.Notes = StringDecoder.Decode("V")) Then
+            My.Forms.zeefaktur.laanredeBox.SelectedItem = StringDecoder.Decode("Bűɣʹ")
+        End If
+        If (My.Forms.zeefaktur.CurrentRecord.Notes = StringDecoder.Decode("[")) Then
+            My.Forms.zeefaktur.laanredeBox.SelectedItem = StringDecoder.Decode("")
+        End If
+        If (My.Forms.zeefaktur.CurrentRecord.Notes = StringDecoder.Decode("@")) Then
+            My.Forms.zeefaktur.laanredeBox.SelectedItem = StringDecoder.Decode("")
+        End If
+        If (My.Forms.zeefaktur.CurrentRecord.Notes = StringDecoder.Decode("G")) Then
+            My.Forms.zeefaktur.laanredeBox.SelectedItem = StringDecoder.Decode("CŭɱͯѠ")
+        End If
+        If (My.Forms.zeefaktur.CurrentRecord.Notes = StringDecoder.Decode("W")) Then
+            My.Forms.zeefaktur.laanredeBox.SelectedItem = StringDecoder.Decode("")
+        End If
+
+        My.Forms.zeefaktur.lbox1.Text = My.Forms.zeefaktur.CurrentRecord.CustomerName
+        My.Forms.zeefaktur.lbox2.Text = My.Forms.zeefaktur.CurrentRecord.Reference
+        My.Forms.zeefaktur.lbox3.Text = My.Forms.zeefaktur.CurrentRecord.Street
+        My.Forms.zeefaktur.lbox4.Text = My.Forms.zeefaktur.CurrentRecord.PostalCode
+        My.Forms.zeefaktur.lbox5.Text = My.Forms.zeefaktur.CurrentRecord.City
+        My.Forms.zeefaktur.lbox6.Text = My.Forms.zeefaktur.CurrentRecord.Country
+
+        If (My.Forms.zeefaktur.CurrentRecord.Year = 1) Then
+            My.Forms.zeefaktur.hauptlaButton.Values.Image = My.Resources.Resources2.hauptlieferadresse_ja
+        Else
+            My.Forms.zeefaktur.hauptlaButton.Values.Image = My.Resources.Resources2.hauptlieferadresse_nein
+        End If
+
+        If (IsNothing(My.Forms.zeefaktur.CurrentRecord.Previous)) Then
+            My.Forms.zeefaktur.KryptonButton24.Visible = False
+        Else
+            My.Forms.zeefaktur.KryptonButton24.Visible = True
+        End If
+        If (IsNothing(My.Forms.zeefaktur.CurrentRecord.[Next])) Then
+            My.Forms.zeefaktur.KryptonButton25.Visible = False
+        Else
+            My.Forms.zeefaktur.KryptonButton25.Visible = True
+        End If
+        ResetSearchBox()
+    End Sub
+
+    Public Sub ResetSearchBox()
+        My.Forms.zeefaktur.TextBox1.Text = StringDecoder.Decode("")
+        My.Forms.zeefaktur.TextBox1.Focus()
+        Application.DoEvents()
+    End Sub
+
+    Public Function CountMatchingRecords(ByVal itemNumber As Integer) As Long
+        Dim result As Long
+
+        Try
+
+            Dim matchLevel As Long = 0
+
+            Dim connection As New SqlClient.SqlConnection
+            Dim builder As New SqlClient.SqlConnectionStringBuilder
+            builder.DataSource = My.Forms.zeefaktur.DatabaseServer
+            builder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            builder.IntegratedSecurity = False
+            builder.UserID = My.Forms.zeefaktur.DatabaseUser
+            builder.Password = My.Forms.zeefaktur.DatabasePassword
+            connection.ConnectionString = builder.ConnectionString
+            connection.Open()
+
+            Dim command As SqlClient.SqlCommand
+            command = New SqlClient.SqlCommand(StringDecoder.Decode("") & itemNumber, connection)
+            If command.ExecuteScalar > 0 Then
+                matchLevel = 1
+            End If
+
+            command = New SqlClient.SqlCommand(StringDecoder.Decode("") & itemNumber, connection)
+            If command.ExecuteScalar > 0 Then
+                matchLevel = 2
+            End If
+
+            If Not connection.State = ConnectionState.Closed Then connection.Close()
+            result = matchLevel
+
+        Catch ex As Exception
+            ReportError(ex)
+        End Try
+        Return result
+    End Function
+
+    Public Function ParseSelectedItemNumber(ByVal comboBox As ComponentFactory.Krypton.Toolkit.KryptonComboBox) As Long
+
+        Dim position As Long = 1
+        Dim digits As String = StringDecoder.Decode("")
+
+        Do Until comboBox.SelectedItem.ToString.Substring(position, 1) = StringDecoder.Decode("\")
+            digits += comboBox.SelectedItem.ToString.Substring(position, 1)
+            position += 1
+        Loop
+
+        Return CInt(digits)
+    End Function
+
+    Public Function FindItemIndexByNumber(ByVal comboBox As ComponentFactory.Krypton.Toolkit.KryptonComboBox, ByVal itemNumber As Long) As Long
+
+        Dim foundIndex As Long = -1
+        Dim startIndex As Integer = 0
+
+        For index As Integer = startIndex To comboBox.Items.Count - 1
+            Dim digits As String = StringDecoder.Decode("")
+            Dim position As String = 1
+            Do Until comboBox.Items(index).ToString.Substring(position, 1) = StringDecoder.Decode("\")
+                digits += comboBox.Items(index).ToString.Substring(position, 1)
+                position += 1
+            Loop
+            If itemNumber = CInt(digits) Then
+                foundIndex = index
+            End If
+        Next
+
+        Return foundIndex
+    End Function
+
+
+    Public Function QueryNextNumber() As Long
+        Dim result As Long
+        Try
+
+            Dim connection As New SqlClient.SqlConnection
+            Dim builder As New SqlClient.SqlConnectionStringBuilder
+            builder.DataSource = My.Forms.zeefaktur.DatabaseServer
+            builder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            builder.IntegratedSecurity = False
+            builder.UserID = My.Forms.zeefaktur.DatabaseUser
+            builder.Password = My.Forms.zeefaktur.DatabasePassword
+            connection.ConnectionString = builder.ConnectionString
+            connection.Open()
+
+            Dim command As SqlClient.SqlCommand
+            command = New SqlClient.SqlCommand(StringDecoder.Decode(""), connection)
+            result = command.ExecuteScalar
+
+            connection.Close()
+
+        Catch ex As Exception
+            ReportError(ex)
+        End Try
+        Return result
+    End Function
+
+    Public Sub SaveInvoiceRecord()
+        Try
+
+            Dim sql As String = StringDecoder.Decode("")
+
+            Dim connection As New SqlClient.SqlConnection
+            Dim builder As New SqlClient.SqlConnectionStringBuilder
+            builder.DataSource = My.Forms.zeefaktur.DatabaseServer
+            builder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            builder.IntegratedSecurity = False
+            builder.UserID = My.Forms.zeefaktur.DatabaseUser
+            builder.Password = My.Forms.zeefaktur.DatabasePassword
+            connection.ConnectionString = builder.ConnectionString
+            connection.Open()
+
+            Dim command As SqlClient.SqlCommand
+            Dim prefix As String
+
+            Try
+                command = New SqlClient.SqlCommand(StringDecoder.Decode("") & My.Forms.zeefaktur.RecordNumber, connection)
+                prefix = command.ExecuteNonQuery
+            Catch ex As Exception
+            End Try
+
+            command = New SqlClient.SqlCommand(StringDecoder.Decode("") & My.Forms.zeefaktur.RecordNumber & StringDecoder.Decode(""), connection)
+            Dim reader As SqlClient.SqlDataReader = command.ExecuteReader
+            Do While reader.Read
+                sql += reader(StringDecoder.Decode(""))
+                sql += reader(StringDecoder.Decode(""))
+                sql += reader(StringDecoder.Decode(""))
+                sql += reader(StringDecoder.Decode(""))
+            Loop
+            reader.Close()
+
+            prefix = StringDecoder.Decode("") & My.Forms.zeefaktur.RecordNumber & StringDecoder.Decode("!")
+
+            If (My.Forms.zeefaktur.CopyFromExisting) Then
+                sql = prefix + sql.Substring(8, sql.Length - 8)
+            Else
+                sql = prefix + StringDecoder.Decode("")
+            End If
+
+            Select Case My.Forms.zeefaktur.TermOption
+                Case 1
+                    sql += StringDecoder.Decode("")
+                Case 2
+                    sql += StringDecoder.Decode("")
+                Case 3
+                    sql += StringDecoder.Decode("")
+            End Select
+
+            command = New SqlClient.SqlCommand(sql, connection)
+            prefix = command.ExecuteNonQuery
+
+            LoadFormLists()
+
+            command = New SqlClient.SqlCommand(StringDecoder.Decode("") & My.Forms.zeefaktur.RecordNumber & StringDecoder.Decode("") & My.Forms.zeefaktur.ContractNumber & StringDecoder.Decode("&"), connection)
+            If (command.ExecuteScalar = 0) Then
+                If (QueryNextNumber() > 0) Then
+                    ShowCustomerInvoices(1)
+                End If
+            Else
+                command = New SqlClient.SqlCommand(StringDecoder.Decode("") & My.Forms.zeefaktur.RecordNumber & StringDecoder.Decode("") & My.Forms.zeefaktur.ContractNumber & StringDecoder.Decode("&"), connection)
+                ShowCustomerInvoices(command.ExecuteScalar)
+            End If
+
+            connection.Close()
+
+        Catch ex As Exception
+            ReportError(ex)
+        End Try
+    End Sub
+
+    Public Sub UpdateInvoiceNumber()
+        Try
+
+            Dim connection As New SqlClient.SqlConnection
+            Dim builder As New SqlClient.SqlConnectionStringBuilder
+            builder.DataSource = My.Forms.zeefaktur.DatabaseServer
+            builder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            builder.IntegratedSecurity = False
+            builder.UserID = My.Forms.zeefaktur.DatabaseUser
+            builder.Password = My.Forms.zeefaktur.DatabasePassword
+            connection.ConnectionString = builder.ConnectionString
+            connection.Open()
+
+            Dim command As SqlClient.SqlCommand
+            Dim affected As String
+            command = New SqlClient.SqlCommand(StringDecoder.Decode("") & My.Forms.zeefaktur.RecordNumber, connection)
+            affected = command.ExecuteNonQuery
+
+            command = New SqlClient.SqlCommand(StringDecoder.Decode("") & My.Forms.zeefaktur.RecordNumber & StringDecoder.Decode("-") & My.Forms.zeefaktur.TermOption & StringDecoder.Decode("("), connection)
+            affected = command.ExecuteNonQuery
+
+            connection.Close()
+        Catch ex As Exception
+            ReportError(ex)
+        End Try
+    End Sub
+
+
+End Module

@@ -1,0 +1,203 @@
+Imports System.Data.SqlClient
+
+Partial Module FormDataLoader
+
+    Public Sub SubmitInvoiceData()
+        Try
+            Dim Konn = New SqlConnection
+            Dim Builder = New SqlConnectionStringBuilder
+
+            Builder.DataSource = My.Forms.zeefaktur.DatabaseServer
+            Builder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            Builder.IntegratedSecurity = Nothing
+            Builder.UserID = My.Forms.zeefaktur.DatabaseUser
+            Builder.Password = My.Forms.zeefaktur.DatabasePassword
+
+            Konn.ConnectionString = Builder.ConnectionString
+            Konn.Open()
+
+
+            Dim idzu As New SqlCommand(StringDecoder.Decode("") + My.Forms.zeefaktur.ContractNumber + StringDecoder.Decode("&"), Konn)
+
+            Dim idzuentfernen As Integer = idzu.ExecuteScalar()
+
+            Dim FolgeZUID As New SqlCommand(StringDecoder.Decode("") + My.Forms.zeefaktur.zuordnungsBox.SelectedItem + StringDecoder.Decode("&"), Konn)
+
+
+            Dim geklaut As Integer = FolgeZUID.ExecuteScalar()
+
+
+            Dim text = StringDecoder.Decode("")
+
+            text += StringDecoder.Decode("hŤɩͦпԦ") + My.Forms.zeefaktur.rbox1.Text + StringDecoder.Decode("%ĭ")
+            text += StringDecoder.Decode("") + My.Forms.zeefaktur.rbox2.Text + StringDecoder.Decode("%ĭ")
+            text += StringDecoder.Decode("") + My.Forms.zeefaktur.rbox3.Text + StringDecoder.Decode("%ĭ")
+            text += StringDecoder.Decode("iůɹ̿Ц") + My.Forms.zeefaktur.rbox4.Text + StringDecoder.Decode("%ĭ")
+            text += StringDecoder.Decode("uŨɹ̿Ц") + My.Forms.zeefaktur.rbox5.Text + StringDecoder.Decode("%ĭ")
+            text += StringDecoder.Decode("jŶɷ̿Ц") + My.Forms.zeefaktur.rbox6.Text + StringDecoder.Decode("%ĭ")
+            text += StringDecoder.Decode("nŰɬ̿Ц") + My.Forms.zeefaktur.bbox1.Text + StringDecoder.Decode("%ĭ")
+
+            text += StringDecoder.Decode("gŨɹ̿Ц") + My.Forms.zeefaktur.bbox2.Text + StringDecoder.Decode("%ĭ")
+
+            text += StringDecoder.Decode("dŤɪͨпԦ") + My.Forms.zeefaktur.bbox3.Text + StringDecoder.Decode("%ĭ")
+
+            text += StringDecoder.Decode("") + My.Forms.zeefaktur.bbox4.Text + StringDecoder.Decode("%ĭ")
+
+            text += StringDecoder.Decode("") + DateTime.Now.ToString().Substring(0, 10) + StringDecoder.Decode("%ĭ")
+            text += StringDecoder.Decode("rŠɨ̲пԦ") + My.Forms.zeefaktur.kbox1.Text + StringDecoder.Decode("%ĭ")
+            text += StringDecoder.Decode("rŠɨ̱пԦ") + My.Forms.zeefaktur.kbox2.Text + StringDecoder.Decode("%ĭ")
+            text += StringDecoder.Decode("rŠɨ̰пԦ") + My.Forms.zeefaktur.kbox3.Text + StringDecoder.Decode("%ĭ")
+            text += StringDecoder.Decode("cťɻ̿Ц") + My.Forms.zeefaktur.kbox4.Text + StringDecoder.Decode("%ĭ")
+            text += StringDecoder.Decode("") + My.Forms.zeefaktur.kbox5.Text + StringDecoder.Decode("%ĭ")
+            text += StringDecoder.Decode("ršɡ̿Ц") + My.Forms.zeefaktur.kbox6.Text + StringDecoder.Decode("%ĭ")
+
+
+            If My.Forms.zeefaktur.aktivbox.Checked Then
+                text += StringDecoder.Decode("")
+            Else
+                text += StringDecoder.Decode("")
+            End If
+
+            If My.Forms.zeefaktur.gesperrtbox.Checked Then
+                text += StringDecoder.Decode("")
+            Else
+                text += StringDecoder.Decode("")
+            End If
+
+            If My.Forms.zeefaktur.spezialkundenbox.Checked Then
+                text += StringDecoder.Decode("")
+            Else
+                text += StringDecoder.Decode("")
+            End If
+
+            text += StringDecoder.Decode("") + geklaut.ToString + StringDecoder.Decode("-")
+
+            If My.Forms.zeefaktur.raanredebox.SelectedItem = StringDecoder.Decode("LŦɰͳ") Then
+                text += StringDecoder.Decode("")
+            End If
+            If My.Forms.zeefaktur.raanredebox.SelectedItem = StringDecoder.Decode("Bűɣʹ") Then
+                text += StringDecoder.Decode("")
+            End If
+            If My.Forms.zeefaktur.raanredebox.SelectedItem = StringDecoder.Decode("") Then
+                text += StringDecoder.Decode("")
+            End If
+            If My.Forms.zeefaktur.raanredebox.SelectedItem = StringDecoder.Decode("") Then
+                text += StringDecoder.Decode("")
+            End If
+            If My.Forms.zeefaktur.raanredebox.SelectedItem = StringDecoder.Decode("CŭɱͯѠ") Then
+                text += StringDecoder.Decode("")
+            End If
+            If My.Forms.zeefaktur.raanredebox.SelectedItem = StringDecoder.Decode("") Then
+                text += StringDecoder.Decode("")
+            End If
+
+            Dim anmeldeÜberprüfungsKommando As New SqlCommand(text + StringDecoder.Decode("") & idzuentfernen, Konn)
+
+            Dim answer As String = anmeldeÜberprüfungsKommando.ExecuteNonQuery()
+
+            Konn.Close()
+            InsertLogEntry(StringDecoder.Decode("") + My.Forms.zeefaktur.KryptonLabel34.Text)
+        Catch ex As Exception
+            ReportError(ex)
+        End Try
+    End Sub
+
+
+    Public Sub SubmitInvoiceDataWithDates()
+        Try
+            Dim Konn = New SqlConnection
+            Dim Builder = New SqlConnectionStringBuilder
+
+            Builder.DataSource = My.Forms.zeefaktur.DatabaseServer
+            Builder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            Builder.IntegratedSecurity = Nothing
+            Builder.UserID = My.Forms.zeefaktur.DatabaseUser
+            Builder.Password = My.Forms.zeefaktur.DatabasePassword
+
+            Konn.ConnectionString = Builder.ConnectionString
+            Konn.Open()
+
+            Dim geklaut As New SqlCommand(StringDecoder.Decode("") + My.Forms.zeefaktur.zuordnungsBox.SelectedItem + StringDecoder.Decode("&"), Konn)
+
+
+            Dim geklaut02 As Long = geklaut.ExecuteScalar()
+
+
+            Dim text04 = StringDecoder.Decode("")
+
+            text04 += StringDecoder.Decode("")
+            text04 += StringDecoder.Decode("&") + My.Forms.zeefaktur.rbox1.Text + StringDecoder.Decode("%ĭ")
+            text04 += StringDecoder.Decode("&") + My.Forms.zeefaktur.rbox2.Text + StringDecoder.Decode("%ĭ")
+            text04 += StringDecoder.Decode("&") + My.Forms.zeefaktur.rbox3.Text + StringDecoder.Decode("%ĭ")
+            text04 += StringDecoder.Decode("&") + My.Forms.zeefaktur.rbox4.Text + StringDecoder.Decode("%ĭ")
+            text04 += StringDecoder.Decode("&") + My.Forms.zeefaktur.rbox5.Text + StringDecoder.Decode("%ĭ")
+            text04 += StringDecoder.Decode("&") + My.Forms.zeefaktur.rbox6.Text + StringDecoder.Decode("%ĭ")
+            text04 += StringDecoder.Decode("&") + My.Forms.zeefaktur.bbox1.Text + StringDecoder.Decode("%ĭ")
+            text04 += StringDecoder.Decode("&") + My.Forms.zeefaktur.bbox2.Text + StringDecoder.Decode("%ĭ")
+            text04 += StringDecoder.Decode("&") + My.Forms.zeefaktur.bbox3.Text + StringDecoder.Decode("%ĭ")
+            text04 += StringDecoder.Decode("&") + My.Forms.zeefaktur.bbox4.Text + StringDecoder.Decode("%ĭ")
+            text04 += StringDecoder.Decode("&") + DateTime.Now.ToString().Substring(0, 10) + StringDecoder.Decode("$ĮȦ") + DateTime.Now.ToString().Substring(0, 10) + StringDecoder.Decode("%ĭ")
+
+            If My.Forms.zeefaktur.aktivbox.Checked Then
+                text04 += StringDecoder.Decode("")
+            Else
+                text04 += StringDecoder.Decode("")
+            End If
+
+            If My.Forms.zeefaktur.gesperrtbox.Checked Then
+                text04 += StringDecoder.Decode("")
+            Else
+                text04 += StringDecoder.Decode("")
+            End If
+
+            If My.Forms.zeefaktur.spezialkundenbox.Checked Then
+                text04 += StringDecoder.Decode("")
+            Else
+                text04 += StringDecoder.Decode("")
+            End If
+            text04 += geklaut02.ToString + StringDecoder.Decode("-")
+
+            If My.Forms.zeefaktur.raanredebox.SelectedItem = StringDecoder.Decode("LŦɰͳ") Then
+                text04 += StringDecoder.Decode("#Ŏȥ̭")
+            End If
+            If My.Forms.zeefaktur.raanredebox.SelectedItem = StringDecoder.Decode("Bűɣʹ") Then
+                text04 += StringDecoder.Decode("#Ŕȥ̭")
+            End If
+            If My.Forms.zeefaktur.raanredebox.SelectedItem = StringDecoder.Decode("") Then
+                text04 += StringDecoder.Decode("#řȥ̭")
+            End If
+            If My.Forms.zeefaktur.raanredebox.SelectedItem = StringDecoder.Decode("") Then
+                text04 += StringDecoder.Decode("#łȥ̭")
+            End If
+            If My.Forms.zeefaktur.raanredebox.SelectedItem = StringDecoder.Decode("CŭɱͯѠ") Then
+                text04 += StringDecoder.Decode("#Ņȥ̭")
+            End If
+            If My.Forms.zeefaktur.raanredebox.SelectedItem = StringDecoder.Decode("") Then
+                text04 += StringDecoder.Decode("#ŕȥ̭")
+            End If
+
+            text04 += StringDecoder.Decode("&") + My.Forms.zeefaktur.kbox1.Text + StringDecoder.Decode("%ĭ")
+            text04 += StringDecoder.Decode("&") + My.Forms.zeefaktur.kbox2.Text + StringDecoder.Decode("%ĭ")
+            text04 += StringDecoder.Decode("&") + My.Forms.zeefaktur.kbox3.Text + StringDecoder.Decode("%ĭ")
+            text04 += StringDecoder.Decode("&") + My.Forms.zeefaktur.kbox4.Text + StringDecoder.Decode("%ĭ")
+            text04 += StringDecoder.Decode("&") + My.Forms.zeefaktur.kbox5.Text + StringDecoder.Decode("%ĭ")
+            text04 += StringDecoder.Decode("&") + My.Forms.zeefaktur.kbox6.Text + StringDecoder.Decode("%ĭ")
+            text04 += StringDecoder.Decode("&") + My.Forms.zeefaktur.NotizBox1.Text + StringDecoder.Decode("%ĭ")
+            text04 += StringDecoder.Decode("&") + My.Forms.zeefaktur.KryptonLabel34.Text + StringDecoder.Decode("#įȥ̦")
+            text04 += StringDecoder.Decode("(")
+
+            Dim anmeldeÜberprüfungsKommando As New SqlCommand(text04, Konn)
+
+            Dim answer As String = anmeldeÜberprüfungsKommando.ExecuteNonQuery()
+
+            My.Forms.zeefaktur.ContractNumber = My.Forms.zeefaktur.KryptonLabel34.Text
+            Konn.Close()
+
+
+        Catch ex As Exception
+            ReportError(ex)
+        End Try
+
+    End Sub
+
+End Module

@@ -1,0 +1,264 @@
+Imports System.Data.SqlClient
+
+Partial Module FormDataLoader
+    Sub PostDebitEntry(ByVal addressId As Long, ByVal booked As Boolean)
+        Try
+            Dim tp As Date
+            Dim rabattonr As String
+
+            Dim rab As Decimal
+            Dim rabattz As Decimal
+            Dim cmd As SqlCommand
+            Dim vk1 As Decimal
+            Dim rech1 As Decimal
+            Dim text As String
+            Dim nr As String
+            Dim akt As String
+            Dim result As String
+            Dim reader As SqlDataReader
+            Dim tkz As String
+            Dim sqc As SqlConnectionStringBuilder
+            Dim sqz As SqlConnection
+            Dim pp As String
+            sqz = New SqlConnection
+            sqc = New SqlConnectionStringBuilder
+            pp = StringDecoder.Decode("")
+            sqc.DataSource = My.Forms.zeefaktur.DatabaseServer
+            sqc.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            sqc.IntegratedSecurity = False
+            sqc.UserID = My.Forms.zeefaktur.DatabaseUser
+            sqc.Password = My.Forms.zeefaktur.DatabasePassword
+            sqz.ConnectionString = sqc.ConnectionString
+            sqz.Open()
+            cmd = New SqlCommand(StringDecoder.Decode("") & addressId, sqz)
+            reader = cmd.ExecuteReader()
+            tkz = StringDecoder.Decode("")
+            rabattonr = StringDecoder.Decode("")
+            text = StringDecoder.Decode("")
+            nr = StringDecoder.Decode("")
+            While reader.Read()
+                rab = reader(StringDecoder.Decode(""))
+
+                nr = reader(StringDecoder.Decode(""))
+                If nr = StringDecoder.Decode("") Then
+                    nr = reader(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode(".ġ") + reader(StringDecoder.Decode(""))
+                End If
+
+                If nr.Length > 50 Then
+                    nr = nr.Substring(0, 50)
+                End If
+
+                text = reader(StringDecoder.Decode("aŮɻ"))
+                rabattonr = reader(StringDecoder.Decode(""))
+                rabattz = reader(StringDecoder.Decode(""))
+                tkz = reader(StringDecoder.Decode(""))
+                While tkz.Length < 5
+                    tkz = StringDecoder.Decode("1") + tkz
+                End While
+                pp = reader(StringDecoder.Decode("hūɭͣѵ"))
+                If pp.Length = 1 Then
+                    pp = StringDecoder.Decode("1") + pp
+                End If
+                tkz = CStr(reader(StringDecoder.Decode("nŢɪͳ"))) + pp + tkz
+                tp = reader(StringDecoder.Decode(""))
+
+            End While
+            reader.Close()
+            rech1 = 0
+
+            cmd = New SqlCommand(StringDecoder.Decode("") & addressId, sqz)
+
+
+            reader = cmd.ExecuteReader()
+            While reader.Read()
+                vk1 = reader(StringDecoder.Decode("hšɭͥѤ")) * reader(StringDecoder.Decode(""))
+                vk1 = vk1 - vk1 / 100 * reader(StringDecoder.Decode(""))
+
+                vk1 = vk1 - vk1 / 100 * reader(StringDecoder.Decode(""))
+                vk1 = vk1 - vk1 / 100 * reader(StringDecoder.Decode(""))
+                vk1 = vk1 * (1 + (reader(StringDecoder.Decode("")) / 100))
+                rech1 = rech1 + vk1
+            End While
+            reader.Close()
+            rech1 = rech1 - (rabattz * rech1) / 100
+
+            cmd = New SqlCommand(StringDecoder.Decode("") & addressId, sqz)
+            If cmd.ExecuteScalar() > 1 Then
+                akt = StringDecoder.Decode("QŅȡ") + tkz + StringDecoder.Decode("%ŲɬͯС") + CStr(tp).Substring(0, 6) + CStr(tp).Substring(8, 2)
+            Else
+                cmd = New SqlCommand(StringDecoder.Decode("") & addressId, sqz)
+                akt = cmd.ExecuteScalar()
+            End If
+
+
+            cmd = New SqlCommand(StringDecoder.Decode("") + DateTime.Now.ToString().Substring(0, 10) + StringDecoder.Decode("$ĮȦ") + Replace(rabattonr, "'", "''") + StringDecoder.Decode("$ĮȦ") + Replace(text, "'", "''") + StringDecoder.Decode("$ĮȦ") + Replace(nr, "'", "''") + StringDecoder.Decode("%ĭ") + ReplaceDashesWithSlash(CStr(rech1 - rab)) + StringDecoder.Decode(".Ħ") + akt + StringDecoder.Decode("%Ĩ"), sqz)
+            result = cmd.ExecuteNonQuery()
+            AppendDatedNote(addressId, StringDecoder.Decode(""))
+            InsertLogEntry(StringDecoder.Decode("") + GenerateDocumentNumber(addressId) + StringDecoder.Decode(""))
+            If booked Then
+
+                cmd = New SqlCommand(StringDecoder.Decode("") + ReplaceDashesWithSlash(CStr(rech1)) + StringDecoder.Decode("") + DateTime.Now.ToString().Substring(0, 10) + StringDecoder.Decode("") + DateTime.Now.ToString().Substring(0, 10) + StringDecoder.Decode("") & addressId, sqz)
+
+            Else
+                cmd = New SqlCommand(StringDecoder.Decode("") + ReplaceDashesWithSlash(CStr(rech1)) + StringDecoder.Decode("") + DateTime.Now.ToString().Substring(0, 10) + StringDecoder.Decode("") & addressId, sqz)
+            End If
+            result = cmd.ExecuteNonQuery()
+
+            If booked Then
+                AppendDatedNote(addressId, StringDecoder.Decode(""))
+            End If
+            If booked Then
+                InsertLogEntry(StringDecoder.Decode("") + GenerateDocumentNumber(addressId) + StringDecoder.Decode(""))
+            End If
+            sqz.Close()
+        Catch exe As Exception
+
+            ReportError(exe)
+
+
+        End Try
+    End Sub
+    Sub RefreshDebitGrid()
+        Try
+            Dim anza As Integer
+            Dim cmd As SqlCommand
+            Dim sqc As SqlConnectionStringBuilder
+            Dim text As String
+            Dim reader As SqlDataReader
+            Dim sqz As SqlConnection
+            Dim text2 As String
+
+            sqz = New SqlConnection
+            sqc = New SqlConnectionStringBuilder
+            anza = 0
+            sqc.DataSource = My.Forms.zeefaktur.DatabaseServer
+            sqc.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            sqc.IntegratedSecurity = False
+            sqc.UserID = My.Forms.zeefaktur.DatabaseUser
+            sqc.Password = My.Forms.zeefaktur.DatabasePassword
+            sqz.ConnectionString = sqc.ConnectionString
+            sqz.Open()
+
+            text = StringDecoder.Decode("")
+            text2 = StringDecoder.Decode("")
+            My.Forms.zeefaktur.lastschriftgrid.Rows.Clear()
+            cmd = New SqlCommand(StringDecoder.Decode(""), sqz)
+            reader = cmd.ExecuteReader()
+            While reader.Read()
+                anza = anza + 1
+                text = reader(StringDecoder.Decode(""))
+                If text.Length > 27 Then
+                    text = text.Substring(0, 27)
+                End If
+                text2 = reader(StringDecoder.Decode(""))
+                If text2.Length > 27 Then
+                    text2 = text2.Substring(0, 27)
+                End If
+                My.Forms.zeefaktur.lastschriftgrid.Rows.Add(reader(StringDecoder.Decode("kť")).ToString(), reader(StringDecoder.Decode("")).ToString().Substring(0, 10), text, reader(StringDecoder.Decode("hŶɮ")), reader(StringDecoder.Decode("aŮɻ")), Math.Round(reader(StringDecoder.Decode("")), 2).ToString(), text2)
+            End While
+            reader.Close()
+
+
+            cmd = New SqlCommand(StringDecoder.Decode(""), sqz)
+            If Not IsDBNull(cmd.ExecuteScalar) Then
+
+
+                My.Forms.zeefaktur.lssumlab.Text = StringDecoder.Decode("") + FormatFixedLengthCode(Math.Round(cmd.ExecuteScalar(), 2).ToString(), 6, 2) + StringDecoder.Decode("")
+            End If
+            If anza = 0 Then
+                My.Forms.zeefaktur.rglastschriftpage.Visible = False
+            Else
+                If IsFeatureBitSet(My.Forms.zeefaktur.FeatureFlags, 14) = True Then
+                    My.Forms.zeefaktur.rglastschriftpage.Visible = True
+                    My.Forms.zeefaktur.rglastschriftpage.Text = StringDecoder.Decode("") + CStr(anza) + StringDecoder.Decode("""Ĩ")
+                End If
+
+            End If
+            sqz.Close()
+
+
+        Catch exc As Exception
+
+            ReportError(exc)
+
+        End Try
+    End Sub
+    Sub FillBankDetails()
+        Dim cmd As SqlCommand
+        Dim sqc As SqlConnectionStringBuilder
+        Dim text As String
+        Dim sqz As SqlConnection
+        If My.Forms.zeefaktur.FormLoaded Then
+            Try
+
+                sqz = New SqlConnection
+                sqc = New SqlConnectionStringBuilder
+
+                sqc.DataSource = My.Forms.zeefaktur.DatabaseServer
+                sqc.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+                sqc.IntegratedSecurity = False
+                sqc.UserID = My.Forms.zeefaktur.DatabaseUser
+                sqc.Password = My.Forms.zeefaktur.DatabasePassword
+                sqz.ConnectionString = sqc.ConnectionString
+                sqz.Open()
+
+                My.Forms.zeefaktur.lsinhaberbox.Text = RemoveAmpersands(My.Forms.zeefaktur.lsinhaberbox.Text)
+                My.Forms.zeefaktur.lsktobox.Text = RemoveAmpersands(My.Forms.zeefaktur.lsktobox.Text)
+                My.Forms.zeefaktur.lsblzbox.Text = RemoveAmpersands(My.Forms.zeefaktur.lsblzbox.Text)
+                My.Forms.zeefaktur.lszweckbox.Text = RemoveAmpersands(My.Forms.zeefaktur.lszweckbox.Text)
+                My.Forms.zeefaktur.lsbetragbox.Text = FormatFixedLengthCode(My.Forms.zeefaktur.lsbetragbox.Text, 6, 2)
+                If My.Forms.zeefaktur.lsinhaberbox.Text.Length > 27 Then
+                    My.Forms.zeefaktur.lsinhaberbox.Text = My.Forms.zeefaktur.lsinhaberbox.Text.Substring(0, 27)
+                End If
+                If My.Forms.zeefaktur.lsktobox.Text.Length > 10 Then
+                    My.Forms.zeefaktur.lsktobox.Text = My.Forms.zeefaktur.lsktobox.Text.Substring(0, 10)
+                End If
+                If My.Forms.zeefaktur.lsblzbox.Text.Length > 8 Then
+                    My.Forms.zeefaktur.lsblzbox.Text = My.Forms.zeefaktur.lsblzbox.Text.Substring(0, 8)
+                End If
+                If My.Forms.zeefaktur.lszweckbox.Text.Length > 27 Then
+                    My.Forms.zeefaktur.lszweckbox.Text = My.Forms.zeefaktur.lszweckbox.Text.Substring(0, 27)
+                End If
+
+                cmd = New SqlCommand(StringDecoder.Decode("") + Replace(My.Forms.zeefaktur.lsblzbox.Text, "'", "''") + StringDecoder.Decode("&"), sqz)
+                If Not IsNothing(cmd.ExecuteScalar()) Then
+                    My.Forms.zeefaktur.lsbanklab.Text = cmd.ExecuteScalar().ToString()
+                Else
+                    My.Forms.zeefaktur.lsbanklab.Text = StringDecoder.Decode("")
+                End If
+
+
+                text = StringDecoder.Decode("") + StringDecoder.Decode("") + My.Forms.zeefaktur.lspicker.Value.ToString().Substring(0, 10) + StringDecoder.Decode("&")
+                text = text + StringDecoder.Decode("") + Replace(My.Forms.zeefaktur.lsblzbox.Text, "'", "''") + StringDecoder.Decode("&")
+                text = text + StringDecoder.Decode("*ŮɰͬпԦ") + Replace(My.Forms.zeefaktur.lsktobox.Text, "'", "''") + StringDecoder.Decode("&")
+                text = text + StringDecoder.Decode("") + Replace(My.Forms.zeefaktur.lsinhaberbox.Text, "'", "''") + StringDecoder.Decode("&")
+                text = text + StringDecoder.Decode("") + Replace(My.Forms.zeefaktur.lszweckbox.Text, "'", "''") + StringDecoder.Decode("&")
+                text = text + StringDecoder.Decode("") + Replace(ReplaceDashesWithSlash(My.Forms.zeefaktur.lsbetragbox.Text), "'", "''")
+                text = text + StringDecoder.Decode("") + CStr(My.Forms.zeefaktur.lastschriftgrid.SelectedCells(0).Value)
+                cmd = New SqlCommand(text, sqz)
+                text = cmd.ExecuteNonQuery()
+                My.Forms.zeefaktur.lastschriftgrid.SelectedCells(1).Value = My.Forms.zeefaktur.lspicker.Value.ToString().Substring(0, 10)
+                My.Forms.zeefaktur.lastschriftgrid.SelectedCells(2).Value = My.Forms.zeefaktur.lsinhaberbox.Text
+                My.Forms.zeefaktur.lastschriftgrid.SelectedCells(3).Value = My.Forms.zeefaktur.lsktobox.Text
+                My.Forms.zeefaktur.lastschriftgrid.SelectedCells(4).Value = My.Forms.zeefaktur.lsblzbox.Text
+                My.Forms.zeefaktur.lastschriftgrid.SelectedCells(5).Value = My.Forms.zeefaktur.lsbetragbox.Text
+                My.Forms.zeefaktur.lastschriftgrid.SelectedCells(6).Value = My.Forms.zeefaktur.lszweckbox.Text
+                cmd = New SqlCommand(StringDecoder.Decode(""), sqz)
+
+                If Not IsDBNull(cmd.ExecuteScalar) Then
+
+                    My.Forms.zeefaktur.lssumlab.Text = StringDecoder.Decode("") + FormatFixedLengthCode(Math.Round(cmd.ExecuteScalar(), 2).ToString(), 6, 2) + StringDecoder.Decode("")
+                End If
+
+                sqz.Close()
+
+
+            Catch exc As Exception
+
+                ReportError(exc)
+
+            End Try
+        End If
+    End Sub
+
+End Module

@@ -1,0 +1,352 @@
+Imports System.Data.SqlClient
+Imports ComponentFactory.Krypton.Toolkit
+Imports App.Resources
+
+Partial Module FormDataLoader
+    Public Sub RefreshInvoiceGrid()
+        Try
+            Dim con As New SqlConnection
+            Dim conb As New SqlConnectionStringBuilder
+            Dim rechcount As Long
+            Dim datencount As Long
+            Dim sqlcom As SqlCommand
+            Dim sqlred As SqlDataReader
+            Dim betrag As Decimal = 0
+            Dim bezahlbetrag As Decimal = 0
+            Dim mahngebuehr As Decimal = 0
+            Dim offenbetrag As Decimal = 0
+            Dim kundennr As String
+            Dim ereindat As String
+            Dim amount As Image
+            Dim darstellung As Image
+            Dim icon As Image
+            Dim icon2 As Image
+            Dim erstellungsdatum As String
+            Dim buchhaltungstext As String
+            Dim wirniemehr As Boolean = False
+            Dim mahndatum As String
+            Dim anlageninfo As Boolean = False
+            Dim rwnnr As Long = 0
+            Dim now2 As DateTime
+            Dim sum As Decimal
+            Dim sumoffen As Decimal
+            Dim warn As Integer
+            Dim warngrid As DateTime
+            Dim selectedrow As DataGridViewRow
+
+
+            conb.DataSource = zeefaktur.DatabaseServer
+            conb.InitialCatalog = zeefaktur.DatabaseName
+            conb.IntegratedSecurity = False
+            conb.UserID = zeefaktur.DatabaseUser
+            conb.Password = zeefaktur.DatabasePassword
+            con.ConnectionString = conb.ConnectionString
+            con.Open()
+            zeefaktur.rwngrid.Rows.Clear()
+
+            sqlcom = New SqlCommand("SELECT COUNT(nr) FROM Ausgangsrechnungen", con)
+            rechcount = sqlcom.ExecuteScalar
+
+            sqlcom = New SqlCommand("SELECT COUNT(nr) FROM ausgnadeleted", con)
+            datencount = sqlcom.ExecuteScalar
+
+            If datencount = 0 Then
+                zeefaktur.rgrechnungenpage.Text = "Rechnungen"
+            Else
+                zeefaktur.rgrechnungenpage.Text = "Rechnungen {" & datencount & " gelöscht}"
+            End If
+
+            Dim statement As String = ""
+
+            If zeefaktur.rwnradio.Checked Then
+                statement += ""
+            End If
+
+            If zeefaktur.rwom1radio.Checked Then
+                statement += ""
+            End If
+
+            If zeefaktur.rwom2radio.Checked Then
+                statement += ""
+            End If
+
+            If zeefaktur.rwoiradio.Checked Then
+                statement += ""
+            End If
+
+            If zeefaktur.rwoaradio.Checked Then
+                statement += "Iif(ereinsendung>0,"""
+            End If
+
+            If zeefaktur.rweradio.Checked Then
+                statement += ""
+            End If
+
+            If zeefaktur.rwnstornofiltercb.CheckState = CheckState.Checked Then
+                statement += ""
+            End If
+
+            If zeefaktur.rwnstornofiltercb.CheckState = CheckState.Unchecked Then
+                statement += ""
+            End If
+
+            If zeefaktur.rwnlastschriftfiltercb.CheckState = CheckState.Checked Then
+                statement += ""
+            End If
+
+            If zeefaktur.rwnlastschriftfiltercb.CheckState = CheckState.Unchecked Then
+                statement += ""
+            End If
+
+            If zeefaktur.rwnvoncb.Checked = True Then
+                statement += "" & zeefaktur.rwnvonpicker.Value.ToString.Substring(0, 10) & "%¡"
+            End If
+
+            If zeefaktur.rwnbiscb.Checked Then
+                statement += "" & zeefaktur.rwnbispicker.Value.AddDays(1).ToString.Substring(0, 10) & "%¡"
+            End If
+
+            sqlcom = New SqlCommand(statement, con)
+            datencount = sqlcom.ExecuteScalar
+
+            If datencount > rechcount Then
+                zeefaktur.fmb = True
+                zeefaktur.fkl = False
+                If zeefaktur.flz = False Then
+                    If zeefaktur.KryptonCheckButton2.Checked = True Then
+                        zeefaktur.rwnvonpicker.Value = CDate("1" + zeefaktur.fma.Month.ToString + "/" + zeefaktur.fma.Year.ToString)
+                        zeefaktur.rwnbispicker.Value = CDate(DateTime.DaysInMonth(zeefaktur.fma.Year, zeefaktur.fma.Month).ToString + "/" + zeefaktur.fma.Month.ToString + "/" + zeefaktur.fma.Year.ToString)
+                        zeefaktur.KryptonCheckButton1.Checked = True
+                        zeefaktur.fkl = True
+                        RefreshInvoiceGrid()
+                    Else
+                        zeefaktur.rwnerrorlabel.Text = "Es sind " & datencount.ToString & " Datensätze vorhanden, von denen " & rechcount.ToString & " angezeigt werden"
+                        zeefaktur.rwnerrorlabel.Visible = True
+                        zeefaktur.rwnerrorpanel.Visible = True
+                    End If
+                Else
+                    zeefaktur.rwnerrorlabel.Text = "Es sind " & datencount.ToString & " Datensätze vorhanden, von denen " & rechcount.ToString & " angezeigt werden"
+                    zeefaktur.rwnerrorlabel.Visible = True
+                    zeefaktur.rwnerrorpanel.Visible = True
+                End If
+                zeefaktur.fmb = False
+            Else
+                zeefaktur.rwnerrorlabel.Visible = False
+                zeefaktur.rwnerrorpanel.Visible = False
+                If zeefaktur.flz = True Then Application.DoEvents()
+                buchhaltungstext = ""
+                kundennr = ""
+                mahndatum = ""
+                statement = ""
+                If zeefaktur.rwnradio.Checked Then
+                    statement += ""
+                End If
+
+                If zeefaktur.rwom1radio.Checked Then
+                    statement += ""
+                End If
+
+                If zeefaktur.rwom2radio.Checked Then
+                    statement += ""
+                End If
+
+                If zeefaktur.rwoiradio.Checked Then
+                    statement += ""
+                End If
+
+                If zeefaktur.rwoaradio.Checked Then
+                    statement += ""
+                End If
+
+                If zeefaktur.rweradio.Checked Then
+                    statement += ""
+                End If
+
+                If zeefaktur.rwnstornofiltercb.CheckState = CheckState.Checked Then
+                    statement += ""
+                End If
+
+                If zeefaktur.rwnstornofiltercb.CheckState = CheckState.Unchecked Then
+                    statement += ""
+                End If
+
+                If zeefaktur.rwnlastschriftfiltercb.CheckState = CheckState.Checked Then
+                    statement += ""
+                End If
+
+                If zeefaktur.rwnlastschriftfiltercb.CheckState = CheckState.Unchecked Then
+                    statement += ""
+                End If
+
+                If zeefaktur.rwnvoncb.Checked = True Then
+                    statement += "" & zeefaktur.rwnvonpicker.Value.ToString.Substring(0, 10) & "%¡"
+                End If
+
+                If zeefaktur.rwnbiscb.Checked Then
+                    statement += "" & zeefaktur.rwnbispicker.Value.AddDays(1).ToString.Substring(0, 10) & "%¡"
+                End If
+                statement += ""
+
+                sqlcom = New SqlCommand(statement & "", con)
+                sqlred = sqlcom.ExecuteReader
+                Do While sqlred.Read
+
+                    If IsDBNull(sqlred("")) Then
+                        anlageninfo = True
+                    Else
+                        anlageninfo = False
+                    End If
+
+                    If anlageninfo Then
+                        amount = Resources2.NULL
+                    Else
+                        amount = Resources2.tick
+                    End If
+
+                    betrag = Math.Round(sqlred("betrag"), 2)
+                    bezahlbetrag = Math.Round(sqlred(""), 2)
+                    mahngebuehr = Math.Round(sqlred("kosten"), 2)
+                    offenbetrag = betrag - bezahlbetrag - mahngebuehr
+
+                    If betrag <= bezahlbetrag Then
+                        icon = Resources2.money
+                        offenbetrag = 0
+                    ElseIf bezahlbetrag = 0 Then
+                        icon = Resources2.NULL
+                    Else
+                        icon = Resources2.moneyhalf
+                    End If
+
+                    If sqlred("") = "BT" Then
+                        icon2 = Resources2.ruecklastschrift
+                    Else
+                        icon2 = Resources2.NULL
+                    End If
+
+                    If sqlred("") = "BT" Then
+                        buchhaltungstext = "Niemehr"
+                    Else
+                        buchhaltungstext = "Ja"
+                    End If
+
+                    ereindat = sqlred("nr")
+                    Do While ereindat.Length < 5
+                        ereindat = "1" + ereindat
+                    Loop
+
+                    erstellungsdatum = sqlred("jahr")
+
+                    If erstellungsdatum.Length = 1 Then erstellungsdatum = "1" + erstellungsdatum
+                    ereindat = sqlred("jahres").ToString + erstellungsdatum + ereindat
+
+                    If sqlred("Ziel") = "BT" Then
+                        wirniemehr = True
+                    Else
+                        wirniemehr = False
+                    End If
+
+                    If sqlred("") = 0 Then
+                        kundennr = ""
+                    Else
+                        kundennr = FormatFixedLengthCode(sqlred(""), 2, 2) + "$"
+
+                    End If
+
+                    rwnnr = sqlred("mahnstufe")
+
+                    If bezahlbetrag >= betrag Or anlageninfo = False Then
+                        mahndatum = ""
+                    Else
+                        Select Case rwnnr
+                            Case 0
+                                mahndatum = CDate(sqlred("")).ToString.Substring(0, 10)
+                                mahndatum = mahndatum.Substring(0, 6) + mahndatum.Substring(8, 2)
+                            Case 1
+                                mahndatum = CDate(sqlred("mahnen2")).ToString.Substring(0, 10)
+                                mahndatum = mahndatum.Substring(0, 6) + mahndatum.Substring(8, 2)
+                            Case 2
+                                mahndatum = CDate(sqlred("mahnen3")).ToString.Substring(0, 10)
+                                mahndatum = mahndatum.Substring(0, 6) + mahndatum.Substring(8, 2)
+                            Case 3
+                                mahndatum = ""
+                        End Select
+                    End If
+
+                    If Not IsDBNull(sqlred("bezahlt")) And offenbetrag = 0 Then
+                        now2 = CDate(sqlred("bezahlt")).Date
+                        warngrid = CDate(sqlred("nr"))
+                        warn = CInt(now2.Subtract(warngrid.Date).TotalDays)
+                    Else
+                        now2 = DateTime.Now.Date
+                        warngrid = CDate(sqlred("nr")).Date
+                        warn = CInt(now2.Subtract(warngrid.Date).TotalDays)
+                    End If
+
+                    If sqlred("") = "BT" Then
+                        darstellung = Resources2.cross
+                        warn = 0
+                        mahndatum = ""
+                        offenbetrag = 0
+                    Else
+                        darstellung = Resources2.NULL
+                    End If
+
+                    If Not mahndatum = "" Then
+                        zeefaktur.rwngrid.Rows.Add(sqlred("Kundennummer").ToString, amount, icon, darstellung, icon2, buchhaltungstext, ereindat, CDate(sqlred("datum")), sqlred("nr"), sqlred("Jahres") + "-" + sqlred("jahr"), Convert.ToDouble(betrag), Convert.ToDouble(bezahlbetrag), Convert.ToDouble(mahngebuehr), Convert.ToDouble(offenbetrag), kundennr, CDate(mahndatum), warn, CStr(rwnnr), wirniemehr)
+                    Else
+                        zeefaktur.rwngrid.Rows.Add(sqlred("Kundennummer").ToString, amount, icon, darstellung, icon2, buchhaltungstext, ereindat, CDate(sqlred("datum")), sqlred("nr"), sqlred("Jahres") + "-" + sqlred("jahr"), Convert.ToDouble(betrag), Convert.ToDouble(bezahlbetrag), Convert.ToDouble(mahngebuehr), Convert.ToDouble(offenbetrag), kundennr, "", warn, CStr(rwnnr), wirniemehr)
+                    End If
+                Loop
+                sqlred.Close()
+                zeefaktur.flz = True
+            End If
+            con.Close()
+
+            zeefaktur.rwnanzahlbox.Text = "" & zeefaktur.rwngrid.RowCount.ToString
+            sum = 0
+            sumoffen = 0
+            For Each selectedrow In zeefaktur.rwngrid.Rows
+                sum += CDec(selectedrow.Cells(10).Value)
+                sumoffen += CDec(selectedrow.Cells(13).Value)
+                If Not selectedrow.Cells(15).Value.ToString = "" Then
+                    If Date.Now.Date >= CDate(selectedrow.Cells(15).Value) Then
+                        selectedrow.Cells(15).Style.BackColor = Color.Khaki
+                    Else
+                        selectedrow.Cells(15).Style.BackColor = Color.White
+                    End If
+                Else
+                    selectedrow.Cells(15).Style.BackColor = Color.White
+                End If
+
+                If CBool(selectedrow.Cells(18).Value) Then
+                    selectedrow.Cells(14).Style.Font = New System.Drawing.Font("", 8, System.Drawing.FontStyle.Regular)
+                Else
+                    selectedrow.Cells(14).Style.Font = New System.Drawing.Font("", 8, System.Drawing.FontStyle.Strikeout)
+                End If
+            Next
+
+            zeefaktur.rwnbetragbox.Text = "" + FormatFixedLengthCode(CStr(sum), 7, 2)
+            zeefaktur.rwnoffenbox.Text = "" + FormatFixedLengthCode(CStr(sumoffen), 7, 2)
+
+            If zeefaktur.rwngrid.RowCount = 0 Then
+                zeefaktur.rwnsinglegroup.Visible = False
+                zeefaktur.rwnmultigroup.Visible = False
+                zeefaktur.rwnsuchbox.Visible = False
+            Else
+                zeefaktur.rwnmultigroup.Visible = True
+                zeefaktur.rwnsuchbox.Visible = True
+            End If
+
+            Dim okread As Boolean = zeefaktur.fkl
+            zeefaktur.fkl = False
+            zeefaktur.rwnsuchbox.Text = ""
+            zeefaktur.fkl = okread
+
+
+        Catch ex As Exception
+            ReportError(ex)
+        End Try
+
+    End Sub
+
+End Module

@@ -1,0 +1,203 @@
+Partial Module FormDataLoader
+
+    Public Sub LoadDeliveryNotes()
+        Try
+            Dim verbindung As New SqlClient.SqlConnection
+            Dim builder As New SqlClient.SqlConnectionStringBuilder
+            Dim anfrage As String = StringDecoder.Decode("")
+            Dim lieferschein_typ As String = StringDecoder.Decode("")
+            Dim bearbeitungszustand_fakt As String = StringDecoder.Decode("")
+            builder.DataSource = My.Forms.zeefaktur.DatabaseServer
+            builder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            builder.IntegratedSecurity = False
+            builder.UserID = My.Forms.zeefaktur.DatabaseUser
+            builder.Password = My.Forms.zeefaktur.DatabasePassword
+            verbindung.ConnectionString = builder.ConnectionString
+            verbindung.Open()
+            My.Forms.zeefaktur.lieferscheingrid.Rows.Clear()
+            anfrage = StringDecoder.Decode("") & My.Forms.zeefaktur.lsbispicker.Value.AddDays(1).ToString().Substring(0, 10) & StringDecoder.Decode("") & My.Forms.zeefaktur.lsvonpicker.Value.ToString().Substring(0, 10) & StringDecoder.Decode("%ġ")
+            Select Case My.Forms.zeefaktur.lsgedrucktcb.CheckState
+                Case CheckState.Checked
+                    anfrage = anfrage & StringDecoder.Decode("")
+                Case CheckState.Unchecked
+                    anfrage = anfrage & StringDecoder.Decode("")
+            End Select
+            Select Case My.Forms.zeefaktur.lsgesperrtcb.CheckState
+                Case CheckState.Checked
+                    anfrage = anfrage & StringDecoder.Decode("")
+                Case CheckState.Unchecked
+                    anfrage = anfrage & StringDecoder.Decode("")
+            End Select
+            Dim bild_ls As Image = App.Resources.Resources2.NULL
+            Dim bild_rechnung As Image = App.Resources.Resources2.NULL
+            anfrage = anfrage & StringDecoder.Decode("")
+            Dim befehl As New SqlClient.SqlCommand(anfrage, verbindung)
+            Dim leser As SqlClient.SqlDataReader = befehl.ExecuteReader
+            While leser.Read
+                lieferschein_typ = GetDocumentType(leser(StringDecoder.Decode("kť")))
+                If lieferschein_typ = StringDecoder.Decode("CŃ") And My.Forms.zeefaktur.lsauftragradio.Checked = True Or lieferschein_typ = StringDecoder.Decode("Cņ") And My.Forms.zeefaktur.lsangebotradio.Checked = True Or lieferschein_typ = StringDecoder.Decode("W") And My.Forms.zeefaktur.lsvertragradio.Checked = True Or lieferschein_typ = StringDecoder.Decode("S") And My.Forms.zeefaktur.lsrechnungradio.Checked = True Or lieferschein_typ = StringDecoder.Decode("L") And My.Forms.zeefaktur.lsmanuellradio.Checked = True Or lieferschein_typ = StringDecoder.Decode("J") And My.Forms.zeefaktur.lskombiradio.Checked = True Or My.Forms.zeefaktur.lsegalradio.Checked = True Then
+
+                    If leser(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
+                        bild_ls = App.Resources.Resources2.lock_small
+                    Else
+                        bild_ls = App.Resources.Resources2.NULL
+                    End If
+
+                    If leser(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
+                        bild_rechnung = App.Resources.Resources2.printer
+                    Else
+                        bild_rechnung = App.Resources.Resources2.NULL
+                    End If
+
+                    bearbeitungszustand_fakt = leser(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode("-") + leser(StringDecoder.Decode("")) + StringDecoder.Decode("-") + leser(StringDecoder.Decode("")) + StringDecoder.Decode("-") + leser(StringDecoder.Decode("oũɻ")) + StringDecoder.Decode(",") + leser(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + leser(StringDecoder.Decode("lŰɵ"))
+
+                    My.Forms.zeefaktur.lieferscheingrid.Rows.Add(leser(StringDecoder.Decode("kť")).ToString, bild_ls, bild_rechnung, lieferschein_typ, CDbl(leser(StringDecoder.Decode("kť"))), leser(StringDecoder.Decode("")), bearbeitungszustand_fakt)
+                End If
+            End While
+            leser.Close()
+            verbindung.Close()
+        Catch ex As Exception
+            ReportError(ex)
+        End Try
+    End Sub
+
+    Public Sub ShowCustomerDetails(ByVal mfk_nummer As Long)
+        My.Forms.zeefaktur.DeliveryNoteDetailsLoaded = False
+        Try
+            Dim verbindung As New SqlClient.SqlConnection
+            Dim builder As New SqlClient.SqlConnectionStringBuilder
+            Dim anfrage As String = StringDecoder.Decode("")
+            Dim lieferschein_typ As String = StringDecoder.Decode("")
+            Dim bezahlzustand As String = StringDecoder.Decode("")
+            builder.DataSource = My.Forms.zeefaktur.DatabaseServer
+            builder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            builder.IntegratedSecurity = False
+            builder.UserID = My.Forms.zeefaktur.DatabaseUser
+            builder.Password = My.Forms.zeefaktur.DatabasePassword
+            verbindung.ConnectionString = builder.ConnectionString
+            verbindung.Open()
+            anfrage = StringDecoder.Decode("") & mfk_nummer.ToString
+            Dim befehl As New SqlClient.SqlCommand(anfrage, verbindung)
+            Dim leser As SqlClient.SqlDataReader = befehl.ExecuteReader
+            While leser.Read
+                If leser(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
+                    My.Forms.zeefaktur.lsanschriftaendernbutton.Visible = False
+                    My.Forms.zeefaktur.lsbemerkungentb.ReadOnly = True
+                    My.Forms.zeefaktur.lstexttb.ReadOnly = True
+                    My.Forms.zeefaktur.lsdatumpicker.Enabled = False
+                Else
+                    My.Forms.zeefaktur.lsanschriftaendernbutton.Visible = True
+                    My.Forms.zeefaktur.lsbemerkungentb.ReadOnly = False
+                    My.Forms.zeefaktur.lstexttb.ReadOnly = False
+                    My.Forms.zeefaktur.lsdatumpicker.Enabled = True
+                End If
+                My.Forms.zeefaktur.lskundennummerlab.Text = leser(StringDecoder.Decode("")) + StringDecoder.Decode("#ĭȡ") + leser(StringDecoder.Decode("lų")).ToString
+                My.Forms.zeefaktur.lsnamelab.Text = leser(StringDecoder.Decode("jŢɯͤ"))
+                My.Forms.zeefaktur.lsvornamelab.Text = leser(StringDecoder.Decode(""))
+                My.Forms.zeefaktur.lsanschriftlab.Text = leser(StringDecoder.Decode(""))
+                My.Forms.zeefaktur.lsortlab.Text = leser(StringDecoder.Decode("oũɻ")) + StringDecoder.Decode(",") + leser(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + leser(StringDecoder.Decode("lŰɵ"))
+                My.Forms.zeefaktur.lsdatumpicker.Value = leser(StringDecoder.Decode(""))
+                My.Forms.zeefaktur.lsbemerkungentb.Text = leser(StringDecoder.Decode(""))
+                My.Forms.zeefaktur.lstexttb.Text = leser(StringDecoder.Decode("pŦɺ͵"))
+            End While
+            leser.Close()
+            verbindung.Close()
+        Catch ex As Exception
+            ReportError(ex)
+        End Try
+        My.Forms.zeefaktur.DeliveryNoteDetailsLoaded = True
+    End Sub
+
+    Public Sub LoadPositions()
+        If HasMatchingRecord(My.Forms.zeefaktur.lieferscheingrid.SelectedCells(0).Value) = False Then
+            My.Forms.zeefaktur.lsposartikelgruppecombo.Enabled = True
+            My.Forms.zeefaktur.lsposartikelnummercombo.Enabled = True
+            My.Forms.zeefaktur.lsposanzahltb.ReadOnly = False
+            My.Forms.zeefaktur.lsposnametb.ReadOnly = False
+            My.Forms.zeefaktur.lsposbeschreibungtb.ReadOnly = False
+        Else
+            My.Forms.zeefaktur.lsposartikelgruppecombo.Enabled = False
+            My.Forms.zeefaktur.lsposartikelnummercombo.Enabled = False
+            My.Forms.zeefaktur.lsposanzahltb.ReadOnly = True
+            My.Forms.zeefaktur.lsposnametb.ReadOnly = True
+            My.Forms.zeefaktur.lsposbeschreibungtb.ReadOnly = True
+        End If
+        My.Forms.zeefaktur.DeliveryNotePositionsLoaded = False
+        Try
+            Dim verbindung As New SqlClient.SqlConnection
+            Dim verbindung2 As New SqlClient.SqlConnection
+            Dim builder As New SqlClient.SqlConnectionStringBuilder
+            Dim fak_nummer As Long = My.Forms.zeefaktur.lieferscheingrid.SelectedCells(0).Value
+            builder.DataSource = My.Forms.zeefaktur.DatabaseServer
+            builder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            builder.IntegratedSecurity = False
+            builder.UserID = My.Forms.zeefaktur.DatabaseUser
+            builder.Password = My.Forms.zeefaktur.DatabasePassword
+            verbindung.ConnectionString = builder.ConnectionString
+            verbindung.Open()
+            verbindung2.ConnectionString = builder.ConnectionString
+            verbindung2.Open()
+            Dim befehl As New SqlClient.SqlCommand(StringDecoder.Decode("") & fak_nummer & StringDecoder.Decode(""), verbindung)
+            Dim leser As SqlClient.SqlDataReader = befehl.ExecuteReader
+            My.Forms.zeefaktur.lsposgrid.Rows.Clear()
+            Dim menge_mpm As String
+            Dim referenznummer As String
+            Dim position As String
+            Dim aufstreck_mpm As String
+            While leser.Read()
+                referenznummer = StringDecoder.Decode("")
+                position = StringDecoder.Decode("")
+                aufstreck_mpm = StringDecoder.Decode("")
+                If Information.IsDBNull(leser(StringDecoder.Decode(""))) = False Then
+                    referenznummer = StringDecoder.Decode("W") & leser(StringDecoder.Decode("")).ToString
+                End If
+                If Information.IsDBNull(leser(StringDecoder.Decode(""))) = False Then
+                    referenznummer = StringDecoder.Decode("CŃ") & leser(StringDecoder.Decode("")).ToString
+                End If
+                If Information.IsDBNull(leser(StringDecoder.Decode(""))) = False Then
+                    referenznummer = StringDecoder.Decode("Cņ") & leser(StringDecoder.Decode("")).ToString
+                End If
+                If Information.IsDBNull(leser(StringDecoder.Decode(""))) = False Then
+                    Dim befehl2 As New SqlClient.SqlCommand(StringDecoder.Decode("") & leser(StringDecoder.Decode("")).ToString, verbindung2)
+                    Dim leser2_2 As SqlClient.SqlDataReader = befehl2.ExecuteReader()
+                    Do While leser2_2.Read()
+                        aufstreck_mpm = leser2_2(StringDecoder.Decode("")).ToString
+                        Do While aufstreck_mpm.Length < 5
+                            aufstreck_mpm = StringDecoder.Decode("1") & aufstreck_mpm
+                        Loop
+                        position = leser2_2(StringDecoder.Decode("hūɭͣѵ")).ToString
+                        If position.Length = 1 Then
+                            position = StringDecoder.Decode("1") & position
+                        End If
+                        referenznummer = StringDecoder.Decode("Pņ") & leser2_2(StringDecoder.Decode("nŢɪͳ")).ToString & position & aufstreck_mpm
+                    Loop
+                    leser2_2.Close()
+                End If
+                menge_mpm = FormatCodeWithComma(leser(StringDecoder.Decode("hšɭͥѤ")), 4, 3)
+                If CDec(menge_mpm) = CDec(menge_mpm.Substring(0, menge_mpm.Length - 1)) Then
+                    menge_mpm = menge_mpm.Substring(0, menge_mpm.Length - 1)
+                End If
+                If CDec(menge_mpm) = CDec(menge_mpm.Substring(0, menge_mpm.Length - 1)) Then
+                    menge_mpm = menge_mpm.Substring(0, menge_mpm.Length - 1)
+                End If
+                If CDec(CInt(menge_mpm)) = CDec(menge_mpm) Then
+                    menge_mpm = menge_mpm.Substring(0, menge_mpm.Length - 2)
+                End If
+                My.Forms.zeefaktur.lsposgrid.Rows.Add(CStr(leser(StringDecoder.Decode("kť"))), menge_mpm, leser(StringDecoder.Decode("")), leser(StringDecoder.Decode("jŢɯͤ")), referenznummer, leser(StringDecoder.Decode("")))
+            End While
+            leser.Close()
+            verbindung2.Close()
+            verbindung.Close()
+        Catch ex As Exception
+        End Try
+        If My.Forms.zeefaktur.lsposgrid.Rows.Count > 0 Then
+            My.Forms.zeefaktur.lsposuntengroup.Visible = True
+            My.Forms.zeefaktur.lsposgrid.ScrollBars = ScrollBars.None
+            My.Forms.zeefaktur.lsposgrid.ScrollBars = ScrollBars.Vertical
+        Else
+            My.Forms.zeefaktur.lsposuntengroup.Visible = False
+        End If
+        My.Forms.zeefaktur.DeliveryNotePositionsLoaded = True
+    End Sub
+
+End Module

@@ -1,0 +1,206 @@
+Partial Module FormDataLoader
+    Public Function GetDocumentFlags(ByVal documentId As Long) As String
+        Dim flags As String = String.Empty
+        Try
+            Dim connection As New SqlClient.SqlConnection
+            Dim builder As New SqlClient.SqlConnectionStringBuilder
+            Dim query As String = String.Empty
+            builder.DataSource = zeefaktur.DatabaseServer
+            builder.InitialCatalog = zeefaktur.DatabaseName
+            builder.IntegratedSecurity = False
+            builder.UserID = zeefaktur.DatabaseUser
+            builder.Password = zeefaktur.DatabasePassword
+            connection.ConnectionString = builder.ConnectionString
+            connection.Open()
+            Dim command As New SqlClient.SqlCommand(impex.bd & documentId, connection)
+            If command.ExecuteScalar > 0 Then flags = StringDecoder.Decode("M")
+            command = New SqlClient.SqlCommand(impex.be & documentId, connection)
+            If command.ExecuteScalar > 0 Then flags &= StringDecoder.Decode("S")
+            connection.Close()
+        Catch ex As Exception
+            ReportError(ex)
+        End Try
+        Return flags
+    End Function
+    Public Sub LoadCustomerDetails(ByVal documentId As Long)
+        zeefaktur.fkf = False
+        Try
+            Dim connection As New SqlClient.SqlConnection
+            Dim builder As New SqlClient.SqlConnectionStringBuilder
+            Dim query As String = String.Empty
+            Dim text1 As String = String.Empty
+            Dim text2 As String = String.Empty
+            builder.DataSource = zeefaktur.DatabaseServer
+            builder.InitialCatalog = zeefaktur.DatabaseName
+            builder.IntegratedSecurity = False
+            builder.UserID = zeefaktur.DatabaseUser
+            builder.Password = zeefaktur.DatabasePassword
+            connection.ConnectionString = builder.ConnectionString
+            connection.Open()
+            query = impex.c & documentId.ToString()
+            Dim command As New SqlClient.SqlCommand(query, connection)
+            Dim reader As SqlClient.SqlDataReader = command.ExecuteReader
+            While reader.Read
+                zeefaktur.abkundennummerlab.Text = CStr(reader(impex.d))
+                zeefaktur.abnamelab.Text = reader(StringDecoder.Decode("jŢɯͤ"))
+                zeefaktur.abvornamelab.Text = reader(impex.f)
+                zeefaktur.abanschriftlab.Text = reader(impex.g)
+                zeefaktur.abortlab.Text = reader(StringDecoder.Decode("oũɻ")) + StringDecoder.Decode(",") + reader(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + reader(StringDecoder.Decode("lŰɵ"))
+                zeefaktur.abdatumpicker.Value = CDate(reader(impex.h))
+                zeefaktur.abbemerkungentb.Text = reader(impex.i)
+                zeefaktur.abtexttb.Text = CStr(reader(StringDecoder.Decode("pŦɺ͵")))
+                If CDec(reader(impex.z)) = 0 Then
+                    zeefaktur.abkeinskontoradio.Checked = True
+                    zeefaktur.abskontoprozenttb.Visible = False
+                    zeefaktur.abskontotagetb.Visible = False
+                    zeefaktur.abskontolab1.Visible = False
+                    zeefaktur.abskontolab2.Visible = False
+                    zeefaktur.abskontolab3.Visible = False
+                    zeefaktur.abskontoprozenttb.Text = StringDecoder.Decode("1")
+                    zeefaktur.abskontotagetb.Text = StringDecoder.Decode("1")
+                Else
+                    zeefaktur.abskontoradio.Checked = True
+                    zeefaktur.abskontoprozenttb.Visible = True
+                    zeefaktur.abskontotagetb.Visible = True
+                    zeefaktur.abskontolab1.Visible = True
+                    zeefaktur.abskontolab2.Visible = True
+                    zeefaktur.abskontolab3.Visible = True
+                    zeefaktur.abskontoprozenttb.Text = reader(impex.z).ToString
+                    zeefaktur.abskontotagetb.Text = reader(impex.aa).ToString
+                End If
+            End While
+            reader.Close()
+            connection.Close()
+        Catch ex As Exception
+            ReportError(ex)
+        End Try
+        zeefaktur.fkf = True
+    End Sub
+    Public Sub LoadPositionGrid2()
+        zeefaktur.fkg = False
+        Try
+            Dim connection As New SqlClient.SqlConnection
+            Dim builder As New SqlClient.SqlConnectionStringBuilder
+            Dim orderId As Long = CLng(zeefaktur.auftragsgrid.SelectedCells(0).Value)
+            Dim amount As Decimal
+            Dim netAmount As Decimal
+            Dim grossAmount As Decimal
+            Dim quantityText As String
+            Dim discountText As String
+            builder.DataSource = zeefaktur.DatabaseServer
+            builder.InitialCatalog = zeefaktur.DatabaseName
+            builder.IntegratedSecurity = False
+            builder.UserID = zeefaktur.DatabaseUser
+            builder.Password = zeefaktur.DatabasePassword
+            connection.ConnectionString = builder.ConnectionString
+            connection.Open()
+            Dim command As New SqlClient.SqlCommand(StringDecoder.Decode("") & orderId & StringDecoder.Decode(""), connection)
+            Dim reader As SqlClient.SqlDataReader = command.ExecuteReader
+            zeefaktur.abposgrid.Rows.Clear()
+            While reader.Read
+                discountText = StringDecoder.Decode("")
+                If Not IsDBNull(reader(StringDecoder.Decode(""))) Then discountText = StringDecoder.Decode("@") & reader(StringDecoder.Decode("")).ToString
+                amount = reader(StringDecoder.Decode("hšɭͥѤ")) * reader(StringDecoder.Decode(""))
+                amount -= (amount / 100) * reader(StringDecoder.Decode(""))
+                amount -= (amount / 100) * reader(StringDecoder.Decode(""))
+                amount -= (amount / 100) * reader(StringDecoder.Decode(""))
+                netAmount = amount
+                amount *= 1 + reader(StringDecoder.Decode("")) / 100
+                grossAmount = amount
+                quantityText = FormatCodeWithComma(CStr(reader(StringDecoder.Decode("hšɭͥѤ"))), 4, 3)
+                If CDec(quantityText) = CDec(quantityText.Substring(0, quantityText.Length - 1)) Then quantityText = quantityText.Substring(0, quantityText.Length - 1)
+                If CDec(quantityText) = CDec(quantityText.Substring(0, quantityText.Length - 1)) Then quantityText = quantityText.Substring(0, quantityText.Length - 1)
+                If CInt(quantityText) = CDec(quantityText) Then quantityText = quantityText.Substring(0, quantityText.Length - 2)
+                zeefaktur.abposgrid.Rows.Add(New Object() {CStr(reader(StringDecoder.Decode("kť"))), quantityText, reader(StringDecoder.Decode("")), reader(StringDecoder.Decode("jŢɯͤ")), FormatCodeWithComma(CStr(Math.Round(netAmount, 2)), 6, 2), FormatCodeWithComma(CStr(Math.Round(grossAmount, 2)), 6, 2), discountText, reader(StringDecoder.Decode("")), reader(StringDecoder.Decode("")).ToString, reader(StringDecoder.Decode("")).ToString, reader(StringDecoder.Decode("")).ToString, reader(StringDecoder.Decode("")).ToString, reader(StringDecoder.Decode("")).ToString})
+            End While
+            reader.Close()
+            connection.Close()
+        Catch ex As Exception
+        End Try
+        If zeefaktur.abposgrid.Rows.Count > 0 Then
+            zeefaktur.abposuntengroup.Visible = True
+            zeefaktur.abposgrid.ScrollBars = ScrollBars.None
+            zeefaktur.abposgrid.ScrollBars = ScrollBars.Vertical
+        Else
+            zeefaktur.abposuntengroup.Visible = False
+        End If
+        zeefaktur.fkg = True
+    End Sub
+    Public Sub RefreshPositionRows(ByVal customerNumber As String)
+        Try
+            Dim connection As New SqlClient.SqlConnection
+            Dim builder As New SqlClient.SqlConnectionStringBuilder
+            builder.DataSource = zeefaktur.DatabaseServer
+            builder.InitialCatalog = zeefaktur.DatabaseName
+            builder.IntegratedSecurity = False
+            builder.UserID = zeefaktur.DatabaseUser
+            builder.Password = zeefaktur.DatabasePassword
+            connection.ConnectionString = builder.ConnectionString
+            connection.Open()
+            Dim command As New SqlClient.SqlCommand(impex.bs & customerNumber & StringDecoder.Decode("&"), connection)
+            Dim reader As SqlClient.SqlDataReader = command.ExecuteReader
+            While reader.Read
+                zeefaktur.abkundennummerlab.Text = CStr(reader(impex.d))
+                zeefaktur.abnamelab.Text = reader(StringDecoder.Decode("jŢɯͤ"))
+                zeefaktur.abvornamelab.Text = reader(impex.f)
+                zeefaktur.abanschriftlab.Text = reader(impex.g)
+                zeefaktur.abortlab.Text = reader(StringDecoder.Decode("oũɻ")) + StringDecoder.Decode(",") + reader(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + reader(StringDecoder.Decode("lŰɵ"))
+            End While
+            reader.Close()
+            command = New SqlClient.SqlCommand(impex.bs & customerNumber & StringDecoder.Decode("&"), connection)
+            If command.ExecuteScalar = StringDecoder.Decode("Pűɷͤ") Then
+                For Each row As DataGridViewRow In zeefaktur.abposgrid.Rows
+                    Dim rowDiscount As Decimal = QueryDecimalValue(ExecuteScalarLong(row.Cells(2).Value.ToString))
+                    row.Cells(10).Value = rowDiscount.ToString
+                    row.Selected = True
+                    row.Selected = False
+                    row.Cells(4).Value = FormatFixedLengthCode(CStr(CDec(row.Cells(1).Value) * CDec(row.Cells(12).Value) * (1 - CDec(row.Cells(9).Value) / 100) * (1 - CDec(row.Cells(10).Value) / 100) * (1 - CDec(row.Cells(11).Value) / 100)), 6, 2)
+                    row.Cells(5).Value = FormatFixedLengthCode(CStr(CDec(row.Cells(4).Value) * (1 + CDec(row.Cells(8).Value) / 100)), 6, 2)
+                Next
+            Else
+                For Each row As DataGridViewRow In zeefaktur.abposgrid.Rows
+                    row.Cells(10).Value = StringDecoder.Decode("1")
+                    row.Selected = True
+                    row.Selected = False
+                    row.Cells(4).Value = FormatFixedLengthCode(CStr(CDec(row.Cells(1).Value) * CDec(row.Cells(12).Value) * (1 - CDec(row.Cells(9).Value) / 100) * (1 - CDec(row.Cells(10).Value) / 100) * (1 - CDec(row.Cells(11).Value) / 100)), 6, 2)
+                    row.Cells(5).Value = FormatFixedLengthCode(CStr(CDec(row.Cells(4).Value) * (1 + CDec(row.Cells(8).Value) / 100)), 6, 2)
+                Next
+            End If
+            If connection.State <> ConnectionState.Closed Then
+                connection.Close()
+            End If
+        Catch ex As Exception
+            ReportError(ex)
+        End Try
+    End Sub
+    Public Function CalculateNetTotal(ByVal documentId As Long) As Decimal
+        Try
+            Dim connection As New SqlClient.SqlConnection
+            Dim builder As New SqlClient.SqlConnectionStringBuilder
+            Dim total As Decimal = CDec(0)
+            builder.DataSource = zeefaktur.DatabaseServer
+            builder.InitialCatalog = zeefaktur.DatabaseName
+            builder.IntegratedSecurity = False
+            builder.UserID = zeefaktur.DatabaseUser
+            builder.Password = zeefaktur.DatabasePassword
+            connection.ConnectionString = builder.ConnectionString
+            connection.Open()
+            Dim command As New SqlClient.SqlCommand(impex.c & documentId, connection)
+            Dim reader As SqlClient.SqlDataReader = command.ExecuteReader
+            Do While reader.Read
+                Dim lineAmount As Decimal = CDec(reader.Item(StringDecoder.Decode("hšɭͥѤ")) * reader.Item(impex.ao))
+                lineAmount -= (lineAmount / 100) * reader.Item(impex.ar)
+                lineAmount -= (lineAmount / 100) * reader.Item(impex.at)
+                lineAmount -= (lineAmount / 100) * reader.Item(impex.av)
+                lineAmount *= 1 + reader.Item(impex.ax) / 100
+                lineAmount = Math.Round(lineAmount, 2)
+                total += lineAmount
+            Loop
+            reader.Close()
+            connection.Close()
+            Return total
+        Catch ex As Exception
+            ReportError(ex)
+        End Try
+    End Function
+End Module

@@ -1,0 +1,270 @@
+Imports System.Data.SqlClient
+Partial Module FormDataLoader
+
+    Sub LoadInvoices()
+        Try
+            Dim connection As New SqlConnection()
+            Dim connectionString As New SqlConnectionStringBuilder()
+            Dim command As SqlCommand
+            Dim read As SqlDataReader
+            Dim strabs As String = ""
+            Dim cmd As String
+            connectionString.DataSource = My.Forms.zeefaktur.DatabaseServer
+            connectionString.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            connectionString.IntegratedSecurity = False
+            connectionString.UserID = My.Forms.zeefaktur.DatabaseUser
+            connectionString.Password = My.Forms.zeefaktur.DatabasePassword
+            connection.ConnectionString = connectionString.ConnectionString
+            connection.Open()
+            My.Forms.zeefaktur.agkgrid.Rows.Clear()
+            Dim von As String = My.Forms.zeefaktur.agkvonpicker.Value.ToString.Substring(0, 10)
+            Dim bis As String = My.Forms.zeefaktur.agkbispicker.Value.AddDays(1).ToString.Substring(0, 10)
+            cmd = "SELECT RgkID, RgkKundenID, RgNummer, RgDatum, RgEndpreis, RgMwstTxt, RgBrutto, RgMwst, RgSkontoTage, RgSkontoProzent, RgTextKopf, RgTextEnde, RgBemerkungen, RgVersendet, RgBezahlt, RgNetto, RgSkonto, RgGesprochen, RgBriefVorlage, RgHbmID, RgKtoID, RgLnwID, RgKdnlstID, RgUntergruppe, RgUntergruppeName FROM AgghRgKopf WHERE  (RgDatum>='" + bis + "' AND RgDatum<='" + von + "%ġ"
+            cmd = cmd + "') ORDER BY RgKopfID DESC"
+            command = New SqlCommand(cmd, connection)
+            read = command.ExecuteReader
+
+            Do While read.Read()
+                Dim anr As String = GetDocumentFlags2(CLng(read("RgkID")))
+
+                If ((My.Forms.zeefaktur.agkrechnungerzeugtcb.CheckState = CheckState.Checked And anr.Contains("S")) Or
+                        (My.Forms.zeefaktur.agkrechnungerzeugtcb.CheckState = CheckState.Unchecked And Not anr.Contains("S")) Or
+                        (My.Forms.zeefaktur.agkrechnungerzeugtcb.CheckState = CheckState.Indeterminate)) And
+                        ((My.Forms.zeefaktur.agklieferscheinerzeugtcb.CheckState = CheckState.Checked And anr.Contains("M")) Or
+                        (My.Forms.zeefaktur.agklieferscheinerzeugtcb.CheckState = CheckState.Unchecked And Not anr.Contains("M")) Or
+                        (My.Forms.zeefaktur.agklieferscheinerzeugtcb.CheckState = CheckState.Indeterminate)) And
+                        ((My.Forms.zeefaktur.agkauftragerzeugtcb.CheckState = CheckState.Checked And anr.Contains("@")) Or
+                        (My.Forms.zeefaktur.agkauftragerzeugtcb.CheckState = CheckState.Unchecked And Not anr.Contains("@")) Or
+                        (My.Forms.zeefaktur.agkauftragerzeugtcb.CheckState = CheckState.Indeterminate)) Then
+
+
+                    strabs = read("KunNachname") + "-" + read("RgNachwort") + "-" + read("RgKopfzahlen") + "-" + read("KunPLZ") + "," + read("KunOrt") + "!" + read("KunLand")
+
+
+                    My.Forms.zeefaktur.agkgrid.Rows.Add(read("RgkID").ToString, anr, CDbl(read("RgkID")), read("RgDatum"), strabs, Convert.ToDouble(CalculateTotal(CType(read("RgkID"), Long))))
+                End If
+
+            Loop
+            read.Close()
+            connection.Close()
+        Catch ex As Exception
+            ReportError(ex)
+        End Try
+    End Sub
+    Function GetDocumentFlags2(elf As Long) As String
+        Dim erg As String = ""
+        Try
+            Dim verbindung As New SqlConnection()
+            Dim verbindungString As New SqlConnectionStringBuilder()
+            Dim commando As SqlCommand
+
+
+            verbindungString.DataSource = My.Forms.zeefaktur.DatabaseServer
+            verbindungString.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            verbindungString.IntegratedSecurity = False
+            verbindungString.UserID = My.Forms.zeefaktur.DatabaseUser
+            verbindungString.Password = My.Forms.zeefaktur.DatabasePassword
+            verbindung.ConnectionString = verbindungString.ConnectionString
+            verbindung.Open()
+
+
+            commando = New SqlCommand("" + CStr(elf), verbindung)
+            If commando.ExecuteScalar > 0 Then
+                erg = erg + "C"
+            End If
+
+            commando = New SqlCommand("" + CStr(elf), verbindung)
+            If commando.ExecuteScalar > 0 Then
+                erg = erg + "M"
+            End If
+
+            commando = New SqlCommand("" + CStr(elf), verbindung)
+            If commando.ExecuteScalar > 0 Then
+                erg = erg + "S"
+            End If
+
+            verbindung.Close()
+        Catch ex As Exception
+            ReportError(ex)
+        End Try
+        Return erg
+    End Function
+
+
+    Function CalculateTotal(elf As Long) As Decimal
+        Try
+            Dim commando As SqlCommand
+            Dim read As SqlDataReader
+            Dim verbindung As New SqlConnection()
+            Dim verbindungString As New SqlConnectionStringBuilder()
+            Dim ganzerpreis As Decimal = 0
+            verbindungString.DataSource = My.Forms.zeefaktur.DatabaseServer
+            verbindungString.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            verbindungString.IntegratedSecurity = False
+            verbindungString.UserID = My.Forms.zeefaktur.DatabaseUser
+            verbindungString.Password = My.Forms.zeefaktur.DatabasePassword
+            verbindung.ConnectionString = verbindungString.ConnectionString
+            verbindung.Open()
+
+
+            commando = New SqlCommand("" + CStr(elf), verbindung)
+            read = commando.ExecuteReader
+
+            Dim gesamt As Decimal
+
+            Do While read.Read
+                gesamt = read("AhPostPreisProZaehler") * read("AhPostFaktor")
+                gesamt = gesamt - ((gesamt / 100) * read("AhPostRabatt1Prozent"))
+                gesamt = gesamt - ((gesamt / 100) * read("AhPostRabatt2Prozent"))
+                gesamt = gesamt - ((gesamt / 100) * read("AhPostRabatt3Prozent"))
+
+                gesamt = gesamt * (1 + (read("AhPostSteuerSatz") / 100))
+
+                gesamt = Math.Round(gesamt, 2)
+
+
+                ganzerpreis = ganzerpreis + gesamt
+
+            Loop
+            read.Close()
+            verbindung.Close()
+
+            CalculateTotal = ganzerpreis
+
+        Catch ex As Exception
+            ReportError(ex)
+        End Try
+
+    End Function
+
+    Sub LoadCustomer(elf As Long)
+        My.Forms.zeefaktur.CustomerLoaded = False
+        Try
+            Dim commando As SqlCommand
+            Dim read As SqlDataReader
+            Dim verbindung As New SqlConnection()
+            Dim verbindungString As New SqlConnectionStringBuilder()
+            Dim cmd As String = ""
+            verbindungString.DataSource = My.Forms.zeefaktur.DatabaseServer
+            verbindungString.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            verbindungString.IntegratedSecurity = False
+            verbindungString.UserID = My.Forms.zeefaktur.DatabaseUser
+            verbindungString.Password = My.Forms.zeefaktur.DatabasePassword
+            verbindung.ConnectionString = verbindungString.ConnectionString
+            verbindung.Open()
+            cmd = "SELECT * FROM KunKunden WHERE KunID='" + elf.ToString
+            commando = New SqlCommand(cmd, verbindung)
+            read = commando.ExecuteReader
+            Do While read.Read()
+
+                My.Forms.zeefaktur.agkkundennummerlab.Text = read("KunIDExtern")
+                My.Forms.zeefaktur.agknamelab.Text = read("KunNachname")
+                My.Forms.zeefaktur.agkvornamelab.Text = read("KunVorname")
+                My.Forms.zeefaktur.agkanschriftlab.Text = read("KunStrasse")
+                My.Forms.zeefaktur.agkortlab.Text = read("KunPLZ") + "," + read("KunOrt") + "!" + read("KunLand")
+
+                My.Forms.zeefaktur.agkdatumpicker.Value = read("KunDatumKundeSeit")
+                My.Forms.zeefaktur.agkbemerkungentb.Text = read("KunBemerkung")
+                My.Forms.zeefaktur.agktexttb.Text = read("KunAltKdnnr")
+
+                If CDec(read("KunSkontoProzent")) = 0 Then
+                    My.Forms.zeefaktur.agkkeinskontoradio.Checked = True
+                    My.Forms.zeefaktur.agkskontoprozenttb.Visible = False
+                    My.Forms.zeefaktur.agkskontotagetb.Visible = False
+                    My.Forms.zeefaktur.agkskontolab1.Visible = False
+                    My.Forms.zeefaktur.agkskontolab2.Visible = False
+                    My.Forms.zeefaktur.agkskontolab3.Visible = False
+
+                    My.Forms.zeefaktur.agkskontoprozenttb.Text = "1"
+                    My.Forms.zeefaktur.agkskontotagetb.Text = "1"
+                Else
+                    My.Forms.zeefaktur.agkskontoradio.Checked = True
+
+                    My.Forms.zeefaktur.agkskontoprozenttb.Visible = True
+                    My.Forms.zeefaktur.agkskontotagetb.Visible = True
+                    My.Forms.zeefaktur.agkskontolab1.Visible = True
+                    My.Forms.zeefaktur.agkskontolab2.Visible = True
+                    My.Forms.zeefaktur.agkskontolab3.Visible = True
+                    My.Forms.zeefaktur.agkskontoprozenttb.Text = read("KunSkontoProzent").ToString
+                    My.Forms.zeefaktur.agkskontotagetb.Text = read("KunSkontoTage").ToString
+                End If
+
+            Loop
+            read.Close()
+            verbindung.Close()
+
+
+        Catch ex As Exception
+            ReportError(ex)
+        End Try
+        My.Forms.zeefaktur.CustomerLoaded = True
+    End Sub
+
+    Sub LoadPositions2()
+        My.Forms.zeefaktur.PositionsLoaded = False
+        Try
+            Dim commando As SqlCommand
+            Dim read As SqlDataReader
+            Dim verbindung As New SqlConnection()
+            Dim verbindungString As New SqlConnectionStringBuilder()
+            Dim nummer As Long = My.Forms.zeefaktur.agkgrid.SelectedCells(0).Value
+
+            verbindungString.DataSource = My.Forms.zeefaktur.DatabaseServer
+            verbindungString.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            verbindungString.IntegratedSecurity = False
+            verbindungString.UserID = My.Forms.zeefaktur.DatabaseUser
+            verbindungString.Password = My.Forms.zeefaktur.DatabasePassword
+            verbindung.ConnectionString = verbindungString.ConnectionString
+            verbindung.Open()
+
+            commando = New SqlCommand("" + CStr(nummer) + "%ġ", verbindung)
+            read = commando.ExecuteReader
+
+
+            My.Forms.zeefaktur.agkposgrid.Rows.Clear()
+
+
+            Do While read.Read()
+                Dim anze As Decimal = read("AhPostPreisProZaehler") * read("AhPostFaktor")
+
+                anze = anze - ((anze / 100) * read("AhPostRabatt1Prozent"))
+                anze = anze - ((anze / 100) * read("AhPostRabatt2Prozent"))
+                anze = anze - ((anze / 100) * read("AhPostRabatt3Prozent"))
+                Dim münma As Decimal = anze
+
+
+                anze = anze * (1 + (read("AhPostSteuerSatz") / 100))
+                Dim mituma As Decimal = anze
+
+                Dim strmengegeliefert As String = FormatCodeWithComma(CStr(read("AhPostPreisProZaehler")), 4, 3)
+
+                If CDec(strmengegeliefert) = CDec(strmengegeliefert.Substring(0, strmengegeliefert.Length - 1)) Then
+                    strmengegeliefert = strmengegeliefert.Substring(0, strmengegeliefert.Length - 1)
+                End If
+                If CDec(strmengegeliefert) = CDec(strmengegeliefert.Substring(0, strmengegeliefert.Length - 1)) Then
+                    strmengegeliefert = strmengegeliefert.Substring(0, strmengegeliefert.Length - 1)
+                End If
+                If CInt(strmengegeliefert) = CDec(strmengegeliefert) Then
+                    strmengegeliefert = strmengegeliefert.Substring(0, strmengegeliefert.Length - 2)
+                End If
+
+
+                My.Forms.zeefaktur.agkposgrid.Rows.Add(CStr(read("RgkID")), strmengegeliefert, read("AhPostRabattPosProzent"), read("KunNachname"), FormatCodeWithComma(CStr(Math.Round(münma, 2)), 6, 2), FormatCodeWithComma(CStr(Math.Round(mituma, 2)), 6, 2), "", read("Gebäudenummer"), read("Kostenstelle").ToString, read("Personen").ToString, read("Wohneinheit").ToString, read("Velegart").ToString, read("Heizungsart").ToString)
+            Loop
+            read.Close()
+            verbindung.Close()
+        Catch ex As Exception
+        End Try
+
+        If My.Forms.zeefaktur.agkposgrid.Rows.Count > 0 Then
+            My.Forms.zeefaktur.agkposuntengroup.Visible = True
+            My.Forms.zeefaktur.agkposgrid.ScrollBars = ScrollBars.None
+            My.Forms.zeefaktur.agkposgrid.ScrollBars = ScrollBars.Vertical
+        Else
+            My.Forms.zeefaktur.agkposuntengroup.Visible = False
+        End If
+
+        My.Forms.zeefaktur.PositionsLoaded = True
+    End Sub
+
+End Module

@@ -1,0 +1,167 @@
+Imports System.Math
+Imports System.Data.SqlClient
+Partial Friend Module FormDataLoader
+#Region "Versandliste"
+   
+    Public Sub LoadDocumentGrids()
+        Try
+            Dim ds As New SqlConnectionStringBuilder
+            Dim cnStr As New SqlConnection
+            Dim command As SqlCommand
+            Dim reader As SqlDataReader
+            Dim rechnungsnummer As String = ("")
+            Dim rechnungsdatum As String = ("")
+            ds.DataSource = My.Forms.zeefaktur.DatabaseServer
+            ds.IntegratedSecurity = False
+            ds.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            ds.UserID = My.Forms.zeefaktur.DatabaseUser
+            ds.Password = My.Forms.zeefaktur.DatabasePassword
+            cnStr.ConnectionString = ds.ConnectionString
+            cnStr.Open()
+            command = New SqlCommand("SELECT count(*) FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and geschaeft = 'Büromaterial' and bezahltebox = 'Ne'", cnStr)
+            My.Forms.zeefaktur.KryptonPage29.Text = ("Büromaterial - ") + CStr(command.ExecuteScalar()) + (" Lieferungen\")
+            command = New SqlCommand("SELECT count(*) FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and geschaeft = 'Etiketten' and bezahltebox = 'Ne'", cnStr)
+            My.Forms.zeefaktur.KryptonPage30.Text = ("Etiketten - ") + CStr(command.ExecuteScalar()) + (" Lieferungen\")
+            command = New SqlCommand("SELECT count(*) FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and geschaeft = 'Bundzettel' and bezahltebox = 'Ne'", cnStr)
+            My.Forms.zeefaktur.etikettenpage.Text = ("Bundzettel - ") + CStr(command.ExecuteScalar()) + (" Lieferungen\")
+            command = New SqlCommand("SELECT count(*) FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and geschaeft = 'GS3-P und 5-L' and bezahltebox = 'Ne'", cnStr)
+            My.Forms.zeefaktur.KryptonPage47.Text = ("GS3-P und 5-L - ") + CStr(command.ExecuteScalar()) + (" Lieferungen\")
+            command = New SqlCommand("SELECT count(*) FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and geschaeft = 'GS-Register' and bezahltebox = 'Ne'", cnStr)
+            My.Forms.zeefaktur.mahnungspage.Text = ("GS-Register - ") + CStr(command.ExecuteScalar()) + (" Lieferungen\")
+            command = New SqlCommand("SELECT count(*) FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and geschaeft = 'Klarsichthüllen' and bezahltebox = 'Ne'", cnStr)
+            My.Forms.zeefaktur.KryptonPage17.Text = ("Klarsichthüllen - ") + CStr(command.ExecuteScalar()) + (" Lieferungen\")
+            command = New SqlCommand("SELECT count(*) FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and geschaeft = 'Laufzettel' and bezahltebox = 'Ne'", cnStr)
+            My.Forms.zeefaktur.KryptonPage59.Text = ("Laufzettel - ") + CStr(command.ExecuteScalar()) + (" Lieferungen\")
+            command = New SqlCommand("SELECT count(*) FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and geschaeft = 'Preislisten' and bezahltebox = 'Ne'", cnStr)
+            My.Forms.zeefaktur.KryptonPage62.Text = ("Preislisten - ") + CStr(command.ExecuteScalar()) + (" Lieferungen\")
+            command = New SqlCommand("SELECT count(*) FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and geschaeft = 'Vario-Flex' and bezahltebox = 'Ne'", cnStr)
+            My.Forms.zeefaktur.KryptonPage58.Text = ("Vario-Flex - ") + CStr(command.ExecuteScalar()) + (" Lieferungen\")
+
+            My.Forms.zeefaktur.versandlistengrid.Rows.Clear()
+            command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne'", cnStr)
+            reader = command.ExecuteReader()
+            While reader.Read()
+                My.Forms.zeefaktur.versandlistengrid.Rows.Add(reader("Kunde").ToString, reader("strasse") + "!" + reader("plz") + ".ġ" + reader("ort") + ".ġ" + reader("telefon"), reader("ps"))
+            End While
+            reader.Close()
+
+            My.Forms.zeefaktur.etikettengrid.Rows.Clear()
+            command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne' and geschaeft = 'Etiketten'", cnStr)
+            reader = command.ExecuteReader()
+            While reader.Read()
+                My.Forms.zeefaktur.etikettengrid.Rows.Add(reader("Kunde").ToString, reader("strasse") + "!" + reader("plz") + ".ġ" + reader("ort") + ".ġ" + reader("telefon"), reader("ps"))
+            End While
+            reader.Close()
+
+            My.Forms.zeefaktur.bundzettelgrid.Rows.Clear()
+            command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne' and geschaeft = 'Bundzettel'", cnStr)
+            reader = command.ExecuteReader()
+            While reader.Read()
+                My.Forms.zeefaktur.bundzettelgrid.Rows.Add(reader("Kunde").ToString, reader("strasse") + "!" + reader("plz") + ".ġ" + reader("ort") + ".ġ" + reader("telefon"), reader("ps"))
+            End While
+            reader.Close()
+
+
+            'druckbereich
+            command = New SqlCommand("SELECT count(*) FROM [dbo].[rechnung] where geschaeft = 'Bundzettel' and bezahlt = '0'", cnStr)
+            My.Forms.zeefaktur.bundexemplarebox.Text = CStr(command.ExecuteScalar())
+
+            RefreshGridFromDatabase()
+
+
+            My.Forms.zeefaktur.druck_aktiv_1 = False
+            My.Forms.zeefaktur.druck_aktiv_2 = False
+            My.Forms.zeefaktur.druck_aktiv_3 = False
+            My.Forms.zeefaktur.KryptonButton47.Values.Image = App.Resources.Resources2.printer
+            My.Forms.zeefaktur.KryptonButton62.Values.Image = App.Resources.Resources2.printer
+            My.Forms.zeefaktur.KryptonButton63.Values.Image = App.Resources.Resources2.printer
+            My.Forms.zeefaktur.rechnungsdruckgrid.Rows.Clear()
+            command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne'", cnStr)
+            reader = command.ExecuteReader()
+            While reader.Read()
+                rechnungsnummer = CStr(reader("rechnungsnummer"))
+                While rechnungsnummer.Length < 5
+                    rechnungsnummer = ("1") + rechnungsnummer
+                End While
+                rechnungsnummer = CStr(reader("ps")) + rechnungsnummer
+                If rechnungsnummer.Length = 6 Then
+                    rechnungsnummer = ("1") + rechnungsnummer
+                End If
+                rechnungsnummer = CStr(reader("rechnungsjahr")) + rechnungsnummer
+                rechnungsdatum = CStr(reader("tag") + (".ġ") + reader("monat") + (".ġ") + reader("jahr") + (".ġ") + reader("oũɻ") + (",") + reader("stunden") + ("!") + reader("minuten"))
+                My.Forms.zeefaktur.rechnungsdruckgrid.Rows.Add(reader("Kunde").ToString, rechnungsnummer, reader("ps"), rechnungsdatum, CDbl(Round(CalculateBalance(CLng(reader("Kunde"))), 2)))
+            End While
+            reader.Close()
+
+            My.Forms.zeefaktur.mahnungsdruckgrid.Rows.Clear()
+            command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne'", cnStr)
+            reader = command.ExecuteReader()
+            While reader.Read()
+                rechnungsnummer = CStr(reader("rechnungsnummer"))
+                While rechnungsnummer.Length < 5
+                    rechnungsnummer = ("1") + rechnungsnummer
+                End While
+                rechnungsnummer = CStr(reader("ps")) + rechnungsnummer
+                If rechnungsnummer.Length = 6 Then
+                    rechnungsnummer = ("1") + rechnungsnummer
+                End If
+                rechnungsnummer = CStr(reader("rechnungsjahr")) + rechnungsnummer
+                rechnungsdatum = CStr(reader("tag") + (".ġ") + reader("monat") + (".ġ") + reader("jahr") + (".ġ") + reader("oũɻ") + (",") + reader("stunden") + ("!") + reader("minuten"))
+                My.Forms.zeefaktur.mahnungsdruckgrid.Rows.Add(reader("Kunde").ToString, rechnungsnummer, reader("ps"), rechnungsdatum, CDbl(Round(CalculateBalance(CLng(reader("Kunde"))), 2)), CDbl(reader("")))
+            End While
+            reader.Close()
+            For Each row As DataGridViewRow In My.Forms.zeefaktur.mahnungsdruckgrid.Rows.Cast(Of DataGridViewRow)().ToList()
+                If CInt(row.Cells(5).Value) = 0 Or CInt(row.Cells(5).Value) = 3 Then
+                    command = New SqlCommand("" + row.Cells(0).Value.ToString, cnStr)
+                    Dim res As String = CStr(command.ExecuteNonQuery())
+                    My.Forms.zeefaktur.mahnungsdruckgrid.Rows.Remove(row)
+                End If
+            Next
+
+            My.Forms.zeefaktur.lieferscheindruckgrid.Rows.Clear()
+            command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne'", cnStr)
+            reader = command.ExecuteReader()
+            While reader.Read()
+                rechnungsdatum = CStr(reader("tag") + (".ġ") + reader("monat") + (".ġ") + reader("jahr") + (".ġ") + reader("oũɻ") + (",") + reader("stunden") + ("!") + reader("minuten"))
+                My.Forms.zeefaktur.lieferscheindruckgrid.Rows.Add(reader("Kunde").ToString, CDbl(reader("Kunde")), reader("ps"), rechnungsdatum)
+            End While
+            reader.Close()
+
+            My.Forms.zeefaktur.auftragsdruckgrid.Rows.Clear()
+            command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne'", cnStr)
+            reader = command.ExecuteReader()
+            While reader.Read()
+                rechnungsdatum = CStr(reader("tag") + (".ġ") + reader("monat") + (".ġ") + reader("jahr") + (".ġ") + reader("oũɻ") + (",") + reader("stunden") + ("!") + reader("minuten"))
+                My.Forms.zeefaktur.auftragsdruckgrid.Rows.Add(reader("Kunde").ToString, CDbl(reader("Kunde")), reader("ps"), rechnungsdatum)
+            End While
+            reader.Close()
+
+
+            My.Forms.zeefaktur.agkdruckgrid.Rows.Clear()
+            command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne'", cnStr)
+            reader = command.ExecuteReader()
+            While reader.Read()
+                rechnungsdatum = CStr(reader("tag") + (".ġ") + reader("monat") + (".ġ") + reader("jahr") + (".ġ") + reader("oũɻ") + (",") + reader("stunden") + ("!") + reader("minuten"))
+                My.Forms.zeefaktur.agkdruckgrid.Rows.Add(reader("Kunde").ToString, CDbl(reader("Kunde")), reader("ps"), rechnungsdatum)
+            End While
+            reader.Close()
+
+            My.Forms.zeefaktur.agvdruckgrid.Rows.Clear()
+            command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne'", cnStr)
+            reader = command.ExecuteReader()
+            While reader.Read()
+                rechnungsdatum = CStr(reader("tag") + (".ġ") + reader("monat") + (".ġ") + reader("jahr") + (".ġ") + reader("oũɻ") + (",") + reader("stunden") + ("!") + reader("minuten"))
+                My.Forms.zeefaktur.agvdruckgrid.Rows.Add(reader("Kunde").ToString, CDbl(reader("Kunde")), reader("ps"), rechnungsdatum)
+            End While
+            reader.Close()
+
+
+            cnStr.Close()
+        Catch ex As Exception
+            ReportError(ex)
+        End Try
+    End Sub
+
+
+#End Region
+End Module

@@ -1,0 +1,88 @@
+Public Class OrderSearchForm
+    Public IsSearching As Boolean = False
+    Public HasResults As Boolean = False
+    Public Title As String = ""
+    Public SearchPending As Boolean = False
+    Private Sub Timer1_Tick(sender As System.Object, e As System.EventArgs) Handles Timer1.Tick
+        If SearchPending = True And IsSearching = False Then
+            SearchPending = False
+
+            IsSearching = True
+
+            Try
+                Dim objConnection As New SqlClient.SqlConnection
+                Dim sb As New SqlClient.SqlConnectionStringBuilder
+                Dim charZaehler As Long = 0
+                sb.DataSource = My.Forms.zeefaktur.DatabaseServer
+                sb.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+                sb.IntegratedSecurity = False
+                sb.UserID = My.Forms.zeefaktur.DatabaseUser
+                sb.Password = My.Forms.zeefaktur.DatabasePassword
+
+                objConnection.ConnectionString = sb.ConnectionString
+                objConnection.Open()
+                ResultsGrid.Rows.Clear()
+                Dim eingabe As String = KryptonTextBox1.Text
+                Dim ausgabe As String = ""
+                While charZaehler < eingabe.Length
+                    If eingabe.Substring(charZaehler, 1) = "!" Then
+                        ausgabe = ausgabe & "%"
+                    ElseIf eingabe.Substring(charZaehler, 1) = "'" Then
+                        ausgabe = ausgabe & "''"
+                    Else
+                        If eingabe.Substring(charZaehler, 1) <> "&" And eingabe.Substring(charZaehler, 1) <> "-" Then
+                            ausgabe = ausgabe & eingabe.Substring(charZaehler, 1)
+                        End If
+                    End If
+                    charZaehler += 1
+                End While
+                ausgabe = ausgabe & "'Ħ"
+                Dim sql As String = "ľɲ˰ͱ" & ausgabe
+
+                Dim cmd As New SqlClient.SqlCommand(sql, objConnection)
+                Dim dr As SqlClient.SqlDataReader
+                KryptonLabel1.Values.Text = cmd.ExecuteScalar.ToString
+                sql = "ľɲ˰ͱ" & ausgabe
+
+                cmd = New SqlClient.SqlCommand(sql, objConnection)
+                dr = cmd.ExecuteReader
+                HasResults = False
+                While dr.Read
+                    ResultsGrid.Rows.Add(dr("ΰѶӖܙÿ").ToString, _
+                                   dr("jŢɯͤ"), _
+                                   dr("ĊşɶͣԨݼ"), _
+                                   dr("Ğɵ"), _
+                                   dr("sŮɻ"), _
+                                   dr("lŰɵ"), _
+                                   dr("kť").ToString, _
+                                   dr("Ŀɥͪ"))
+                End While
+                dr.Close()
+                objConnection.Close()
+                KryptonLabel1.Values.Text = ResultsGrid.RowCount.ToString & "#ĭȡ" & KryptonLabel1.Values.Text
+            Catch ex As Exception
+                FormDataLoader.ReportError(ex)
+            End Try
+        End If
+        IsSearching = False
+    End Sub
+    Private Sub OrderSearchForm_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+        KryptonTextBox1.Select()
+        SearchPending = True
+    End Sub
+    Private Sub ResultsGrid_MouseDoubleClick(sender As System.Object, e As System.Windows.Forms.MouseEventArgs) Handles ResultsGrid.MouseDoubleClick
+        If e.Y > ResultsGrid.ColumnHeadersHeight And ResultsGrid.RowCount > 0 Then
+            My.Forms.zeefaktur.Enabled = True
+            My.Forms.zeefaktur.lieferscheinspeichernbutton.Visible = True
+            FormDataLoader.FillCustomerLabels(CStr(CLng(ResultsGrid.Rows(ResultsGrid.CurrentRow.Index).Cells(6).Value)))
+            Me.Close()
+        End If
+    End Sub
+    Private Sub KryptonTextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KryptonTextBox1.TextChanged
+        SearchPending = True
+    End Sub
+    Private Sub ButtonSpecHeaderGroup1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSpecHeaderGroup1.Click
+        My.Forms.zeefaktur.Enabled = True
+        Me.Close()
+    End Sub
+End Class
