@@ -12,19 +12,19 @@ Public Class ChangePasswordForm
                 Dim ssl As New SqlConnection
                 Dim ssb As New SqlConnectionStringBuilder
                 Dim F As New SaveFileDialog
-                ssb.DataSource = My.Forms.zeefaktur.DatabaseServer
-                ssb.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+                ssb.DataSource = My.Forms.ContractForm.ServerName
+                ssb.InitialCatalog = My.Forms.ContractForm.DatabaseName
                 ssb.IntegratedSecurity = False
-                ssb.UserID = My.Forms.zeefaktur.DatabaseUser
-                ssb.Password = My.Forms.zeefaktur.DatabasePassword
+                ssb.UserID = My.Forms.ContractForm.UserName
+                ssb.Password = My.Forms.ContractForm.Password
                 ssl.ConnectionString = ssb.ConnectionString
                 ssl.Open()
                 Dim s As String
                 Dim sy As SqlCommand
-                sy = New SqlCommand(StringDecoder.Decode("Select [ResetCount] from [karyawan] where [id]=") + My.Forms.zeefaktur.CurrentUserId.ToString, ssl)
+                sy = New SqlCommand(StringDecoder.Decode("Select [ResetCount] from [karyawan] where [id]=") + My.Forms.ContractForm.BatchId.ToString, ssl)
                 s = CStr(sy.ExecuteScalar)
                 If (ComponentFactory.Krypton.Toolkit.KryptonMessageBox.Show(StringDecoder.Decode("Password sudah dikirim, ") + s + StringDecoder.Decode("kali sebelumnya. Kirim lagi?"), StringDecoder.Decode("Repeat password"), MessageBoxButtons.YesNo) = DialogResult.Yes) Then
-                    sy = New SqlCommand(StringDecoder.Decode("update [karyawan] set [password]=") + FormDataLoader.MapAndReverse(KryptonMaskedTextBox1.Text, True) + StringDecoder.Decode(", ResetCount=ResetCount+1 WHERE [id]=") + My.Forms.zeefaktur.CurrentUserId.ToString, ssl)
+                    sy = New SqlCommand(StringDecoder.Decode("update [karyawan] set [password]=") + FormDataLoader.MapAndReverse(KryptonMaskedTextBox1.Text, True) + StringDecoder.Decode(", ResetCount=ResetCount+1 WHERE [id]=") + My.Forms.ContractForm.BatchId.ToString, ssl)
                     s = CStr(sy.ExecuteNonQuery)
                     ComponentFactory.Krypton.Toolkit.KryptonMessageBox.Show(StringDecoder.Decode("Password berhasil dikirim"), StringDecoder.Decode("Kirim"), MessageBoxButtons.OK)
                 End If
@@ -32,7 +32,7 @@ Public Class ChangePasswordForm
             Catch ex As Exception
                 FormDataLoader.ReportError(ex)
             End Try
-            My.Forms.zeefaktur.Enabled = True
+            My.Forms.ContractForm.Enabled = True
             Me.Close()
         End If
     End Sub
@@ -43,7 +43,7 @@ Public Class ChangePasswordForm
     End Sub
 
     Private Sub KryptonButton2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KryptonButton2.Click
-        My.Forms.zeefaktur.Enabled = True
+        My.Forms.ContractForm.Enabled = True
         Me.Close()
     End Sub
 

@@ -46,14 +46,14 @@ Partial Public Class ChartPrintForm
         Dim font4 As New Font("Tahoma", 12, FontStyle.Bold)
         Dim brush1 As New SolidBrush(System.Drawing.Color.LightGray)
         Dim wp1 As New Bitmap(1170, 315)
-        Dim bsol As New SolidBrush(My.Forms.zeefaktur.diagazhintergrundlab.BackColor)
-        Dim b1sol As New SolidBrush(My.Forms.zeefaktur.diagazbalken1lab.BackColor)
-        Dim s1pen As New Pen(My.Forms.zeefaktur.diagazschriftlab.BackColor, 1)
-        Dim s2pen As New Pen(My.Forms.zeefaktur.diagazschriftlab.BackColor, 0.5)
-        Dim b2sol As New SolidBrush(My.Forms.zeefaktur.diagazbalken2lab.BackColor)
+        Dim bsol As New SolidBrush(My.Forms.ContractForm.diagazhintergrundlab.BackColor)
+        Dim b1sol As New SolidBrush(My.Forms.ContractForm.diagazbalken1lab.BackColor)
+        Dim s1pen As New Pen(My.Forms.ContractForm.diagazschriftlab.BackColor, 1)
+        Dim s2pen As New Pen(My.Forms.ContractForm.diagazschriftlab.BackColor, 0.5)
+        Dim b2sol As New SolidBrush(My.Forms.ContractForm.diagazbalken2lab.BackColor)
         Dim f1 As New Font("Tahoma", 7, FontStyle.Regular)
-        Dim sbrush As New SolidBrush(My.Forms.zeefaktur.diagazschriftlab.BackColor)
-        Dim hgsolid As New SolidBrush(My.Forms.zeefaktur.diagazhintergrundlab.BackColor)
+        Dim sbrush As New SolidBrush(My.Forms.ContractForm.diagazschriftlab.BackColor)
+        Dim hgsolid As New SolidBrush(My.Forms.ContractForm.diagazhintergrundlab.BackColor)
 
         Dim wert, index As Integer
         Dim wmax, sum As Decimal
@@ -71,8 +71,8 @@ Partial Public Class ChartPrintForm
         g.FillRectangle(bsol, 40, 40, 1092, 750)
         sum = 0
         wmax = 0
-        If My.Forms.zeefaktur.diagazjahrradio.Checked Then
-            For wert = My.Forms.zeefaktur.diagazvonpicker.Value.Year To My.Forms.zeefaktur.diagazbispicker.Value.Year
+        If My.Forms.ContractForm.diagazjahrradio.Checked Then
+            For wert = My.Forms.ContractForm.diagazvonpicker.Value.Year To My.Forms.ContractForm.diagazbispicker.Value.Year
                 wertdezi = FormDataLoader.GetPeriodTotal(CDate("01.01." & wert.ToString), CDate("31.12." & wert.ToString))
                 sum = sum + wertdezi
                 If wertdezi > wmax Then
@@ -83,8 +83,8 @@ Partial Public Class ChartPrintForm
                 uw(index) = wert.ToString
             Next
         Else
-            datum1 = My.Forms.zeefaktur.diagazvonpicker.Value
-            Do While datum1 < My.Forms.zeefaktur.diagazbispicker.Value
+            datum1 = My.Forms.ContractForm.diagazvonpicker.Value
+            Do While datum1 < My.Forms.ContractForm.diagazbispicker.Value
                 datum2 = datum1.AddMonths(1).AddDays(-1)
                 wertdezi = FormDataLoader.GetPeriodTotal(datum1, datum2)
                 If wertdezi > wmax Then
@@ -124,7 +124,7 @@ Partial Public Class ChartPrintForm
 
         g.DrawLine(s1pen, 126, 720, 1094, 720) 'Hor. Achse
 
-        If My.Forms.zeefaktur.diagazdurchschnittcb.Checked Then
+        If My.Forms.ContractForm.DiagramAverageCheckBox.Checked Then
             pdurchschn = wauftrag * 570 / index1
             g.DrawLine(s2pen, 130, 720 - pdurchschn, 1094, 720 - pdurchschn) 'Durchschnitt
         End If
@@ -163,7 +163,7 @@ Partial Public Class ChartPrintForm
                 x4.LineAlignment = StringAlignment.Center
                 g.DrawString(uw(wert), f1, sbrush, rec4, x4)
                 g.DrawRectangle(Pens.Transparent, rec4)
-                If My.Forms.zeefaktur.diagazwertecb.Checked Then
+                If My.Forms.ContractForm.diagazwertecb.Checked Then
                     Dim rec5 As New Rectangle(131 + wert + ((wert - 1) * schrittb * 1.4), 700, ((schrittb - 1) * 1.4), 18)
                     Dim x5 As New StringFormat
                     x5.Alignment = StringAlignment.Center
@@ -194,8 +194,8 @@ Partial Public Class ChartPrintForm
         x7.LineAlignment = StringAlignment.Near
 
         Dim verst As String = ""
-        If My.Forms.zeefaktur.diagazm01cb.Checked Then verst = "🏘"
-        If My.Forms.zeefaktur.diagazm02cb.Checked Then
+        If My.Forms.ContractForm.DiagramCheckBox01.Checked Then verst = "🏘"
+        If My.Forms.ContractForm.DiagramCheckBox02.Checked Then
             If verst = "" Then
                 verst = "🚐"
             Else

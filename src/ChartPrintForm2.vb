@@ -81,7 +81,7 @@ Public Class ChartPrintForm2
 
             Dim balkenabstand As Long
             Dim diagavgrafikbmp As New Bitmap(1170, 315)
-            Dim diagavgrutschbrush As New SolidBrush(My.Forms.meltalio.diagavhintergrundlab.BackColor)   'Hintergrundfarbe
+            Dim diagavgrutschbrush As New SolidBrush(My.Forms.ContractForm.diagavhintergrundlab.BackColor)   'Hintergrundfarbe
             Dim diagavlinien(4) As Pen
 
 
@@ -89,11 +89,11 @@ Public Class ChartPrintForm2
 
 
             Dim aktueller_balken As Integer ' Anzahl die bereits gezeichnet sind
-            Dim diagavlinienpen As New Pen(My.Forms.meltalio.diagavschriftlab.BackColor, 1)      'Linienfarbe
-            Dim bottomlinienpen As New Pen(My.Forms.meltalio.diagavschriftlab.BackColor, 0.5!)      'Linienfarbe
+            Dim diagavlinienpen As New Pen(My.Forms.ContractForm.diagavschriftlab.BackColor, 1)      'Linienfarbe
+            Dim bottomlinienpen As New Pen(My.Forms.ContractForm.diagavschriftlab.BackColor, 0.5!)      'Linienfarbe
             Dim diagavlegendfont As New Font("Lucida Sans Typewriter", 7, FontStyle.Regular)
-            Dim farbebrushbg As New SolidBrush(My.Forms.meltalio.diagavhintergrundlab.BackColor)
-            Dim farbebrushfg As New SolidBrush(My.Forms.meltalio.diagavschriftlab.BackColor)
+            Dim farbebrushbg As New SolidBrush(My.Forms.ContractForm.diagavhintergrundlab.BackColor)
+            Dim farbebrushfg As New SolidBrush(My.Forms.ContractForm.diagavschriftlab.BackColor)
 
             Dim datebis As DateTime
             Dim datevon As DateTime
@@ -110,29 +110,29 @@ Public Class ChartPrintForm2
             Dim zeitenbeschriftungen(150) As String
             Dim sqlverbindung As New SqlClient.SqlConnection
             Dim builder2 As New SqlClient.SqlConnectionStringBuilder
-            builder2.DataSource = My.Forms.meltalio.DatabaseServer
-            builder2.InitialCatalog = My.Forms.meltalio.DatabaseName
+            builder2.DataSource = My.Forms.ContractForm.ServerName
+            builder2.InitialCatalog = My.Forms.ContractForm.DatabaseName
             builder2.IntegratedSecurity = False
-            builder2.UserID = My.Forms.meltalio.DatabaseUser
-            builder2.Password = My.Forms.meltalio.DatabasePassword
+            builder2.UserID = My.Forms.ContractForm.UserName
+            builder2.Password = My.Forms.ContractForm.Password
             sqlverbindung.ConnectionString = builder2.ConnectionString
             sqlverbindung.Open()
             gdi32.FillRectangle(diagavgrutschbrush, CInt(40), CInt(40), CInt(1092), CInt(750))
             Dim ersterwert As Decimal = 0
 
-            If My.Forms.meltalio.diagavartikelnummer1cb.Checked = True Then
+            If My.Forms.ContractForm.diagavartikelnummer1cb.Checked = True Then
                 _seriesCount += 1
-                diagavlinien(_seriesCount) = New Pen(My.Forms.meltalio.diagavartikelnummer1label.BackColor, 2)
-                diagavbalkenbrushs(_seriesCount) = New SolidBrush(My.Forms.meltalio.diagavartikelnummer1label.BackColor)
+                diagavlinien(_seriesCount) = New Pen(My.Forms.ContractForm.diagavartikelnummer1label.BackColor, 2)
+                diagavbalkenbrushs(_seriesCount) = New SolidBrush(My.Forms.ContractForm.diagavartikelnummer1label.BackColor)
                 rows = 0
-                If My.Forms.meltalio.diagavjahrradio.Checked = True Then
+                If My.Forms.ContractForm.diagavjahrradio.Checked = True Then
                     Dim i As Integer
-                    For i = My.Forms.meltalio.diagavvonpicker.Value.Year To My.Forms.meltalio.diagavbispicker.Value.Year
+                    For i = My.Forms.ContractForm.diagavvonpicker.Value.Year To My.Forms.ContractForm.diagavbispicker.Value.Year
                         sqlstring = "select sum(gesamtpreis) from rechnung where datum between " + Chr(34) + "5.1." + i.ToString + Chr(34) + " and " + Chr(34) + (CDate("5.1." + i.ToString).AddDays(1)).ToString.Substring(0, 10) + Chr(34)
                         sqlstring = sqlstring + " AND artikelnummer=@artikelnummer"
                         textschmal = Chr(34) + "!?"
                         sqlcommand = New System.Data.SqlClient.SqlCommand(sqlstring, sqlverbindung)
-                        sqlcommand.Parameters.AddWithValue("@artikelnummer", My.Forms.meltalio.diagavartikelnummer1combo.SelectedItem.ToString)
+                        sqlcommand.Parameters.AddWithValue("@artikelnummer", My.Forms.ContractForm.diagavartikelnummer1combo.SelectedItem.ToString)
                         If (IsDBNull(sqlcommand.ExecuteScalar())) Then
                             expendable = 0
                         Else
@@ -149,14 +149,14 @@ Public Class ChartPrintForm2
                     Next
                 Else ' Monatsweise 0.1 0.2 0.3
 
-                    datevon = My.Forms.meltalio.diagavvonpicker.Value
-                    Do While datevon < My.Forms.meltalio.diagavbispicker.Value
+                    datevon = My.Forms.ContractForm.diagavvonpicker.Value
+                    Do While datevon < My.Forms.ContractForm.diagavbispicker.Value
                         datebis = (datevon.AddMonths(1)).AddDays(-1)
                         sqlstring = "select sum(gesamtpreis) from rechnung where datum between " + Chr(34) + datevon.ToString.Substring(0, 10) + Chr(34) + " and " + Chr(34) + (CDate(datebis).AddDays(1)).ToString.Substring(0, 10) + Chr(34)
                         sqlstring = sqlstring + " AND artikelnummer=@artikelnummer"
                         textschmal = Chr(34) + "!?"
                         sqlcommand = New System.Data.SqlClient.SqlCommand(sqlstring, sqlverbindung)
-                        sqlcommand.Parameters.AddWithValue("@artikelnummer", My.Forms.meltalio.diagavartikelnummer1combo.SelectedItem.ToString)
+                        sqlcommand.Parameters.AddWithValue("@artikelnummer", My.Forms.ContractForm.diagavartikelnummer1combo.SelectedItem.ToString)
 
                         If (IsDBNull(sqlcommand.ExecuteScalar())) Then
                             expendable = 0
@@ -176,19 +176,19 @@ Public Class ChartPrintForm2
                     Loop
                 End If
             End If
-            If My.Forms.meltalio.diagavartikelnummer2cb.Checked = True Then
+            If My.Forms.ContractForm.diagavartikelnummer2cb.Checked = True Then
                 _seriesCount += 1
-                diagavlinien(_seriesCount) = New Pen(My.Forms.meltalio.diagavartikelnummer2label.BackColor, 2)
-                diagavbalkenbrushs(_seriesCount) = New SolidBrush(My.Forms.meltalio.diagavartikelnummer2label.BackColor)
+                diagavlinien(_seriesCount) = New Pen(My.Forms.ContractForm.diagavartikelnummer2label.BackColor, 2)
+                diagavbalkenbrushs(_seriesCount) = New SolidBrush(My.Forms.ContractForm.diagavartikelnummer2label.BackColor)
                 rows = 0
-                If My.Forms.meltalio.diagavjahrradio.Checked = True Then
+                If My.Forms.ContractForm.diagavjahrradio.Checked = True Then
                     Dim i As Integer
-                    For i = My.Forms.meltalio.diagavvonpicker.Value.Year To My.Forms.meltalio.diagavbispicker.Value.Year
+                    For i = My.Forms.ContractForm.diagavvonpicker.Value.Year To My.Forms.ContractForm.diagavbispicker.Value.Year
                         sqlstring = "select sum(gesamtpreis) from rechnung where datum between " + Chr(34) + "5.1." + i.ToString + Chr(34) + " and " + Chr(34) + (CDate("5.1." + i.ToString).AddDays(1)).ToString.Substring(0, 10) + Chr(34)
                         sqlstring = sqlstring + " AND artikelnummer=@artikelnummer"
                         textschmal = Chr(34) + "!?"
                         sqlcommand = New System.Data.SqlClient.SqlCommand(sqlstring, sqlverbindung)
-                        sqlcommand.Parameters.AddWithValue("@artikelnummer", My.Forms.meltalio.diagavartikelnummer2combo.SelectedItem.ToString)
+                        sqlcommand.Parameters.AddWithValue("@artikelnummer", My.Forms.ContractForm.diagavartikelnummer2combo.SelectedItem.ToString)
                         If (IsDBNull(sqlcommand.ExecuteScalar())) Then
                             expendable = 0
                         Else
@@ -205,14 +205,14 @@ Public Class ChartPrintForm2
                     Next
                 Else ' Monatsweise 0.1 0.2 0.3
 
-                    datevon = My.Forms.meltalio.diagavvonpicker.Value
-                    Do While datevon < My.Forms.meltalio.diagavbispicker.Value
+                    datevon = My.Forms.ContractForm.diagavvonpicker.Value
+                    Do While datevon < My.Forms.ContractForm.diagavbispicker.Value
                         datebis = (datevon.AddMonths(1)).AddDays(-1)
                         sqlstring = "select sum(gesamtpreis) from rechnung where datum between " + Chr(34) + datevon.ToString.Substring(0, 10) + Chr(34) + " and " + Chr(34) + (CDate(datebis).AddDays(1)).ToString.Substring(0, 10) + Chr(34)
                         sqlstring = sqlstring + " AND artikelnummer=@artikelnummer"
                         textschmal = Chr(34) + "!?"
                         sqlcommand = New System.Data.SqlClient.SqlCommand(sqlstring, sqlverbindung)
-                        sqlcommand.Parameters.AddWithValue("@artikelnummer", My.Forms.meltalio.diagavartikelnummer2combo.SelectedItem.ToString)
+                        sqlcommand.Parameters.AddWithValue("@artikelnummer", My.Forms.ContractForm.diagavartikelnummer2combo.SelectedItem.ToString)
 
                         If (IsDBNull(sqlcommand.ExecuteScalar())) Then
                             expendable = 0
@@ -232,19 +232,19 @@ Public Class ChartPrintForm2
                     Loop
                 End If
             End If
-            If My.Forms.meltalio.diagavartikelnummer3cb.Checked = True Then
+            If My.Forms.ContractForm.diagavartikelnummer3cb.Checked = True Then
                 _seriesCount += 1
-                diagavlinien(_seriesCount) = New Pen(My.Forms.meltalio.diagavartikelnummer3label.BackColor, 2)
-                diagavbalkenbrushs(_seriesCount) = New SolidBrush(My.Forms.meltalio.diagavartikelnummer3label.BackColor)
+                diagavlinien(_seriesCount) = New Pen(My.Forms.ContractForm.diagavartikelnummer3label.BackColor, 2)
+                diagavbalkenbrushs(_seriesCount) = New SolidBrush(My.Forms.ContractForm.diagavartikelnummer3label.BackColor)
                 rows = 0
-                If My.Forms.meltalio.diagavjahrradio.Checked = True Then
+                If My.Forms.ContractForm.diagavjahrradio.Checked = True Then
                     Dim i As Integer
-                    For i = My.Forms.meltalio.diagavvonpicker.Value.Year To My.Forms.meltalio.diagavbispicker.Value.Year
+                    For i = My.Forms.ContractForm.diagavvonpicker.Value.Year To My.Forms.ContractForm.diagavbispicker.Value.Year
                         sqlstring = "select sum(gesamtpreis) from rechnung where datum between " + Chr(34) + "5.1." + i.ToString + Chr(34) + " and " + Chr(34) + (CDate("5.1." + i.ToString).AddDays(1)).ToString.Substring(0, 10) + Chr(34)
                         sqlstring = sqlstring + " AND artikelnummer=@artikelnummer"
                         textschmal = Chr(34) + "!?"
                         sqlcommand = New System.Data.SqlClient.SqlCommand(sqlstring, sqlverbindung)
-                        sqlcommand.Parameters.AddWithValue("@artikelnummer", My.Forms.meltalio.diagavartikelnummer3combo.SelectedItem.ToString)
+                        sqlcommand.Parameters.AddWithValue("@artikelnummer", My.Forms.ContractForm.diagavartikelnummer3combo.SelectedItem.ToString)
                         If (IsDBNull(sqlcommand.ExecuteScalar())) Then
                             expendable = 0
                         Else
@@ -261,14 +261,14 @@ Public Class ChartPrintForm2
                     Next
                 Else ' Monatsweise 0.1 0.2 0.3
 
-                    datevon = My.Forms.meltalio.diagavvonpicker.Value
-                    Do While datevon < My.Forms.meltalio.diagavbispicker.Value
+                    datevon = My.Forms.ContractForm.diagavvonpicker.Value
+                    Do While datevon < My.Forms.ContractForm.diagavbispicker.Value
                         datebis = (datevon.AddMonths(1)).AddDays(-1)
                         sqlstring = "select sum(gesamtpreis) from rechnung where datum between " + Chr(34) + datevon.ToString.Substring(0, 10) + Chr(34) + " and " + Chr(34) + (CDate(datebis).AddDays(1)).ToString.Substring(0, 10) + Chr(34)
                         sqlstring = sqlstring + " AND artikelnummer=@artikelnummer"
                         textschmal = Chr(34) + "!?"
                         sqlcommand = New System.Data.SqlClient.SqlCommand(sqlstring, sqlverbindung)
-                        sqlcommand.Parameters.AddWithValue("@artikelnummer", My.Forms.meltalio.diagavartikelnummer3combo.SelectedItem.ToString)
+                        sqlcommand.Parameters.AddWithValue("@artikelnummer", My.Forms.ContractForm.diagavartikelnummer3combo.SelectedItem.ToString)
 
                         If (IsDBNull(sqlcommand.ExecuteScalar())) Then
                             expendable = 0
@@ -288,19 +288,19 @@ Public Class ChartPrintForm2
                     Loop
                 End If
             End If
-            If My.Forms.meltalio.diagavartikelnummer4cb.Checked = True Then
+            If My.Forms.ContractForm.diagavartikelnummer4cb.Checked = True Then
                 _seriesCount += 1
-                diagavlinien(_seriesCount) = New Pen(My.Forms.meltalio.diagavartikelnummer4label.BackColor, 2)
-                diagavbalkenbrushs(_seriesCount) = New SolidBrush(My.Forms.meltalio.diagavartikelnummer4label.BackColor)
+                diagavlinien(_seriesCount) = New Pen(My.Forms.ContractForm.diagavartikelnummer4label.BackColor, 2)
+                diagavbalkenbrushs(_seriesCount) = New SolidBrush(My.Forms.ContractForm.diagavartikelnummer4label.BackColor)
                 rows = 0
-                If My.Forms.meltalio.diagavjahrradio.Checked = True Then
+                If My.Forms.ContractForm.diagavjahrradio.Checked = True Then
                     Dim i As Integer
-                    For i = My.Forms.meltalio.diagavvonpicker.Value.Year To My.Forms.meltalio.diagavbispicker.Value.Year
+                    For i = My.Forms.ContractForm.diagavvonpicker.Value.Year To My.Forms.ContractForm.diagavbispicker.Value.Year
                         sqlstring = "select sum(gesamtpreis) from rechnung where datum between " + Chr(34) + "5.1." + i.ToString + Chr(34) + " and " + Chr(34) + (CDate("5.1." + i.ToString).AddDays(1)).ToString.Substring(0, 10) + Chr(34)
                         sqlstring = sqlstring + " AND artikelnummer=@artikelnummer"
                         textschmal = Chr(34) + "!?"
                         sqlcommand = New System.Data.SqlClient.SqlCommand(sqlstring, sqlverbindung)
-                        sqlcommand.Parameters.AddWithValue("@artikelnummer", My.Forms.meltalio.diagavartikelnummer4combo.SelectedItem.ToString)
+                        sqlcommand.Parameters.AddWithValue("@artikelnummer", My.Forms.ContractForm.diagavartikelnummer4combo.SelectedItem.ToString)
                         If (IsDBNull(sqlcommand.ExecuteScalar())) Then
                             expendable = 0
                         Else
@@ -317,14 +317,14 @@ Public Class ChartPrintForm2
                     Next
                 Else ' Monatsweise 0.1 0.2 0.3
 
-                    datevon = My.Forms.meltalio.diagavvonpicker.Value
-                    Do While datevon < My.Forms.meltalio.diagavbispicker.Value
+                    datevon = My.Forms.ContractForm.diagavvonpicker.Value
+                    Do While datevon < My.Forms.ContractForm.diagavbispicker.Value
                         datebis = (datevon.AddMonths(1)).AddDays(-1)
                         sqlstring = "select sum(gesamtpreis) from rechnung where datum between " + Chr(34) + datevon.ToString.Substring(0, 10) + Chr(34) + " and " + Chr(34) + (CDate(datebis).AddDays(1)).ToString.Substring(0, 10) + Chr(34)
                         sqlstring = sqlstring + " AND artikelnummer=@artikelnummer"
                         textschmal = Chr(34) + "!?"
                         sqlcommand = New System.Data.SqlClient.SqlCommand(sqlstring, sqlverbindung)
-                        sqlcommand.Parameters.AddWithValue("@artikelnummer", My.Forms.meltalio.diagavartikelnummer4combo.SelectedItem.ToString)
+                        sqlcommand.Parameters.AddWithValue("@artikelnummer", My.Forms.ContractForm.diagavartikelnummer4combo.SelectedItem.ToString)
 
                         If (IsDBNull(sqlcommand.ExecuteScalar())) Then
                             expendable = 0
@@ -418,46 +418,46 @@ Public Class ChartPrintForm2
 
 #Region "Legende mit quadraten"
 
-            If My.Forms.meltalio.diagavartikelnummer1cb.Checked = True Then
+            If My.Forms.ContractForm.diagavartikelnummer1cb.Checked = True Then
                 legendenzaehler += 1
                 Dim legendenbeschriftung_rechteck As New Rectangle(CInt(350 + legendenzaehler * 200), 100, 150, 30)
                 Dim legendenbeschriftung_format As New StringFormat()
                 legendenbeschriftung_format.Alignment = StringAlignment.Near
                 legendenbeschriftung_format.LineAlignment = StringAlignment.Near
-                gdi32.DrawString(CStr(My.Forms.meltalio.diagavartikelnummer1combo.SelectedItem), diagavlegendfont, farbebrushfg, legendenbeschriftung_rechteck, legendenbeschriftung_format)
+                gdi32.DrawString(CStr(My.Forms.ContractForm.diagavartikelnummer1combo.SelectedItem), diagavlegendfont, farbebrushfg, legendenbeschriftung_rechteck, legendenbeschriftung_format)
                 gdi32.DrawRectangle(Pens.Transparent, legendenbeschriftung_rechteck)
                 Dim legendenrechteck As New RectangleF(320 + legendenzaehler * 200, 102, 20, 9)
                 gdi32.FillRectangle(diagavbalkenbrushs(CInt(legendenzaehler + 1)), legendenrechteck)
             End If
-            If My.Forms.meltalio.diagavartikelnummer2cb.Checked = True Then
+            If My.Forms.ContractForm.diagavartikelnummer2cb.Checked = True Then
                 legendenzaehler += 1
                 Dim legendenbeschriftung_rechteck As New Rectangle(CInt(350 + legendenzaehler * 200), 100, 150, 30)
                 Dim legendenbeschriftung_format As New StringFormat()
                 legendenbeschriftung_format.Alignment = StringAlignment.Near
                 legendenbeschriftung_format.LineAlignment = StringAlignment.Near
-                gdi32.DrawString(CStr(My.Forms.meltalio.diagavartikelnummer2combo.SelectedItem), diagavlegendfont, farbebrushfg, legendenbeschriftung_rechteck, legendenbeschriftung_format)
+                gdi32.DrawString(CStr(My.Forms.ContractForm.diagavartikelnummer2combo.SelectedItem), diagavlegendfont, farbebrushfg, legendenbeschriftung_rechteck, legendenbeschriftung_format)
                 gdi32.DrawRectangle(Pens.Transparent, legendenbeschriftung_rechteck)
                 Dim legendenrechteck As New RectangleF(320 + legendenzaehler * 200, 102, 20, 9)
                 gdi32.FillRectangle(diagavbalkenbrushs(CInt(legendenzaehler + 1)), legendenrechteck)
             End If
-            If My.Forms.meltalio.diagavartikelnummer3cb.Checked = True Then
+            If My.Forms.ContractForm.diagavartikelnummer3cb.Checked = True Then
                 legendenzaehler += 1
                 Dim legendenbeschriftung_rechteck As New Rectangle(CInt(350 + legendenzaehler * 200), 100, 150, 30)
                 Dim legendenbeschriftung_format As New StringFormat()
                 legendenbeschriftung_format.Alignment = StringAlignment.Near
                 legendenbeschriftung_format.LineAlignment = StringAlignment.Near
-                gdi32.DrawString(CStr(My.Forms.meltalio.diagavartikelnummer3combo.SelectedItem), diagavlegendfont, farbebrushfg, legendenbeschriftung_rechteck, legendenbeschriftung_format)
+                gdi32.DrawString(CStr(My.Forms.ContractForm.diagavartikelnummer3combo.SelectedItem), diagavlegendfont, farbebrushfg, legendenbeschriftung_rechteck, legendenbeschriftung_format)
                 gdi32.DrawRectangle(Pens.Transparent, legendenbeschriftung_rechteck)
                 Dim legendenrechteck As New RectangleF(320 + legendenzaehler * 200, 102, 20, 9)
                 gdi32.FillRectangle(diagavbalkenbrushs(CInt(legendenzaehler + 1)), legendenrechteck)
             End If
-            If My.Forms.meltalio.diagavartikelnummer4cb.Checked = True Then
+            If My.Forms.ContractForm.diagavartikelnummer4cb.Checked = True Then
                 legendenzaehler += 1
                 Dim legendenbeschriftung_rechteck As New Rectangle(CInt(350 + legendenzaehler * 200), 100, 150, 30)
                 Dim legendenbeschriftung_format As New StringFormat()
                 legendenbeschriftung_format.Alignment = StringAlignment.Near
                 legendenbeschriftung_format.LineAlignment = StringAlignment.Near
-                gdi32.DrawString(CStr(My.Forms.meltalio.diagavartikelnummer4combo.SelectedItem), diagavlegendfont, farbebrushfg, legendenbeschriftung_rechteck, legendenbeschriftung_format)
+                gdi32.DrawString(CStr(My.Forms.ContractForm.diagavartikelnummer4combo.SelectedItem), diagavlegendfont, farbebrushfg, legendenbeschriftung_rechteck, legendenbeschriftung_format)
                 gdi32.DrawRectangle(Pens.Transparent, legendenbeschriftung_rechteck)
                 Dim legendenrechteck As New RectangleF(320 + legendenzaehler * 200, 102, 20, 9)
                 gdi32.FillRectangle(diagavbalkenbrushs(CInt(legendenzaehler + 1)), legendenrechteck)

@@ -55,13 +55,13 @@ Public Class ChartPrintForm3
             Dim printfontueberschrift As Font = New System.Drawing.Font("times new roman", 12, FontStyle.Bold)
             Dim balken2 As SolidBrush = New System.Drawing.SolidBrush(Color.LightGray)
             Dim bm As Bitmap = New Bitmap(1170, 315)
-            Dim hintergrundbrush As New SolidBrush(My.Forms.meltalio.diagbkhintergrundlab.BackColor)
-            Dim balken1brush As New SolidBrush(My.Forms.meltalio.diagbkbalken1lab.BackColor)
-            Dim schriftPen As System.Drawing.Pen = New Pen(My.Forms.meltalio.diagbkschriftlab.BackColor, 1)
-            Dim schriftPengitter As System.Drawing.Pen = New Pen(My.Forms.meltalio.diagbkschriftlab.BackColor, 0.5)
+            Dim hintergrundbrush As New SolidBrush(My.Forms.ContractForm.diagbkhintergrundlab.BackColor)
+            Dim balken1brush As New SolidBrush(My.Forms.ContractForm.diagbkbalken1lab.BackColor)
+            Dim schriftPen As System.Drawing.Pen = New Pen(My.Forms.ContractForm.DiagramCaptionLabel.BackColor, 1)
+            Dim schriftPengitter As System.Drawing.Pen = New Pen(My.Forms.ContractForm.DiagramCaptionLabel.BackColor, 0.5)
             Dim printfontkleinwertemitzahlen As Font = New System.Drawing.Font("times new roman", 7, FontStyle.Regular)
-            Dim hintergrundbrushwertemitzahlen As New SolidBrush(My.Forms.meltalio.diagbkhintergrundlab.BackColor)
-            Dim symbolclr2 As New SolidBrush(My.Forms.meltalio.diagbkschriftlab.BackColor)
+            Dim hintergrundbrushwertemitzahlen As New SolidBrush(My.Forms.ContractForm.diagbkhintergrundlab.BackColor)
+            Dim symbolclr2 As New SolidBrush(My.Forms.ContractForm.DiagramCaptionLabel.BackColor)
             Dim Zeile As Integer = 0
             Dim helphoechsterwert As Decimal = 0
             Dim tutotal As Decimal = 0
@@ -72,11 +72,11 @@ Public Class ChartPrintForm3
             Dim arrunderterstrich(15) As String
             Dim myConnection As New SqlClient.SqlConnection()
             Dim builder As New SqlClient.SqlConnectionStringBuilder()
-            builder.DataSource = My.Forms.meltalio.DatabaseServer
-            builder.InitialCatalog = My.Forms.meltalio.DatabaseName
+            builder.DataSource = My.Forms.ContractForm.ServerName
+            builder.InitialCatalog = My.Forms.ContractForm.DatabaseName
             builder.IntegratedSecurity = False
-            builder.UserID = My.Forms.meltalio.DatabaseUser
-            builder.Password = My.Forms.meltalio.DatabasePassword
+            builder.UserID = My.Forms.ContractForm.UserName
+            builder.Password = My.Forms.ContractForm.Password
             myConnection.ConnectionString = builder.ConnectionString
             myConnection.Open()
             Dim castsql As String = StringDecoder.Decode("")
@@ -85,12 +85,12 @@ Public Class ChartPrintForm3
             SqlCommand = New SqlClient.SqlCommand(StringDecoder.Decode("") & SqlCommand.ExecuteScalar.ToString, myConnection)
             Dim knr As String = SqlCommand.ExecuteScalar
             myGraphics.FillRectangle(hintergrundbrush, 40, 40, 1092, 750)
-            castsql = CStr(StringDecoder.Decode("") + My.Forms.meltalio.diagbkanzahlcombo.SelectedItem)
+            castsql = CStr(StringDecoder.Decode("") + My.Forms.ContractForm.CountComboBox.SelectedItem)
             castsql += StringDecoder.Decode("")
             castsql += StringDecoder.Decode("")
-            castsql = castsql & StringDecoder.Decode("") & My.Forms.meltalio.diagbkvonpicker.Value.ToString.Substring(0, 10) & StringDecoder.Decode("!ĥɅ͍цԡ")
-            castsql = castsql & StringDecoder.Decode("") & My.Forms.meltalio.diagbkbispicker.Value.Date.AddDays(1).ToString.Substring(0, 10) & StringDecoder.Decode("")
-            If My.Forms.meltalio.AccessMode = 1 And My.Forms.meltalio.diagbkzuchtcb.Checked = False Then
+            castsql = castsql & StringDecoder.Decode("") & My.Forms.ContractForm.diagbkvonpicker.Value.ToString.Substring(0, 10) & StringDecoder.Decode("!ĥɅ͍цԡ")
+            castsql = castsql & StringDecoder.Decode("") & My.Forms.ContractForm.diagbkbispicker.Value.Date.AddDays(1).ToString.Substring(0, 10) & StringDecoder.Decode("")
+            If My.Forms.ContractForm.ContractMode = 1 And My.Forms.ContractForm.DiagramBreedingCheckBox.Checked = False Then
                 castsql = castsql & StringDecoder.Decode("") & knr & StringDecoder.Decode("%ġ")
             End If
             castsql += StringDecoder.Decode("")
@@ -107,7 +107,7 @@ Public Class ChartPrintForm3
             End While
             SqlReader.Close()
             Dim faktor As Decimal
-            faktor = FormDataLoader.GetSumBetweenDates(My.Forms.meltalio.diagbkvonpicker.Value.Date, My.Forms.meltalio.diagbkbispicker.Value.Date)
+            faktor = FormDataLoader.GetSumBetweenDates(My.Forms.ContractForm.diagbkvonpicker.Value.Date, My.Forms.ContractForm.diagbkbispicker.Value.Date)
             zmptotal = Math.Round(zmptotal, 2)
             helphoechsterwert = Math.Round(helphoechsterwert, 0)
             If helphoechsterwert >= 10 Then
@@ -158,7 +158,7 @@ Public Class ChartPrintForm3
                 drawFormat.LineAlignment = StringAlignment.Center
                 myGraphics.DrawString(arrazeit(ff), printfontkleinwertemitzahlen, symbolclr2, jkl, drawFormat)
                 myGraphics.DrawRectangle(Pens.Transparent, jkl)
-                If My.Forms.meltalio.diagbkwertecb.Checked = True Then
+                If My.Forms.ContractForm.DiagramValuesCheckBox.Checked = True Then
                     Dim jklx As Rectangle = New Rectangle(131 + ff + (ff - 1) * balkenb * 1.4, 700, (balkenb - 1) * 1.4, 18)
                     Dim drawFormatx = New StringFormat()
                     drawFormatx.Alignment = StringAlignment.Center
@@ -167,7 +167,7 @@ Public Class ChartPrintForm3
                     myGraphics.DrawRectangle(Pens.Transparent, jklx)
                 End If
             Next
-            If My.Forms.meltalio.diagbklegendecb.Checked = True Then
+            If My.Forms.ContractForm.diagbklegendecb.Checked = True Then
                 Dim faktordiaind1 As Long = 0
                 Dim faktordiaind2 As Long = 0
                 Dim zmpd As Integer = Math.Ceiling(Zeile / 2)
@@ -209,7 +209,7 @@ Public Class ChartPrintForm3
             Dim drawFormatcr = New StringFormat()
             drawFormatcr.Alignment = StringAlignment.Near
             drawFormatcr.LineAlignment = StringAlignment.Near
-            myGraphics.DrawString(StringDecoder.Decode("") & My.Forms.meltalio.diagbkvonpicker.Value.ToString.Substring(0, 10) & StringDecoder.Decode("#įȡ") & My.Forms.meltalio.diagbkbispicker.Value.ToString.Substring(0, 10), printfontueberschrift, symbolclr2, cr, drawFormatcr)
+            myGraphics.DrawString(StringDecoder.Decode("") & My.Forms.ContractForm.diagbkvonpicker.Value.ToString.Substring(0, 10) & StringDecoder.Decode("#įȡ") & My.Forms.ContractForm.diagbkbispicker.Value.ToString.Substring(0, 10), printfontueberschrift, symbolclr2, cr, drawFormatcr)
             myGraphics.DrawRectangle(Pens.Transparent, cr)
         Catch ex As Exception
             FormDataLoader.ReportError(ex)

@@ -120,11 +120,11 @@ Partial Public Class ContractForm
             CType(ButtonSpecHeaderGroup5, ButtonSpecAny).Enabled = ComponentFactory.Krypton.Toolkit.ButtonEnabled.False
 
 
-            ProgressBar.Maximum = FormDataLoader.ImportFromText(0)
-            ProgressBar.Value = 0
-            ProgressBar.Visible = True
+            ProgressBar1.Maximum = FormDataLoader.ImportFromText(0)
+            ProgressBar1.Value = 0
+            ProgressBar1.Visible = True
             FormDataLoader.ImportFromText(1)
-            ProgressBar.Visible = False
+            ProgressBar1.Visible = False
 
             CType(ButtonSpecHeaderGroup5, ButtonSpecAny).Enabled = ComponentFactory.Krypton.Toolkit.ButtonEnabled.True
             IsLocked = False
@@ -158,11 +158,11 @@ Partial Public Class ContractForm
             Dim ergebnis As DialogResult = KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), Windows.Forms.MessageBoxButtons.YesNo)
             If ergebnis = Windows.Forms.DialogResult.Yes Then
 
-                ProgressBar.Maximum = InvoiceDatabase.RunInvoiceBatch(0)
-                ProgressBar.Value = 0
-                ProgressBar.Visible = True
+                ProgressBar1.Maximum = InvoiceDatabase.RunInvoiceBatch(0)
+                ProgressBar1.Value = 0
+                ProgressBar1.Visible = True
                 InvoiceDatabase.RunInvoiceBatch(1)
-                ProgressBar.Visible = False
+                ProgressBar1.Visible = False
                 KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), Windows.Forms.MessageBoxButtons.OK)
 
             End If
@@ -387,26 +387,26 @@ Partial Public Class ContractForm
         If AutoRefresh Then optionenspeichernbutton.Visible = True
     End Sub
 
-    Private Sub ShowSaveButtonOnChangeL(ByVal sender As Object, ByVal e As System.EventArgs) Handles vik01cb.CheckedChanged
+    Private Sub ShowSaveButtonOnChangeL(ByVal sender As Object, ByVal e As System.EventArgs) Handles ItemCheckBox01.CheckedChanged
         If AutoRefresh Then optionenspeichernbutton.Visible = True
     End Sub
 
-    Private Sub ShowSaveButtonOnChangeM(ByVal sender As Object, ByVal e As System.EventArgs) Handles vik02cb.CheckedChanged
+    Private Sub ShowSaveButtonOnChangeM(ByVal sender As Object, ByVal e As System.EventArgs) Handles ItemCheckBox02.CheckedChanged
         If AutoRefresh Then optionenspeichernbutton.Visible = True
     End Sub
 
-    Private Sub ShowSaveButtonOnChangeN(ByVal sender As Object, ByVal e As System.EventArgs) Handles vik03cb.CheckedChanged
+    Private Sub ShowSaveButtonOnChangeN(ByVal sender As Object, ByVal e As System.EventArgs) Handles ItemCheckBox03.CheckedChanged
         If AutoRefresh Then optionenspeichernbutton.Visible = True
     End Sub
 
-    Private Sub ShowSaveButtonOnChangeO(ByVal sender As Object, ByVal e As System.EventArgs) Handles vik04cb.CheckedChanged
+    Private Sub ShowSaveButtonOnChangeO(ByVal sender As Object, ByVal e As System.EventArgs) Handles ItemCheckBox04.CheckedChanged
         If AutoRefresh Then optionenspeichernbutton.Visible = True
     End Sub
 
-    Private Sub ShowSaveButtonOnChangeP(ByVal sender As Object, ByVal e As System.EventArgs) Handles vgk01cb.CheckedChanged
+    Private Sub ShowSaveButtonOnChangeP(ByVal sender As Object, ByVal e As System.EventArgs) Handles ContractCheckBox01.CheckedChanged
         If AutoRefresh Then optionenspeichernbutton.Visible = True
     End Sub
-    Private Sub ShowSaveButtonOnChangeQ(ByVal sender As Object, ByVal e As System.EventArgs) Handles vgk02cb.CheckedChanged
+    Private Sub ShowSaveButtonOnChangeQ(ByVal sender As Object, ByVal e As System.EventArgs) Handles ContractCheckBox02.CheckedChanged
         If AutoRefresh Then optionenspeichernbutton.Visible = True
     End Sub
     Private Sub ShowSaveButtonOnChangeR(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BackupPathTextBox.TextChanged
@@ -449,7 +449,7 @@ Partial Public Class ContractForm
     Private Sub ShowSaveButtonOnChangeAA(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmailsendertb.TextChanged
         If AutoRefresh Then optionenspeichernbutton.Visible = True
     End Sub
-    Private Sub UpdateLegacyOptionVisibility(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optlslvlbradio.CheckedChanged
+    Private Sub UpdateLegacyOptionVisibility(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LsOptionRadioSecond.CheckedChanged
         If AutoRefresh Then optionenspeichernbutton.Visible = True
         If LsOptionRadioFirst.Checked = False Then SurchargeCheckBox.Visible = True : ProcessingCheckBox.Visible = True : ArticleCheckBox.Visible = True
     End Sub
@@ -473,7 +473,7 @@ Partial Public Class ContractForm
     Private Sub ShowSaveButtonOnChangeAE(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles aggueltigkeittb.TextChanged
         If AutoRefresh Then optionenspeichernbutton.Visible = True
     End Sub
-    Private Sub ShowSaveButtonOnChangeAF(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles maxrgtb.TextChanged
+    Private Sub ShowSaveButtonOnChangeAF(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MaxRangeTextBox.TextChanged
         If AutoRefresh Then optionenspeichernbutton.Visible = True
     End Sub
 
@@ -484,15 +484,15 @@ Partial Public Class ContractForm
         End If
     End Sub
 
-    Private Sub ShowSaveButtonOnChangeAG(ByVal sender As Object, ByVal e As System.EventArgs) Handles sdls0rb.CheckedChanged
+    Private Sub ShowSaveButtonOnChangeAG(ByVal sender As Object, ByVal e As System.EventArgs) Handles ChoiceRadio0.CheckedChanged
         If AutoRefresh Then optionenspeichernbutton.Visible = True
     End Sub
 
-    Private Sub ShowSaveButtonOnChangeAH(ByVal sender As Object, ByVal e As System.EventArgs) Handles sdls1rb.CheckedChanged
+    Private Sub ShowSaveButtonOnChangeAH(ByVal sender As Object, ByVal e As System.EventArgs) Handles ChoiceRadio1.CheckedChanged
         If AutoRefresh Then optionenspeichernbutton.Visible = True
     End Sub
 
-    Private Sub ShowSaveButtonOnChangeAI(ByVal sender As Object, ByVal e As System.EventArgs) Handles sdls2rb.CheckedChanged
+    Private Sub ShowSaveButtonOnChangeAI(ByVal sender As Object, ByVal e As System.EventArgs) Handles ChoiceRadio2.CheckedChanged
         If AutoRefresh Then optionenspeichernbutton.Visible = True
     End Sub
     Private Sub RefreshAppStateA(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KryptonTextBox41.Leave

@@ -824,7 +824,7 @@ Partial Public Class ContractForm
         End If
 
     End Sub
-    Private Sub ShowDvabSaveButton8(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dvabtb8.TextChanged
+    Private Sub ShowDvabSaveButton8(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GroupATextBox8.TextChanged
 
         If (AutoRefresh = True) Then
             dvabspeichernbutton.Visible = True
@@ -845,14 +845,14 @@ Partial Public Class ContractForm
         End If
 
     End Sub
-    Private Sub ShowDvabSaveButton11(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dvabtb11.TextChanged
+    Private Sub ShowDvabSaveButton11(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FieldTextBox11.TextChanged
 
         If (AutoRefresh = True) Then
             dvabspeichernbutton.Visible = True
         End If
 
     End Sub
-    Private Sub ShowDvabSaveButton12(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dvabtb12.TextChanged
+    Private Sub ShowDvabSaveButton12(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FieldTextBox12.TextChanged
 
         If (AutoRefresh = True) Then
             dvabspeichernbutton.Visible = True

@@ -448,7 +448,7 @@ Partial Public Class ContractForm
             Else
                 sqlinsert = sqlinsert + ", [" + fld22 + "] = ''"
             End If
-            sqlinsert = sqlinsert + " where " + lvidlv + " = '" + fem(dvlsidneu.Text) + "'"
+            sqlinsert = sqlinsert + " where " + lvidlv + " = '" + EscapeLiteral(dvlsidneu.Text) + "'"
 
             sqlCommand1 = New SqlCommand(sqlinsert, sqlConnection1)
             sqlinsert = CStr(sqlCommand1.ExecuteNonQuery())

@@ -5,7 +5,7 @@ Imports System.Data.SqlClient
 Partial Public Class ContractForm
     Inherits Form
 
-    Private Sub ReloadComboFromDatabase(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bdrllsloeschenbutton.Click
+    Private Sub ReloadComboFromDatabase(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListDeleteButton.Click
         Call ResetSearchBox()
         Dim löschnachfrage As Boolean
         löschnachfrage = KryptonMessageBox.Show("ACHTUNG!" & vbNewLine & vbNewLine & "Möchten Sie die Benutzerdefinierte Abfrage wirklich löschen?" & vbNewLine & vbNewLine & "Daten können nicht wiederhergestellt werden!", "Benutzerdefinierte Abfrage löschen", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes
@@ -310,8 +310,8 @@ Partial Public Class ContractForm
             If cmd.ExecuteScalar = 0 Then
                 KryptonMessageBox.Show("Keine Daten gefunden!", "Daten", MessageBoxButtons.OK)
             Else
-                benutzerdefinierterechnungsliste.Show()
-                benutzerdefinierterechnungsliste.ua()
+                InvoicePrintForm11.Show()
+                InvoicePrintForm11.PrintAndClose()
             End If
 
             verbindung2.Close()

@@ -4,7 +4,7 @@ Imports ComponentFactory.Krypton.Toolkit
 Partial Public Class ContractForm
     Inherits Form
 
-    Private Sub ExportClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles bdklcsvexportbutton.Click
+    Private Sub ExportClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles CsvExportButton.Click
         FormDataLoader.ResetSearchBox()
         FormDataLoader.ApplyReportFilters()
 

@@ -154,8 +154,8 @@ Partial Public Class ContractForm
                 KryptonMessageBox.Show("Keine Rechnungen vorhanden.", "Fehler!", MessageBoxButtons.OK)
             Else
 
-                benutzerdefiniertekundenliste.Show()
-                benutzerdefiniertekundenliste.st()
+                PrintForm3.Show()
+                PrintForm3.PrintAndClose()
 
                 command = New SqlClient.SqlCommand("INSERT INTO list2 (nr, rdm) SELECT r4.nr, r4.rdm FROM r4 WHERE (r4.sand = 0 OR r4.sand IS NULL) AND r4.listegedruckt = 1 AND r4.hnr = " + BatchId.ToString, connection)
                 sqlText = command.ExecuteNonQuery

@@ -35,7 +35,7 @@ Partial Class ContractForm
         End If
     End Sub
 
-    Private Sub RefreshFilterTwo(sender As System.Object, e As System.EventArgs) Handles diagsrdurchschnittcb.CheckedChanged
+    Private Sub RefreshFilterTwo(sender As System.Object, e As System.EventArgs) Handles DiagramAverageCheckBox2.CheckedChanged
         If AutoRefresh Then
             DrawChart()
             SaveChartSettings()
@@ -44,8 +44,8 @@ Partial Class ContractForm
 
     Private Sub ShowSummaryInvoiceReport(sender As System.Object, e As System.EventArgs) Handles diagsrdruckenbutton.Click
         ResetSearchBox()
-        diagdruck_summerechnungen.Show()
-        diagdruck_summerechnungen.vhv_summe()
+        PrintForm.Show()
+        PrintForm.CloseForm()
     End Sub
 
     Private Sub RefreshFilterThree(sender As System.Object, e As System.EventArgs) Handles diagsrwertecb.CheckedChanged
@@ -234,7 +234,7 @@ Partial Class ContractForm
         End If
     End Sub
 
-    Private Sub OnDateFilterChanged(sender As System.Object, e As System.EventArgs) Handles diagazdurchschnittcb.CheckedChanged
+    Private Sub OnDateFilterChanged(sender As System.Object, e As System.EventArgs) Handles DiagramAverageCheckBox.CheckedChanged
         If AutoRefresh Then
             DrawDiagram()
             SaveSettingsToDatabase()
@@ -244,17 +244,17 @@ Partial Class ContractForm
 
     Private Sub ShowSubscriptionReport(sender As System.Object, e As System.EventArgs) Handles diagazdruckenbutton.Click
         ResetSearchBox()
-        diagdruck_aboszucht.Show()
-        diagdruck_aboszucht.anzeigeladen()
+        ChartPrintForm.Show()
+        ChartPrintForm.PrintAndClose()
     End Sub
 
-    Private Sub RefreshFilterFour(sender As System.Object, e As System.EventArgs) Handles diagazm01cb.CheckedChanged
+    Private Sub RefreshFilterFour(sender As System.Object, e As System.EventArgs) Handles DiagramCheckBox01.CheckedChanged
         If AutoRefresh Then
             DrawDiagram()
             SaveSettingsToDatabase()
         End If
     End Sub
-    Private Sub RefreshFilterFive(sender As System.Object, e As System.EventArgs) Handles diagazm02cb.CheckedChanged
+    Private Sub RefreshFilterFive(sender As System.Object, e As System.EventArgs) Handles DiagramCheckBox02.CheckedChanged
         If AutoRefresh Then
             DrawDiagram()
             SaveSettingsToDatabase()
@@ -372,17 +372,17 @@ Partial Class ContractForm
 
     Private Sub ShowOrderCustomerReport(sender As System.Object, e As System.EventArgs) Handles diagbkdruckenbutton.Click
         ResetSearchBox()
-        diagdruck_bestekunden.Show()
-        diagdruck_bestekunden.vh()
+        ChartPrintForm3.Show()
+        ChartPrintForm3.PrintAndClose()
     End Sub
 
-    Private Sub RefreshFilterSeven(sender As System.Object, e As System.EventArgs) Handles diagbkwertecb.CheckedChanged
+    Private Sub RefreshFilterSeven(sender As System.Object, e As System.EventArgs) Handles DiagramValuesCheckBox.CheckedChanged
         If AutoRefresh Then
             DrawChart2()
             SaveSettings2()
         End If
     End Sub
-    Private Sub RefreshFilterEight(sender As System.Object, e As System.EventArgs) Handles diagbkzuchtcb.CheckedChanged
+    Private Sub RefreshFilterEight(sender As System.Object, e As System.EventArgs) Handles DiagramBreedingCheckBox.CheckedChanged
         If AutoRefresh Then
             DrawChart2()
             SaveSettings2()
@@ -395,7 +395,7 @@ Partial Class ContractForm
         End If
     End Sub
 
-    Private Sub RefreshFilterTen(sender As System.Object, e As System.EventArgs) Handles diagbkanzahlcombo.SelectedIndexChanged
+    Private Sub RefreshFilterTen(sender As System.Object, e As System.EventArgs) Handles CountComboBox.SelectedIndexChanged
         If AutoRefresh Then
             DrawChart2()
             SaveSettings2()
@@ -505,8 +505,8 @@ Partial Class ContractForm
 
     Private Sub ShowOrderArticleReport(sender As System.Object, e As System.EventArgs) Handles diagbadruckenbutton.Click
         ResetSearchBox()
-        diagdruck_besteartikel.Show()
-        diagdruck_besteartikel.vh()
+        ReportForm.Show()
+        ReportForm.PrintAndClose()
     End Sub
 
     Private Sub RefreshFilterEleven(sender As System.Object, e As System.EventArgs) Handles diagbawertecb.CheckedChanged
@@ -522,7 +522,7 @@ Partial Class ContractForm
         End If
     End Sub
 
-    Private Sub RefreshFilterThirteen(sender As System.Object, e As System.EventArgs) Handles diagbaanzahlcombo.SelectedIndexChanged
+    Private Sub RefreshFilterThirteen(sender As System.Object, e As System.EventArgs) Handles PrimaryCountComboBox.SelectedIndexChanged
         If AutoRefresh Then
             RenderDiagram()
             SaveDiagramSettings()

@@ -164,7 +164,7 @@ Partial Public Class ContractForm
     ''' These options redraw and save only while AutoRefresh is on. Changes made with it off, such
     ''' as inside the picker handlers, leave the chart and settings alone.
     ''' </summary>
-    Private Sub NewContractsOption1Changed(ByVal sender As Object, ByVal e As System.EventArgs) Handles diagnvdurchschnittcb.CheckedChanged
+    Private Sub NewContractsOption1Changed(ByVal sender As Object, ByVal e As System.EventArgs) Handles SecondaryAverageCheckBox.CheckedChanged
         If AutoRefresh Then
             FormDataLoader.RenderDiagram2()
             FormDataLoader.SaveDiagramSettings2()
@@ -206,8 +206,8 @@ Partial Public Class ContractForm
     ''' </summary>
     Private Sub PrintNewContracts(ByVal sender As Object, ByVal e As System.EventArgs) Handles diagnvdruckenbutton.Click
         FormDataLoader.ResetSearchBox()
-        My.Forms.diagdruck_neuevertraege.Show()
-        My.Forms.diagdruck_neuevertraege.z_nvinitialisieren()
+        My.Forms.PrintableChartForm.Show()
+        My.Forms.PrintableChartForm.CloseForm()
     End Sub
 
     ''' <summary>
@@ -497,8 +497,8 @@ Partial Public Class ContractForm
     ''' </summary>
     Private Sub PrintComparisonSummary(ByVal sender As Object, ByVal e As System.EventArgs) Handles diagavdruckenbutton.Click
         FormDataLoader.ResetSearchBox()
-        My.Forms.diagdruck_artikelvergleich_summe.Show()
-        My.Forms.diagdruck_artikelvergleich_summe.pr_artikelvergleichinitialisieren()
+        My.Forms.ChartPrintForm2.Show()
+        My.Forms.ChartPrintForm2.PrintAndClose()
     End Sub
 
     ''' <summary>

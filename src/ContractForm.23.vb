@@ -63,8 +63,8 @@ Partial Public Class ContractForm
 
     Private Sub OpenArticleCompareCountDialog(sender As Object, e As EventArgs) Handles diagavadruckenbutton.Click
         ResetSearchBox()
-        diagdruck_artikelvergleich_anzahl.Show()
-        diagdruck_artikelvergleich_anzahl.diagdruckartikelvergleichanzahlInitialisieren()
+        InvoiceChartForm.Show()
+        InvoiceChartForm.CloseWindow()
     End Sub
 
     Private Sub HideMasterDataPanel(sender As Object, e As EventArgs) Handles ButtonSpecHeaderGroup8.Click
@@ -75,7 +75,7 @@ Partial Public Class ContractForm
     Private Sub OpenSearchDialogOne(sender As Object, e As EventArgs) Handles KryptonButton73.Click
         Me.Enabled = False
         ResetSearchBox()
-        suche4.Show()
+        CustomerSearchForm2.Show()
     End Sub
 
     Private Sub SaveCompanyData(sender As Object, e As EventArgs) Handles sdfirmaspeichernbutton.Click
@@ -228,7 +228,7 @@ Partial Public Class ContractForm
     Private Sub OpenSearchDialogTwo(sender As Object, e As EventArgs) Handles kgsuchbutton.Click
         ResetSearchBox()
         Me.Enabled = False
-        suche5.Show()
+        CustomerSearchForm3.Show()
     End Sub
 
     Private Sub BeginNewEntry(sender As Object, e As EventArgs) Handles kgneubutton.Click
@@ -615,7 +615,7 @@ Partial Public Class ContractForm
             sdtextespeichernbutton.Visible = True
         End If
     End Sub
-    Private Sub ShowTextSaveButtonFive(sender As Object, e As EventArgs) Handles rglsrbtextobenrtb.TextChanged
+    Private Sub ShowTextSaveButtonFive(sender As Object, e As EventArgs) Handles ListRbTopRichBox.TextChanged
         If AutoRefresh = True Then
             sdtextespeichernbutton.Visible = True
         End If

@@ -15,19 +15,19 @@ Partial Public Class ContractForm
     Inherits Form
 
     'Einstellungen
-    Private Sub ShowSaveTextButton1(ByVal sender As Object, ByVal e As System.EventArgs) Handles rglsrbtextuntenrtb.TextChanged
+    Private Sub ShowSaveTextButton1(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListRbBottomRichBox.TextChanged
         If AutoRefresh Then
             sdtextespeichernbutton.Visible = True
         End If
     End Sub
 
-    Private Sub ShowSaveTextButton2(ByVal sender As Object, ByVal e As System.EventArgs) Handles rglsrbbanktextobenrtb.TextChanged
+    Private Sub ShowSaveTextButton2(ByVal sender As Object, ByVal e As System.EventArgs) Handles TopNoteTextBox.TextChanged
         If AutoRefresh Then
             sdtextespeichernbutton.Visible = True
         End If
     End Sub
 
-    Private Sub ShowSaveTextButton3(ByVal sender As Object, ByVal e As System.EventArgs) Handles rglsrbbanktextuntenrtb.TextChanged
+    Private Sub ShowSaveTextButton3(ByVal sender As Object, ByVal e As System.EventArgs) Handles BottomNoteTextBox.TextChanged
         If AutoRefresh Then
             sdtextespeichernbutton.Visible = True
         End If
@@ -195,19 +195,19 @@ Partial Public Class ContractForm
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList37(ByVal sender As Object, ByVal e As System.EventArgs) Handles rglsrbtextobenrtb.Leave
+    Private Sub RefreshArticleList37(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListRbTopRichBox.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList38(ByVal sender As Object, ByVal e As System.EventArgs) Handles rglsrbtextuntenrtb.Leave
+    Private Sub RefreshArticleList38(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListRbBottomRichBox.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList39(ByVal sender As Object, ByVal e As System.EventArgs) Handles rglsrbbanktextobenrtb.Leave
+    Private Sub RefreshArticleList39(ByVal sender As Object, ByVal e As System.EventArgs) Handles TopNoteTextBox.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList40(ByVal sender As Object, ByVal e As System.EventArgs) Handles rglsrbbanktextuntenrtb.Leave
+    Private Sub RefreshArticleList40(ByVal sender As Object, ByVal e As System.EventArgs) Handles BottomNoteTextBox.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
@@ -384,7 +384,7 @@ Partial Public Class ContractForm
                     FormDataLoader.LoadArticleGrid()
                     artikelneugaleriegruppecb.SelectedItem = artikelneulistegruppecb.SelectedItem
                     artikelneugalerieaktivcb.CheckState = artikelneulisteaktivcb.CheckState
-                    FormDataLoader.UpdateGalleryPanel()
+                    FormDataLoader.RefreshArticleGallery()
 
                     Dim itemfound As Boolean = False
                     AutoRefresh = False

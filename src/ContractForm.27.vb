@@ -8,7 +8,7 @@ Partial Public Class ContractForm
     Private Sub OnSaveClicked(ByVal sender As Object, ByVal e As System.EventArgs) Handles artikelaltversandaendernbutton.Click
         FormDataLoader.ResetSearchBox()
 
-        If artikelaltversandaendernbutton.Text = My.Resources.gu Then
+        If artikelaltversandaendernbutton.Text = App.Resources.Resources2.gu Then
 
             Dim sqlCon As New SqlClient.SqlConnection
             Try
@@ -24,35 +24,35 @@ Partial Public Class ContractForm
                 artikelaltversandnametb.Text = FormDataLoader.RemoveAmpersands(artikelaltversandnametb.Text)
                 artikelaltversandbeschreibungtb.Text = FormDataLoader.RemoveAmpersands(artikelaltversandbeschreibungtb.Text)
 
-                Dim iSQL As String = My.Resources.iu & artikelaltversandnametb.Text.Replace("'", "''") & My.Resources.iv
-                iSQL = iSQL & My.Resources.ix & artikelaltversandbeschreibungtb.Text.Replace("'", "''") & My.Resources.iy
+                Dim iSQL As String = App.Resources.Resources2.iu & artikelaltversandnametb.Text.Replace("'", "''") & App.Resources.Resources2.iv
+                iSQL = iSQL & App.Resources.Resources2.ix & artikelaltversandbeschreibungtb.Text.Replace("'", "''") & App.Resources.Resources2.iy
 
-                iSQL = iSQL & My.Resources.iz
+                iSQL = iSQL & App.Resources.Resources2.iz
 
-                If artikelaltversand01cb.Checked = True Then iSQL = iSQL & My.Resources.ha Else iSQL = iSQL & My.Resources.hb
-                If artikelaltversand02cb.Checked = True Then iSQL = iSQL & My.Resources.ha Else iSQL = iSQL & My.Resources.hb
-                If artikelaltversand03cb.Checked = True Then iSQL = iSQL & My.Resources.ha Else iSQL = iSQL & My.Resources.hb
-                If artikelaltversand04cb.Checked = True Then iSQL = iSQL & My.Resources.ha Else iSQL = iSQL & My.Resources.hb
-                If artikelaltversand05cb.Checked = True Then iSQL = iSQL & My.Resources.ha Else iSQL = iSQL & My.Resources.hb
-                If artikelaltversand06cb.Checked = True Then iSQL = iSQL & My.Resources.ha Else iSQL = iSQL & My.Resources.hb
-                If artikelaltversand07cb.Checked = True Then iSQL = iSQL & My.Resources.ha Else iSQL = iSQL & My.Resources.hb
-                If artikelaltversand08cb.Checked = True Then iSQL = iSQL & My.Resources.ha Else iSQL = iSQL & My.Resources.hb
-                If artikelaltversand09cb.Checked = True Then iSQL = iSQL & My.Resources.ha Else iSQL = iSQL & My.Resources.hb
-                If artikelaltversand10cb.Checked = True Then iSQL = iSQL & My.Resources.ha Else iSQL = iSQL & My.Resources.hb
-                If artikelaltversand11cb.Checked = True Then iSQL = iSQL & My.Resources.ha Else iSQL = iSQL & My.Resources.hb
-                If artikelaltversand12cb.Checked = True Then iSQL = iSQL & My.Resources.ha Else iSQL = iSQL & My.Resources.hb
-
-
-                If artikelaltversandbundzettelcb.Checked = True Then iSQL = iSQL & My.Resources.iw Else iSQL = iSQL & My.Resources.hb
+                If artikelaltversand01cb.Checked = True Then iSQL = iSQL & App.Resources.Resources2.ha Else iSQL = iSQL & App.Resources.Resources2.hb
+                If artikelaltversand02cb.Checked = True Then iSQL = iSQL & App.Resources.Resources2.ha Else iSQL = iSQL & App.Resources.Resources2.hb
+                If artikelaltversand03cb.Checked = True Then iSQL = iSQL & App.Resources.Resources2.ha Else iSQL = iSQL & App.Resources.Resources2.hb
+                If artikelaltversand04cb.Checked = True Then iSQL = iSQL & App.Resources.Resources2.ha Else iSQL = iSQL & App.Resources.Resources2.hb
+                If artikelaltversand05cb.Checked = True Then iSQL = iSQL & App.Resources.Resources2.ha Else iSQL = iSQL & App.Resources.Resources2.hb
+                If artikelaltversand06cb.Checked = True Then iSQL = iSQL & App.Resources.Resources2.ha Else iSQL = iSQL & App.Resources.Resources2.hb
+                If artikelaltversand07cb.Checked = True Then iSQL = iSQL & App.Resources.Resources2.ha Else iSQL = iSQL & App.Resources.Resources2.hb
+                If artikelaltversand08cb.Checked = True Then iSQL = iSQL & App.Resources.Resources2.ha Else iSQL = iSQL & App.Resources.Resources2.hb
+                If artikelaltversand09cb.Checked = True Then iSQL = iSQL & App.Resources.Resources2.ha Else iSQL = iSQL & App.Resources.Resources2.hb
+                If artikelaltversand10cb.Checked = True Then iSQL = iSQL & App.Resources.Resources2.ha Else iSQL = iSQL & App.Resources.Resources2.hb
+                If artikelaltversand11cb.Checked = True Then iSQL = iSQL & App.Resources.Resources2.ha Else iSQL = iSQL & App.Resources.Resources2.hb
+                If artikelaltversand12cb.Checked = True Then iSQL = iSQL & App.Resources.Resources2.ha Else iSQL = iSQL & App.Resources.Resources2.hb
 
 
-                iSQL = iSQL & My.Resources.ja + CStr(artikelaltversandgruppengrid.SelectedCells(2).Value.ToString)
+                If artikelaltversandbundzettelcb.Checked = True Then iSQL = iSQL & App.Resources.Resources2.iw Else iSQL = iSQL & App.Resources.Resources2.hb
+
+
+                iSQL = iSQL & App.Resources.Resources2.ja + CStr(artikelaltversandgruppengrid.SelectedCells(2).Value.ToString)
 
                 Dim sqlCmd As New SqlClient.SqlCommand(iSQL, sqlCon)
                 iSQL = CStr(sqlCmd.ExecuteNonQuery())
                 sqlCon.Close()
 
-                FormDataLoader.InsertLogEntry(My.Resources.in + FormDataLoader.RemoveAmpersands(artikelaltversandnametb.Text) + My.Resources.io)
+                FormDataLoader.InsertLogEntry(App.Resources.Resources2.in + FormDataLoader.RemoveAmpersands(artikelaltversandnametb.Text) + App.Resources.Resources2.io)
 
             Catch ex As Exception
                 FormDataLoader.ReportError(ex)
@@ -69,34 +69,34 @@ Partial Public Class ContractForm
                 sqlCon.ConnectionString = conStrBuilder.ConnectionString
                 sqlCon.Open()
 
-                Dim iSQL As String = My.Resources.jb
+                Dim iSQL As String = App.Resources.Resources2.jb
 
                 artikelaltversandnametb.Text = FormDataLoader.RemoveAmpersands(artikelaltversandnametb.Text)
                 artikelaltversandbeschreibungtb.Text = FormDataLoader.RemoveAmpersands(artikelaltversandbeschreibungtb.Text)
 
-                iSQL = iSQL & My.Resources.jc & artikelaltversandnametb.Text.Replace("'", "''") & My.Resources.jd & artikelaltversandbeschreibungtb.Text.Replace("'", "''") & My.Resources.je
+                iSQL = iSQL & App.Resources.Resources2.jc & artikelaltversandnametb.Text.Replace("'", "''") & App.Resources.Resources2.jd & artikelaltversandbeschreibungtb.Text.Replace("'", "''") & App.Resources.Resources2.je
 
 
-                If artikelaltversandbundzettelcb.Checked = True Then iSQL = iSQL & My.Resources.iw Else iSQL = iSQL & My.Resources.hb
+                If artikelaltversandbundzettelcb.Checked = True Then iSQL = iSQL & App.Resources.Resources2.iw Else iSQL = iSQL & App.Resources.Resources2.hb
 
-                If artikelaltversand01cb.Checked = True Then iSQL = iSQL & My.Resources.ha Else iSQL = iSQL & My.Resources.hb
-                If artikelaltversand02cb.Checked = True Then iSQL = iSQL & My.Resources.ha Else iSQL = iSQL & My.Resources.hb
-                If artikelaltversand03cb.Checked = True Then iSQL = iSQL & My.Resources.ha Else iSQL = iSQL & My.Resources.hb
-                If artikelaltversand04cb.Checked = True Then iSQL = iSQL & My.Resources.ha Else iSQL = iSQL & My.Resources.hb
-                If artikelaltversand05cb.Checked = True Then iSQL = iSQL & My.Resources.ha Else iSQL = iSQL & My.Resources.hb
-                If artikelaltversand06cb.Checked = True Then iSQL = iSQL & My.Resources.ha Else iSQL = iSQL & My.Resources.hb
-                If artikelaltversand07cb.Checked = True Then iSQL = iSQL & My.Resources.ha Else iSQL = iSQL & My.Resources.hb
-                If artikelaltversand08cb.Checked = True Then iSQL = iSQL & My.Resources.ha Else iSQL = iSQL & My.Resources.hb
-                If artikelaltversand09cb.Checked = True Then iSQL = iSQL & My.Resources.ha Else iSQL = iSQL & My.Resources.hb
-                If artikelaltversand10cb.Checked = True Then iSQL = iSQL & My.Resources.ha Else iSQL = iSQL & My.Resources.hb
-                If artikelaltversand11cb.Checked = True Then iSQL = iSQL & My.Resources.ha Else iSQL = iSQL & My.Resources.hb
-                If artikelaltversand12cb.Checked = True Then iSQL = iSQL & My.Resources.ha Else iSQL = iSQL & My.Resources.hb
+                If artikelaltversand01cb.Checked = True Then iSQL = iSQL & App.Resources.Resources2.ha Else iSQL = iSQL & App.Resources.Resources2.hb
+                If artikelaltversand02cb.Checked = True Then iSQL = iSQL & App.Resources.Resources2.ha Else iSQL = iSQL & App.Resources.Resources2.hb
+                If artikelaltversand03cb.Checked = True Then iSQL = iSQL & App.Resources.Resources2.ha Else iSQL = iSQL & App.Resources.Resources2.hb
+                If artikelaltversand04cb.Checked = True Then iSQL = iSQL & App.Resources.Resources2.ha Else iSQL = iSQL & App.Resources.Resources2.hb
+                If artikelaltversand05cb.Checked = True Then iSQL = iSQL & App.Resources.Resources2.ha Else iSQL = iSQL & App.Resources.Resources2.hb
+                If artikelaltversand06cb.Checked = True Then iSQL = iSQL & App.Resources.Resources2.ha Else iSQL = iSQL & App.Resources.Resources2.hb
+                If artikelaltversand07cb.Checked = True Then iSQL = iSQL & App.Resources.Resources2.ha Else iSQL = iSQL & App.Resources.Resources2.hb
+                If artikelaltversand08cb.Checked = True Then iSQL = iSQL & App.Resources.Resources2.ha Else iSQL = iSQL & App.Resources.Resources2.hb
+                If artikelaltversand09cb.Checked = True Then iSQL = iSQL & App.Resources.Resources2.ha Else iSQL = iSQL & App.Resources.Resources2.hb
+                If artikelaltversand10cb.Checked = True Then iSQL = iSQL & App.Resources.Resources2.ha Else iSQL = iSQL & App.Resources.Resources2.hb
+                If artikelaltversand11cb.Checked = True Then iSQL = iSQL & App.Resources.Resources2.ha Else iSQL = iSQL & App.Resources.Resources2.hb
+                If artikelaltversand12cb.Checked = True Then iSQL = iSQL & App.Resources.Resources2.ha Else iSQL = iSQL & App.Resources.Resources2.hb
 
                 Dim sqlCmd As New SqlClient.SqlCommand(iSQL, sqlCon)
                 iSQL = CStr(sqlCmd.ExecuteNonQuery())
                 sqlCon.Close()
 
-                FormDataLoader.InsertLogEntry(My.Resources.in + FormDataLoader.RemoveAmpersands(artikelaltversandnametb.Text) + My.Resources.io)
+                FormDataLoader.InsertLogEntry(App.Resources.Resources2.in + FormDataLoader.RemoveAmpersands(artikelaltversandnametb.Text) + App.Resources.Resources2.io)
 
             Catch ex As Exception
                 FormDataLoader.ReportError(ex)
@@ -267,13 +267,13 @@ Partial Public Class ContractForm
             End If
 
             artikelaltartikelgruppenneubutton.Visible = True
-            artikelaltartikelgruppenaendernbutton.Text = My.Resources.gy
-            artikelaltartikelgruppenloeschenbutton.Text = My.Resources.gz
+            artikelaltartikelgruppenaendernbutton.Text = App.Resources.Resources2.gy
+            artikelaltartikelgruppenloeschenbutton.Text = App.Resources.Resources2.gz
             artikelaltartikelgruppenaendernbutton.Values.Image = App.Resources.Resources2.disk
             artikelaltartikelgruppenloeschenbutton.Values.Image = App.Resources.Resources2.bin
             Dim pcname As String = CStr(artikelaltartikelgruppengrid.SelectedCells(0).Value.ToString)
             Select Case pcname
-                Case My.Resources.dl, My.Resources.dm
+                Case App.Resources.Resources2.dl, App.Resources.Resources2.dm
                     artikelaltartikelgruppenaendernbutton.Visible = False
                     artikelaltartikelgruppenloeschenbutton.Visible = False
 
@@ -290,14 +290,14 @@ Partial Public Class ContractForm
     Private Sub StartNewArticleGroup(ByVal sender As Object, ByVal e As System.EventArgs) Handles artikelaltartikelgruppenneubutton.Click
         FormDataLoader.ResetSearchBox()
         artikelaltartikelgruppenneubutton.Visible = False
-        artikelaltartikelgruppennametb.Text = My.Resources.ll
+        artikelaltartikelgruppennametb.Text = App.Resources.Resources2.ll
         artikelaltartikelgruppenmrabattcb.Checked = False
         artikelaltartikelgruppenarabattcb.Checked = False
         artikelaltartikelgruppengrid.Enabled = False
         artikelaltartikelgruppenloeschenbutton.Visible = True
         artikelaltartikelgruppenaendernbutton.Visible = True
-        artikelaltartikelgruppenaendernbutton.Text = My.Resources.gz
-        artikelaltartikelgruppenloeschenbutton.Text = My.Resources.gu
+        artikelaltartikelgruppenaendernbutton.Text = App.Resources.Resources2.gz
+        artikelaltartikelgruppenloeschenbutton.Text = App.Resources.Resources2.gu
         artikelaltartikelgruppenaendernbutton.Values.Image = App.Resources.Resources2.disk
         artikelaltartikelgruppenloeschenbutton.Values.Image = App.Resources.Resources2.cancel
         artikelaltartikelgruppennametb.Focus()

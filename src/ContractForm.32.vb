@@ -101,25 +101,25 @@ Partial Public Class ContractForm
         FormDataLoader.ApplyContractMonths()
         FormDataLoader.UpdateDiscountIfUnlocked()
     End Sub
-    Private Sub HoverHint01(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles rlcb01.MouseUp
+    Private Sub HoverHint01(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PrintHeaderCheckBox.MouseUp
         FormDataLoader.RecalculateContractDuration()
     End Sub
-    Private Sub HoverHint02(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles rlcb02.MouseUp
+    Private Sub HoverHint02(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PrintItemsCheckBox.MouseUp
         FormDataLoader.RecalculateContractDuration()
     End Sub
-    Private Sub HoverHint03(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles rlcb03.MouseUp
+    Private Sub HoverHint03(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PrintTermsCheckBox.MouseUp
         FormDataLoader.RecalculateContractDuration()
     End Sub
-    Private Sub HoverHint04(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles rlcb04.MouseUp
+    Private Sub HoverHint04(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PrintSignatureCheckBox.MouseUp
         FormDataLoader.RecalculateContractDuration()
     End Sub
-    Private Sub HoverHint05(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles rlcb05.MouseUp
+    Private Sub HoverHint05(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles OptionCheckBox052.MouseUp
         FormDataLoader.RecalculateContractDuration()
     End Sub
-    Private Sub HoverHint06(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles rlcb06.MouseUp
+    Private Sub HoverHint06(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles OptionCheckBox062.MouseUp
         FormDataLoader.RecalculateContractDuration()
     End Sub
-    Private Sub HoverHint07(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles rlcb07.MouseUp
+    Private Sub HoverHint07(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles OptionCheckBox072.MouseUp
         FormDataLoader.RecalculateContractDuration()
     End Sub
     Private Sub HoverHint08(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles OptionCheckBox08.MouseUp

@@ -259,7 +259,7 @@ Partial Public Class ContractForm
                 vduc = vdc.ExecuteNonQuery
             Next
             vdcn.Close()
-            druckvertragspruefung.Show()
+            InvoicePrintForm6.Show()
         Catch ex As Exception
             FormDataLoader.ReportError(ex)
         End Try

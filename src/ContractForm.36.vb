@@ -25,7 +25,7 @@ Partial Public Class ContractForm
                 druckpoolergebniss = druckpoolbefehl.ExecuteNonQuery
             Next
             druckpoolverbindung.Close()
-            druckvertragspruefung.Show()
+            InvoicePrintForm6.Show()
         Catch druckpoolausnahme As Exception
             FormDataLoader.ReportError(druckpoolausnahme)
         End Try
@@ -137,7 +137,7 @@ Partial Public Class ContractForm
 
     Private Sub PrintSingleShippingList(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KryptonButton43.Click
         Call FormDataLoader.ResetSearchBox()
-        druckeinzelversandliste.Show()
+        InvoicePrintForm4.Show()
         If KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
             Try
                 Dim versandfreigabeverbindung As New SqlConnection

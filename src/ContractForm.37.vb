@@ -53,12 +53,12 @@ Partial Public Class ContractForm
 
     Private Sub PrintLabels(sender As Object, e As EventArgs) Handles KryptonButton47.Click
         ResetSearchBox()
-        druckbzetiketten.Show()
+        LabelPrintForm.Show()
         InsertLogEntry("Rechnungsnummer")
         If BarcodeLabelsPrinted = False Then
             If KryptonMessageBox.Show("Alle Kunden benachrichtigen ?", "Weiter", MessageBoxButtons.YesNo) = DialogResult.Yes Then
                 BarcodeLabelsPrinted = True
-                KryptonButton47.Values.Image = My.Resources.tick
+                KryptonButton47.Values.Image = App.Resources.Resources2.tick
                 ConfirmAndPostBundles()
             End If
         End If
@@ -66,12 +66,12 @@ Partial Public Class ContractForm
 
     Private Sub PrintReceiptSlips(sender As Object, e As EventArgs) Handles KryptonButton62.Click
         ResetSearchBox()
-        druckbundzettel.Show()
+        InvoicePrintForm.Show()
         InsertLogEntry("Rechnungsnummer")
         If ReceiptSlipsPrinted = False Then
             If KryptonMessageBox.Show("Alle Kunden benachrichtigen ?", "Weiter", MessageBoxButtons.YesNo) = DialogResult.Yes Then
                 ReceiptSlipsPrinted = True
-                KryptonButton62.Values.Image = My.Resources.tick
+                KryptonButton62.Values.Image = App.Resources.Resources2.tick
                 ConfirmAndPostBundles()
             End If
         End If
@@ -79,11 +79,11 @@ Partial Public Class ContractForm
 
     Private Sub PrintReceiptList(sender As Object, e As EventArgs) Handles KryptonButton63.Click
         ResetSearchBox()
-        druckbundzettelliste.Show()
+        InvoicePrintForm2.Show()
         If ReceiptListPrinted = False Then
             If KryptonMessageBox.Show("Liste als versandt markieren ?", "Weiter", MessageBoxButtons.YesNo) = DialogResult.Yes Then
                 ReceiptListPrinted = True
-                KryptonButton63.Values.Image = My.Resources.tick
+                KryptonButton63.Values.Image = App.Resources.Resources2.tick
                 ConfirmAndPostBundles()
             End If
         End If
@@ -159,8 +159,8 @@ Partial Public Class ContractForm
             KryptonMessageBox.Show("Rechnungsdruck max. 999", "Hinweis", MessageBoxButtons.OK)
         Else
             If rechnungsdruckgrid.SelectedRows.Count > 0 Then
-                rechnungsdruck.Show()
-                rechnungsdruck.SetPrintScope(1)
+                InvoicePrintForm7.Show()
+                InvoicePrintForm7.PrintAndClose(1)
                 If KryptonMessageBox.Show("Wenn Sie fortfahren wurden die ausgewählten Rechnungen gedruckt.", "Weiter", MessageBoxButtons.YesNo) = DialogResult.Yes Then
                     Try
                         Dim Con As New SqlClient.SqlConnection
@@ -198,8 +198,8 @@ Partial Public Class ContractForm
             KryptonMessageBox.Show("Rechnungsdruck max. 999", "Hinweis", MessageBoxButtons.OK)
         Else
             If rechnungsdruckgrid.RowCount > 0 Then
-                rechnungsdruck.Show()
-                rechnungsdruck.SetPrintScope(2)
+                InvoicePrintForm7.Show()
+                InvoicePrintForm7.PrintAndClose(2)
                 If KryptonMessageBox.Show("Wenn Sie fortfahren wurden alle Rechnungen gedruckt.", "Weiter", MessageBoxButtons.YesNo) = DialogResult.Yes Then
                     Try
                         Dim Con As New SqlClient.SqlConnection
@@ -298,8 +298,8 @@ Partial Public Class ContractForm
             KryptonMessageBox.Show("Mahnungsdruck max. 999", "Hinweis", MessageBoxButtons.OK)
         Else
             If mahnungsdruckgrid.SelectedRows.Count > 0 Then
-                mahnungsdruck.Show()
-                mahnungsdruck.SetPrintScope(1)
+                ReminderPrintForm.Show()
+                ReminderPrintForm.PrintReminders(1)
                 If KryptonMessageBox.Show("Wenn Sie fortfahren wurden die ausgewählten Rechnungen gedruckt.", "Weiter", MessageBoxButtons.YesNo) = DialogResult.Yes Then
                     Try
                         Dim Con As New SqlClient.SqlConnection

@@ -11,8 +11,8 @@ Partial Public Class ContractForm
             KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.OK)
         Else
             If mahnungsdruckgrid.RowCount > 0 Then
-                My.Forms.mahnungsdruck.Show()
-                My.Forms.mahnungsdruck.ask(2)
+                My.Forms.ReminderPrintForm.Show()
+                My.Forms.ReminderPrintForm.PrintReminders(2)
                 If KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.YesNo) = DialogResult.Yes Then
                     Try
                         Dim Connection As New SqlConnection
@@ -49,8 +49,8 @@ Partial Public Class ContractForm
             KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.OK)
         Else
             If lieferscheindruckgrid.SelectedRows.Count > 0 Then
-                My.Forms.lieferscheindruck.Show()
-                My.Forms.lieferscheindruck.aqe(1)
+                My.Forms.PrintReportForm.Show()
+                My.Forms.PrintReportForm.PrintAndClose(1)
                 If KryptonMessageBox.Show(StringDecoder.Decode(""), _
                                           StringDecoder.Decode("!"), _
                                           MessageBoxButtons.YesNo) = _
@@ -92,8 +92,8 @@ Partial Public Class ContractForm
             KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.OK)
         Else
             If lieferscheindruckgrid.Rows.Count > 0 Then
-                My.Forms.lieferscheindruck.Show()
-                My.Forms.lieferscheindruck.aqe(2)
+                My.Forms.PrintReportForm.Show()
+                My.Forms.PrintReportForm.PrintAndClose(2)
                 If KryptonMessageBox.Show(StringDecoder.Decode(""), _
                                           StringDecoder.Decode("!"), _
                                           MessageBoxButtons.YesNo) = _
@@ -263,8 +263,8 @@ Partial Public Class ContractForm
             KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.OK)
         Else
             If auftragsdruckgrid.SelectedRows.Count > 0 Then
-                My.Forms.auftragsdruck.Show()
-                My.Forms.auftragsdruck.rm(1)
+                My.Forms.OrderPrintForm.Show()
+                My.Forms.OrderPrintForm.PrintAndClose(1)
                 If KryptonMessageBox.Show(StringDecoder.Decode(""), _
                                           StringDecoder.Decode("!"), _
                                           MessageBoxButtons.YesNo) = _
@@ -306,8 +306,8 @@ Partial Public Class ContractForm
             KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.OK)
         Else
             If auftragsdruckgrid.Rows.Count > 0 Then
-                My.Forms.auftragsdruck.Show()
-                My.Forms.auftragsdruck.rm(2)
+                My.Forms.OrderPrintForm.Show()
+                My.Forms.OrderPrintForm.PrintAndClose(2)
                 If KryptonMessageBox.Show(StringDecoder.Decode(""), _
                                           StringDecoder.Decode("!"), _
                                           MessageBoxButtons.YesNo) = _

@@ -96,8 +96,8 @@ Partial Public Class ContractForm
             Exit Sub
         ElseIf agkdruckgrid.SelectedRows.Count > 0 Then
 
-            agkdruck.Show()
-            agkdruck.mz(1)
+            InvoicePrintForm9.Show()
+            InvoicePrintForm9.PrintInvoice(1)
 
             If KryptonMessageBox.Show("Möchten Sie die markierte(n) Zeile(n) wirklich aus dem/n Artikel(n) löschen?", "Artikel Löschung", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
 
@@ -146,8 +146,8 @@ Partial Public Class ContractForm
             Exit Sub
         ElseIf agkdruckgrid.Rows.Count > 0 Then
 
-            agkdruck.Show()
-            agkdruck.mz(2)
+            InvoicePrintForm9.Show()
+            InvoicePrintForm9.PrintInvoice(2)
 
             If KryptonMessageBox.Show("Möchten Sie die gesamte(n) Zeile(n) wirklich aus dem/n Artikel(n) löschen?", "Artikel Löschung", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
 
@@ -278,8 +278,8 @@ Partial Public Class ContractForm
             Exit Sub
         ElseIf agvdruckgrid.SelectedRows.Count > 0 Then
 
-            agvdruck.Show()
-            agvdruck.pe(1)
+            InvoicePrintForm10.Show()
+            InvoicePrintForm10.PrintAndClose(1)
 
             If KryptonMessageBox.Show("Möchten Sie die markierte(n) Zeile(n) wirklich aus dem/n Artikel(n) löschen?", "Artikel Löschung", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
 
@@ -328,8 +328,8 @@ Partial Public Class ContractForm
             Exit Sub
         ElseIf agvdruckgrid.Rows.Count > 0 Then
 
-            agvdruck.Show()
-            agvdruck.pe(2)
+            InvoicePrintForm10.Show()
+            InvoicePrintForm10.PrintAndClose(2)
 
             If KryptonMessageBox.Show("Möchten Sie die gesamte(n) Zeile(n) wirklich aus dem/n Artikel(n) löschen?", "Artikel Löschung", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
 

@@ -183,7 +183,7 @@ Partial Public Class ContractForm
     End Sub
 
     Private Sub OpenAdminForm(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ribbastelhilfe.Click
-        My.Forms.admin.Show()
+        My.Forms.ImportForm.Show()
     End Sub
 
     Private Sub ShowLogPanel(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles riblog.Click
@@ -230,7 +230,7 @@ Partial Public Class ContractForm
 
     Private Sub OpenPasswordChange(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ribpasswort.Click
         Me.Enabled = False
-        My.Forms.pwchange.Show()
+        My.Forms.ChangePasswordForm.Show()
 
 
     End Sub
@@ -499,7 +499,7 @@ Partial Public Class ContractForm
         verlagspanel.ValuesSecondary.Heading = ""
 
 
-        ShowNavigationGrid()
+        LoadGridRows()
     End Sub
 
     Private Sub ConfirmAndHideCustomerPanel(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSpecHeaderGroup3.Click

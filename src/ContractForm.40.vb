@@ -172,15 +172,15 @@ Partial Public Class ContractForm
     Private Sub ShowLabelPrintOne(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonButton59.Click
         FormDataLoader.ResetSearchBox()
 
-        My.Forms.etikettendruck.Show()
-        My.Forms.etikettendruck.ams(1)
+        My.Forms.PrintableInvoiceForm.Show()
+        My.Forms.PrintableInvoiceForm.PrintAndClose(1)
     End Sub
 
     Private Sub ShowLabelPrintTwo(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonButton115.Click
         FormDataLoader.ResetSearchBox()
 
-        My.Forms.etikettendruck.Show()
-        My.Forms.etikettendruck.ams(2)
+        My.Forms.PrintableInvoiceForm.Show()
+        My.Forms.PrintableInvoiceForm.PrintAndClose(2)
     End Sub
 
     Private Sub HideShippingPanel(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonSpecHeaderGroup12.Click

@@ -222,7 +222,7 @@ Partial Public Class ContractForm
     Private Sub OpenSearchForm(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KryptonButton69.Click
         FormDataLoader.ResetSearchBox()
         Me.Enabled = False
-        My.Forms.suche2.Show()
+        My.Forms.InvoiceSearchForm.Show()
     End Sub
 
 End Class

@@ -10,11 +10,11 @@ Partial Public Class ContractForm
         If HasPendingChanges = True Then
             HasPendingChanges = False
             filterbutton.Values.Text = ""
-            filterbutton.Values.Image = My.Resources.filter
+            filterbutton.Values.Image = App.Resources.Resources2.filter
         Else
             HasPendingChanges = True
             filterbutton.Values.Text = ""
-            filterbutton.Values.Image = My.Resources.filteron
+            filterbutton.Values.Image = App.Resources.Resources2.filteron
         End If
         FormDataLoader.SaveInvoiceRecord()
     End Sub
@@ -23,9 +23,9 @@ Partial Public Class ContractForm
     Private Sub OnSortNameClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KryptonButton17.Click
         FormDataLoader.ResetSearchBox()
         Interval = 1
-        KryptonButton17.Values.Image = My.Resources.sortname
-        KryptonButton15.Values.Image = My.Resources.sortnrgrau
-        KryptonButton18.Values.Image = My.Resources.sortortgrau
+        KryptonButton17.Values.Image = App.Resources.Resources2.sortname
+        KryptonButton15.Values.Image = App.Resources.Resources2.sortnrgrau
+        KryptonButton18.Values.Image = App.Resources.Resources2.sortortgrau
         FormDataLoader.UpdateInvoiceNumber()
         FormDataLoader.SaveInvoiceRecord()
     End Sub
@@ -33,9 +33,9 @@ Partial Public Class ContractForm
     Private Sub OnSortNumberClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KryptonButton15.Click
         FormDataLoader.ResetSearchBox()
         Interval = 2
-        KryptonButton17.Values.Image = My.Resources.sortnamegrau
-        KryptonButton15.Values.Image = My.Resources.sortnr
-        KryptonButton18.Values.Image = My.Resources.sortortgrau
+        KryptonButton17.Values.Image = App.Resources.Resources2.sortnamegrau
+        KryptonButton15.Values.Image = App.Resources.Resources2.sortnr
+        KryptonButton18.Values.Image = App.Resources.Resources2.sortortgrau
         FormDataLoader.UpdateInvoiceNumber()
         FormDataLoader.SaveInvoiceRecord()
     End Sub
@@ -43,9 +43,9 @@ Partial Public Class ContractForm
     Private Sub OnSortCityClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KryptonButton18.Click
         FormDataLoader.ResetSearchBox()
         Interval = 3
-        KryptonButton17.Values.Image = My.Resources.sortnamegrau
-        KryptonButton15.Values.Image = My.Resources.sortnrgrau
-        KryptonButton18.Values.Image = My.Resources.sortort
+        KryptonButton17.Values.Image = App.Resources.Resources2.sortnamegrau
+        KryptonButton15.Values.Image = App.Resources.Resources2.sortnrgrau
+        KryptonButton18.Values.Image = App.Resources.Resources2.sortort
         FormDataLoader.UpdateInvoiceNumber()
         FormDataLoader.SaveInvoiceRecord()
     End Sub
@@ -54,7 +54,7 @@ Partial Public Class ContractForm
         FormDataLoader.ResetSearchBox()
         AutoRefresh = False
         Me.Enabled = False
-        suche.Show()
+        CustomerSearchForm.Show()
     End Sub
 
     Private Sub OnNextClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KryptonButton13.Click
@@ -85,7 +85,7 @@ Partial Public Class ContractForm
         FormDataLoader.ResetSearchBox()
         AutoRefresh = False
         kundenpanel.Visible = False
-        filter.Show()
+        FilterEditorForm.Show()
     End Sub
 
     Private Sub OnSaveClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles kundeneubutton.Click

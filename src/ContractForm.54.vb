@@ -336,7 +336,7 @@ Partial Public Class ContractForm
 
     Private Sub OpenSearchForm2(sender As Object, e As EventArgs) Handles KryptonButton78.Click
         Me.Enabled = False
-        suche3.Show()
+        CustomerLookupForm.Show()
         FormDataLoader.ResetSearchBox()
     End Sub
 

@@ -412,10 +412,10 @@ Partial Public Class ContractForm
 
                 'AUSWAHL DEM DATAGRIDVIEW FESTHALTEN
 
-                flq = fakrgmangrid.SelectedCells.Item(0).Value
+                CurrentInvoiceId = fakrgmangrid.SelectedCells.Item(0).Value
 
                 Dim command As New SqlCommand("" _
-                               & flq.ToString, conn)
+                               & CurrentInvoiceId.ToString, conn)
 
                 Dim SQLREADER As SqlDataReader = command.ExecuteReader
 

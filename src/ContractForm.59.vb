@@ -129,7 +129,7 @@ Partial Public Class ContractForm
         End If
     End Sub
 
-    Private Sub OnWeightChanged(sender As Object, e As EventArgs) Handles manfakblztb.TextChanged
+    Private Sub OnWeightChanged(sender As Object, e As EventArgs) Handles BankCodeTextBox.TextChanged
         If IsReadOnly = True Then
             manfakspeichernbutton.Visible = True
         End If

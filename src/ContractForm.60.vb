@@ -301,7 +301,7 @@ Partial Public Class ContractForm
 
     Private Sub OpenPrintAccompanyingList(sender As System.Object, e As System.EventArgs) Handles KryptonButton86.Click
         Call FormDataLoader.ResetSearchBox()
-        My.Forms.druckdatentraegerbegleitliste.Show()
+        My.Forms.InvoicePrintForm3.Show()
     End Sub
     Private Sub ResetLastschriftView(sender As System.Object, e As System.EventArgs) Handles lastschriftspeichernbutton.Click
         Call FormDataLoader.ResetSearchBox()

@@ -141,7 +141,7 @@ Partial Public Class ContractForm
         End If
     End Sub
 
-    Private Sub ExecuteSelectedRowsDetailed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rwnkplbezbutton.Click
+    Private Sub ExecuteSelectedRowsDetailed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DebitPayButton.Click
         FormDataLoader.ResetSearchBox() : Dim bn As Boolean : bn = KryptonMessageBox.Show("Du er ved at markere faktura(erne) som betal.", "!", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes
         If bn = True Then
             Dim extend As Boolean : extend = False

@@ -5,7 +5,7 @@ Partial Public Class ContractForm
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub BookSelectedRows(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rwnrgdruckenbutton.Click
+    Private Sub BookSelectedRows(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InvoicePrintButton.Click
         FormDataLoader.ResetSearchBox()
 
         Dim result As DialogResult
@@ -118,9 +118,9 @@ Partial Public Class ContractForm
         'Rechnungsliste erzeugen
         FormDataLoader.ResetSearchBox()
 
-        druckrechnungsliste.Show()
+        InvoicePrintForm5.Show()
 
-        druckrechnungsliste.LoadFromGrid(rwngrid)
+        InvoicePrintForm5.PrintFromGrid(rwngrid)
 
     End Sub
 

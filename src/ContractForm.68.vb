@@ -113,7 +113,7 @@ Partial Public Class ContractForm
     Private Sub OpenUpdatePasswordForm(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dbkupdatebutton.Click
         FormDataLoader.ResetSearchBox()
         Me.Enabled = False
-        My.Forms.dbupdatepwenter.Show()
+        My.Forms.DatabaseUpdateForm.Show()
     End Sub
 
     Private Sub ConfirmDeletePasswordForm(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dbkloeschenbutton.Click
@@ -141,7 +141,7 @@ Partial Public Class ContractForm
         End If
     End Sub
 
-    Private Sub RefreshOnTrigger3(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lsgedrucktcb.CheckStateChanged
+    Private Sub RefreshOnTrigger3(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintedCheckBox.CheckStateChanged
         If AutoRefresh = True Then
             FormDataLoader.LoadDeliveryNotes()
         End If

@@ -66,7 +66,7 @@ Partial Public Class ContractForm
     Private Sub OpenSearch(sender As Object, e As EventArgs) Handles lsanschriftaendernbutton.Click
         Call FormDataLoader.ResetSearchBox()
         Me.Enabled = False
-        My.Forms.suche6.Show()
+        My.Forms.OrderSearchForm.Show()
 
     End Sub
 

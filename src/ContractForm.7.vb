@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Partial Public Class ContractForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub CreateVouchers(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles kdagvbutton.Click
+    Private Sub CreateVouchers(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SecondaryButton.Click
 
         FormDataLoader.ResetSearchBox()
         Dim Kundennummer As Long = FormDataLoader.ExecuteLongQuery(KryptonLabel34.Text)

@@ -15,13 +15,13 @@ Partial Public Class ContractForm
         End If
     End Sub
 
-    Private Sub ReloadIfLoadedOnDateChange(sender As Object, e As EventArgs) Handles ablserzeugtcb.CheckStateChanged
+    Private Sub ReloadIfLoadedOnDateChange(sender As Object, e As EventArgs) Handles DeliveryCreatedCheckBox.CheckStateChanged
         If AutoRefresh = True Then
             FormDataLoader.LoadOrderGrid()
         End If
     End Sub
 
-    Private Sub ReloadIfLoadedOnStatusChange(sender As Object, e As EventArgs) Handles abrgerzeugtcb.CheckStateChanged
+    Private Sub ReloadIfLoadedOnStatusChange(sender As Object, e As EventArgs) Handles DocumentCreatedCheckBox.CheckStateChanged
         If AutoRefresh = True Then
             FormDataLoader.LoadOrderGrid()
         End If
@@ -57,7 +57,7 @@ Partial Public Class ContractForm
     Private Sub OpenSearchForm3(sender As Object, e As EventArgs) Handles abanschriftaendernbutton.Click
         FormDataLoader.ResetSearchBox()
         Me.Enabled = False
-        suche7.Show()
+        CustomerSearchForm4.Show()
     End Sub
 
     Private Sub LoadItemNumbers(sender As Object, e As EventArgs) Handles abposartikelgruppecombo.SelectedIndexChanged

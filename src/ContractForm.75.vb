@@ -217,15 +217,15 @@ Partial Public Class ContractForm
    Private Sub OnGridDataChanged(ByVal as_ As System.Object, ByVal by As System.EventArgs) Handles agkbispicker.ValueChanged
       If AutoRefresh Then FormDataLoader.LoadInvoices()
    End Sub
-   Private Sub OnDateFilterChanged2(ByVal as_ As System.Object, ByVal by As System.EventArgs) Handles agkauftragerzeugtcb.CheckStateChanged
+   Private Sub OnDateFilterChanged2(ByVal as_ As System.Object, ByVal by As System.EventArgs) Handles OrderCreatedCheckBox.CheckStateChanged
       If AutoRefresh Then FormDataLoader.LoadInvoices()
    End Sub
 
-   Private Sub OnStatusChanged(ByVal as_ As System.Object, ByVal by As System.EventArgs) Handles agklieferscheinerzeugtcb.CheckStateChanged
+   Private Sub OnStatusChanged(ByVal as_ As System.Object, ByVal by As System.EventArgs) Handles DeliveryNoteCreatedCheckBox.CheckStateChanged
       If AutoRefresh Then FormDataLoader.LoadInvoices()
    End Sub
 
-   Private Sub OnCustomerChanged(ByVal as_ As System.Object, ByVal by As System.EventArgs) Handles agkrechnungerzeugtcb.CheckStateChanged
+   Private Sub OnCustomerChanged(ByVal as_ As System.Object, ByVal by As System.EventArgs) Handles InvoiceCreatedCheckBox.CheckStateChanged
       If AutoRefresh Then FormDataLoader.LoadInvoices()
    End Sub
 

@@ -111,7 +111,7 @@ Partial Public Class ContractForm
     Private Sub OpenSearchForm4(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles agkanschriftaendernbutton.Click
         ResetSearchBox()
         Me.Enabled = False
-        suche8.Show()
+        CustomerSearchForm5.Show()
 
 
     End Sub

@@ -211,7 +211,7 @@ Partial Public Class ContractForm
         End If
     End Sub
 
-    Private Sub MasterDataTextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles kbox1.TextChanged
+    Private Sub MasterDataTextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KeyValueBox1.TextChanged
         If AutoRefresh = True Then
 
             kdstammdatenspeichernbutton.Visible = True
@@ -220,21 +220,21 @@ Partial Public Class ContractForm
 
     End Sub
 
-    Private Sub MasterDataValidated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles kbox2.TextChanged
+    Private Sub MasterDataValidated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KeyValueBox2.TextChanged
         If AutoRefresh = True Then
 
             kdstammdatenspeichernbutton.Visible = True
         End If
     End Sub
 
-    Private Sub MasterDataLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles kbox3.TextChanged
+    Private Sub MasterDataLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KeyValueBox3.TextChanged
         If AutoRefresh = True Then
 
             kdstammdatenspeichernbutton.Visible = True
         End If
     End Sub
 
-    Private Sub MasterDataEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles kbox4.TextChanged
+    Private Sub MasterDataEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KeyValueBox4.TextChanged
         If AutoRefresh = True Then
 
             kdstammdatenspeichernbutton.Visible = True

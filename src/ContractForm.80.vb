@@ -222,7 +222,7 @@ Partial Class ContractForm
 
     End Sub
 
-    Private Sub OnCloseEditCheck(sender As Object, e As EventArgs) Handles agvvertragerzeugtcb.CheckStateChanged
+    Private Sub OnCloseEditCheck(sender As Object, e As EventArgs) Handles ContractCreatedCheckBox.CheckStateChanged
         If AutoRefresh = True Then
             FormDataLoader.FillContractGrid()
         End If
@@ -296,7 +296,7 @@ Partial Class ContractForm
     Private Sub OnSearchOpenClick(sender As Object, e As EventArgs) Handles agvkundeaendernbutton.Click
         FormDataLoader.ResetSearchBox()
         Me.Enabled = False
-        My.Forms.suche9.Show()
+        My.Forms.SearchForm.Show()
     End Sub
 
     Private Sub OnSearchTextChanged2(sender As Object, e As EventArgs) Handles SearchBox2.TextChanged

@@ -701,7 +701,7 @@ Partial Public Class ContractForm
         End If
     End Sub
 
-    Private Sub ShowSaveButtonOnChange12(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nvaktivcb.CheckedChanged
+    Private Sub ShowSaveButtonOnChange12(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ActiveCheckBox3.CheckedChanged
         If (AutoRefresh) Then
 
             nvspeichernbutton.Visible = True

@@ -327,7 +327,7 @@ Partial Public Class ContractForm
         FormDataLoader.ResetSearchBox()
 
         nvgrid.Visible = True
-        FormDataLoader.ShowNavigationGrid()
+        FormDataLoader.LoadGridRows()
     End Sub
 
     Private Sub DeleteSelectedUser(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nvloeschenbutton.Click
@@ -362,7 +362,7 @@ Partial Public Class ContractForm
             Catch ex As Exception
                 FormDataLoader.ReportError(ex)
             End Try
-            FormDataLoader.ShowNavigationGrid()
+            FormDataLoader.LoadGridRows()
         End If
     End Sub
 
@@ -470,7 +470,7 @@ Partial Public Class ContractForm
 
             SQLconn.Close()
 
-            FormDataLoader.ShowNavigationGrid()
+            FormDataLoader.LoadGridRows()
 
 
             For Each rauf As DataGridViewRow In nvgrid.Rows

@@ -70,7 +70,7 @@ Partial Public Class ContractForm
         End If
 
     End Sub
-    Private Sub ShowSaveButtonOnEdit(sender As Object, e As EventArgs) Handles aktivbox.CheckedChanged
+    Private Sub ShowSaveButtonOnEdit(sender As Object, e As EventArgs) Handles ActiveCheckBox.CheckedChanged
 
         If AutoRefresh = True Then
             kdstammdatenspeichernbutton.Visible = True
@@ -207,37 +207,37 @@ Partial Public Class ContractForm
 
     End Sub
 
-    Private Sub RefreshDisplayStep02(sender As Object, e As EventArgs) Handles kbox1.Leave
+    Private Sub RefreshDisplayStep02(sender As Object, e As EventArgs) Handles KeyValueBox1.Leave
 
         FormDataLoader.NormalizeNoteFields()
 
     End Sub
 
-    Private Sub RefreshDisplayStep03(sender As Object, e As EventArgs) Handles kbox2.Leave
+    Private Sub RefreshDisplayStep03(sender As Object, e As EventArgs) Handles KeyValueBox2.Leave
 
         FormDataLoader.NormalizeNoteFields()
 
     End Sub
 
-    Private Sub RefreshDisplayStep04(sender As Object, e As EventArgs) Handles kbox3.Leave
+    Private Sub RefreshDisplayStep04(sender As Object, e As EventArgs) Handles KeyValueBox3.Leave
 
         FormDataLoader.NormalizeNoteFields()
 
     End Sub
 
-    Private Sub RefreshDisplayStep05(sender As Object, e As EventArgs) Handles kbox4.Leave
+    Private Sub RefreshDisplayStep05(sender As Object, e As EventArgs) Handles KeyValueBox4.Leave
 
         FormDataLoader.NormalizeNoteFields()
 
     End Sub
 
-    Private Sub RefreshDisplayStep06(sender As Object, e As EventArgs) Handles kbox5.Leave
+    Private Sub RefreshDisplayStep06(sender As Object, e As EventArgs) Handles KeyValueBox5.Leave
 
         FormDataLoader.NormalizeNoteFields()
 
     End Sub
 
-    Private Sub RefreshDisplayStep07(sender As Object, e As EventArgs) Handles kbox6.Leave
+    Private Sub RefreshDisplayStep07(sender As Object, e As EventArgs) Handles KeyValueBox6.Leave
 
         FormDataLoader.NormalizeNoteFields()
 
@@ -349,46 +349,46 @@ Partial Public Class ContractForm
 
         FormDataLoader.ResetSearchBox()
 
-        daten.CustomerName = rbox1.Text
-        daten.Reference = rbox2.Text
-        daten.Street = rbox3.Text
-        daten.PostalCode = rbox4.Text
-        daten.City = rbox5.Text
-        daten.Country = rbox6.Text
+        CurrentRecord.CustomerName = rbox1.Text
+        CurrentRecord.Reference = rbox2.Text
+        CurrentRecord.Street = rbox3.Text
+        CurrentRecord.PostalCode = rbox4.Text
+        CurrentRecord.City = rbox5.Text
+        CurrentRecord.Country = rbox6.Text
 
         If raanredebox.SelectedItem = StringDecoder.Decode("LŦɰͳ") Then
 
-            daten.Notes = StringDecoder.Decode("L")
+            CurrentRecord.Notes = StringDecoder.Decode("L")
 
         End If
 
         If raanredebox.SelectedItem = StringDecoder.Decode("Bűɣʹ") Then
 
-            daten.Notes = StringDecoder.Decode("V")
+            CurrentRecord.Notes = StringDecoder.Decode("V")
 
         End If
 
         If raanredebox.SelectedItem = "Dr." Then
 
-            daten.Notes = StringDecoder.Decode("[")
+            CurrentRecord.Notes = StringDecoder.Decode("[")
 
         End If
 
         If raanredebox.SelectedItem = "Dipl.Ing." Then
 
-            daten.Notes = StringDecoder.Decode("@")
+            CurrentRecord.Notes = StringDecoder.Decode("@")
 
         End If
 
         If raanredebox.SelectedItem = StringDecoder.Decode("CŭɱͯѠ") Then
 
-            daten.Notes = StringDecoder.Decode("G")
+            CurrentRecord.Notes = StringDecoder.Decode("G")
 
         End If
 
         If raanredebox.SelectedItem = "Herren" Then
 
-            daten.Notes = StringDecoder.Decode("W")
+            CurrentRecord.Notes = StringDecoder.Decode("W")
 
         End If
 
@@ -406,7 +406,7 @@ Partial Public Class ContractForm
         FormDataLoader.ResetSearchBox()
 
         Dim max As Long = 0
-        datenhilfe = daten
+        datenhilfe = CurrentRecord
 
         While Not IsNothing(datenhilfe.Previous)
             datenhilfe = datenhilfe.Previous
@@ -423,25 +423,25 @@ Partial Public Class ContractForm
 
         End While
 
-        daten = New InvoiceRecord 'neuer Datensatz
+        CurrentRecord = New InvoiceRecord 'neuer Datensatz
 
-        daten.Year = max + 1
+        CurrentRecord.Year = max + 1
 
-        daten.Previous = datenhilfe
+        CurrentRecord.Previous = datenhilfe
 
-        datenhilfe.Next = daten 'Datensatz als neuestes anhängen
+        datenhilfe.Next = CurrentRecord 'Datensatz als neuestes anhängen
 
-        daten.Notes = StringDecoder.Decode("L")
+        CurrentRecord.Notes = StringDecoder.Decode("L")
 
 
-        daten.CustomerName = StringDecoder.Decode("")
-        daten.Reference = StringDecoder.Decode("")
-        daten.Street = StringDecoder.Decode("")
-        daten.PostalCode = StringDecoder.Decode("")
-        daten.City = StringDecoder.Decode("")
-        daten.Country = StringDecoder.Decode("")
+        CurrentRecord.CustomerName = StringDecoder.Decode("")
+        CurrentRecord.Reference = StringDecoder.Decode("")
+        CurrentRecord.Street = StringDecoder.Decode("")
+        CurrentRecord.PostalCode = StringDecoder.Decode("")
+        CurrentRecord.City = StringDecoder.Decode("")
+        CurrentRecord.Country = StringDecoder.Decode("")
 
-        daten.Number = 0
+        CurrentRecord.Number = 0
 
         FormDataLoader.RefreshFormFields()
 
@@ -457,7 +457,7 @@ Partial Public Class ContractForm
 
         FormDataLoader.ResetSearchBox()
 
-        daten = daten.Previous
+        CurrentRecord = CurrentRecord.Previous
 
         FormDataLoader.RefreshFormFields()
 
@@ -468,7 +468,7 @@ Partial Public Class ContractForm
 
         FormDataLoader.ResetSearchBox()
 
-        daten = daten.Next
+        CurrentRecord = CurrentRecord.Next
 
 
         FormDataLoader.RefreshFormFields()
@@ -479,17 +479,17 @@ Partial Public Class ContractForm
 
         FormDataLoader.ResetSearchBox()
 
-        If daten.Year > 1 Then
+        If CurrentRecord.Year > 1 Then
 
-            daten.Previous.Next = daten.Next
+            CurrentRecord.Previous.Next = CurrentRecord.Next
 
-            If Not IsNothing(daten.Next) Then
+            If Not IsNothing(CurrentRecord.Next) Then
 
-                daten.Next.Previous = daten.Previous
+                CurrentRecord.Next.Previous = CurrentRecord.Previous
 
             End If
 
-            datenhilfe = daten
+            datenhilfe = CurrentRecord
 
             While Not IsNothing(datenhilfe.Previous)
 
@@ -497,15 +497,15 @@ Partial Public Class ContractForm
 
             End While
 
-            daten.Next = datenhilfe
+            CurrentRecord.Next = datenhilfe
 
-            datenhilfe.Previous = daten
+            datenhilfe.Previous = CurrentRecord
 
-            daten.Previous = Nothing
+            CurrentRecord.Previous = Nothing
 
-            daten.Year = 1
+            CurrentRecord.Year = 1
 
-            datenhilfe = daten
+            datenhilfe = CurrentRecord
 
             While Not IsNothing(datenhilfe.Next)
 
@@ -535,37 +535,37 @@ Partial Public Class ContractForm
 
             If laanredeBox.SelectedItem = StringDecoder.Decode("LŦɰͳ") Then
 
-                daten.Notes = StringDecoder.Decode("L")
+                CurrentRecord.Notes = StringDecoder.Decode("L")
 
             End If
 
             If laanredeBox.SelectedItem = StringDecoder.Decode("Bűɣʹ") Then
 
-                daten.Notes = StringDecoder.Decode("V")
+                CurrentRecord.Notes = StringDecoder.Decode("V")
 
             End If
 
             If laanredeBox.SelectedItem = "Dr." Then
 
-                daten.Notes = StringDecoder.Decode("[")
+                CurrentRecord.Notes = StringDecoder.Decode("[")
 
             End If
 
             If laanredeBox.SelectedItem = "Dipl.Ing." Then
 
-                daten.Notes = StringDecoder.Decode("@")
+                CurrentRecord.Notes = StringDecoder.Decode("@")
 
             End If
 
             If laanredeBox.SelectedItem = StringDecoder.Decode("CŭɱͯѠ") Then
 
-                daten.Notes = StringDecoder.Decode("G")
+                CurrentRecord.Notes = StringDecoder.Decode("G")
 
             End If
 
             If laanredeBox.SelectedItem = "Herren" Then
 
-                daten.Notes = StringDecoder.Decode("W")
+                CurrentRecord.Notes = StringDecoder.Decode("W")
 
             End If
 
@@ -585,7 +585,7 @@ Partial Public Class ContractForm
     Private Sub CopyLabelBox1ToRecord(sender As Object, e As EventArgs) Handles lbox1.TextChanged
 
         If AutoRefresh = True Then
-            daten.CustomerName = FormDataLoader.RemoveAmpersands(lbox1.Text)
+            CurrentRecord.CustomerName = FormDataLoader.RemoveAmpersands(lbox1.Text)
 
         End If
 
@@ -599,7 +599,7 @@ Partial Public Class ContractForm
     Private Sub CopyLabelBox2ToRecord(sender As Object, e As EventArgs) Handles lbox2.TextChanged
 
         If AutoRefresh = True Then
-            daten.Reference = FormDataLoader.RemoveAmpersands(lbox2.Text)
+            CurrentRecord.Reference = FormDataLoader.RemoveAmpersands(lbox2.Text)
 
         End If
 
@@ -613,7 +613,7 @@ Partial Public Class ContractForm
     Private Sub CopyLabelBox3ToRecord(sender As Object, e As EventArgs) Handles lbox3.TextChanged
 
         If AutoRefresh = True Then
-            daten.Street = FormDataLoader.RemoveAmpersands(lbox3.Text)
+            CurrentRecord.Street = FormDataLoader.RemoveAmpersands(lbox3.Text)
 
         End If
 
@@ -627,7 +627,7 @@ Partial Public Class ContractForm
     Private Sub CopyLabelBox4ToRecord(sender As Object, e As EventArgs) Handles lbox4.TextChanged
 
         If AutoRefresh = True Then
-            daten.PostalCode = FormDataLoader.RemoveAmpersands(lbox4.Text)
+            CurrentRecord.PostalCode = FormDataLoader.RemoveAmpersands(lbox4.Text)
 
         End If
 
@@ -641,7 +641,7 @@ Partial Public Class ContractForm
     Private Sub CopyLabelBox5ToRecord(sender As Object, e As EventArgs) Handles lbox5.TextChanged
 
         If AutoRefresh = True Then
-            daten.City = FormDataLoader.RemoveAmpersands(lbox5.Text)
+            CurrentRecord.City = FormDataLoader.RemoveAmpersands(lbox5.Text)
 
         End If
 
@@ -655,7 +655,7 @@ Partial Public Class ContractForm
     Private Sub CopyLabelBox6ToRecord(sender As Object, e As EventArgs) Handles lbox6.TextChanged
 
         If AutoRefresh = True Then
-            daten.Country = FormDataLoader.RemoveAmpersands(lbox6.Text)
+            CurrentRecord.Country = FormDataLoader.RemoveAmpersands(lbox6.Text)
 
         End If
 
@@ -670,7 +670,7 @@ Partial Public Class ContractForm
 
         FormDataLoader.ResetSearchBox()
 
-        Dim typ As Long = FormDataLoader.CountMatchingRecords(daten.Number)
+        Dim typ As Long = FormDataLoader.CountMatchingRecords(CurrentRecord.Number)
 
         Select Case typ
             Case 1
@@ -695,7 +695,7 @@ Partial Public Class ContractForm
 
                     BaumartIst = 0
 
-                    datenhilfe = daten
+                    datenhilfe = CurrentRecord
 
                     While Not IsNothing(datenhilfe.Previous)
 
@@ -719,50 +719,50 @@ Partial Public Class ContractForm
 
                     If BaumartIst = 1 Then
 
-                        daten.Notes = StringDecoder.Decode("L")
-                        daten.CustomerName = StringDecoder.Decode("")
-                        daten.Reference = StringDecoder.Decode("")
-                        daten.Street = StringDecoder.Decode("")
-                        daten.PostalCode = StringDecoder.Decode("")
-                        daten.City = StringDecoder.Decode("")
-                        daten.Country = StringDecoder.Decode("")
+                        CurrentRecord.Notes = StringDecoder.Decode("L")
+                        CurrentRecord.CustomerName = StringDecoder.Decode("")
+                        CurrentRecord.Reference = StringDecoder.Decode("")
+                        CurrentRecord.Street = StringDecoder.Decode("")
+                        CurrentRecord.PostalCode = StringDecoder.Decode("")
+                        CurrentRecord.City = StringDecoder.Decode("")
+                        CurrentRecord.Country = StringDecoder.Decode("")
 
                     Else
 
-                        If Not IsNothing(daten.Next) Then
+                        If Not IsNothing(CurrentRecord.Next) Then
 
-                            If Not IsNothing(daten.Previous) Then
+                            If Not IsNothing(CurrentRecord.Previous) Then
 
-                                daten = daten.Next
+                                CurrentRecord = CurrentRecord.Next
 
-                                daten.Previous = daten.Previous.Previous
+                                CurrentRecord.Previous = CurrentRecord.Previous.Previous
 
-                                daten.Previous.Next.Dispose()
+                                CurrentRecord.Previous.Next.Dispose()
 
-                                daten.Previous.Next = daten
+                                CurrentRecord.Previous.Next = CurrentRecord
 
 
                             Else
 
-                                daten = daten.Next
+                                CurrentRecord = CurrentRecord.Next
 
-                                daten.Previous.Dispose()
+                                CurrentRecord.Previous.Dispose()
 
-                                daten.Previous = Nothing
+                                CurrentRecord.Previous = Nothing
 
                             End If
 
                         Else
 
-                            daten = daten.Previous
+                            CurrentRecord = CurrentRecord.Previous
 
-                            daten.Next.Dispose()
+                            CurrentRecord.Next.Dispose()
 
-                            daten.Next = Nothing
+                            CurrentRecord.Next = Nothing
 
                         End If
 
-                        datenhilfe = daten
+                        datenhilfe = CurrentRecord
 
                         While Not IsNothing(datenhilfe.Previous)
 

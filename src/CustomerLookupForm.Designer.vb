@@ -69,7 +69,7 @@ Partial Class CustomerLookupForm
         Me.KryptonHeaderGroup1.StateNormal.HeaderPrimary.Back.ColorStyle = ComponentFactory.Krypton.Toolkit.PaletteColorStyle.Solid
         Me.KryptonHeaderGroup1.TabIndex = 0
         Me.KryptonHeaderGroup1.ValuesPrimary.Heading = ""
-        Me.KryptonHeaderGroup1.ValuesPrimary.Image = My.Resources.Resources2.magnifier
+        Me.KryptonHeaderGroup1.ValuesPrimary.Image = App.Resources.Resources2.magnifier
         '
         'ButtonSpecHeaderGroup1
         '

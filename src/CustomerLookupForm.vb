@@ -16,11 +16,11 @@ Public Class CustomerLookupForm
                 Dim myConnection As New SqlConnection
                 Dim myConnection_string As New SqlConnectionStringBuilder
                 Dim iCount2 As Long = 0
-                myConnection_string.DataSource = zeefaktur.DatabaseServer
-                myConnection_string.InitialCatalog = zeefaktur.DatabaseName
+                myConnection_string.DataSource = ContractForm.ServerName
+                myConnection_string.InitialCatalog = ContractForm.DatabaseName
                 myConnection_string.IntegratedSecurity = False
-                myConnection_string.UserID = zeefaktur.DatabaseUser
-                myConnection_string.Password = zeefaktur.DatabasePassword
+                myConnection_string.UserID = ContractForm.UserName
+                myConnection_string.Password = ContractForm.Password
                 myConnection.ConnectionString = myConnection_string.ConnectionString
                 myConnection.Open()
 
@@ -68,12 +68,12 @@ Public Class CustomerLookupForm
         TextEdited = True
     End Sub
     Private Sub ButtonSpecHeaderGroup1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSpecHeaderGroup1.Click
-        zeefaktur.Enabled = True
+        ContractForm.Enabled = True
         Me.Close()
     End Sub
     Private Sub ResultsGrid_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ResultsGrid.MouseDoubleClick
         If e.Y > ResultsGrid.ColumnHeadersHeight And ResultsGrid.RowCount > 0 Then
-            zeefaktur.Enabled = True
+            ContractForm.Enabled = True
             LoadCustomerRows(ResultsGrid.Rows(ResultsGrid.CurrentRow.Index).Cells(0).Value.ToString)
             Me.Close()
         End If

@@ -18,11 +18,11 @@ Public Class CustomerSearchForm
                 Dim sql_con As New SqlConnection
                 Dim sql_conb As New SqlConnectionStringBuilder
                 Dim i As Long = 0
-                sql_conb.DataSource = My.Forms.zeefaktur.DatabaseServer
-                sql_conb.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+                sql_conb.DataSource = My.Forms.ContractForm.ServerName
+                sql_conb.InitialCatalog = My.Forms.ContractForm.DatabaseName
                 sql_conb.IntegratedSecurity = False
-                sql_conb.UserID = My.Forms.zeefaktur.DatabaseUser
-                sql_conb.Password = My.Forms.zeefaktur.DatabasePassword
+                sql_conb.UserID = My.Forms.ContractForm.UserName
+                sql_conb.Password = My.Forms.ContractForm.Password
                 sql_con.ConnectionString = sql_conb.ConnectionString
                 sql_con.Open()
                 ResultsGrid.Rows.Clear()
@@ -41,9 +41,9 @@ Public Class CustomerSearchForm
                 End While
                 wo_textb = wo_textb.Replace("'", "''")
                 wo_textb = wo_textb & "'Š"
-                Dim sql_comm As New SqlCommand("SELECT COUNT(*) FROM " & CStr(My.Forms.zeefaktur.ContactTable) & " WHERE  CONCAT(" & CStr(My.Forms.zeefaktur.ContactTable) & ".Kundennummer,Vorname,Nachname,Telefon,Strasse,Ort,EMail,Notizen) Collate Latin1_general_CI_AI LIKE '%" & wo_textb, sql_con)
+                Dim sql_comm As New SqlCommand("SELECT COUNT(*) FROM " & CStr(My.Forms.ContractForm.ContactTable) & " WHERE  CONCAT(" & CStr(My.Forms.ContractForm.ContactTable) & ".Kundennummer,Vorname,Nachname,Telefon,Strasse,Ort,EMail,Notizen) Collate Latin1_general_CI_AI LIKE '%" & wo_textb, sql_con)
                 KryptonLabel1.Values.Text = sql_comm.ExecuteScalar.ToString
-                sql_comm = New SqlCommand("SELECT * FROM " & CStr(My.Forms.zeefaktur.ContactTable) & " WHERE  CONCAT(" & CStr(My.Forms.zeefaktur.ContactTable) & ".Kundennummer,Vorname,Nachname,Telefon,Strasse,Ort,EMail,Notizen) Collate Latin1_general_CI_AI LIKE '%" & wo_textb, sql_con)
+                sql_comm = New SqlCommand("SELECT * FROM " & CStr(My.Forms.ContractForm.ContactTable) & " WHERE  CONCAT(" & CStr(My.Forms.ContractForm.ContactTable) & ".Kundennummer,Vorname,Nachname,Telefon,Strasse,Ort,EMail,Notizen) Collate Latin1_general_CI_AI LIKE '%" & wo_textb, sql_con)
                 Dim sqlreader As SqlDataReader = sql_comm.ExecuteReader
                 _hasResults = False
                 While sqlreader.Read
@@ -65,15 +65,15 @@ Public Class CustomerSearchForm
     End Sub
 
     Private Sub ButtonSpecHeaderGroup1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonSpecHeaderGroup1.Click
-        My.Forms.zeefaktur.Enabled = True
-        My.Forms.zeefaktur.ende = True
+        My.Forms.ContractForm.Enabled = True
+        My.Forms.ContractForm.ende = True
         Me.Close()
     End Sub
 
     Private Sub ResultsGrid_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ResultsGrid.MouseDoubleClick
         If e.Y > ResultsGrid.ColumnHeadersHeight And ResultsGrid.RowCount > 0 Then
-            My.Forms.zeefaktur.Enabled = True
-            My.Forms.zeefaktur.ende = True
+            My.Forms.ContractForm.Enabled = True
+            My.Forms.ContractForm.ende = True
             FormDataLoader.ShowCustomerInvoices(CLng(FormDataLoader.FindNumberByKey(ResultsGrid.Rows(ResultsGrid.CurrentRow.Index).Cells(0).Value.ToString).ToString))
             Me.Close()
         End If

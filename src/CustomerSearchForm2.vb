@@ -24,11 +24,11 @@ Public Class CustomerSearchForm2
 
             Try
                 'Verbindungstring zusammenbauen und DB öffnen
-                builder.DataSource = zeefaktur.DatabaseServer
-                builder.InitialCatalog = zeefaktur.DatabaseName
+                builder.DataSource = ContractForm.ServerName
+                builder.InitialCatalog = ContractForm.DatabaseName
                 builder.IntegratedSecurity = False
-                builder.UserID = zeefaktur.DatabaseUser
-                builder.Password = zeefaktur.DatabasePassword
+                builder.UserID = ContractForm.UserName
+                builder.Password = ContractForm.Password
                 connection.ConnectionString = builder.ConnectionString
                 connection.Open()
                 'Datagridview leeren
@@ -84,13 +84,13 @@ Public Class CustomerSearchForm2
     End Sub
 
     Private Sub ButtonSpecHeaderGroup1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonSpecHeaderGroup1.Click
-        zeefaktur.Enabled = True
+        ContractForm.Enabled = True
         Me.Close()
 
     End Sub
     Private Sub CustomerGrid_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles CustomerGrid.MouseDoubleClick
         If (e.Y > CustomerGrid.ColumnHeadersHeight) And (CustomerGrid.RowCount > 0) Then
-            zeefaktur.Enabled = True
+            ContractForm.Enabled = True
             FormDataLoader.ShowDetailLabels(CustomerGrid.Rows(CustomerGrid.CurrentRow.Index).Cells(0).Value.ToString)
             Me.Close()
         End If

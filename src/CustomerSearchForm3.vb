@@ -23,11 +23,11 @@ Public Class CustomerSearchForm3
                 Dim i As Long = 0
                 Dim SQLString1 As String
 
-                sb.DataSource = meltalio.DatabaseServer
-                sb.InitialCatalog = meltalio.DatabaseName
+                sb.DataSource = ContractForm.ServerName
+                sb.InitialCatalog = ContractForm.DatabaseName
                 sb.IntegratedSecurity = False
-                sb.UserID = meltalio.DatabaseUser
-                sb.Password = meltalio.DatabasePassword
+                sb.UserID = ContractForm.UserName
+                sb.Password = ContractForm.Password
 
                 SQLConn.ConnectionString = sb.ConnectionString
                 SQLConn.Open()
@@ -85,15 +85,15 @@ Public Class CustomerSearchForm3
     End Sub
 
     Private Sub ButtonSpecHeaderGroup1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSpecHeaderGroup1.Click
-        meltalio.Enabled = True
+        ContractForm.Enabled = True
         Me.Close()
     End Sub
 
     Private Sub kdgv1_MouseDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles kdgv1.MouseDoubleClick
         If e.Y > kdgv1.ColumnHeadersHeight And kdgv1.RowCount > 0 Then
-            meltalio.Enabled = True
-            If meltalio.kgabbrechenbutton.Visible = False Then
-                meltalio.kgaendernbutton.Visible = True
+            ContractForm.Enabled = True
+            If ContractForm.kgabbrechenbutton.Visible = False Then
+                ContractForm.kgaendernbutton.Visible = True
             End If
             FormDataLoader.ShowCustomerAddress(kdgv1.Rows(kdgv1.CurrentRow.Index).Cells(0).Value.ToString)
             Me.Close()

@@ -22,11 +22,11 @@ Public Class CustomerSearchForm4
                 verbindung = New SqlConnection
                 Dim verbindungsstring As SqlConnectionStringBuilder = New SqlConnectionStringBuilder
                 Dim sqlparamvar As Long = 0
-                verbindungsstring.DataSource = My.Forms.zeefaktur.DatabaseServer
-                verbindungsstring.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+                verbindungsstring.DataSource = My.Forms.ContractForm.ServerName
+                verbindungsstring.InitialCatalog = My.Forms.ContractForm.DatabaseName
                 verbindungsstring.IntegratedSecurity = False
-                verbindungsstring.UserID = My.Forms.zeefaktur.DatabaseUser
-                verbindungsstring.Password = My.Forms.zeefaktur.DatabasePassword
+                verbindungsstring.UserID = My.Forms.ContractForm.UserName
+                verbindungsstring.Password = My.Forms.ContractForm.Password
                 verbindung.ConnectionString = verbindungsstring.ConnectionString
                 verbindung.Open()
                 kdgv1.Rows.Clear()
@@ -69,14 +69,14 @@ Public Class CustomerSearchForm4
     End Sub
 
     Private Sub ButtonSpecHeaderGroup1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSpecHeaderGroup1.Click
-        My.Forms.zeefaktur.Enabled = True
+        My.Forms.ContractForm.Enabled = True
         Me.Close()
     End Sub
 
     Private Sub kdgv1_MouseDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles kdgv1.MouseDoubleClick
         If e.Y > kdgv1.ColumnHeadersHeight And kdgv1.RowCount > 0 Then
-            My.Forms.zeefaktur.Enabled = True
-            My.Forms.zeefaktur.auftragspeichernbutton.Visible = True
+            My.Forms.ContractForm.Enabled = True
+            My.Forms.ContractForm.auftragspeichernbutton.Visible = True
             FormDataLoader.RefreshPositionRows(kdgv1.Rows(kdgv1.CurrentRow.Index).Cells(0).Value.ToString)
             Me.Close()
         End If

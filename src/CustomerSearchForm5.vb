@@ -22,11 +22,11 @@ Public Class CustomerSearchForm5
                 Dim Connect1 As New SqlConnectionStringBuilder
                 Dim I As Long = 0
 
-                Connect1.DataSource = My.Forms.zeefaktur.DatabaseServer
-                Connect1.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+                Connect1.DataSource = My.Forms.ContractForm.ServerName
+                Connect1.InitialCatalog = My.Forms.ContractForm.DatabaseName
                 Connect1.IntegratedSecurity = False
-                Connect1.UserID = My.Forms.zeefaktur.DatabaseUser
-                Connect1.Password = My.Forms.zeefaktur.DatabasePassword
+                Connect1.UserID = My.Forms.ContractForm.UserName
+                Connect1.Password = My.Forms.ContractForm.Password
                 Connection1.ConnectionString = Connect1.ConnectionString
                 Connection1.Open()
 
@@ -83,15 +83,15 @@ Public Class CustomerSearchForm5
 
 
     Private Sub ButtonSpecHeaderGroup1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSpecHeaderGroup1.Click
-        My.Forms.zeefaktur.Enabled = True
+        My.Forms.ContractForm.Enabled = True
         Me.Close()
 
     End Sub
 
     Private Sub ResultsGrid_MouseDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ResultsGrid.MouseDoubleClick
         If e.Y > ResultsGrid.ColumnHeadersHeight And ResultsGrid.RowCount > 0 Then
-            My.Forms.zeefaktur.Enabled = True
-            My.Forms.zeefaktur.agkspeichernbutton.Visible = True
+            My.Forms.ContractForm.Enabled = True
+            My.Forms.ContractForm.agkspeichernbutton.Visible = True
             FormDataLoader.FillCustomerDetails(ResultsGrid.Rows(ResultsGrid.CurrentRow.Index).Cells(0).Value.ToString)
             Me.Close()
         End If

@@ -9,10 +9,10 @@ Partial Public Class DatabaseUpdateForm
             Dim db As New SqlClient.SqlConnection
             Dim dbstring As New SqlClient.SqlConnectionStringBuilder
             Dim versionflag As Boolean = True
-            Dim companyid As Integer = My.Forms.zeefaktur.dbkonfiggrid.SelectedCells(6).Value
-            Dim mssqlserver As String = My.Forms.zeefaktur.dbkonfiggrid.SelectedCells(4).Value.ToString
-            Dim databasename As String = My.Forms.zeefaktur.dbkonfiggrid.SelectedCells(5).Value.ToString
-            Dim regkey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\zeeFAKTUR\Server\" & My.Forms.zeefaktur.dbkonfiggrid.SelectedCells(2).Value.ToString, True)
+            Dim companyid As Integer = My.Forms.ContractForm.dbkonfiggrid.SelectedCells(6).Value
+            Dim mssqlserver As String = My.Forms.ContractForm.dbkonfiggrid.SelectedCells(4).Value.ToString
+            Dim databasename As String = My.Forms.ContractForm.dbkonfiggrid.SelectedCells(5).Value.ToString
+            Dim regkey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\zeeFAKTUR\Server\" & My.Forms.ContractForm.dbkonfiggrid.SelectedCells(2).Value.ToString, True)
             Dim username As String = regkey.GetValue("qŰɧͳ").ToString
             Dim password As String = FormDataLoader.MapAndReverse(regkey.GetValue("dbuserpassword").ToString, False)
             dbstring.DataSource = mssqlserver
@@ -92,26 +92,26 @@ Partial Public Class DatabaseUpdateForm
                             End If
                         End If
 
-                        FormDataLoader.VerifyDatabaseVersion(My.Forms.zeefaktur.dbkonfiggrid.SelectedCells(2).Value.ToString())
+                        FormDataLoader.VerifyDatabaseVersion(My.Forms.ContractForm.dbkonfiggrid.SelectedCells(2).Value.ToString())
 
                         sqlcammand = New SqlClient.SqlCommand("SELECT dbversion FROM mastertbl", db)
                         Dim getdbversion As Integer = sqlcammand.ExecuteScalar
                         KryptonMessageBox.Show("Update auf Version: " & companyid.ToString & ", zeeFAKTUR: " & getdbversion.ToString & "/", "!", MessageBoxButtons.OK)
                         If companyid = getdbversion Then 'Datenbank up to date
-                            My.Forms.zeefaktur.dbkupdatebutton.Visible = False
+                            My.Forms.ContractForm.dbkupdatebutton.Visible = False
                         End If
                     Catch ex As Exception
                         KryptonMessageBox.Show("Fehler: " + (Environment.NewLine + (Environment.NewLine + ex.ToString)), "!", MessageBoxButtons.OK)
                     End Try
 
-                    If CInt(My.Forms.zeefaktur.dbkonfiggrid.SelectedCells(6).Value) < CInt(My.Settings.supporteddbversion) And My.Forms.zeefaktur.dbkonfiggrid.SelectedCells(6).Value.ToString() <> "" Then
-                        My.Forms.zeefaktur.dbkupdatebutton.Visible = True
+                    If CInt(My.Forms.ContractForm.dbkonfiggrid.SelectedCells(6).Value) < CInt(My.Settings.supporteddbversion) And My.Forms.ContractForm.dbkonfiggrid.SelectedCells(6).Value.ToString() <> "" Then
+                        My.Forms.ContractForm.dbkupdatebutton.Visible = True
                     Else
-                        My.Forms.zeefaktur.dbkupdatebutton.Visible = False
+                        My.Forms.ContractForm.dbkupdatebutton.Visible = False
                     End If
                 End If
 
-                My.Forms.zeefaktur.Enabled = True
+                My.Forms.ContractForm.Enabled = True
                 Me.Close()
             End If
             db.Close()
@@ -138,7 +138,7 @@ Partial Public Class DatabaseUpdateForm
 
 
     Private Sub nvabbrechenbutton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nvabbrechenbutton.Click
-        My.Forms.zeefaktur.Enabled = True
+        My.Forms.ContractForm.Enabled = True
         Me.Close()
     End Sub
 

@@ -4,7 +4,7 @@ Public Class ErrorReportForm
 
 #Region "FormLoadClose"
     Private Sub ErrorReportForm_FormClosing(sender As System.Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        meltaLio.Enabled = True
+        ContractForm.Enabled = True
     End Sub
     Private Sub ErrorReportForm_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         userbox.Text = Txt("02522")
@@ -20,12 +20,12 @@ Public Class ErrorReportForm
 
     Private Sub KryptonButton98_Click(sender As Object, e As EventArgs) Handles KryptonButton98.Click
         Try
-            Dim Mail As New MailMessage(meltalio.flv, meltalio.flw)
+            Dim Mail As New MailMessage(ContractForm.MailSender, ContractForm.SupportMailAddress)
             Mail.Subject = Txt("02523") & My.Settings.version
             Mail.Body = Txt("02524") + System.Environment.NewLine + System.Environment.NewLine + fehlerbox.Text + System.Environment.NewLine + System.Environment.NewLine + Txt("02525") + System.Environment.NewLine + System.Environment.NewLine + userbox.Text
-            Dim smtp As New SmtpClient(meltalio.fls)
+            Dim smtp As New SmtpClient(ContractForm.MailServer)
             smtp.DeliveryMethod = SmtpDeliveryMethod.Network
-            smtp.Credentials = New System.Net.NetworkCredential(meltalio.flt, meltalio.flu)
+            smtp.Credentials = New System.Net.NetworkCredential(ContractForm.MailUser, ContractForm.MailPassword)
             smtp.Send(Mail)
             KryptonMessageBox.Show(Txt("02526"), Txt("02527"), MessageBoxButtons.OK)
             Me.Close()

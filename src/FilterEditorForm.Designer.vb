@@ -62,7 +62,7 @@ Partial Class FilterEditorForm
         Me.KryptonHeaderGroup1.StateNormal.HeaderPrimary.Back.ColorStyle = ComponentFactory.Krypton.Toolkit.PaletteColorStyle.Solid
         Me.KryptonHeaderGroup1.TabIndex = 0
         Me.KryptonHeaderGroup1.ValuesPrimary.Heading = ""
-        Me.KryptonHeaderGroup1.ValuesPrimary.Image = Global.Invoicing.My.Resources.Resources2.filter_klein
+        Me.KryptonHeaderGroup1.ValuesPrimary.Image = Global.App.Resources.Resources2.filter_klein
         Me.KryptonHeaderGroup1.ValuesSecondary.Heading = ""
         '
         'ButtonSpecHeaderGroup1
@@ -77,7 +77,7 @@ Partial Class FilterEditorForm
         Me.KryptonButton1.Size = New System.Drawing.Size(165, 25)
         Me.KryptonButton1.StateNormal.Back.Color1 = System.Drawing.Color.Transparent
         Me.KryptonButton1.TabIndex = 32
-        Me.KryptonButton1.Values.Image = Global.Invoicing.My.Resources.Resources2.cancel
+        Me.KryptonButton1.Values.Image = Global.App.Resources.Resources2.cancel
         Me.KryptonButton1.Values.Text = ""
         '
         'KryptonButton9
@@ -87,7 +87,7 @@ Partial Class FilterEditorForm
         Me.KryptonButton9.Size = New System.Drawing.Size(194, 25)
         Me.KryptonButton9.StateNormal.Back.Color1 = System.Drawing.Color.Transparent
         Me.KryptonButton9.TabIndex = 25
-        Me.KryptonButton9.Values.Image = Global.Invoicing.My.Resources.Resources2.disk
+        Me.KryptonButton9.Values.Image = Global.App.Resources.Resources2.disk
         Me.KryptonButton9.Values.Text = ""
         '
         'KryptonLabel1
@@ -118,7 +118,7 @@ Partial Class FilterEditorForm
         Me.addbut.StateNormal.Back.Color1 = System.Drawing.Color.Transparent
         Me.addbut.StateNormal.Back.Color2 = System.Drawing.Color.Transparent
         Me.addbut.TabIndex = 29
-        Me.addbut.Values.Image = Global.Invoicing.My.Resources.Resources2.add
+        Me.addbut.Values.Image = Global.App.Resources.Resources2.add
         Me.addbut.Values.Text = ""
         '
         'delbut
@@ -129,7 +129,7 @@ Partial Class FilterEditorForm
         Me.delbut.StateNormal.Back.Color1 = System.Drawing.Color.Transparent
         Me.delbut.StateNormal.Back.Color2 = System.Drawing.Color.Transparent
         Me.delbut.TabIndex = 28
-        Me.delbut.Values.Image = Global.Invoicing.My.Resources.Resources2.bin
+        Me.delbut.Values.Image = Global.App.Resources.Resources2.bin
         Me.delbut.Values.Text = ""
         '
         'FilterEditorForm

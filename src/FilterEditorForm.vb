@@ -23,9 +23,9 @@ Public Class FilterEditorForm
     End Sub
 
     Private Sub advSQLsearch_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        zeefaktur.ereignisseAktiv = False
-        zeefaktur.kundenpanel.Visible = True
-        zeefaktur.ereignisseAktiv = True
+        ContractForm.AutoRefresh = False
+        ContractForm.kundenpanel.Visible = True
+        ContractForm.AutoRefresh = True
 
 
     End Sub
@@ -53,11 +53,11 @@ Public Class FilterEditorForm
         Try
             Dim param As New SqlClient.SqlConnection
             Dim cb As New SqlClient.SqlConnectionStringBuilder
-            cb.DataSource = zeefaktur.DatabaseServer
-            cb.InitialCatalog = zeefaktur.DatabaseName
+            cb.DataSource = ContractForm.ServerName
+            cb.InitialCatalog = ContractForm.DatabaseName
             cb.IntegratedSecurity = False
-            cb.UserID = zeefaktur.DatabaseUser
-            cb.Password = zeefaktur.DatabasePassword
+            cb.UserID = ContractForm.UserName
+            cb.Password = ContractForm.Password
             param.ConnectionString = cb.ConnectionString
             param.Open()
 
@@ -202,7 +202,7 @@ Public Class FilterEditorForm
             kritcombo(anzahl).Items.Add("Maennlich")
             kritcombo(anzahl).Items.Add("")
             kritcombo(anzahl).Items.Add("Kroatisch")
-            If zeefaktur.kundentyp = 1 Then
+            If ContractForm.kundentyp = 1 Then
                 kritcombo(anzahl).Items.Add("")
             End If
             kritcombo(anzahl).Items.Add("")
@@ -259,11 +259,11 @@ Public Class FilterEditorForm
             Dim sqlcom As SqlClient.SqlCommand
             Dim param As New SqlClient.SqlConnection
             Dim cb As New SqlClient.SqlConnectionStringBuilder
-            cb.DataSource = zeefaktur.DatabaseServer
-            cb.InitialCatalog = zeefaktur.DatabaseName
+            cb.DataSource = ContractForm.ServerName
+            cb.InitialCatalog = ContractForm.DatabaseName
             cb.IntegratedSecurity = False
-            cb.UserID = zeefaktur.DatabaseUser
-            cb.Password = zeefaktur.DatabasePassword
+            cb.UserID = ContractForm.UserName
+            cb.Password = ContractForm.Password
             param.ConnectionString = cb.ConnectionString
             param.Open()
 
@@ -425,11 +425,11 @@ Public Class FilterEditorForm
         Try
             Dim param As New SqlClient.SqlConnection
             Dim cb As New SqlClient.SqlConnectionStringBuilder
-            cb.DataSource = zeefaktur.DatabaseServer
-            cb.InitialCatalog = zeefaktur.DatabaseName
+            cb.DataSource = ContractForm.ServerName
+            cb.InitialCatalog = ContractForm.DatabaseName
             cb.IntegratedSecurity = False
-            cb.UserID = zeefaktur.DatabaseUser
-            cb.Password = zeefaktur.DatabasePassword
+            cb.UserID = ContractForm.UserName
+            cb.Password = ContractForm.Password
             param.ConnectionString = cb.ConnectionString
             param.Open()
 
@@ -615,23 +615,23 @@ Public Class FilterEditorForm
             Dim befehl As SqlClient.SqlCommand
             Dim param As New SqlClient.SqlConnection
             Dim cb As New SqlClient.SqlConnectionStringBuilder
-            cb.DataSource = zeefaktur.DatabaseServer
-            cb.InitialCatalog = zeefaktur.DatabaseName
+            cb.DataSource = ContractForm.ServerName
+            cb.InitialCatalog = ContractForm.DatabaseName
             cb.IntegratedSecurity = False
-            cb.UserID = zeefaktur.DatabaseUser
-            cb.Password = zeefaktur.DatabasePassword
+            cb.UserID = ContractForm.UserName
+            cb.Password = ContractForm.Password
             param.ConnectionString = cb.ConnectionString
             param.Open()
 
-            befehl = New SqlClient.SqlCommand("DROP TABLE " & zeefaktur.filtertabelle, param)
+            befehl = New SqlClient.SqlCommand("DROP TABLE " & ContractForm.filtertabelle, param)
             Dim t As String = befehl.ExecuteNonQuery
             For anzreihe As Long = 1 To anzahl
-                befehl = New SqlClient.SqlCommand("INSERT INTO advSQL" & zeefaktur.filtertabelle & " VALUES(" & anzreihe & "-" & FormDataLoader.WrapWithAmpersands(sqltext(anzreihe, 1)) & "-" & FormDataLoader.WrapWithAmpersands(sqltext(anzreihe, 2)) & "-" & FormDataLoader.WrapWithAmpersands(sqltext(anzreihe, 3)) & "-" & FormDataLoader.WrapWithAmpersands(sqltext(anzreihe, 4)) & "(", param)
+                befehl = New SqlClient.SqlCommand("INSERT INTO advSQL" & ContractForm.filtertabelle & " VALUES(" & anzreihe & "-" & FormDataLoader.WrapWithAmpersands(sqltext(anzreihe, 1)) & "-" & FormDataLoader.WrapWithAmpersands(sqltext(anzreihe, 2)) & "-" & FormDataLoader.WrapWithAmpersands(sqltext(anzreihe, 3)) & "-" & FormDataLoader.WrapWithAmpersands(sqltext(anzreihe, 4)) & "(", param)
                 t = befehl.ExecuteNonQuery
             Next
             FormDataLoader.SaveInvoiceRecord()
             FormDataLoader.LoadFormLists()
-            zeefaktur.filterAktiv = True
+            ContractForm.filterAktiv = True
             FormDataLoader.SaveInvoiceRecord()
 
             param.Close()
@@ -648,19 +648,19 @@ Public Class FilterEditorForm
 
             Dim param As New SqlClient.SqlConnection
             Dim cb As New SqlClient.SqlConnectionStringBuilder
-            cb.DataSource = zeefaktur.DatabaseServer
-            cb.InitialCatalog = zeefaktur.DatabaseName
+            cb.DataSource = ContractForm.ServerName
+            cb.InitialCatalog = ContractForm.DatabaseName
             cb.IntegratedSecurity = False
-            cb.UserID = zeefaktur.DatabaseUser
-            cb.Password = zeefaktur.DatabasePassword
+            cb.UserID = ContractForm.UserName
+            cb.Password = ContractForm.Password
             param.ConnectionString = cb.ConnectionString
             param.Open()
 
-            bef = New SqlClient.SqlCommand("SELECT count(Vorgang) FROM " & zeefaktur.filtertabelle, param)
+            bef = New SqlClient.SqlCommand("SELECT count(Vorgang) FROM " & ContractForm.filtertabelle, param)
             anzahl = CLng(bef.ExecuteScalar)
             ArrangeButtons()
 
-            bef = New SqlClient.SqlCommand("SELECT * FROM " & zeefaktur.filtertabelle & "", param)
+            bef = New SqlClient.SqlCommand("SELECT * FROM " & ContractForm.filtertabelle & "", param)
             Dim kurzstr As SqlClient.SqlDataReader = bef.ExecuteReader()
             While kurzstr.Read()
                 Dim anzreihe As Long = kurzstr("Vorgang")

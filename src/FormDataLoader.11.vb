@@ -29,11 +29,11 @@ Partial Module FormDataLoader
         Dim k As Integer
         Dim lastRecord As String
 
-            csb.DataSource = My.Forms.zeefaktur.DatabaseServer
-        csb.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            csb.DataSource = My.Forms.ContractForm.ServerName
+        csb.InitialCatalog = My.Forms.ContractForm.DatabaseName
         csb.IntegratedSecurity = False
-        csb.UserID = My.Forms.zeefaktur.DatabaseUser
-        csb.Password = My.Forms.zeefaktur.DatabasePassword
+        csb.UserID = My.Forms.ContractForm.UserName
+        csb.Password = My.Forms.ContractForm.Password
 
         addOn.ConnectionString = csb.ConnectionString
         addOn.Open()
@@ -51,12 +51,12 @@ Partial Module FormDataLoader
 
                 LineBuffer.LoadLines(ofd.FileName)
                 maxbaris = CInt(LineBuffer.LineCount)
-                My.Forms.zeefaktur.ProgressBar1.Maximum = maxbaris
-                My.Forms.zeefaktur.ProgressBar1.Visible = True
-                My.Forms.zeefaktur.KryptonLabel29.Visible = True
-                My.Forms.zeefaktur.importrtb.Clear()
+                My.Forms.ContractForm.ProgressBar1.Maximum = maxbaris
+                My.Forms.ContractForm.ProgressBar1.Visible = True
+                My.Forms.ContractForm.KryptonLabel29.Visible = True
+                My.Forms.ContractForm.importrtb.Clear()
 
-                AppendColoredLine("", Color.Lime, My.Forms.zeefaktur.importrtb)
+                AppendColoredLine("", Color.Lime, My.Forms.ContractForm.importrtb)
 
                 For k = 1 To maxbaris
                     If LineBuffer.Lines(k) <> "" Then
@@ -93,10 +93,10 @@ Partial Module FormDataLoader
                         cmd = New SqlClient.SqlCommand(sql, addOn)
                         hasil = cmd.ExecuteNonQuery
 
-                        My.Forms.zeefaktur.ProgressBar1.Value = k
-                        AppendColoredLine(f(1) + "#Ģȡ" + f(3) + "#Ģȡ" + f(4) + "#Ģȡ" + f(5), Color.Lime, My.Forms.zeefaktur.importrtb)
+                        My.Forms.ContractForm.ProgressBar1.Value = k
+                        AppendColoredLine(f(1) + "#Ģȡ" + f(3) + "#Ģȡ" + f(4) + "#Ģȡ" + f(5), Color.Lime, My.Forms.ContractForm.importrtb)
 
-                        My.Forms.zeefaktur.KryptonLabel29.Values.Text = (k - 1).ToString + "#ĭȡ" + (maxbaris - 1).ToString + "#Ģȩ" + CInt((k - 1) / (maxbaris - 1) * 100).ToString + "#ħȨ"
+                        My.Forms.ContractForm.KryptonLabel29.Values.Text = (k - 1).ToString + "#ĭȡ" + (maxbaris - 1).ToString + "#Ģȩ" + CInt((k - 1) / (maxbaris - 1) * 100).ToString + "#ħȨ"
                         System.Windows.Forms.Application.DoEvents()
 
                     End If
@@ -104,15 +104,15 @@ Partial Module FormDataLoader
 
                 Next
 
-                AppendColoredLine((maxbaris - 1).ToString + "", Color.Lime, My.Forms.zeefaktur.importrtb)
+                AppendColoredLine((maxbaris - 1).ToString + "", Color.Lime, My.Forms.ContractForm.importrtb)
 
                 KryptonMessageBox.Show((maxbaris - 1).ToString + "", "", MessageBoxButtons.OK)
 
-                My.Forms.zeefaktur.ProgressBar1.Visible = False
-                My.Forms.zeefaktur.KryptonLabel29.Visible = False
+                My.Forms.ContractForm.ProgressBar1.Visible = False
+                My.Forms.ContractForm.KryptonLabel29.Visible = False
                  If KryptonMessageBox.Show("cek duplikat", "!", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
                 System.Windows.Forms.Application.DoEvents()
-                sql = "DELETE FROM temp_ctl WHERE IDPEL=" + My.Forms.zeefaktur.CurrentImportId.ToString
+                sql = "DELETE FROM temp_ctl WHERE IDPEL=" + My.Forms.ContractForm.CurrentImportId.ToString
                 cmdselekt = New SqlClient.SqlCommand(sql, addOn)
                 select5 = cmdselekt.ExecuteNonQuery
 
@@ -125,7 +125,7 @@ Partial Module FormDataLoader
 
                     Dim cmddu As New SqlClient.SqlCommand("SELECT COUNT(IDPEL) FROM CUSTOMER WHERE IDPEL='" + lastRecord + "&", addOnup)
                     If cmddu.ExecuteScalar = 0 Then
-                            sql = "DELETE FROM temp_ctl WHERE IDPEL='" + lastRecord + "%ĭ" + My.Forms.zeefaktur.CurrentImportId.ToString + "("
+                            sql = "DELETE FROM temp_ctl WHERE IDPEL='" + lastRecord + "%ĭ" + My.Forms.ContractForm.CurrentImportId.ToString + "("
                         Dim cmddu2 As New SqlClient.SqlCommand(sql, addOnup)
                         select5 = cmddu2.ExecuteNonQuery
                     End If
@@ -144,7 +144,7 @@ Partial Module FormDataLoader
                 cmdselekt = New SqlClient.SqlCommand("", addOn)
                 LineBuffer.Lines(6) = "" + cmdselekt.ExecuteScalar.ToString
 
-                cmdselekt = New SqlClient.SqlCommand("" + My.Forms.zeefaktur.CurrentImportId.ToString, addOn)
+                cmdselekt = New SqlClient.SqlCommand("" + My.Forms.ContractForm.CurrentImportId.ToString, addOn)
                 LineBuffer.Lines(7) = "" + cmdselekt.ExecuteScalar.ToString
 
                 LineBuffer.Lines(8) = ""
@@ -153,7 +153,7 @@ Partial Module FormDataLoader
                 LineBuffer.Lines(11) = ""
                 Dim ctre As Integer = 11
 
-                cmdselekt = New SqlClient.SqlCommand("" + My.Forms.zeefaktur.CurrentImportId.ToString + "order by id desc", addOn)
+                cmdselekt = New SqlClient.SqlCommand("" + My.Forms.ContractForm.CurrentImportId.ToString + "order by id desc", addOn)
                 reader = cmdselekt.ExecuteReader
                 While (reader.Read)
 
@@ -168,17 +168,17 @@ Partial Module FormDataLoader
 
 
                 Try
-                    System.IO.File.Delete(My.Forms.zeefaktur.WorkingFolder + "\import1.txt")
+                    System.IO.File.Delete(My.Forms.ContractForm.WorkingFolder + "\import1.txt")
                 Catch ex As Exception
 
                 End Try
 
                 LineBuffer.LineCount = ctre
 
-                LineBuffer.SaveLines(My.Forms.zeefaktur.WorkingFolder + "\import1.txt")
+                LineBuffer.SaveLines(My.Forms.ContractForm.WorkingFolder + "\import1.txt")
                 Try
                     pr.StartInfo.FileName = ""
-                    pr.StartInfo.Arguments = My.Forms.zeefaktur.WorkingFolder + "\import1.txt"
+                    pr.StartInfo.Arguments = My.Forms.ContractForm.WorkingFolder + "\import1.txt"
                     pr.Start()
                     KryptonMessageBox.Show("", "", MessageBoxButtons.OK)
                 Catch ex As Exception

@@ -9,11 +9,11 @@ Partial Module FormDataLoader
 
     Public Function ImportFromText(ByVal importType As Integer) As Long
         Try
-            Dim cola As ProgressBar = zeefaktur.zebupb
+            Dim cola As ProgressBar = ContractForm.zebupb
             If importType = 1 Then
-                cola = zeefaktur.zebupb
+                cola = ContractForm.zebupb
             ElseIf importType = 2 Then
-                cola = zeefaktur.dbkprogressbar
+                cola = ContractForm.dbkprogressbar
             End If
             Dim sqlCon As New SqlConnection
             Dim sqlString As New SqlConnectionStringBuilder
@@ -21,11 +21,11 @@ Partial Module FormDataLoader
             Dim rezultat As String
             Dim continueimport As Boolean = True
             Dim sqlrpl(13) As String
-            sqlString.DataSource = zeefaktur.DatabaseServer
-            sqlString.InitialCatalog = zeefaktur.DatabaseName
+            sqlString.DataSource = ContractForm.ServerName
+            sqlString.InitialCatalog = ContractForm.DatabaseName
             sqlString.IntegratedSecurity = False
-            sqlString.UserID = zeefaktur.DatabaseUser
-            sqlString.Password = zeefaktur.DatabasePassword
+            sqlString.UserID = ContractForm.UserName
+            sqlString.Password = ContractForm.Password
             sqlCon.ConnectionString = sqlString.ConnectionString
             sqlCon.Open()
             If importType = 1 Then
@@ -61,8 +61,8 @@ Partial Module FormDataLoader
                     rb = LineBuffer.LineCount
 
                     If importType = 1 Then
-                        zeefaktur.importrtb.Clear()
-                        AppendColoredLine(StringDecoder.Decode(""), Color.Lime, zeefaktur.importrtb)
+                        ContractForm.importrtb.Clear()
+                        AppendColoredLine(StringDecoder.Decode(""), Color.Lime, ContractForm.importrtb)
                     End If
 
                     For lin = 1 To rb
@@ -104,7 +104,7 @@ Partial Module FormDataLoader
 
                     If importType = 1 Then
                         Dim ra As Long = (rb - 1)
-                        AppendColoredLine(ra.ToString & StringDecoder.Decode(""), Color.Lime, zeefaktur.importrtb)
+                        AppendColoredLine(ra.ToString & StringDecoder.Decode(""), Color.Lime, ContractForm.importrtb)
                         KryptonMessageBox.Show(ra.ToString & StringDecoder.Decode(""), StringDecoder.Decode(""), MessageBoxButtons.OK)
                         InsertLogEntry(StringDecoder.Decode(""))
                     End If
@@ -128,11 +128,11 @@ Partial Module FormDataLoader
             Dim sc As SqlCommand
             Dim rezultat As String
             Dim sqlrpl(13) As String
-            sqlString.DataSource = zeefaktur.DatabaseServer
-            sqlString.InitialCatalog = zeefaktur.DatabaseName
+            sqlString.DataSource = ContractForm.ServerName
+            sqlString.InitialCatalog = ContractForm.DatabaseName
             sqlString.IntegratedSecurity = False
-            sqlString.UserID = zeefaktur.DatabaseUser
-            sqlString.Password = zeefaktur.DatabasePassword
+            sqlString.UserID = ContractForm.UserName
+            sqlString.Password = ContractForm.Password
             sqlCon.ConnectionString = sqlString.ConnectionString
             sqlCon.Open()
             If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
@@ -142,8 +142,8 @@ Partial Module FormDataLoader
                     LineBuffer.LoadLines(OpenFileDialog1.FileName)
                     Dim rb As Integer = CType(LineBuffer.LineCount, Integer)
 
-                    zeefaktur.importrtb.Clear()
-                    AppendColoredLine(StringDecoder.Decode(""), Color.Lime, zeefaktur.importrtb)
+                    ContractForm.importrtb.Clear()
+                    AppendColoredLine(StringDecoder.Decode(""), Color.Lime, ContractForm.importrtb)
 
                     For lin As Integer = 10 To 105
                         For fld As Integer = 1 To 5
@@ -167,10 +167,10 @@ Partial Module FormDataLoader
                         sqlq += sqlrpl(4) & StringDecoder.Decode("%Ĩ")
                         sc = New SqlCommand(sqlq, sqlCon)
                         rezultat = sc.ExecuteNonQuery
-                        AppendColoredLine(sqlrpl(1) & StringDecoder.Decode("#Ģȡ") & sqlrpl(2) & StringDecoder.Decode("#Ģȡ") & sqlrpl(3) & StringDecoder.Decode("#Ģȡ") & sqlrpl(4), Color.Lime, zeefaktur.importrtb)
+                        AppendColoredLine(sqlrpl(1) & StringDecoder.Decode("#Ģȡ") & sqlrpl(2) & StringDecoder.Decode("#Ģȡ") & sqlrpl(3) & StringDecoder.Decode("#Ģȡ") & sqlrpl(4), Color.Lime, ContractForm.importrtb)
                         Application.DoEvents()
                     Next
-                    AppendColoredLine(StringDecoder.Decode(""), Color.Lime, zeefaktur.importrtb)
+                    AppendColoredLine(StringDecoder.Decode(""), Color.Lime, ContractForm.importrtb)
                     KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode(""), MessageBoxButtons.OK)
                 End If
             End If

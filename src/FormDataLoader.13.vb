@@ -60,12 +60,12 @@ Partial Module FormDataLoader
         Catch FehlerFehler As Exception
             error_line = 0
         End Try
-        If My.Forms.zeefaktur.ErrorOutputMode = 1 Then
+        If My.Forms.ContractForm.ErrorOutputMode = 1 Then
             error_inner = StringDecoder.Decode("")
         Else
             error_inner = StringDecoder.Decode("")
         End If
-        If My.Forms.zeefaktur.ErrorOutputMode = 2 Or My.Forms.zeefaktur.ErrorOutputMode = 3 Then
+        If My.Forms.ContractForm.ErrorOutputMode = 2 Or My.Forms.ContractForm.ErrorOutputMode = 3 Then
 
             Try
                 ' DB verbinden
@@ -74,11 +74,11 @@ Partial Module FormDataLoader
 
                 Dim objBuilder As New SqlConnectionStringBuilder
 
-                objBuilder.DataSource = My.Forms.zeefaktur.DatabaseServer
-                objBuilder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+                objBuilder.DataSource = My.Forms.ContractForm.ServerName
+                objBuilder.InitialCatalog = My.Forms.ContractForm.DatabaseName
                 objBuilder.IntegratedSecurity = False
-                objBuilder.UserID = My.Forms.zeefaktur.DatabaseUser
-                objBuilder.Password = My.Forms.zeefaktur.DatabasePassword
+                objBuilder.UserID = My.Forms.ContractForm.UserName
+                objBuilder.Password = My.Forms.ContractForm.Password
 
                 objConnExists.ConnectionString = objBuilder.ConnectionString
                 objConnExists.Open()
@@ -87,10 +87,10 @@ Partial Module FormDataLoader
                 Dim kalk As SqlCommand
                 Dim errorsolved As String
 
-                kalk = New SqlCommand(tabelle + time.AddDays(-My.Forms.zeefaktur.LogRetentionDays).ToString + StringDecoder.Decode("&"), objConnExists)
+                kalk = New SqlCommand(tabelle + time.AddDays(-My.Forms.ContractForm.LogRetentionDays).ToString + StringDecoder.Decode("&"), objConnExists)
 
                 errorsolved = CType(kalk.ExecuteNonQuery, String)
-                kalk = New SqlCommand(StringDecoder.Decode("") + time.ToString + StringDecoder.Decode("$ĮȦ") + RemoveAmpersands(msgendrealo) + StringDecoder.Decode("$ĮȦ") + RemoveAmpersands(msgstartrealo) + StringDecoder.Decode("$ĮȦ") + RemoveAmpersands(error_type) + StringDecoder.Decode("%ĭ") + CStr(error_line) + StringDecoder.Decode(".Ħ") + RemoveAmpersands(error_funk) + StringDecoder.Decode("$ĮȦ") + My.Settings.version + StringDecoder.Decode("$ĮȦ") + My.Forms.zeefaktur.FullVersion.ToString + StringDecoder.Decode("%Ĩ"), objConnExists)
+                kalk = New SqlCommand(StringDecoder.Decode("") + time.ToString + StringDecoder.Decode("$ĮȦ") + RemoveAmpersands(msgendrealo) + StringDecoder.Decode("$ĮȦ") + RemoveAmpersands(msgstartrealo) + StringDecoder.Decode("$ĮȦ") + RemoveAmpersands(error_type) + StringDecoder.Decode("%ĭ") + CStr(error_line) + StringDecoder.Decode(".Ħ") + RemoveAmpersands(error_funk) + StringDecoder.Decode("$ĮȦ") + My.Settings.version + StringDecoder.Decode("$ĮȦ") + My.Forms.ContractForm.FullVersion.ToString + StringDecoder.Decode("%Ĩ"), objConnExists)
                 errorsolved = CType(kalk.ExecuteNonQuery, String)
 
                 objConnExists.Close()
@@ -104,19 +104,19 @@ Partial Module FormDataLoader
 
         End If
 
-        If My.Forms.zeefaktur.ErrorOutputMode = 1 Or My.Forms.zeefaktur.ErrorOutputMode = 3 Then
-            My.Forms.errorwindow.Show()
-            My.Forms.zeefaktur.Enabled = False
+        If My.Forms.ContractForm.ErrorOutputMode = 1 Or My.Forms.ContractForm.ErrorOutputMode = 3 Then
+            My.Forms.ErrorReportForm.Show()
+            My.Forms.ContractForm.Enabled = False
             fullerror = error_funk + System.Environment.NewLine
             fullerror = fullerror + StringDecoder.Decode("Iŷɰ̣иԡ") + error_type + System.Environment.NewLine
             fullerror = fullerror + StringDecoder.Decode("") + CStr(error_line) + System.Environment.NewLine
             fullerror = fullerror + StringDecoder.Decode("") + time.ToString + System.Environment.NewLine
             fullerror = fullerror + StringDecoder.Decode("") + My.Settings.version + System.Environment.NewLine
-            fullerror = fullerror + StringDecoder.Decode("") + My.Forms.zeefaktur.FullVersion.ToString + System.Environment.NewLine
+            fullerror = fullerror + StringDecoder.Decode("") + My.Forms.ContractForm.FullVersion.ToString + System.Environment.NewLine
             fullerror = fullerror + error_inner + System.Environment.NewLine + System.Environment.NewLine
             fullerror = fullerror + msgendrealo + System.Environment.NewLine + System.Environment.NewLine + msgstartrealo
 
-            My.Forms.errorwindow.fehlerbox.Text = fullerror
+            My.Forms.ErrorReportForm.fehlerbox.Text = fullerror
         End If
     End Sub
 
@@ -131,18 +131,18 @@ Partial Module FormDataLoader
 
             Dim objBuilder As New SqlConnectionStringBuilder
 
-            objBuilder.DataSource = My.Forms.zeefaktur.DatabaseServer
-            objBuilder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            objBuilder.DataSource = My.Forms.ContractForm.ServerName
+            objBuilder.InitialCatalog = My.Forms.ContractForm.DatabaseName
             objBuilder.IntegratedSecurity = False
-            objBuilder.UserID = My.Forms.zeefaktur.DatabaseUser
-            objBuilder.Password = My.Forms.zeefaktur.DatabasePassword
+            objBuilder.UserID = My.Forms.ContractForm.UserName
+            objBuilder.Password = My.Forms.ContractForm.Password
 
             objConnExists.ConnectionString = objBuilder.ConnectionString
             objConnExists.Open()
 
             Dim errorsolved As String
 
-            kalk = New SqlCommand(StringDecoder.Decode("") + zeit2.AddDays(-My.Forms.zeefaktur.LogRetentionDays).ToString + StringDecoder.Decode("&"), objConnExists)
+            kalk = New SqlCommand(StringDecoder.Decode("") + zeit2.AddDays(-My.Forms.ContractForm.LogRetentionDays).ToString + StringDecoder.Decode("&"), objConnExists)
 
             errorsolved = CType(kalk.ExecuteNonQuery, String)
             kalk = New SqlCommand(StringDecoder.Decode("") + zeit2.ToString + StringDecoder.Decode("") + error_msg + StringDecoder.Decode("%Ĩ"), objConnExists)
@@ -197,11 +197,11 @@ Partial Module FormDataLoader
             Dim objBuilder As New SqlConnectionStringBuilder
             Dim objConnExists As New SqlConnection
             ' DB verbinden
-            objBuilder.DataSource = My.Forms.zeefaktur.DatabaseServer
-            objBuilder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            objBuilder.DataSource = My.Forms.ContractForm.ServerName
+            objBuilder.InitialCatalog = My.Forms.ContractForm.DatabaseName
             objBuilder.IntegratedSecurity = False
-            objBuilder.UserID = My.Forms.zeefaktur.DatabaseUser
-            objBuilder.Password = My.Forms.zeefaktur.DatabasePassword
+            objBuilder.UserID = My.Forms.ContractForm.UserName
+            objBuilder.Password = My.Forms.ContractForm.Password
 
             objConnExists.ConnectionString = objBuilder.ConnectionString
             objConnExists.Open()
@@ -210,149 +210,149 @@ Partial Module FormDataLoader
             Dim tabelle As String
             tabelle = StringDecoder.Decode("")
 
-            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.zeefaktur.KryptonTextBox41.Text
-            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.zeefaktur.KryptonTextBox42.Text
+            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.ContractForm.KryptonTextBox41.Text
+            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.ContractForm.KryptonTextBox42.Text
 
-            If My.Forms.zeefaktur.via01cb.Checked = False Then
-                tabelle = tabelle + StringDecoder.Decode("")
-            Else
-                tabelle = tabelle + StringDecoder.Decode("")
-            End If
-
-            If My.Forms.zeefaktur.via02cb.Checked = False Then
-                tabelle = tabelle + StringDecoder.Decode("")
-            Else
-                tabelle = tabelle + StringDecoder.Decode("")
-            End If
-            If My.Forms.zeefaktur.via03cb.Checked = False Then
+            If My.Forms.ContractForm.via01cb.Checked = False Then
                 tabelle = tabelle + StringDecoder.Decode("")
             Else
                 tabelle = tabelle + StringDecoder.Decode("")
             End If
 
-            If My.Forms.zeefaktur.KryptonCheckBox30.Checked = True Then
+            If My.Forms.ContractForm.via02cb.Checked = False Then
                 tabelle = tabelle + StringDecoder.Decode("")
             Else
                 tabelle = tabelle + StringDecoder.Decode("")
             End If
-            If My.Forms.zeefaktur.KryptonCheckBox28.Checked = True Then
-                tabelle = tabelle + StringDecoder.Decode("")
-            Else
-                tabelle = tabelle + StringDecoder.Decode("")
-            End If
-            If My.Forms.zeefaktur.KryptonCheckBox29.Checked = True Then
+            If My.Forms.ContractForm.via03cb.Checked = False Then
                 tabelle = tabelle + StringDecoder.Decode("")
             Else
                 tabelle = tabelle + StringDecoder.Decode("")
             End If
 
-            If My.Forms.zeefaktur.KryptonCheckBox31.Checked = True Then
+            If My.Forms.ContractForm.KryptonCheckBox30.Checked = True Then
                 tabelle = tabelle + StringDecoder.Decode("")
             Else
                 tabelle = tabelle + StringDecoder.Decode("")
             End If
-            If My.Forms.zeefaktur.KryptonCheckBox32.Checked = True Then
+            If My.Forms.ContractForm.KryptonCheckBox28.Checked = True Then
                 tabelle = tabelle + StringDecoder.Decode("")
             Else
                 tabelle = tabelle + StringDecoder.Decode("")
             End If
-            If My.Forms.zeefaktur.KryptonCheckBox36.Checked = True Then
-                tabelle = tabelle + StringDecoder.Decode("")
-            Else
-                tabelle = tabelle + StringDecoder.Decode("")
-            End If
-
-            If My.Forms.zeefaktur.vik01cb.Checked = False Then
-                tabelle = tabelle + StringDecoder.Decode("")
-            Else
-                tabelle = tabelle + StringDecoder.Decode("")
-            End If
-            If My.Forms.zeefaktur.vik02cb.Checked = False Then
-                tabelle = tabelle + StringDecoder.Decode("")
-            Else
-                tabelle = tabelle + StringDecoder.Decode("")
-            End If
-            If My.Forms.zeefaktur.vik03cb.Checked = False Then
+            If My.Forms.ContractForm.KryptonCheckBox29.Checked = True Then
                 tabelle = tabelle + StringDecoder.Decode("")
             Else
                 tabelle = tabelle + StringDecoder.Decode("")
             End If
 
-            If My.Forms.zeefaktur.vik04cb.Checked = True Then
+            If My.Forms.ContractForm.KryptonCheckBox31.Checked = True Then
+                tabelle = tabelle + StringDecoder.Decode("")
+            Else
+                tabelle = tabelle + StringDecoder.Decode("")
+            End If
+            If My.Forms.ContractForm.KryptonCheckBox32.Checked = True Then
+                tabelle = tabelle + StringDecoder.Decode("")
+            Else
+                tabelle = tabelle + StringDecoder.Decode("")
+            End If
+            If My.Forms.ContractForm.KryptonCheckBox36.Checked = True Then
                 tabelle = tabelle + StringDecoder.Decode("")
             Else
                 tabelle = tabelle + StringDecoder.Decode("")
             End If
 
-            If My.Forms.zeefaktur.vgk01cb.Checked = False Then
+            If My.Forms.ContractForm.ItemCheckBox01.Checked = False Then
                 tabelle = tabelle + StringDecoder.Decode("")
             Else
                 tabelle = tabelle + StringDecoder.Decode("")
             End If
-            If My.Forms.zeefaktur.vgk02cb.Checked = False Then
+            If My.Forms.ContractForm.ItemCheckBox02.Checked = False Then
+                tabelle = tabelle + StringDecoder.Decode("")
+            Else
+                tabelle = tabelle + StringDecoder.Decode("")
+            End If
+            If My.Forms.ContractForm.ItemCheckBox03.Checked = False Then
                 tabelle = tabelle + StringDecoder.Decode("")
             Else
                 tabelle = tabelle + StringDecoder.Decode("")
             End If
 
-            If My.Forms.zeefaktur.optlslvrgradio.Checked = True Then
+            If My.Forms.ContractForm.ItemCheckBox04.Checked = True Then
                 tabelle = tabelle + StringDecoder.Decode("")
             Else
-                tabelle = tabelle + StringDecoder.Decode("")
-            End If
-            If My.Forms.zeefaktur.lvakcb.Checked = True Then
-                tabelle = tabelle + StringDecoder.Decode("")
-            Else
-                tabelle = tabelle + StringDecoder.Decode("")
-            End If
-            If My.Forms.zeefaktur.lvaacb.Checked = True Then
-                tabelle = tabelle + StringDecoder.Decode("")
-            Else
-                tabelle = tabelle + StringDecoder.Decode("")
-            End If
-            If My.Forms.zeefaktur.lvukcb.Checked = True Then
-                tabelle = tabelle + StringDecoder.Decode("")
-            Else
-                tabelle = tabelle + StringDecoder.Decode("")
-            End If
-            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.zeefaktur.aggueltigkeittb.Text
-            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.zeefaktur.maxrgtb.Text
-            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.zeefaktur.cpfadtb.Text + StringDecoder.Decode("&")
-            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.zeefaktur.spfadtb.Text + StringDecoder.Decode("&")
-            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.zeefaktur.cwordvorlagetb.Text + StringDecoder.Decode("&")
-            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.zeefaktur.cmailservertb.Text + StringDecoder.Decode("&")
-            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.zeefaktur.cmailusertb.Text + StringDecoder.Decode("&")
-            tabelle = tabelle + StringDecoder.Decode("") + MapAndReverse(My.Forms.zeefaktur.cmailpasswordtb.Text, True) + StringDecoder.Decode("&")
-            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.zeefaktur.cmailsendertb.Text + StringDecoder.Decode("&")
-            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.zeefaktur.standardversandcombo.SelectedIndex.ToString
-
-            If My.Forms.zeefaktur.sdls0rb.Checked = True Then
-                tabelle = tabelle + StringDecoder.Decode("")
-            End If
-            If My.Forms.zeefaktur.sdls1rb.Checked = True Then
-                tabelle = tabelle + StringDecoder.Decode("")
-            End If
-            If My.Forms.zeefaktur.sdls2rb.Checked = True Then
                 tabelle = tabelle + StringDecoder.Decode("")
             End If
 
-            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.zeefaktur.srkundetb.Text + StringDecoder.Decode("&")
-            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.zeefaktur.srrabatttb.Text + StringDecoder.Decode("&")
+            If My.Forms.ContractForm.ContractCheckBox01.Checked = False Then
+                tabelle = tabelle + StringDecoder.Decode("")
+            Else
+                tabelle = tabelle + StringDecoder.Decode("")
+            End If
+            If My.Forms.ContractForm.ContractCheckBox02.Checked = False Then
+                tabelle = tabelle + StringDecoder.Decode("")
+            Else
+                tabelle = tabelle + StringDecoder.Decode("")
+            End If
+
+            If My.Forms.ContractForm.LsOptionRadioFirst.Checked = True Then
+                tabelle = tabelle + StringDecoder.Decode("")
+            Else
+                tabelle = tabelle + StringDecoder.Decode("")
+            End If
+            If My.Forms.ContractForm.ArticleCheckBox.Checked = True Then
+                tabelle = tabelle + StringDecoder.Decode("")
+            Else
+                tabelle = tabelle + StringDecoder.Decode("")
+            End If
+            If My.Forms.ContractForm.ProcessingCheckBox.Checked = True Then
+                tabelle = tabelle + StringDecoder.Decode("")
+            Else
+                tabelle = tabelle + StringDecoder.Decode("")
+            End If
+            If My.Forms.ContractForm.SurchargeCheckBox.Checked = True Then
+                tabelle = tabelle + StringDecoder.Decode("")
+            Else
+                tabelle = tabelle + StringDecoder.Decode("")
+            End If
+            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.ContractForm.aggueltigkeittb.Text
+            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.ContractForm.MaxRangeTextBox.Text
+            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.ContractForm.PathTextBox.Text + StringDecoder.Decode("&")
+            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.ContractForm.BackupPathTextBox.Text + StringDecoder.Decode("&")
+            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.ContractForm.cwordvorlagetb.Text + StringDecoder.Decode("&")
+            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.ContractForm.cmailservertb.Text + StringDecoder.Decode("&")
+            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.ContractForm.cmailusertb.Text + StringDecoder.Decode("&")
+            tabelle = tabelle + StringDecoder.Decode("") + MapAndReverse(My.Forms.ContractForm.cmailpasswordtb.Text, True) + StringDecoder.Decode("&")
+            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.ContractForm.cmailsendertb.Text + StringDecoder.Decode("&")
+            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.ContractForm.standardversandcombo.SelectedIndex.ToString
+
+            If My.Forms.ContractForm.ChoiceRadio0.Checked = True Then
+                tabelle = tabelle + StringDecoder.Decode("")
+            End If
+            If My.Forms.ContractForm.ChoiceRadio1.Checked = True Then
+                tabelle = tabelle + StringDecoder.Decode("")
+            End If
+            If My.Forms.ContractForm.ChoiceRadio2.Checked = True Then
+                tabelle = tabelle + StringDecoder.Decode("")
+            End If
+
+            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.ContractForm.srkundetb.Text + StringDecoder.Decode("&")
+            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.ContractForm.srrabatttb.Text + StringDecoder.Decode("&")
 
             kalk = New SqlCommand(tabelle, objConnExists)
 
             tabelle = CType(kalk.ExecuteNonQuery, String)
 
-            kalk = New SqlCommand(StringDecoder.Decode("") + My.Forms.zeefaktur.ctempdirtb.Text + StringDecoder.Decode("&"), objConnExists)
+            kalk = New SqlCommand(StringDecoder.Decode("") + My.Forms.ContractForm.ctempdirtb.Text + StringDecoder.Decode("&"), objConnExists)
             tabelle = CType(kalk.ExecuteNonQuery, String)
 
-            My.Forms.zeefaktur.TempDirectory = My.Forms.zeefaktur.ctempdirtb.Text
-            My.Forms.zeefaktur.MailServer = My.Forms.zeefaktur.cmailservertb.Text
-            My.Forms.zeefaktur.MailUser = My.Forms.zeefaktur.cmailusertb.Text
+            My.Forms.ContractForm.TempDirectory = My.Forms.ContractForm.ctempdirtb.Text
+            My.Forms.ContractForm.MailServer = My.Forms.ContractForm.cmailservertb.Text
+            My.Forms.ContractForm.MailUser = My.Forms.ContractForm.cmailusertb.Text
 
-            My.Forms.zeefaktur.MailPassword = My.Forms.zeefaktur.cmailpasswordtb.Text
-            My.Forms.zeefaktur.MailSender = My.Forms.zeefaktur.cmailsendertb.Text
-            My.Forms.zeefaktur.LsLvRgOption = My.Forms.zeefaktur.optlslvrgradio.Checked
+            My.Forms.ContractForm.MailPassword = My.Forms.ContractForm.cmailpasswordtb.Text
+            My.Forms.ContractForm.MailSender = My.Forms.ContractForm.cmailsendertb.Text
+            My.Forms.ContractForm.LsLvRgOption = My.Forms.ContractForm.LsOptionRadioFirst.Checked
 
             objConnExists.Close()
 
@@ -360,18 +360,18 @@ Partial Module FormDataLoader
             InsertLogEntry(StringDecoder.Decode(""))
 
             'spezialkunden und gruppen bearbeitung
-            My.Forms.zeefaktur.spezialkundenbox.Text = My.Forms.zeefaktur.srkundetb.Text
-            My.Forms.zeefaktur.KryptonLabel141.Text = My.Forms.zeefaktur.srrabatttb.Text
-            My.Forms.zeefaktur.autofakposlab8.Text = StringDecoder.Decode("&Ģȡ") + My.Forms.zeefaktur.srrabatttb.Text
-            My.Forms.zeefaktur.manfakposlab8.Text = StringDecoder.Decode("&Ģȡ") + My.Forms.zeefaktur.srrabatttb.Text
-            My.Forms.zeefaktur.KryptonLabel379.Text = StringDecoder.Decode("&Ģȡ") + My.Forms.zeefaktur.srrabatttb.Text
-            My.Forms.zeefaktur.KryptonLabel406.Text = My.Forms.zeefaktur.srrabatttb.Text
-            My.Forms.zeefaktur.KryptonLabel361.Text = StringDecoder.Decode("&Ģȡ") + My.Forms.zeefaktur.srrabatttb.Text
-            My.Forms.zeefaktur.artikelaltartikelgruppenarabattcb.Text = My.Forms.zeefaktur.srrabatttb.Text
-            My.Forms.zeefaktur.KryptonGroupBox46.Text = My.Forms.zeefaktur.srrabatttb.Text
-            My.Forms.zeefaktur.KryptonGroupBox46.Values.Heading = My.Forms.zeefaktur.srrabatttb.Text
-            My.Forms.zeefaktur.KryptonLabel195.Text = My.Forms.zeefaktur.srrabatttb.Text
-            My.Forms.zeefaktur.bdklagenturcb.Text = My.Forms.zeefaktur.srkundetb.Text
+            My.Forms.ContractForm.spezialkundenbox.Text = My.Forms.ContractForm.srkundetb.Text
+            My.Forms.ContractForm.KryptonLabel141.Text = My.Forms.ContractForm.srrabatttb.Text
+            My.Forms.ContractForm.autofakposlab8.Text = StringDecoder.Decode("&Ģȡ") + My.Forms.ContractForm.srrabatttb.Text
+            My.Forms.ContractForm.manfakposlab8.Text = StringDecoder.Decode("&Ģȡ") + My.Forms.ContractForm.srrabatttb.Text
+            My.Forms.ContractForm.KryptonLabel379.Text = StringDecoder.Decode("&Ģȡ") + My.Forms.ContractForm.srrabatttb.Text
+            My.Forms.ContractForm.KryptonLabel406.Text = My.Forms.ContractForm.srrabatttb.Text
+            My.Forms.ContractForm.KryptonLabel361.Text = StringDecoder.Decode("&Ģȡ") + My.Forms.ContractForm.srrabatttb.Text
+            My.Forms.ContractForm.artikelaltartikelgruppenarabattcb.Text = My.Forms.ContractForm.srrabatttb.Text
+            My.Forms.ContractForm.KryptonGroupBox46.Text = My.Forms.ContractForm.srrabatttb.Text
+            My.Forms.ContractForm.KryptonGroupBox46.Values.Heading = My.Forms.ContractForm.srrabatttb.Text
+            My.Forms.ContractForm.KryptonLabel195.Text = My.Forms.ContractForm.srrabatttb.Text
+            My.Forms.ContractForm.bdklagenturcb.Text = My.Forms.ContractForm.srkundetb.Text
             'spezialkunden und gruppen bearbeitung
 
         Catch ex As Exception

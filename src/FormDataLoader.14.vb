@@ -11,16 +11,16 @@ Partial Module FormDataLoader
 
         Dim unsavedChanges As Boolean = False
 
-        If zeefaktur.einstellungspanel.Visible = True And zeefaktur.einstellungspanel.ValuesPrimary.Heading.EndsWith("*") = True Then
+        If ContractForm.einstellungspanel.Visible = True And ContractForm.einstellungspanel.ValuesPrimary.Heading.EndsWith("*") = True Then
             unsavedChanges = True
         End If
 
-        If zeefaktur.stammdatenpanel.Visible = True And zeefaktur.stammdatenpanel.ValuesPrimary.Heading.EndsWith("*") = True Then
+        If ContractForm.stammdatenpanel.Visible = True And ContractForm.stammdatenpanel.ValuesPrimary.Heading.EndsWith("*") = True Then
             unsavedChanges = True
         End If
 
 
-        If zeefaktur.kundenpanel.Visible = True And zeefaktur.kundenpanel.ValuesPrimary.Heading.EndsWith("*") = True Then
+        If ContractForm.kundenpanel.Visible = True And ContractForm.kundenpanel.ValuesPrimary.Heading.EndsWith("*") = True Then
             unsavedChanges = True
         End If
 
@@ -28,10 +28,10 @@ Partial Module FormDataLoader
             Dim no As DialogResult = KryptonMessageBox.Show("Falls sie ohne speichern der Daten zum Hauptmenü wechseln, gehen die eingegebenen Daten verloren. Möchten sie ohne Sichern zum Hauptmenü zurckkehren ?", "Zum Hauptmenü wechseln", MessageBoxButtons.YesNo)
 
             If no = Windows.Forms.DialogResult.Yes Then
-                zeefaktur.Close()
+                ContractForm.Close()
             End If
         Else
-            zeefaktur.Close()
+            ContractForm.Close()
 
         End If
 

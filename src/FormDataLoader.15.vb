@@ -6,11 +6,11 @@ Partial Module FormDataLoader
 
             Dim con As New SqlClient.SqlConnection
             Dim consb As New SqlClient.SqlConnectionStringBuilder
-            consb.DataSource = zeefaktur.DatabaseServer
-            consb.InitialCatalog = zeefaktur.DatabaseName
+            consb.DataSource = ContractForm.ServerName
+            consb.InitialCatalog = ContractForm.DatabaseName
             consb.IntegratedSecurity = False
-            consb.UserID = zeefaktur.DatabaseUser
-            consb.Password = zeefaktur.DatabasePassword
+            consb.UserID = ContractForm.UserName
+            consb.Password = ContractForm.Password
             con.ConnectionString = consb.ConnectionString
             con.Open()
 
@@ -18,20 +18,20 @@ Partial Module FormDataLoader
             Dim sql As String
 
             sql = ""
-            sql &= "" & zeefaktur.mahntextbox1.Text
-            sql &= "" & zeefaktur.mahntextbox2.Text
-            sql &= "" & zeefaktur.KryptonTextBox25.Text
-            sql &= "" & zeefaktur.KryptonTextBox26.Text
-            sql &= "" & zeefaktur.KryptonTextBox29.Text
-            sql &= "" & zeefaktur.stammdatenruecklastzztb.Text
-            sql &= "" & zeefaktur.KryptonTextBox39.Text
-            sql &= "" & ReplaceDashesWithSlash(zeefaktur.KryptonTextBox27.Text)
-            sql &= "" & ReplaceDashesWithSlash(zeefaktur.KryptonTextBox28.Text)
+            sql &= "" & ContractForm.mahntextbox1.Text
+            sql &= "" & ContractForm.mahntextbox2.Text
+            sql &= "" & ContractForm.KryptonTextBox25.Text
+            sql &= "" & ContractForm.KryptonTextBox26.Text
+            sql &= "" & ContractForm.KryptonTextBox29.Text
+            sql &= "" & ContractForm.stammdatenruecklastzztb.Text
+            sql &= "" & ContractForm.KryptonTextBox39.Text
+            sql &= "" & ReplaceDashesWithSlash(ContractForm.KryptonTextBox27.Text)
+            sql &= "" & ReplaceDashesWithSlash(ContractForm.KryptonTextBox28.Text)
             com = New SqlClient.SqlCommand(sql, con)
             sql = com.ExecuteNonQuery
 
 
-            sql = "" & ReplaceDashesWithSlash(zeefaktur.stammdatenruecklasttb.Text) & ""
+            sql = "" & ReplaceDashesWithSlash(ContractForm.stammdatenruecklasttb.Text) & ""
             com = New SqlClient.SqlCommand(sql, con)
             sql = com.ExecuteNonQuery
 
@@ -50,11 +50,11 @@ Partial Module FormDataLoader
 
             Dim con As New SqlClient.SqlConnection
             Dim consb As New SqlClient.SqlConnectionStringBuilder
-            consb.DataSource = zeefaktur.DatabaseServer
-            consb.InitialCatalog = zeefaktur.DatabaseName
+            consb.DataSource = ContractForm.ServerName
+            consb.InitialCatalog = ContractForm.DatabaseName
             consb.IntegratedSecurity = False
-            consb.UserID = zeefaktur.DatabaseUser
-            consb.Password = zeefaktur.DatabasePassword
+            consb.UserID = ContractForm.UserName
+            consb.Password = ContractForm.Password
             con.ConnectionString = consb.ConnectionString
             con.Open()
 
@@ -62,32 +62,32 @@ Partial Module FormDataLoader
             Dim sql As String
 
             sql = ""
-            sql &= "" & zeefaktur.KryptonTextBox2.Text
-            sql &= "" & zeefaktur.KryptonTextBox3.Text
-            sql &= "" & zeefaktur.KryptonTextBox4.Text
-            sql &= "" & zeefaktur.KryptonTextBox1.Text
-            sql &= "" & zeefaktur.KryptonTextBox5.Text
-            sql &= "" & zeefaktur.KryptonTextBox6.Text
-            sql &= "" & zeefaktur.KryptonTextBox13.Text
-            sql &= "" & zeefaktur.KryptonTextBox14.Text
-            sql &= "" & zeefaktur.KryptonTextBox15.Text
-            sql &= "" & zeefaktur.KryptonTextBox69.Text
-            sql &= "" & zeefaktur.KryptonTextBox88.Text
-            sql &= "" & zeefaktur.KryptonTextBox91.Text
-            sql &= "" & zeefaktur.KryptonTextBox89.Text
-            sql &= "" & zeefaktur.KryptonTextBox86.Text
-            sql &= "" & zeefaktur.KryptonTextBox85.Text
-            sql &= "" & zeefaktur.KryptonTextBox87.Text
-            sql &= "" & zeefaktur.KryptonTextBox84.Text
-            sql &= "" & zeefaktur.KryptonTextBox83.Text & ""
-            sql &= "" & ReplaceDashesWithSlash(zeefaktur.KryptonTextBox57.Text)
+            sql &= "" & ContractForm.KryptonTextBox2.Text
+            sql &= "" & ContractForm.KryptonTextBox3.Text
+            sql &= "" & ContractForm.KryptonTextBox4.Text
+            sql &= "" & ContractForm.KryptonTextBox1.Text
+            sql &= "" & ContractForm.KryptonTextBox5.Text
+            sql &= "" & ContractForm.KryptonTextBox6.Text
+            sql &= "" & ContractForm.KryptonTextBox13.Text
+            sql &= "" & ContractForm.KryptonTextBox14.Text
+            sql &= "" & ContractForm.KryptonTextBox15.Text
+            sql &= "" & ContractForm.KryptonTextBox69.Text
+            sql &= "" & ContractForm.KryptonTextBox88.Text
+            sql &= "" & ContractForm.KryptonTextBox91.Text
+            sql &= "" & ContractForm.KryptonTextBox89.Text
+            sql &= "" & ContractForm.KryptonTextBox86.Text
+            sql &= "" & ContractForm.KryptonTextBox85.Text
+            sql &= "" & ContractForm.KryptonTextBox87.Text
+            sql &= "" & ContractForm.KryptonTextBox84.Text
+            sql &= "" & ContractForm.KryptonTextBox83.Text & ""
+            sql &= "" & ReplaceDashesWithSlash(ContractForm.KryptonTextBox57.Text)
             com = New SqlClient.SqlCommand(sql, con)
             sql = com.ExecuteNonQuery
 
 
             con.Close()
 
-            zeefaktur.DefaultConditionValue = ReplaceDashesWithSlash(zeefaktur.KryptonTextBox57.Text)
+            ContractForm.DefaultRate = ReplaceDashesWithSlash(ContractForm.KryptonTextBox57.Text)
 
             InsertLogEntry("")
         Catch ex As Exception
@@ -104,18 +104,18 @@ Partial Module FormDataLoader
         Try
             Dim con As New SqlClient.SqlConnection
             Dim consb As New SqlClient.SqlConnectionStringBuilder
-            consb.DataSource = zeefaktur.DatabaseServer
-            consb.InitialCatalog = zeefaktur.DatabaseName
+            consb.DataSource = ContractForm.ServerName
+            consb.InitialCatalog = ContractForm.DatabaseName
             consb.IntegratedSecurity = False
-            consb.UserID = zeefaktur.DatabaseUser
-            consb.Password = zeefaktur.DatabasePassword
+            consb.UserID = ContractForm.UserName
+            consb.Password = ContractForm.Password
             con.ConnectionString = consb.ConnectionString
             con.Open()
 
             Dim com As SqlClient.SqlCommand
             Dim sql As String
 
-            sql = "" & Date.Now.AddDays(-zeefaktur.lgtg).ToString _
+            sql = "" & Date.Now.AddDays(-ContractForm.LogRetentionDays).ToString _
                 & "" & Date.Now.ToString _
                 & "" & text _
                 & ""
@@ -135,17 +135,17 @@ Partial Module FormDataLoader
 
             Dim con As New SqlClient.SqlConnection
             Dim consb As New SqlClient.SqlConnectionStringBuilder
-            consb.DataSource = zeefaktur.DatabaseServer
-            consb.InitialCatalog = zeefaktur.DatabaseName
+            consb.DataSource = ContractForm.ServerName
+            consb.InitialCatalog = ContractForm.DatabaseName
             consb.IntegratedSecurity = False
-            consb.UserID = zeefaktur.DatabaseUser
-            consb.Password = zeefaktur.DatabasePassword
+            consb.UserID = ContractForm.UserName
+            consb.Password = ContractForm.Password
             con.ConnectionString = consb.ConnectionString
             con.Open()
 
             Dim cmd As SqlClient.SqlCommand
 
-            cmd = New SqlClient.SqlCommand("" & zeefaktur.aktmand & "" & par & "", con)
+            cmd = New SqlClient.SqlCommand("" & ContractForm.aktmand & "" & par & "", con)
             If IsNothing(cmd.ExecuteScalar()) Then
                 FindNumberByKey = -1
             Else
@@ -166,17 +166,17 @@ Partial Module FormDataLoader
 
             Dim con As New SqlClient.SqlConnection
             Dim consb As New SqlClient.SqlConnectionStringBuilder
-            consb.DataSource = zeefaktur.DatabaseServer
-            consb.InitialCatalog = zeefaktur.DatabaseName
+            consb.DataSource = ContractForm.ServerName
+            consb.InitialCatalog = ContractForm.DatabaseName
             consb.IntegratedSecurity = False
-            consb.UserID = zeefaktur.DatabaseUser
-            consb.Password = zeefaktur.DatabasePassword
+            consb.UserID = ContractForm.UserName
+            consb.Password = ContractForm.Password
             con.ConnectionString = consb.ConnectionString
             con.Open()
 
             Dim cmd As SqlClient.SqlCommand
 
-            cmd = New SqlClient.SqlCommand("" & zeefaktur.aktmand & "" & kby, con)
+            cmd = New SqlClient.SqlCommand("" & ContractForm.aktmand & "" & kby, con)
             GetTextByNumber = CType(cmd.ExecuteScalar(), String)
 
             con.Close()
@@ -193,17 +193,17 @@ Partial Module FormDataLoader
 
             Dim con As New SqlClient.SqlConnection
             Dim consb As New SqlClient.SqlConnectionStringBuilder
-            consb.DataSource = zeefaktur.DatabaseServer
-            consb.InitialCatalog = zeefaktur.DatabaseName
+            consb.DataSource = ContractForm.ServerName
+            consb.InitialCatalog = ContractForm.DatabaseName
             consb.IntegratedSecurity = False
-            consb.UserID = zeefaktur.DatabaseUser
-            consb.Password = zeefaktur.DatabasePassword
+            consb.UserID = ContractForm.UserName
+            consb.Password = ContractForm.Password
             con.ConnectionString = consb.ConnectionString
             con.Open()
 
             Dim cmd As SqlClient.SqlCommand
 
-            cmd = New SqlClient.SqlCommand("" & zeefaktur.aktmand & " " & zeefaktur.aktmand & " " & zeefaktur.aktmand & " " & pak, con)
+            cmd = New SqlClient.SqlCommand("" & ContractForm.aktmand & " " & ContractForm.aktmand & " " & ContractForm.aktmand & " " & pak, con)
             GetCompositeText = CType(cmd.ExecuteScalar(), String)
 
             con.Close()

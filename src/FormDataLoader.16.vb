@@ -21,7 +21,7 @@ Partial Module FormDataLoader
         Dim connection As SqlConnection
 
 
-        If My.Forms.zeefaktur.HasUnsavedChanges = True Then
+        If My.Forms.ContractForm.HasPendingChanges = True Then
             If KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.YesNo) = DialogResult.Yes Then
                 proceed = True
             Else
@@ -30,152 +30,152 @@ Partial Module FormDataLoader
         End If
 
         If proceed = True And QueryNextNumber() = 0 Then
-            My.Forms.zeefaktur.kundenpanel.Visible = False
-            My.Forms.zeefaktur.ShowEmptyCustomerView()
+            My.Forms.ContractForm.kundenpanel.Visible = False
+            My.Forms.ContractForm.EnableRibbon()
             proceed = False
         End If
 
         If proceed = True Then
 
             ConfigureMainForm()
-            My.Forms.zeefaktur.kundenbuttonpanel.Visible = True
-            My.Forms.zeefaktur.HasUnsavedChanges = False
-            My.Forms.zeefaktur.kundensuchenbutton.Visible = True
-            My.Forms.zeefaktur.filterbutton.Visible = True
-            My.Forms.zeefaktur.filterdefbutton.Visible = True
-            My.Forms.zeefaktur.KryptonButton11.Visible = True
-            My.Forms.zeefaktur.KryptonButton12.Visible = True
-            My.Forms.zeefaktur.KryptonButton13.Visible = True
-            My.Forms.zeefaktur.KryptonButton14.Visible = True
-            My.Forms.zeefaktur.KryptonButton15.Visible = True
-            My.Forms.zeefaktur.KryptonButton16.Visible = True
-            My.Forms.zeefaktur.KryptonButton17.Visible = True
-            My.Forms.zeefaktur.KryptonButton18.Visible = True
-            My.Forms.zeefaktur.kdstammdatenspeichernbutton.Visible = False
-            My.Forms.zeefaktur.kdnotizenspeichernbutton.Visible = False
-            My.Forms.zeefaktur.kundeneubutton.Values.Text = StringDecoder.Decode("")
-            My.Forms.zeefaktur.kundeneubutton.Values.Image = App.Resources.Resources2.useradd
-            My.Forms.zeefaktur.kundeloeschenbutton.Values.Text = StringDecoder.Decode("")
-            My.Forms.zeefaktur.kundeloeschenbutton.Values.Image = App.Resources.Resources2.userdelete
+            My.Forms.ContractForm.kundenbuttonpanel.Visible = True
+            My.Forms.ContractForm.HasPendingChanges = False
+            My.Forms.ContractForm.kundensuchenbutton.Visible = True
+            My.Forms.ContractForm.filterbutton.Visible = True
+            My.Forms.ContractForm.filterdefbutton.Visible = True
+            My.Forms.ContractForm.KryptonButton11.Visible = True
+            My.Forms.ContractForm.KryptonButton12.Visible = True
+            My.Forms.ContractForm.KryptonButton13.Visible = True
+            My.Forms.ContractForm.KryptonButton14.Visible = True
+            My.Forms.ContractForm.KryptonButton15.Visible = True
+            My.Forms.ContractForm.KryptonButton16.Visible = True
+            My.Forms.ContractForm.KryptonButton17.Visible = True
+            My.Forms.ContractForm.KryptonButton18.Visible = True
+            My.Forms.ContractForm.kdstammdatenspeichernbutton.Visible = False
+            My.Forms.ContractForm.kdnotizenspeichernbutton.Visible = False
+            My.Forms.ContractForm.kundeneubutton.Values.Text = StringDecoder.Decode("")
+            My.Forms.ContractForm.kundeneubutton.Values.Image = App.Resources.Resources2.useradd
+            My.Forms.ContractForm.kundeloeschenbutton.Values.Text = StringDecoder.Decode("")
+            My.Forms.ContractForm.kundeloeschenbutton.Values.Image = App.Resources.Resources2.userdelete
 
-            My.Forms.zeefaktur.ContractNumber = GetTextByNumber(position)
-            My.Forms.zeefaktur.CurrentCustomerIndex = position
+            My.Forms.ContractForm.ContractNumber = GetTextByNumber(position)
+            My.Forms.ContractForm.PositionId = position
 
-            My.Forms.zeefaktur.KryptonButton16.Text = position & StringDecoder.Decode("#ĭȡ") & My.Forms.zeefaktur.CustomerCount
+            My.Forms.ContractForm.KryptonButton16.Text = position & StringDecoder.Decode("#ĭȡ") & My.Forms.ContractForm._savedNumber
 
 
             If position = 1 Then
-                My.Forms.zeefaktur.KryptonButton11.Visible = False
-                My.Forms.zeefaktur.KryptonButton12.Visible = False
+                My.Forms.ContractForm.KryptonButton11.Visible = False
+                My.Forms.ContractForm.KryptonButton12.Visible = False
             Else
-                My.Forms.zeefaktur.KryptonButton11.Visible = True
-                My.Forms.zeefaktur.KryptonButton12.Visible = True
+                My.Forms.ContractForm.KryptonButton11.Visible = True
+                My.Forms.ContractForm.KryptonButton12.Visible = True
             End If
 
-            If position = My.Forms.zeefaktur.CustomerCount Then
-                My.Forms.zeefaktur.KryptonButton13.Visible = False
-                My.Forms.zeefaktur.KryptonButton14.Visible = False
+            If position = My.Forms.ContractForm._savedNumber Then
+                My.Forms.ContractForm.KryptonButton13.Visible = False
+                My.Forms.ContractForm.KryptonButton14.Visible = False
             Else
-                My.Forms.zeefaktur.KryptonButton13.Visible = True
-                My.Forms.zeefaktur.KryptonButton14.Visible = True
+                My.Forms.ContractForm.KryptonButton13.Visible = True
+                My.Forms.ContractForm.KryptonButton14.Visible = True
             End If
 
             Try
-                My.Forms.zeefaktur.IsLoadingComplete = False
+                My.Forms.ContractForm.AutoRefresh = False
                 connection = New SqlConnection
                 builder = New SqlConnectionStringBuilder
-                builder.DataSource = My.Forms.zeefaktur.DatabaseServer
-                builder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+                builder.DataSource = My.Forms.ContractForm.ServerName
+                builder.InitialCatalog = My.Forms.ContractForm.DatabaseName
                 builder.IntegratedSecurity = False
-                builder.UserID = My.Forms.zeefaktur.DatabaseUser
-                builder.Password = My.Forms.zeefaktur.DatabasePassword
+                builder.UserID = My.Forms.ContractForm.UserName
+                builder.Password = My.Forms.ContractForm.Password
                 connection.ConnectionString = builder.ConnectionString
                 connection.Open()
 
-                command = New SqlCommand(StringDecoder.Decode("") & My.Forms.zeefaktur.CustomerFilter & StringDecoder.Decode("") & My.Forms.zeefaktur.CustomerFilter & StringDecoder.Decode("") & My.Forms.zeefaktur.CustomerFilter & StringDecoder.Decode("*Ūɦ̼") & position, connection)
+                command = New SqlCommand(StringDecoder.Decode("") & My.Forms.ContractForm.CustomerFilter & StringDecoder.Decode("") & My.Forms.ContractForm.CustomerFilter & StringDecoder.Decode("") & My.Forms.ContractForm.CustomerFilter & StringDecoder.Decode("*Ūɦ̼") & position, connection)
                 reader = command.ExecuteReader
                 While reader.Read
 
-                    My.Forms.zeefaktur.NotizBox1.Text = reader(StringDecoder.Decode(""))
+                    My.Forms.ContractForm.NotizBox1.Text = reader(StringDecoder.Decode(""))
                     name1 = reader(StringDecoder.Decode("jŢɯͤ"))
                     name2 = reader(StringDecoder.Decode(""))
                     customerNumber = reader(StringDecoder.Decode(""))
                     salutationCode = reader(StringDecoder.Decode(""))
 
-                    My.Forms.zeefaktur.kundenpanel.ValuesPrimary.Heading = StringDecoder.Decode("") & name1 & StringDecoder.Decode(".ġ") & name2 & StringDecoder.Decode("#Ģɚ") & customerNumber & StringDecoder.Decode("\")
-                    My.Forms.zeefaktur.kdnotizenpage.Text = StringDecoder.Decode("")
-                    My.Forms.zeefaktur.kdstammdatenpage.Text = StringDecoder.Decode("")
-                    My.Forms.zeefaktur.KryptonLabel34.Text = customerNumber
-                    My.Forms.zeefaktur.rbox1.Text = name1
-                    My.Forms.zeefaktur.rbox2.Text = name2
-                    My.Forms.zeefaktur.rbox3.Text = reader(StringDecoder.Decode(""))
-                    My.Forms.zeefaktur.rbox4.Text = reader(StringDecoder.Decode("oũɻ"))
-                    My.Forms.zeefaktur.rbox5.Text = reader(StringDecoder.Decode("sŮɻ"))
-                    My.Forms.zeefaktur.rbox6.Text = reader(StringDecoder.Decode("lŰɵ"))
+                    My.Forms.ContractForm.kundenpanel.ValuesPrimary.Heading = StringDecoder.Decode("") & name1 & StringDecoder.Decode(".ġ") & name2 & StringDecoder.Decode("#Ģɚ") & customerNumber & StringDecoder.Decode("\")
+                    My.Forms.ContractForm.kdnotizenpage.Text = StringDecoder.Decode("")
+                    My.Forms.ContractForm.kdstammdatenpage.Text = StringDecoder.Decode("")
+                    My.Forms.ContractForm.KryptonLabel34.Text = customerNumber
+                    My.Forms.ContractForm.rbox1.Text = name1
+                    My.Forms.ContractForm.rbox2.Text = name2
+                    My.Forms.ContractForm.rbox3.Text = reader(StringDecoder.Decode(""))
+                    My.Forms.ContractForm.rbox4.Text = reader(StringDecoder.Decode("oũɻ"))
+                    My.Forms.ContractForm.rbox5.Text = reader(StringDecoder.Decode("sŮɻ"))
+                    My.Forms.ContractForm.rbox6.Text = reader(StringDecoder.Decode("lŰɵ"))
 
                     If salutationCode = StringDecoder.Decode("L") Then
-                        My.Forms.zeefaktur.raanredebox.SelectedItem = StringDecoder.Decode("LŦɰͳ")
+                        My.Forms.ContractForm.raanredebox.SelectedItem = StringDecoder.Decode("LŦɰͳ")
                     End If
                     If salutationCode = StringDecoder.Decode("V") Then
-                        My.Forms.zeefaktur.raanredebox.SelectedItem = StringDecoder.Decode("Bűɣʹ")
+                        My.Forms.ContractForm.raanredebox.SelectedItem = StringDecoder.Decode("Bűɣʹ")
                     End If
                     If salutationCode = StringDecoder.Decode("[") Then
-                        My.Forms.zeefaktur.raanredebox.SelectedItem = StringDecoder.Decode("")
+                        My.Forms.ContractForm.raanredebox.SelectedItem = StringDecoder.Decode("")
                     End If
                     If salutationCode = StringDecoder.Decode("@") Then
-                        My.Forms.zeefaktur.raanredebox.SelectedItem = StringDecoder.Decode("")
+                        My.Forms.ContractForm.raanredebox.SelectedItem = StringDecoder.Decode("")
                     End If
                     If salutationCode = StringDecoder.Decode("G") Then
-                        My.Forms.zeefaktur.raanredebox.SelectedItem = StringDecoder.Decode("CŭɱͯѠ")
+                        My.Forms.ContractForm.raanredebox.SelectedItem = StringDecoder.Decode("CŭɱͯѠ")
                     End If
                     If salutationCode = StringDecoder.Decode("W") Then
-                        My.Forms.zeefaktur.raanredebox.SelectedItem = StringDecoder.Decode("")
+                        My.Forms.ContractForm.raanredebox.SelectedItem = StringDecoder.Decode("")
                     End If
 
 
                     If reader(StringDecoder.Decode("důɷͫѷ")) = StringDecoder.Decode("Pűɷͤ") Then
-                        My.Forms.zeefaktur.aktivbox.Checked = True
+                        My.Forms.ContractForm.ActiveCheckBox.Checked = True
                     Else
-                        My.Forms.zeefaktur.aktivbox.Checked = False
+                        My.Forms.ContractForm.ActiveCheckBox.Checked = False
                     End If
-                    My.Forms.zeefaktur.bbox1.Text = reader(StringDecoder.Decode("hŶɮ"))
-                    My.Forms.zeefaktur.bbox2.Text = reader(StringDecoder.Decode("aŮɻ"))
-                    My.Forms.zeefaktur.bbox3.Text = reader(StringDecoder.Decode("fŢɬͪ"))
-                    My.Forms.zeefaktur.bbox4.Text = reader(StringDecoder.Decode(""))
-                    My.Forms.zeefaktur.kbox1.Text = reader(StringDecoder.Decode("pŦɮ̰"))
-                    My.Forms.zeefaktur.kbox2.Text = reader(StringDecoder.Decode("pŦɮ̳"))
-                    My.Forms.zeefaktur.kbox3.Text = reader(StringDecoder.Decode("pŦɮ̲"))
-                    My.Forms.zeefaktur.kbox4.Text = reader(StringDecoder.Decode("eţɹ"))
-                    My.Forms.zeefaktur.kbox5.Text = reader(StringDecoder.Decode("`ũɢͫѭ"))
+                    My.Forms.ContractForm.bbox1.Text = reader(StringDecoder.Decode("hŶɮ"))
+                    My.Forms.ContractForm.bbox2.Text = reader(StringDecoder.Decode("aŮɻ"))
+                    My.Forms.ContractForm.bbox3.Text = reader(StringDecoder.Decode("fŢɬͪ"))
+                    My.Forms.ContractForm.bbox4.Text = reader(StringDecoder.Decode(""))
+                    My.Forms.ContractForm.KeyValueBox1.Text = reader(StringDecoder.Decode("pŦɮ̰"))
+                    My.Forms.ContractForm.KeyValueBox2.Text = reader(StringDecoder.Decode("pŦɮ̳"))
+                    My.Forms.ContractForm.KeyValueBox3.Text = reader(StringDecoder.Decode("pŦɮ̲"))
+                    My.Forms.ContractForm.KeyValueBox4.Text = reader(StringDecoder.Decode("eţɹ"))
+                    My.Forms.ContractForm.KeyValueBox5.Text = reader(StringDecoder.Decode("`ũɢͫѭ"))
 
-                    If My.Forms.zeefaktur.kbox5.Text = StringDecoder.Decode("") Then
-                        My.Forms.zeefaktur.KryptonButton104.Visible = False
+                    If My.Forms.ContractForm.KeyValueBox5.Text = StringDecoder.Decode("") Then
+                        My.Forms.ContractForm.KryptonButton104.Visible = False
                     Else
-                        My.Forms.zeefaktur.KryptonButton104.Visible = True
-                    End If
-
-                    My.Forms.zeefaktur.kbox6.Text = reader(StringDecoder.Decode("tŧɣ"))
-
-                    If My.Forms.zeefaktur.kbox6.Text = StringDecoder.Decode("") Then
-                        My.Forms.zeefaktur.KryptonButton105.Visible = False
-                    Else
-                        My.Forms.zeefaktur.KryptonButton105.Visible = True
+                        My.Forms.ContractForm.KryptonButton104.Visible = True
                     End If
 
-                    My.Forms.zeefaktur.KryptonLabel74.Text = CDate(reader(StringDecoder.Decode(""))).Date.ToString.Substring(0, 10)
-                    My.Forms.zeefaktur.KryptonLabel75.Text = CDate(reader(StringDecoder.Decode(""))).Date.ToString.Substring(0, 10)
+                    My.Forms.ContractForm.KeyValueBox6.Text = reader(StringDecoder.Decode("tŧɣ"))
+
+                    If My.Forms.ContractForm.KeyValueBox6.Text = StringDecoder.Decode("") Then
+                        My.Forms.ContractForm.KryptonButton105.Visible = False
+                    Else
+                        My.Forms.ContractForm.KryptonButton105.Visible = True
+                    End If
+
+                    My.Forms.ContractForm.KryptonLabel74.Text = CDate(reader(StringDecoder.Decode(""))).Date.ToString.Substring(0, 10)
+                    My.Forms.ContractForm.KryptonLabel75.Text = CDate(reader(StringDecoder.Decode(""))).Date.ToString.Substring(0, 10)
 
 
                     If reader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
-                        My.Forms.zeefaktur.gesperrtbox.Checked = True
+                        My.Forms.ContractForm.gesperrtbox.Checked = True
                     Else
-                        My.Forms.zeefaktur.gesperrtbox.Checked = False
+                        My.Forms.ContractForm.gesperrtbox.Checked = False
                     End If
 
                     If reader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
-                        My.Forms.zeefaktur.spezialkundenbox.Checked = True
+                        My.Forms.ContractForm.spezialkundenbox.Checked = True
                     Else
-                        My.Forms.zeefaktur.spezialkundenbox.Checked = False
+                        My.Forms.ContractForm.spezialkundenbox.Checked = False
                     End If
 
                     contractId = reader(StringDecoder.Decode(""))
@@ -184,83 +184,83 @@ Partial Module FormDataLoader
                 reader.Close()
 
                 command = New SqlCommand(StringDecoder.Decode("") & contractId.ToString, connection)
-                My.Forms.zeefaktur.zuordnungsBox.SelectedItem = command.ExecuteScalar
+                My.Forms.ContractForm.zuordnungsBox.SelectedItem = command.ExecuteScalar
 
 
-                My.Forms.zeefaktur.CurrentInvoice = New InvoiceRecord
-                command = New SqlCommand(StringDecoder.Decode("") & My.Forms.zeefaktur.ContractNumber & StringDecoder.Decode(""), connection)
+                My.Forms.ContractForm.CurrentRecord = New InvoiceRecord
+                command = New SqlCommand(StringDecoder.Decode("") & My.Forms.ContractForm.ContractNumber & StringDecoder.Decode(""), connection)
                 reader = command.ExecuteReader
 
                 While reader.Read
 
-                    previousRecord = My.Forms.zeefaktur.CurrentInvoice
-                    My.Forms.zeefaktur.CurrentInvoice = New InvoiceRecord
-                    previousRecord.Next = My.Forms.zeefaktur.CurrentInvoice
-                    My.Forms.zeefaktur.CurrentInvoice.Previous = previousRecord
+                    previousRecord = My.Forms.ContractForm.CurrentRecord
+                    My.Forms.ContractForm.CurrentRecord = New InvoiceRecord
+                    previousRecord.Next = My.Forms.ContractForm.CurrentRecord
+                    My.Forms.ContractForm.CurrentRecord.Previous = previousRecord
 
-                    My.Forms.zeefaktur.CurrentInvoice.Notes = reader(StringDecoder.Decode(""))
-                    My.Forms.zeefaktur.CurrentInvoice.CustomerName = reader(StringDecoder.Decode("jŢɯͤ"))
-                    My.Forms.zeefaktur.CurrentInvoice.Reference = reader(StringDecoder.Decode(""))
-                    My.Forms.zeefaktur.CurrentInvoice.Street = reader(StringDecoder.Decode(""))
-                    My.Forms.zeefaktur.CurrentInvoice.PostalCode = reader(StringDecoder.Decode("oũɻ"))
-                    My.Forms.zeefaktur.CurrentInvoice.City = reader(StringDecoder.Decode("sŮɻ"))
-                    My.Forms.zeefaktur.CurrentInvoice.Country = reader(StringDecoder.Decode("lŰɵ"))
-                    My.Forms.zeefaktur.CurrentInvoice.Year = reader(StringDecoder.Decode("lų"))
-                    My.Forms.zeefaktur.CurrentInvoice.Number = reader(StringDecoder.Decode("kť"))
+                    My.Forms.ContractForm.CurrentRecord.Notes = reader(StringDecoder.Decode(""))
+                    My.Forms.ContractForm.CurrentRecord.CustomerName = reader(StringDecoder.Decode("jŢɯͤ"))
+                    My.Forms.ContractForm.CurrentRecord.Reference = reader(StringDecoder.Decode(""))
+                    My.Forms.ContractForm.CurrentRecord.Street = reader(StringDecoder.Decode(""))
+                    My.Forms.ContractForm.CurrentRecord.PostalCode = reader(StringDecoder.Decode("oũɻ"))
+                    My.Forms.ContractForm.CurrentRecord.City = reader(StringDecoder.Decode("sŮɻ"))
+                    My.Forms.ContractForm.CurrentRecord.Country = reader(StringDecoder.Decode("lŰɵ"))
+                    My.Forms.ContractForm.CurrentRecord.Year = reader(StringDecoder.Decode("lų"))
+                    My.Forms.ContractForm.CurrentRecord.Number = reader(StringDecoder.Decode("kť"))
 
                 End While
                 reader.Close()
 
-                While Not IsNothing(My.Forms.zeefaktur.CurrentInvoice.Previous.Previous)
-                    My.Forms.zeefaktur.CurrentInvoice = My.Forms.zeefaktur.CurrentInvoice.Previous
+                While Not IsNothing(My.Forms.ContractForm.CurrentRecord.Previous.Previous)
+                    My.Forms.ContractForm.CurrentRecord = My.Forms.ContractForm.CurrentRecord.Previous
                 End While
 
-                My.Forms.zeefaktur.CurrentInvoice.Previous.Dispose()
-                My.Forms.zeefaktur.CurrentInvoice.Previous = Nothing
+                My.Forms.ContractForm.CurrentRecord.Previous.Dispose()
+                My.Forms.ContractForm.CurrentRecord.Previous = Nothing
 
                 RefreshFormFields()
 
                 LoadContractRows()
 
-                FillInvoiceGrid(ExecuteLongQuery(My.Forms.zeefaktur.ContractNumber))
+                FillInvoiceGrid(ExecuteLongQuery(My.Forms.ContractForm.ContractNumber))
 
                 sql = StringDecoder.Decode("")
-                sql &= StringDecoder.Decode("") & My.Forms.zeefaktur.KryptonLabel34.Text & StringDecoder.Decode("%ġ")
+                sql &= StringDecoder.Decode("") & My.Forms.ContractForm.KryptonLabel34.Text & StringDecoder.Decode("%ġ")
 
                 sql &= StringDecoder.Decode("")
 
                 command = New SqlCommand(sql, connection)
                 If IsDBNull(command.ExecuteScalar) Then
-                    My.Forms.zeefaktur.moralgroup.Visible = False
+                    My.Forms.ContractForm.moralgroup.Visible = False
                 Else
-                    My.Forms.zeefaktur.moralgroup.Visible = True
+                    My.Forms.ContractForm.moralgroup.Visible = True
 
                     rating = Math.Round(command.ExecuteScalar, 1)
-                    My.Forms.zeefaktur.morallab.Text = StringDecoder.Decode("") & FormatFixedLengthCode(rating, 3L, 1L)
+                    My.Forms.ContractForm.morallab.Text = StringDecoder.Decode("") & FormatFixedLengthCode(rating, 3L, 1L)
                     If rating > 5 Then
                         rating = 5
                     End If
-                    My.Forms.zeefaktur.moralbar.Value = rating * 10
+                    My.Forms.ContractForm.moralbar.Value = rating * 10
 
                     Select Case rating
                         Case Is < 1
-                            My.Forms.zeefaktur.moralbar.ForeColor = Color.Red
+                            My.Forms.ContractForm.moralbar.ForeColor = Color.Red
                         Case Is < 2
-                            My.Forms.zeefaktur.moralbar.ForeColor = Color.Orange
+                            My.Forms.ContractForm.moralbar.ForeColor = Color.Orange
                         Case Is < 3
-                            My.Forms.zeefaktur.moralbar.ForeColor = Color.Yellow
+                            My.Forms.ContractForm.moralbar.ForeColor = Color.Yellow
                         Case Is < 4
-                            My.Forms.zeefaktur.moralbar.ForeColor = Color.DarkKhaki
+                            My.Forms.ContractForm.moralbar.ForeColor = Color.DarkKhaki
                         Case Else
-                            My.Forms.zeefaktur.moralbar.ForeColor = Color.Lime
+                            My.Forms.ContractForm.moralbar.ForeColor = Color.Lime
                     End Select
 
-                    My.Forms.zeefaktur.moralbar.Visible = True
+                    My.Forms.ContractForm.moralbar.Visible = True
                 End If
 
                 'moral auslesen
 
-                My.Forms.zeefaktur.IsLoadingComplete = True
+                My.Forms.ContractForm.AutoRefresh = True
                 connection.Close()
 
 
@@ -268,8 +268,8 @@ Partial Module FormDataLoader
                 ReportError(ex)
             End Try
 
-            My.Forms.zeefaktur.kdstammdatenspeichernbutton.Visible = False
-            My.Forms.zeefaktur.kdnotizenspeichernbutton.Visible = False
+            My.Forms.ContractForm.kdstammdatenspeichernbutton.Visible = False
+            My.Forms.ContractForm.kdnotizenspeichernbutton.Visible = False
 
         End If
 

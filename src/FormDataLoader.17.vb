@@ -7,7 +7,7 @@ Partial Module FormDataLoader
 
         Dim highestYear As Long = 0
 
-        Dim record = My.Forms.zeefaktur.CurrentRecord
+        Dim record = My.Forms.ContractForm.CurrentRecord
 
         Do While Not IsNothing(record.Previous)
             record = record.Previous
@@ -18,56 +18,56 @@ Partial Module FormDataLoader
             If (highestYear < record.Year) Then highestYear = record.Year
         Loop
 
-        My.Forms.zeefaktur.KryptonLabel90.Text = My.Forms.zeefaktur.CurrentRecord.Year.ToString + StringDecoder.Decode("#ĭȡ") & highestYear
+        My.Forms.ContractForm.KryptonLabel90.Text = My.Forms.ContractForm.CurrentRecord.Year.ToString + StringDecoder.Decode("#ĭȡ") & highestYear
 
-        If (My.Forms.zeefaktur.CurrentRecord.Notes = StringDecoder.Decode("L")) Then
-            My.Forms.zeefaktur.laanredeBox.SelectedItem = StringDecoder.Decode("LŦɰͳ")
+        If (My.Forms.ContractForm.CurrentRecord.Notes = StringDecoder.Decode("L")) Then
+            My.Forms.ContractForm.laanredeBox.SelectedItem = StringDecoder.Decode("LŦɰͳ")
         End If
-        If (My.Forms.zeefaktur.CurrentRecord.Notes = StringDecoder.Decode("V")) Then
-            My.Forms.zeefaktur.laanredeBox.SelectedItem = StringDecoder.Decode("Bűɣʹ")
+        If (My.Forms.ContractForm.CurrentRecord.Notes = StringDecoder.Decode("V")) Then
+            My.Forms.ContractForm.laanredeBox.SelectedItem = StringDecoder.Decode("Bűɣʹ")
         End If
-        If (My.Forms.zeefaktur.CurrentRecord.Notes = StringDecoder.Decode("[")) Then
-            My.Forms.zeefaktur.laanredeBox.SelectedItem = StringDecoder.Decode("")
+        If (My.Forms.ContractForm.CurrentRecord.Notes = StringDecoder.Decode("[")) Then
+            My.Forms.ContractForm.laanredeBox.SelectedItem = StringDecoder.Decode("")
         End If
-        If (My.Forms.zeefaktur.CurrentRecord.Notes = StringDecoder.Decode("@")) Then
-            My.Forms.zeefaktur.laanredeBox.SelectedItem = StringDecoder.Decode("")
+        If (My.Forms.ContractForm.CurrentRecord.Notes = StringDecoder.Decode("@")) Then
+            My.Forms.ContractForm.laanredeBox.SelectedItem = StringDecoder.Decode("")
         End If
-        If (My.Forms.zeefaktur.CurrentRecord.Notes = StringDecoder.Decode("G")) Then
-            My.Forms.zeefaktur.laanredeBox.SelectedItem = StringDecoder.Decode("CŭɱͯѠ")
+        If (My.Forms.ContractForm.CurrentRecord.Notes = StringDecoder.Decode("G")) Then
+            My.Forms.ContractForm.laanredeBox.SelectedItem = StringDecoder.Decode("CŭɱͯѠ")
         End If
-        If (My.Forms.zeefaktur.CurrentRecord.Notes = StringDecoder.Decode("W")) Then
-            My.Forms.zeefaktur.laanredeBox.SelectedItem = StringDecoder.Decode("")
+        If (My.Forms.ContractForm.CurrentRecord.Notes = StringDecoder.Decode("W")) Then
+            My.Forms.ContractForm.laanredeBox.SelectedItem = StringDecoder.Decode("")
         End If
 
-        My.Forms.zeefaktur.lbox1.Text = My.Forms.zeefaktur.CurrentRecord.CustomerName
-        My.Forms.zeefaktur.lbox2.Text = My.Forms.zeefaktur.CurrentRecord.Reference
-        My.Forms.zeefaktur.lbox3.Text = My.Forms.zeefaktur.CurrentRecord.Street
-        My.Forms.zeefaktur.lbox4.Text = My.Forms.zeefaktur.CurrentRecord.PostalCode
-        My.Forms.zeefaktur.lbox5.Text = My.Forms.zeefaktur.CurrentRecord.City
-        My.Forms.zeefaktur.lbox6.Text = My.Forms.zeefaktur.CurrentRecord.Country
+        My.Forms.ContractForm.lbox1.Text = My.Forms.ContractForm.CurrentRecord.CustomerName
+        My.Forms.ContractForm.lbox2.Text = My.Forms.ContractForm.CurrentRecord.Reference
+        My.Forms.ContractForm.lbox3.Text = My.Forms.ContractForm.CurrentRecord.Street
+        My.Forms.ContractForm.lbox4.Text = My.Forms.ContractForm.CurrentRecord.PostalCode
+        My.Forms.ContractForm.lbox5.Text = My.Forms.ContractForm.CurrentRecord.City
+        My.Forms.ContractForm.lbox6.Text = My.Forms.ContractForm.CurrentRecord.Country
 
-        If (My.Forms.zeefaktur.CurrentRecord.Year = 1) Then
-            My.Forms.zeefaktur.hauptlaButton.Values.Image = My.Resources.Resources2.hauptlieferadresse_ja
+        If (My.Forms.ContractForm.CurrentRecord.Year = 1) Then
+            My.Forms.ContractForm.hauptlaButton.Values.Image = App.Resources.Resources2.hauptlieferadresse_ja
         Else
-            My.Forms.zeefaktur.hauptlaButton.Values.Image = My.Resources.Resources2.hauptlieferadresse_nein
+            My.Forms.ContractForm.hauptlaButton.Values.Image = App.Resources.Resources2.hauptlieferadresse_nein
         End If
 
-        If (IsNothing(My.Forms.zeefaktur.CurrentRecord.Previous)) Then
-            My.Forms.zeefaktur.KryptonButton24.Visible = False
+        If (IsNothing(My.Forms.ContractForm.CurrentRecord.Previous)) Then
+            My.Forms.ContractForm.KryptonButton24.Visible = False
         Else
-            My.Forms.zeefaktur.KryptonButton24.Visible = True
+            My.Forms.ContractForm.KryptonButton24.Visible = True
         End If
-        If (IsNothing(My.Forms.zeefaktur.CurrentRecord.[Next])) Then
-            My.Forms.zeefaktur.KryptonButton25.Visible = False
+        If (IsNothing(My.Forms.ContractForm.CurrentRecord.[Next])) Then
+            My.Forms.ContractForm.KryptonButton25.Visible = False
         Else
-            My.Forms.zeefaktur.KryptonButton25.Visible = True
+            My.Forms.ContractForm.KryptonButton25.Visible = True
         End If
         ResetSearchBox()
     End Sub
 
     Public Sub ResetSearchBox()
-        My.Forms.zeefaktur.TextBox1.Text = StringDecoder.Decode("")
-        My.Forms.zeefaktur.TextBox1.Focus()
+        My.Forms.ContractForm.TextBox1.Text = StringDecoder.Decode("")
+        My.Forms.ContractForm.TextBox1.Focus()
         Application.DoEvents()
     End Sub
 
@@ -80,11 +80,11 @@ Partial Module FormDataLoader
 
             Dim connection As New SqlClient.SqlConnection
             Dim builder As New SqlClient.SqlConnectionStringBuilder
-            builder.DataSource = My.Forms.zeefaktur.DatabaseServer
-            builder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            builder.DataSource = My.Forms.ContractForm.ServerName
+            builder.InitialCatalog = My.Forms.ContractForm.DatabaseName
             builder.IntegratedSecurity = False
-            builder.UserID = My.Forms.zeefaktur.DatabaseUser
-            builder.Password = My.Forms.zeefaktur.DatabasePassword
+            builder.UserID = My.Forms.ContractForm.UserName
+            builder.Password = My.Forms.ContractForm.Password
             connection.ConnectionString = builder.ConnectionString
             connection.Open()
 
@@ -148,11 +148,11 @@ Partial Module FormDataLoader
 
             Dim connection As New SqlClient.SqlConnection
             Dim builder As New SqlClient.SqlConnectionStringBuilder
-            builder.DataSource = My.Forms.zeefaktur.DatabaseServer
-            builder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            builder.DataSource = My.Forms.ContractForm.ServerName
+            builder.InitialCatalog = My.Forms.ContractForm.DatabaseName
             builder.IntegratedSecurity = False
-            builder.UserID = My.Forms.zeefaktur.DatabaseUser
-            builder.Password = My.Forms.zeefaktur.DatabasePassword
+            builder.UserID = My.Forms.ContractForm.UserName
+            builder.Password = My.Forms.ContractForm.Password
             connection.ConnectionString = builder.ConnectionString
             connection.Open()
 
@@ -175,11 +175,11 @@ Partial Module FormDataLoader
 
             Dim connection As New SqlClient.SqlConnection
             Dim builder As New SqlClient.SqlConnectionStringBuilder
-            builder.DataSource = My.Forms.zeefaktur.DatabaseServer
-            builder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            builder.DataSource = My.Forms.ContractForm.ServerName
+            builder.InitialCatalog = My.Forms.ContractForm.DatabaseName
             builder.IntegratedSecurity = False
-            builder.UserID = My.Forms.zeefaktur.DatabaseUser
-            builder.Password = My.Forms.zeefaktur.DatabasePassword
+            builder.UserID = My.Forms.ContractForm.UserName
+            builder.Password = My.Forms.ContractForm.Password
             connection.ConnectionString = builder.ConnectionString
             connection.Open()
 
@@ -187,12 +187,12 @@ Partial Module FormDataLoader
             Dim prefix As String
 
             Try
-                command = New SqlClient.SqlCommand(StringDecoder.Decode("") & My.Forms.zeefaktur.RecordNumber, connection)
+                command = New SqlClient.SqlCommand(StringDecoder.Decode("") & My.Forms.ContractForm.RecordNumber, connection)
                 prefix = command.ExecuteNonQuery
             Catch ex As Exception
             End Try
 
-            command = New SqlClient.SqlCommand(StringDecoder.Decode("") & My.Forms.zeefaktur.RecordNumber & StringDecoder.Decode(""), connection)
+            command = New SqlClient.SqlCommand(StringDecoder.Decode("") & My.Forms.ContractForm.RecordNumber & StringDecoder.Decode(""), connection)
             Dim reader As SqlClient.SqlDataReader = command.ExecuteReader
             Do While reader.Read
                 sql += reader(StringDecoder.Decode(""))
@@ -202,15 +202,15 @@ Partial Module FormDataLoader
             Loop
             reader.Close()
 
-            prefix = StringDecoder.Decode("") & My.Forms.zeefaktur.RecordNumber & StringDecoder.Decode("!")
+            prefix = StringDecoder.Decode("") & My.Forms.ContractForm.RecordNumber & StringDecoder.Decode("!")
 
-            If (My.Forms.zeefaktur.CopyFromExisting) Then
+            If (My.Forms.ContractForm.CopyFromExisting) Then
                 sql = prefix + sql.Substring(8, sql.Length - 8)
             Else
                 sql = prefix + StringDecoder.Decode("")
             End If
 
-            Select Case My.Forms.zeefaktur.TermOption
+            Select Case My.Forms.ContractForm.Interval
                 Case 1
                     sql += StringDecoder.Decode("")
                 Case 2
@@ -224,13 +224,13 @@ Partial Module FormDataLoader
 
             LoadFormLists()
 
-            command = New SqlClient.SqlCommand(StringDecoder.Decode("") & My.Forms.zeefaktur.RecordNumber & StringDecoder.Decode("") & My.Forms.zeefaktur.ContractNumber & StringDecoder.Decode("&"), connection)
+            command = New SqlClient.SqlCommand(StringDecoder.Decode("") & My.Forms.ContractForm.RecordNumber & StringDecoder.Decode("") & My.Forms.ContractForm.ContractNumber & StringDecoder.Decode("&"), connection)
             If (command.ExecuteScalar = 0) Then
                 If (QueryNextNumber() > 0) Then
                     ShowCustomerInvoices(1)
                 End If
             Else
-                command = New SqlClient.SqlCommand(StringDecoder.Decode("") & My.Forms.zeefaktur.RecordNumber & StringDecoder.Decode("") & My.Forms.zeefaktur.ContractNumber & StringDecoder.Decode("&"), connection)
+                command = New SqlClient.SqlCommand(StringDecoder.Decode("") & My.Forms.ContractForm.RecordNumber & StringDecoder.Decode("") & My.Forms.ContractForm.ContractNumber & StringDecoder.Decode("&"), connection)
                 ShowCustomerInvoices(command.ExecuteScalar)
             End If
 
@@ -246,20 +246,20 @@ Partial Module FormDataLoader
 
             Dim connection As New SqlClient.SqlConnection
             Dim builder As New SqlClient.SqlConnectionStringBuilder
-            builder.DataSource = My.Forms.zeefaktur.DatabaseServer
-            builder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            builder.DataSource = My.Forms.ContractForm.ServerName
+            builder.InitialCatalog = My.Forms.ContractForm.DatabaseName
             builder.IntegratedSecurity = False
-            builder.UserID = My.Forms.zeefaktur.DatabaseUser
-            builder.Password = My.Forms.zeefaktur.DatabasePassword
+            builder.UserID = My.Forms.ContractForm.UserName
+            builder.Password = My.Forms.ContractForm.Password
             connection.ConnectionString = builder.ConnectionString
             connection.Open()
 
             Dim command As SqlClient.SqlCommand
             Dim affected As String
-            command = New SqlClient.SqlCommand(StringDecoder.Decode("") & My.Forms.zeefaktur.RecordNumber, connection)
+            command = New SqlClient.SqlCommand(StringDecoder.Decode("") & My.Forms.ContractForm.RecordNumber, connection)
             affected = command.ExecuteNonQuery
 
-            command = New SqlClient.SqlCommand(StringDecoder.Decode("") & My.Forms.zeefaktur.RecordNumber & StringDecoder.Decode("-") & My.Forms.zeefaktur.TermOption & StringDecoder.Decode("("), connection)
+            command = New SqlClient.SqlCommand(StringDecoder.Decode("") & My.Forms.ContractForm.RecordNumber & StringDecoder.Decode("-") & My.Forms.ContractForm.Interval & StringDecoder.Decode("("), connection)
             affected = command.ExecuteNonQuery
 
             connection.Close()

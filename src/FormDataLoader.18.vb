@@ -8,15 +8,15 @@ Partial Module FormDataLoader
             Dim verbindung As New SqlClient.SqlConnection
             Dim verbindungstring As New SqlClient.SqlConnectionStringBuilder
             Dim ender As Long = 0
-            verbindungstring.DataSource = zeeFaktur.DatabaseServer
-            verbindungstring.InitialCatalog = zeeFaktur.DatabaseName
+            verbindungstring.DataSource = ContractForm.ServerName
+            verbindungstring.InitialCatalog = ContractForm.DatabaseName
             verbindungstring.IntegratedSecurity = False
-            verbindungstring.UserID = zeeFaktur.DatabaseUser
-            verbindungstring.Password = zeeFaktur.DatabasePassword
+            verbindungstring.UserID = ContractForm.UserName
+            verbindungstring.Password = ContractForm.Password
             verbindung.ConnectionString = verbindungstring.ConnectionString
             verbindung.Open()
 
-            Dim sql_befehleins As New SqlClient.SqlCommand(StringDecoder.Decode("œĂɇό҆՘ۊފब") + zeeFaktur.ContractNumber + StringDecoder.Decode("&"), verbindung)
+            Dim sql_befehleins As New SqlClient.SqlCommand(StringDecoder.Decode("œĂɇό҆՘ۊފब") + ContractForm.ContractNumber + StringDecoder.Decode("&"), verbindung)
             zweitenummer = sql_befehleins.ExecuteScalar
 
             Dim sql_befehlezwei As New SqlClient.SqlCommand(StringDecoder.Decode("œĂɇό҆՘ۊފब") & zweitenummer, verbindung)
@@ -95,22 +95,22 @@ Partial Module FormDataLoader
         Try
             Dim verbindung As New SqlClient.SqlConnection
             Dim verbindungstring As New SqlClient.SqlConnectionStringBuilder()
-            verbindungstring.DataSource = zeeFaktur.DatabaseServer
-            verbindungstring.InitialCatalog = zeeFaktur.DatabaseName
+            verbindungstring.DataSource = ContractForm.ServerName
+            verbindungstring.InitialCatalog = ContractForm.DatabaseName
             verbindungstring.IntegratedSecurity = False
-            verbindungstring.UserID = zeeFaktur.DatabaseUser
-            verbindungstring.Password = zeeFaktur.DatabasePassword
+            verbindungstring.UserID = ContractForm.UserName
+            verbindungstring.Password = ContractForm.Password
             verbindung.ConnectionString = verbindungstring.ConnectionString
             verbindung.Open()
 
-            Dim vsl_befehlla As New SqlClient.SqlCommand(StringDecoder.Decode("œĂɇό҆՘ۊފब") + zeeFaktur.ContractNumber + StringDecoder.Decode("&"), verbindung)
+            Dim vsl_befehlla As New SqlClient.SqlCommand(StringDecoder.Decode("œĂɇό҆՘ۊފब") + ContractForm.ContractNumber + StringDecoder.Decode("&"), verbindung)
             Dim kundennummers As Integer = vsl_befehlla.ExecuteScalar
-            Dim meldara_befehlzwei As New SqlClient.SqlCommand(StringDecoder.Decode("ųÇɑ˜ΓΘ҈Ր؏ܚފबपअদть୩கರාྭྦྷྊྚ࿅ၻᄾᙕឆ᠔ᠴᡠ᤟ᤘᤚᤝᤖ᥋ᥝ᥾᦭ᨾᰵ℻Ⅹ") + SqlText(zeeFaktur.NotizBox1.Text) + StringDecoder.Decode("΅") & kundennummers, verbindung)
+            Dim meldara_befehlzwei As New SqlClient.SqlCommand(StringDecoder.Decode("ųÇɑ˜ΓΘ҈Ր؏ܚފबपअদть୩கರාྭྦྷྊྚ࿅ၻᄾᙕឆ᠔ᠴᡠ᤟ᤘᤚᤝᤖ᥋ᥝ᥾᦭ᨾᰵ℻Ⅹ") + SqlText(ContractForm.NotizBox1.Text) + StringDecoder.Decode("΅") & kundennummers, verbindung)
             Dim rückgabe As String = meldara_befehlzwei.ExecuteNonQuery
-            zeeFaktur.kdnotizenpage.Text = StringDecoder.Decode("")
-            zeeFaktur.kdnotizenspeichernbutton.Visible = False
+            ContractForm.kdnotizenpage.Text = StringDecoder.Decode("")
+            ContractForm.kdnotizenspeichernbutton.Visible = False
             verbindung.Close()
-            InsertLogEntry(StringDecoder.Decode("ÓÎÉÊÅÏÌÄÅÒÔÅ ÎÏÔÉÚ") + zeeFaktur.KryptonLabel34.Text)
+            InsertLogEntry(StringDecoder.Decode("ÓÎÉÊÅÏÌÄÅÒÔÅ ÎÏÔÉÚ") + ContractForm.KryptonLabel34.Text)
         Catch ex As Exception
             ReportError(ex)
         End Try
@@ -127,20 +127,20 @@ Partial Module FormDataLoader
             Dim verbstring As New SqlClient.SqlConnectionStringBuilder
             quelle = New SqlClient.SqlConnection
             ziel = New SqlClient.SqlConnection
-            verbstring.DataSource = zeeFaktur.DatabaseServer
-            verbstring.InitialCatalog = zeeFaktur.DatabaseName
+            verbstring.DataSource = ContractForm.ServerName
+            verbstring.InitialCatalog = ContractForm.DatabaseName
             verbstring.IntegratedSecurity = False
-            verbstring.UserID = zeeFaktur.DatabaseUser
-            verbstring.Password = zeeFaktur.DatabasePassword
+            verbstring.UserID = ContractForm.UserName
+            verbstring.Password = ContractForm.Password
             quelle.ConnectionString = verbstring.ConnectionString
             quelle.Open()
             ziel.ConnectionString = verbstring.ConnectionString
             ziel.Open()
 
-            Dim sql_befehl1 As New SqlClient.SqlCommand(StringDecoder.Decode("œĂɇό҆՘ۊފब") + zeeFaktur.ContractNumber + StringDecoder.Decode("&"), quelle)
+            Dim sql_befehl1 As New SqlClient.SqlCommand(StringDecoder.Decode("œĂɇό҆՘ۊފब") + ContractForm.ContractNumber + StringDecoder.Decode("&"), quelle)
             ku = sql_befehl1.ExecuteScalar
 
-            Dim sql_befehl2 As New SqlClient.SqlCommand(StringDecoder.Decode("œĂώґতਢࠐႎᄔᆥᝢឣᠥᤱᨾ℻") + zeeFaktur.CurrentInvoiceNumber.ToString, quelle)
+            Dim sql_befehl2 As New SqlClient.SqlCommand(StringDecoder.Decode("œĂώґতਢࠐႎᄔᆥᝢឣᠥᤱᨾ℻") + ContractForm.CurrentInvoiceNumber.ToString, quelle)
             Table = sql_befehl2.ExecuteNonQuery
 
             Dim sql_befehl3 As New SqlClient.SqlCommand(StringDecoder.Decode("œĂκԕভয়ೣᛒᡢ⋣⏥⑰ⓣ㕼ๆ") & ku, quelle)
@@ -149,13 +149,13 @@ Partial Module FormDataLoader
             Dim sql_befehl4 As SqlClient.SqlCommand
 
             Do While ausgabe.Read
-                sql_befehl4 = New SqlClient.SqlCommand(StringDecoder.Decode("œĂϴҖআ९ࠐॗভ஼օつ౯ුั໋༫ཀྵྴ࿛ဘႲᄤįលᡧ᤟᤟ᥒ᧶᧤") + ausgabe(StringDecoder.Decode("kť")).ToString + StringDecoder.Decode("-") & zeeFaktur.CurrentInvoiceNumber.ToString & StringDecoder.Decode("("), ziel)
+                sql_befehl4 = New SqlClient.SqlCommand(StringDecoder.Decode("œĂϴҖআ९ࠐॗভ஼օつ౯ුั໋༫ཀྵྴ࿛ဘႲᄤįលᡧ᤟᤟ᥒ᧶᧤") + ausgabe(StringDecoder.Decode("kť")).ToString + StringDecoder.Decode("-") & ContractForm.CurrentInvoiceNumber.ToString & StringDecoder.Decode("("), ziel)
                 Table = sql_befehl4.ExecuteNonQuery
             Loop
             ausgabe.Close()
 
             Dim varteil As InvoiceRecord
-            varteil = zeeFaktur.CurrentInvoiceRecord
+            varteil = ContractForm.CurrentRecord
             Do While Not IsNothing(varteil.Previous)
                 varteil = varteil.Previous
             Loop
@@ -193,7 +193,7 @@ Partial Module FormDataLoader
                     Dim meldara_befehlzwei As New SqlClient.SqlCommand(string5, quelle)
                     Table = meldara_befehlzwei.ExecuteNonQuery
 
-                    Dim meldara_befehlzwei_drei As New SqlClient.SqlCommand(StringDecoder.Decode("œïÇDZ") & zeeFaktur.CurrentInvoiceNumber.ToString & StringDecoder.Decode("ÊÖ") & varteil.Number.ToString, quelle)
+                    Dim meldara_befehlzwei_drei As New SqlClient.SqlCommand(StringDecoder.Decode("œïÇDZ") & ContractForm.CurrentInvoiceNumber.ToString & StringDecoder.Decode("ÊÖ") & varteil.Number.ToString, quelle)
                     Table = meldara_befehlzwei_drei.ExecuteNonQuery
 
                 End If
@@ -202,7 +202,7 @@ Partial Module FormDataLoader
                 varteil = varteil.Next
             Loop
 
-            Dim sql_befehl4_5 As New SqlClient.SqlCommand(StringDecoder.Decode("œĂҳন௭కത") + zeeFaktur.CurrentInvoiceNumber.ToString, quelle)
+            Dim sql_befehl4_5 As New SqlClient.SqlCommand(StringDecoder.Decode("œĂҳন௭కത") + ContractForm.CurrentInvoiceNumber.ToString, quelle)
             ausgabe = sql_befehl4_5.ExecuteReader
 
             Dim sql_befehlextra2_2 As SqlClient.SqlCommand

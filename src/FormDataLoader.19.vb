@@ -7,21 +7,21 @@ Partial Module FormDataLoader
             Dim Konn = New SqlConnection
             Dim Builder = New SqlConnectionStringBuilder
 
-            Builder.DataSource = My.Forms.zeefaktur.DatabaseServer
-            Builder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            Builder.DataSource = My.Forms.ContractForm.ServerName
+            Builder.InitialCatalog = My.Forms.ContractForm.DatabaseName
             Builder.IntegratedSecurity = Nothing
-            Builder.UserID = My.Forms.zeefaktur.DatabaseUser
-            Builder.Password = My.Forms.zeefaktur.DatabasePassword
+            Builder.UserID = My.Forms.ContractForm.UserName
+            Builder.Password = My.Forms.ContractForm.Password
 
             Konn.ConnectionString = Builder.ConnectionString
             Konn.Open()
 
 
-            Dim idzu As New SqlCommand(StringDecoder.Decode("") + My.Forms.zeefaktur.ContractNumber + StringDecoder.Decode("&"), Konn)
+            Dim idzu As New SqlCommand(StringDecoder.Decode("") + My.Forms.ContractForm.ContractNumber + StringDecoder.Decode("&"), Konn)
 
             Dim idzuentfernen As Integer = idzu.ExecuteScalar()
 
-            Dim FolgeZUID As New SqlCommand(StringDecoder.Decode("") + My.Forms.zeefaktur.zuordnungsBox.SelectedItem + StringDecoder.Decode("&"), Konn)
+            Dim FolgeZUID As New SqlCommand(StringDecoder.Decode("") + My.Forms.ContractForm.zuordnungsBox.SelectedItem + StringDecoder.Decode("&"), Konn)
 
 
             Dim geklaut As Integer = FolgeZUID.ExecuteScalar()
@@ -29,42 +29,42 @@ Partial Module FormDataLoader
 
             Dim text = StringDecoder.Decode("")
 
-            text += StringDecoder.Decode("hŤɩͦпԦ") + My.Forms.zeefaktur.rbox1.Text + StringDecoder.Decode("%ĭ")
-            text += StringDecoder.Decode("") + My.Forms.zeefaktur.rbox2.Text + StringDecoder.Decode("%ĭ")
-            text += StringDecoder.Decode("") + My.Forms.zeefaktur.rbox3.Text + StringDecoder.Decode("%ĭ")
-            text += StringDecoder.Decode("iůɹ̿Ц") + My.Forms.zeefaktur.rbox4.Text + StringDecoder.Decode("%ĭ")
-            text += StringDecoder.Decode("uŨɹ̿Ц") + My.Forms.zeefaktur.rbox5.Text + StringDecoder.Decode("%ĭ")
-            text += StringDecoder.Decode("jŶɷ̿Ц") + My.Forms.zeefaktur.rbox6.Text + StringDecoder.Decode("%ĭ")
-            text += StringDecoder.Decode("nŰɬ̿Ц") + My.Forms.zeefaktur.bbox1.Text + StringDecoder.Decode("%ĭ")
+            text += StringDecoder.Decode("hŤɩͦпԦ") + My.Forms.ContractForm.rbox1.Text + StringDecoder.Decode("%ĭ")
+            text += StringDecoder.Decode("") + My.Forms.ContractForm.rbox2.Text + StringDecoder.Decode("%ĭ")
+            text += StringDecoder.Decode("") + My.Forms.ContractForm.rbox3.Text + StringDecoder.Decode("%ĭ")
+            text += StringDecoder.Decode("iůɹ̿Ц") + My.Forms.ContractForm.rbox4.Text + StringDecoder.Decode("%ĭ")
+            text += StringDecoder.Decode("uŨɹ̿Ц") + My.Forms.ContractForm.rbox5.Text + StringDecoder.Decode("%ĭ")
+            text += StringDecoder.Decode("jŶɷ̿Ц") + My.Forms.ContractForm.rbox6.Text + StringDecoder.Decode("%ĭ")
+            text += StringDecoder.Decode("nŰɬ̿Ц") + My.Forms.ContractForm.bbox1.Text + StringDecoder.Decode("%ĭ")
 
-            text += StringDecoder.Decode("gŨɹ̿Ц") + My.Forms.zeefaktur.bbox2.Text + StringDecoder.Decode("%ĭ")
+            text += StringDecoder.Decode("gŨɹ̿Ц") + My.Forms.ContractForm.bbox2.Text + StringDecoder.Decode("%ĭ")
 
-            text += StringDecoder.Decode("dŤɪͨпԦ") + My.Forms.zeefaktur.bbox3.Text + StringDecoder.Decode("%ĭ")
+            text += StringDecoder.Decode("dŤɪͨпԦ") + My.Forms.ContractForm.bbox3.Text + StringDecoder.Decode("%ĭ")
 
-            text += StringDecoder.Decode("") + My.Forms.zeefaktur.bbox4.Text + StringDecoder.Decode("%ĭ")
+            text += StringDecoder.Decode("") + My.Forms.ContractForm.bbox4.Text + StringDecoder.Decode("%ĭ")
 
             text += StringDecoder.Decode("") + DateTime.Now.ToString().Substring(0, 10) + StringDecoder.Decode("%ĭ")
-            text += StringDecoder.Decode("rŠɨ̲пԦ") + My.Forms.zeefaktur.kbox1.Text + StringDecoder.Decode("%ĭ")
-            text += StringDecoder.Decode("rŠɨ̱пԦ") + My.Forms.zeefaktur.kbox2.Text + StringDecoder.Decode("%ĭ")
-            text += StringDecoder.Decode("rŠɨ̰пԦ") + My.Forms.zeefaktur.kbox3.Text + StringDecoder.Decode("%ĭ")
-            text += StringDecoder.Decode("cťɻ̿Ц") + My.Forms.zeefaktur.kbox4.Text + StringDecoder.Decode("%ĭ")
-            text += StringDecoder.Decode("") + My.Forms.zeefaktur.kbox5.Text + StringDecoder.Decode("%ĭ")
-            text += StringDecoder.Decode("ršɡ̿Ц") + My.Forms.zeefaktur.kbox6.Text + StringDecoder.Decode("%ĭ")
+            text += StringDecoder.Decode("rŠɨ̲пԦ") + My.Forms.ContractForm.KeyValueBox1.Text + StringDecoder.Decode("%ĭ")
+            text += StringDecoder.Decode("rŠɨ̱пԦ") + My.Forms.ContractForm.KeyValueBox2.Text + StringDecoder.Decode("%ĭ")
+            text += StringDecoder.Decode("rŠɨ̰пԦ") + My.Forms.ContractForm.KeyValueBox3.Text + StringDecoder.Decode("%ĭ")
+            text += StringDecoder.Decode("cťɻ̿Ц") + My.Forms.ContractForm.KeyValueBox4.Text + StringDecoder.Decode("%ĭ")
+            text += StringDecoder.Decode("") + My.Forms.ContractForm.KeyValueBox5.Text + StringDecoder.Decode("%ĭ")
+            text += StringDecoder.Decode("ršɡ̿Ц") + My.Forms.ContractForm.KeyValueBox6.Text + StringDecoder.Decode("%ĭ")
 
 
-            If My.Forms.zeefaktur.aktivbox.Checked Then
+            If My.Forms.ContractForm.ActiveCheckBox.Checked Then
                 text += StringDecoder.Decode("")
             Else
                 text += StringDecoder.Decode("")
             End If
 
-            If My.Forms.zeefaktur.gesperrtbox.Checked Then
+            If My.Forms.ContractForm.gesperrtbox.Checked Then
                 text += StringDecoder.Decode("")
             Else
                 text += StringDecoder.Decode("")
             End If
 
-            If My.Forms.zeefaktur.spezialkundenbox.Checked Then
+            If My.Forms.ContractForm.spezialkundenbox.Checked Then
                 text += StringDecoder.Decode("")
             Else
                 text += StringDecoder.Decode("")
@@ -72,22 +72,22 @@ Partial Module FormDataLoader
 
             text += StringDecoder.Decode("") + geklaut.ToString + StringDecoder.Decode("-")
 
-            If My.Forms.zeefaktur.raanredebox.SelectedItem = StringDecoder.Decode("LŦɰͳ") Then
+            If My.Forms.ContractForm.raanredebox.SelectedItem = StringDecoder.Decode("LŦɰͳ") Then
                 text += StringDecoder.Decode("")
             End If
-            If My.Forms.zeefaktur.raanredebox.SelectedItem = StringDecoder.Decode("Bűɣʹ") Then
+            If My.Forms.ContractForm.raanredebox.SelectedItem = StringDecoder.Decode("Bűɣʹ") Then
                 text += StringDecoder.Decode("")
             End If
-            If My.Forms.zeefaktur.raanredebox.SelectedItem = StringDecoder.Decode("") Then
+            If My.Forms.ContractForm.raanredebox.SelectedItem = StringDecoder.Decode("") Then
                 text += StringDecoder.Decode("")
             End If
-            If My.Forms.zeefaktur.raanredebox.SelectedItem = StringDecoder.Decode("") Then
+            If My.Forms.ContractForm.raanredebox.SelectedItem = StringDecoder.Decode("") Then
                 text += StringDecoder.Decode("")
             End If
-            If My.Forms.zeefaktur.raanredebox.SelectedItem = StringDecoder.Decode("CŭɱͯѠ") Then
+            If My.Forms.ContractForm.raanredebox.SelectedItem = StringDecoder.Decode("CŭɱͯѠ") Then
                 text += StringDecoder.Decode("")
             End If
-            If My.Forms.zeefaktur.raanredebox.SelectedItem = StringDecoder.Decode("") Then
+            If My.Forms.ContractForm.raanredebox.SelectedItem = StringDecoder.Decode("") Then
                 text += StringDecoder.Decode("")
             End If
 
@@ -96,7 +96,7 @@ Partial Module FormDataLoader
             Dim answer As String = anmeldeÜberprüfungsKommando.ExecuteNonQuery()
 
             Konn.Close()
-            InsertLogEntry(StringDecoder.Decode("") + My.Forms.zeefaktur.KryptonLabel34.Text)
+            InsertLogEntry(StringDecoder.Decode("") + My.Forms.ContractForm.KryptonLabel34.Text)
         Catch ex As Exception
             ReportError(ex)
         End Try
@@ -108,16 +108,16 @@ Partial Module FormDataLoader
             Dim Konn = New SqlConnection
             Dim Builder = New SqlConnectionStringBuilder
 
-            Builder.DataSource = My.Forms.zeefaktur.DatabaseServer
-            Builder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            Builder.DataSource = My.Forms.ContractForm.ServerName
+            Builder.InitialCatalog = My.Forms.ContractForm.DatabaseName
             Builder.IntegratedSecurity = Nothing
-            Builder.UserID = My.Forms.zeefaktur.DatabaseUser
-            Builder.Password = My.Forms.zeefaktur.DatabasePassword
+            Builder.UserID = My.Forms.ContractForm.UserName
+            Builder.Password = My.Forms.ContractForm.Password
 
             Konn.ConnectionString = Builder.ConnectionString
             Konn.Open()
 
-            Dim geklaut As New SqlCommand(StringDecoder.Decode("") + My.Forms.zeefaktur.zuordnungsBox.SelectedItem + StringDecoder.Decode("&"), Konn)
+            Dim geklaut As New SqlCommand(StringDecoder.Decode("") + My.Forms.ContractForm.zuordnungsBox.SelectedItem + StringDecoder.Decode("&"), Konn)
 
 
             Dim geklaut02 As Long = geklaut.ExecuteScalar()
@@ -126,71 +126,71 @@ Partial Module FormDataLoader
             Dim text04 = StringDecoder.Decode("")
 
             text04 += StringDecoder.Decode("")
-            text04 += StringDecoder.Decode("&") + My.Forms.zeefaktur.rbox1.Text + StringDecoder.Decode("%ĭ")
-            text04 += StringDecoder.Decode("&") + My.Forms.zeefaktur.rbox2.Text + StringDecoder.Decode("%ĭ")
-            text04 += StringDecoder.Decode("&") + My.Forms.zeefaktur.rbox3.Text + StringDecoder.Decode("%ĭ")
-            text04 += StringDecoder.Decode("&") + My.Forms.zeefaktur.rbox4.Text + StringDecoder.Decode("%ĭ")
-            text04 += StringDecoder.Decode("&") + My.Forms.zeefaktur.rbox5.Text + StringDecoder.Decode("%ĭ")
-            text04 += StringDecoder.Decode("&") + My.Forms.zeefaktur.rbox6.Text + StringDecoder.Decode("%ĭ")
-            text04 += StringDecoder.Decode("&") + My.Forms.zeefaktur.bbox1.Text + StringDecoder.Decode("%ĭ")
-            text04 += StringDecoder.Decode("&") + My.Forms.zeefaktur.bbox2.Text + StringDecoder.Decode("%ĭ")
-            text04 += StringDecoder.Decode("&") + My.Forms.zeefaktur.bbox3.Text + StringDecoder.Decode("%ĭ")
-            text04 += StringDecoder.Decode("&") + My.Forms.zeefaktur.bbox4.Text + StringDecoder.Decode("%ĭ")
+            text04 += StringDecoder.Decode("&") + My.Forms.ContractForm.rbox1.Text + StringDecoder.Decode("%ĭ")
+            text04 += StringDecoder.Decode("&") + My.Forms.ContractForm.rbox2.Text + StringDecoder.Decode("%ĭ")
+            text04 += StringDecoder.Decode("&") + My.Forms.ContractForm.rbox3.Text + StringDecoder.Decode("%ĭ")
+            text04 += StringDecoder.Decode("&") + My.Forms.ContractForm.rbox4.Text + StringDecoder.Decode("%ĭ")
+            text04 += StringDecoder.Decode("&") + My.Forms.ContractForm.rbox5.Text + StringDecoder.Decode("%ĭ")
+            text04 += StringDecoder.Decode("&") + My.Forms.ContractForm.rbox6.Text + StringDecoder.Decode("%ĭ")
+            text04 += StringDecoder.Decode("&") + My.Forms.ContractForm.bbox1.Text + StringDecoder.Decode("%ĭ")
+            text04 += StringDecoder.Decode("&") + My.Forms.ContractForm.bbox2.Text + StringDecoder.Decode("%ĭ")
+            text04 += StringDecoder.Decode("&") + My.Forms.ContractForm.bbox3.Text + StringDecoder.Decode("%ĭ")
+            text04 += StringDecoder.Decode("&") + My.Forms.ContractForm.bbox4.Text + StringDecoder.Decode("%ĭ")
             text04 += StringDecoder.Decode("&") + DateTime.Now.ToString().Substring(0, 10) + StringDecoder.Decode("$ĮȦ") + DateTime.Now.ToString().Substring(0, 10) + StringDecoder.Decode("%ĭ")
 
-            If My.Forms.zeefaktur.aktivbox.Checked Then
+            If My.Forms.ContractForm.ActiveCheckBox.Checked Then
                 text04 += StringDecoder.Decode("")
             Else
                 text04 += StringDecoder.Decode("")
             End If
 
-            If My.Forms.zeefaktur.gesperrtbox.Checked Then
+            If My.Forms.ContractForm.gesperrtbox.Checked Then
                 text04 += StringDecoder.Decode("")
             Else
                 text04 += StringDecoder.Decode("")
             End If
 
-            If My.Forms.zeefaktur.spezialkundenbox.Checked Then
+            If My.Forms.ContractForm.spezialkundenbox.Checked Then
                 text04 += StringDecoder.Decode("")
             Else
                 text04 += StringDecoder.Decode("")
             End If
             text04 += geklaut02.ToString + StringDecoder.Decode("-")
 
-            If My.Forms.zeefaktur.raanredebox.SelectedItem = StringDecoder.Decode("LŦɰͳ") Then
+            If My.Forms.ContractForm.raanredebox.SelectedItem = StringDecoder.Decode("LŦɰͳ") Then
                 text04 += StringDecoder.Decode("#Ŏȥ̭")
             End If
-            If My.Forms.zeefaktur.raanredebox.SelectedItem = StringDecoder.Decode("Bűɣʹ") Then
+            If My.Forms.ContractForm.raanredebox.SelectedItem = StringDecoder.Decode("Bűɣʹ") Then
                 text04 += StringDecoder.Decode("#Ŕȥ̭")
             End If
-            If My.Forms.zeefaktur.raanredebox.SelectedItem = StringDecoder.Decode("") Then
+            If My.Forms.ContractForm.raanredebox.SelectedItem = StringDecoder.Decode("") Then
                 text04 += StringDecoder.Decode("#řȥ̭")
             End If
-            If My.Forms.zeefaktur.raanredebox.SelectedItem = StringDecoder.Decode("") Then
+            If My.Forms.ContractForm.raanredebox.SelectedItem = StringDecoder.Decode("") Then
                 text04 += StringDecoder.Decode("#łȥ̭")
             End If
-            If My.Forms.zeefaktur.raanredebox.SelectedItem = StringDecoder.Decode("CŭɱͯѠ") Then
+            If My.Forms.ContractForm.raanredebox.SelectedItem = StringDecoder.Decode("CŭɱͯѠ") Then
                 text04 += StringDecoder.Decode("#Ņȥ̭")
             End If
-            If My.Forms.zeefaktur.raanredebox.SelectedItem = StringDecoder.Decode("") Then
+            If My.Forms.ContractForm.raanredebox.SelectedItem = StringDecoder.Decode("") Then
                 text04 += StringDecoder.Decode("#ŕȥ̭")
             End If
 
-            text04 += StringDecoder.Decode("&") + My.Forms.zeefaktur.kbox1.Text + StringDecoder.Decode("%ĭ")
-            text04 += StringDecoder.Decode("&") + My.Forms.zeefaktur.kbox2.Text + StringDecoder.Decode("%ĭ")
-            text04 += StringDecoder.Decode("&") + My.Forms.zeefaktur.kbox3.Text + StringDecoder.Decode("%ĭ")
-            text04 += StringDecoder.Decode("&") + My.Forms.zeefaktur.kbox4.Text + StringDecoder.Decode("%ĭ")
-            text04 += StringDecoder.Decode("&") + My.Forms.zeefaktur.kbox5.Text + StringDecoder.Decode("%ĭ")
-            text04 += StringDecoder.Decode("&") + My.Forms.zeefaktur.kbox6.Text + StringDecoder.Decode("%ĭ")
-            text04 += StringDecoder.Decode("&") + My.Forms.zeefaktur.NotizBox1.Text + StringDecoder.Decode("%ĭ")
-            text04 += StringDecoder.Decode("&") + My.Forms.zeefaktur.KryptonLabel34.Text + StringDecoder.Decode("#įȥ̦")
+            text04 += StringDecoder.Decode("&") + My.Forms.ContractForm.KeyValueBox1.Text + StringDecoder.Decode("%ĭ")
+            text04 += StringDecoder.Decode("&") + My.Forms.ContractForm.KeyValueBox2.Text + StringDecoder.Decode("%ĭ")
+            text04 += StringDecoder.Decode("&") + My.Forms.ContractForm.KeyValueBox3.Text + StringDecoder.Decode("%ĭ")
+            text04 += StringDecoder.Decode("&") + My.Forms.ContractForm.KeyValueBox4.Text + StringDecoder.Decode("%ĭ")
+            text04 += StringDecoder.Decode("&") + My.Forms.ContractForm.KeyValueBox5.Text + StringDecoder.Decode("%ĭ")
+            text04 += StringDecoder.Decode("&") + My.Forms.ContractForm.KeyValueBox6.Text + StringDecoder.Decode("%ĭ")
+            text04 += StringDecoder.Decode("&") + My.Forms.ContractForm.NotizBox1.Text + StringDecoder.Decode("%ĭ")
+            text04 += StringDecoder.Decode("&") + My.Forms.ContractForm.KryptonLabel34.Text + StringDecoder.Decode("#įȥ̦")
             text04 += StringDecoder.Decode("(")
 
             Dim anmeldeÜberprüfungsKommando As New SqlCommand(text04, Konn)
 
             Dim answer As String = anmeldeÜberprüfungsKommando.ExecuteNonQuery()
 
-            My.Forms.zeefaktur.ContractNumber = My.Forms.zeefaktur.KryptonLabel34.Text
+            My.Forms.ContractForm.ContractNumber = My.Forms.ContractForm.KryptonLabel34.Text
             Konn.Close()
 
 

@@ -9,11 +9,11 @@ Partial Module FormDataLoader
             Dim mydbconnection As New SqlConnection
             Dim mydbconstringBuilder As New SqlConnectionStringBuilder
 
-            mydbconstringBuilder.DataSource = zeefaktur.DatabaseServer
-            mydbconstringBuilder.InitialCatalog = zeefaktur.DatabaseName
+            mydbconstringBuilder.DataSource = ContractForm.ServerName
+            mydbconstringBuilder.InitialCatalog = ContractForm.DatabaseName
             mydbconstringBuilder.IntegratedSecurity = False
-            mydbconstringBuilder.UserID = zeefaktur.DatabaseUser
-            mydbconstringBuilder.Password = zeefaktur.DatabasePassword
+            mydbconstringBuilder.UserID = ContractForm.UserName
+            mydbconstringBuilder.Password = ContractForm.Password
             mydbconnection.ConnectionString = mydbconstringBuilder.ConnectionString
             mydbconnection.Open()
 
@@ -22,101 +22,101 @@ Partial Module FormDataLoader
             Dim Id As Long
 
             insertquery = ""
-            insertquery = insertquery & "zfdat" & ";" & zeefaktur.KryptonTextBox2.Text
-            insertquery = insertquery & ";" & zeefaktur.KryptonTextBox3.Text
-            insertquery = insertquery & ";" & zeefaktur.KryptonTextBox4.Text
-            insertquery = insertquery & ";" & zeefaktur.KryptonTextBox1.Text
-            insertquery = insertquery & ";" & zeefaktur.KryptonTextBox5.Text
-            insertquery = insertquery & ";" & zeefaktur.KryptonTextBox6.Text
-            insertquery = insertquery & ";" & zeefaktur.KryptonTextBox13.Text
-            insertquery = insertquery & ";" & zeefaktur.KryptonTextBox14.Text
-            insertquery = insertquery & ";" & zeefaktur.KryptonTextBox15.Text
-            insertquery = insertquery & ";" & zeefaktur.KryptonTextBox69.Text
-            insertquery = insertquery & ";" & zeefaktur.mahntextbox1.Text
-            insertquery = insertquery & ";" & zeefaktur.mahntextbox2.Text
-            insertquery = insertquery & ";" & zeefaktur.KryptonTextBox25.Text
-            insertquery = insertquery & ";" & zeefaktur.KryptonTextBox26.Text
-            insertquery = insertquery & ";" & zeefaktur.KryptonTextBox29.Text
-            insertquery = insertquery & ";" & zeefaktur.stammdatenruecklastzztb.Text
-            insertquery = insertquery & ";" & zeefaktur.KryptonTextBox39.Text
-            insertquery = insertquery & ";" & ReplaceDashesWithSlash(zeefaktur.KryptonTextBox27.Text)
-            insertquery = insertquery & ";" & ReplaceDashesWithSlash(zeefaktur.KryptonTextBox28.Text)
-            insertquery = insertquery & ";" & zeefaktur.KryptonTextBox88.Text
-            insertquery = insertquery & ";" & zeefaktur.KryptonTextBox91.Text
-            insertquery = insertquery & ";" & zeefaktur.KryptonTextBox89.Text
-            insertquery = insertquery & ";" & zeefaktur.KryptonTextBox86.Text
-            insertquery = insertquery & ";" & zeefaktur.KryptonTextBox85.Text
-            insertquery = insertquery & ";" & zeefaktur.KryptonTextBox87.Text
-            insertquery = insertquery & ";" & zeefaktur.KryptonTextBox84.Text
-            insertquery = insertquery & ";" & zeefaktur.KryptonTextBox83.Text & ";"
-            insertquery = insertquery & ";" & ReplaceDashesWithSlash(zeefaktur.KryptonTextBox57.Text)
+            insertquery = insertquery & "zfdat" & ";" & ContractForm.KryptonTextBox2.Text
+            insertquery = insertquery & ";" & ContractForm.KryptonTextBox3.Text
+            insertquery = insertquery & ";" & ContractForm.KryptonTextBox4.Text
+            insertquery = insertquery & ";" & ContractForm.KryptonTextBox1.Text
+            insertquery = insertquery & ";" & ContractForm.KryptonTextBox5.Text
+            insertquery = insertquery & ";" & ContractForm.KryptonTextBox6.Text
+            insertquery = insertquery & ";" & ContractForm.KryptonTextBox13.Text
+            insertquery = insertquery & ";" & ContractForm.KryptonTextBox14.Text
+            insertquery = insertquery & ";" & ContractForm.KryptonTextBox15.Text
+            insertquery = insertquery & ";" & ContractForm.KryptonTextBox69.Text
+            insertquery = insertquery & ";" & ContractForm.mahntextbox1.Text
+            insertquery = insertquery & ";" & ContractForm.mahntextbox2.Text
+            insertquery = insertquery & ";" & ContractForm.KryptonTextBox25.Text
+            insertquery = insertquery & ";" & ContractForm.KryptonTextBox26.Text
+            insertquery = insertquery & ";" & ContractForm.KryptonTextBox29.Text
+            insertquery = insertquery & ";" & ContractForm.stammdatenruecklastzztb.Text
+            insertquery = insertquery & ";" & ContractForm.KryptonTextBox39.Text
+            insertquery = insertquery & ";" & ReplaceDashesWithSlash(ContractForm.KryptonTextBox27.Text)
+            insertquery = insertquery & ";" & ReplaceDashesWithSlash(ContractForm.KryptonTextBox28.Text)
+            insertquery = insertquery & ";" & ContractForm.KryptonTextBox88.Text
+            insertquery = insertquery & ";" & ContractForm.KryptonTextBox91.Text
+            insertquery = insertquery & ";" & ContractForm.KryptonTextBox89.Text
+            insertquery = insertquery & ";" & ContractForm.KryptonTextBox86.Text
+            insertquery = insertquery & ";" & ContractForm.KryptonTextBox85.Text
+            insertquery = insertquery & ";" & ContractForm.KryptonTextBox87.Text
+            insertquery = insertquery & ";" & ContractForm.KryptonTextBox84.Text
+            insertquery = insertquery & ";" & ContractForm.KryptonTextBox83.Text & ";"
+            insertquery = insertquery & ";" & ReplaceDashesWithSlash(ContractForm.KryptonTextBox57.Text)
 
             mydbcommand = New SqlCommand(insertquery, mydbconnection)
 
             insertquery = mydbcommand.ExecuteNonQuery
 
             'Update Firma
-            insertquery = "update firma set zahlungsart = " & ReplaceDashesWithSlash(zeefaktur.stammdatenruecklasttb.Text) & ";"
+            insertquery = "update firma set zahlungsart = " & ReplaceDashesWithSlash(ContractForm.stammdatenruecklasttb.Text) & ";"
 
             mydbcommand = New SqlCommand(insertquery, mydbconnection)
 
             insertquery = mydbcommand.ExecuteNonQuery
 
-            mydbcommand = New SqlCommand("select mwst from firma where name = '" & zeefaktur.KryptonLabel78.Text & "' order by id desc", mydbconnection)
+            mydbcommand = New SqlCommand("select mwst from firma where name = '" & ContractForm.KryptonLabel78.Text & "' order by id desc", mydbconnection)
             Id = mydbcommand.ExecuteScalar()
 
             'Insert Standardkonto
             insertquery = "insert into standardkonto (standardkontoid, standardkontoInhaber, standardkontoBank, standardkontoIban, standardkontoBic, standardkontoCredId, standardkontoProzent, standardkontoTage)" & " VALUES ("
-            insertquery = insertquery & "" & ReplaceDashesWithSlash(zeefaktur.KryptonTextBox44.Text)
-            insertquery = insertquery & ", " & ReplaceDashesWithSlash(zeefaktur.KryptonTextBox67.Text)
-            insertquery = insertquery & ", " & ReplaceDashesWithSlash(zeefaktur.KryptonTextBox60.Text)
-            insertquery = insertquery & ", " & ReplaceDashesWithSlash(zeefaktur.KryptonTextBox46.Text)
-            insertquery = insertquery & ", " & ReplaceDashesWithSlash(zeefaktur.KryptonTextBox45.Text)
-            insertquery = insertquery & ", " & ReplaceDashesWithSlash(zeefaktur.KryptonTextBox68.Text)
-            insertquery = insertquery & ", " & ReplaceDashesWithSlash(zeefaktur.stammskontoprozenttb.Text)
-            insertquery = insertquery & ", " & zeefaktur.stammskontotagetb.Text
+            insertquery = insertquery & "" & ReplaceDashesWithSlash(ContractForm.KryptonTextBox44.Text)
+            insertquery = insertquery & ", " & ReplaceDashesWithSlash(ContractForm.KryptonTextBox67.Text)
+            insertquery = insertquery & ", " & ReplaceDashesWithSlash(ContractForm.KryptonTextBox60.Text)
+            insertquery = insertquery & ", " & ReplaceDashesWithSlash(ContractForm.KryptonTextBox46.Text)
+            insertquery = insertquery & ", " & ReplaceDashesWithSlash(ContractForm.KryptonTextBox45.Text)
+            insertquery = insertquery & ", " & ReplaceDashesWithSlash(ContractForm.KryptonTextBox68.Text)
+            insertquery = insertquery & ", " & ReplaceDashesWithSlash(ContractForm.stammskontoprozenttb.Text)
+            insertquery = insertquery & ", " & ContractForm.stammskontotagetb.Text
             insertquery = insertquery & ", " & Id
 
             mydbcommand = New SqlCommand(insertquery, mydbconnection)
             insertquery = mydbcommand.ExecuteNonQuery
 
             'Insert Bemerkungen
-            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & zeefaktur.rgneutextobenrtb.Text & ")", mydbconnection)
+            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & ContractForm.rgneutextobenrtb.Text & ")", mydbconnection)
             insertquery = mydbcommand.ExecuteNonQuery
 
-            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & zeefaktur.rgneutextuntenrtb.Text & ")", mydbconnection)
+            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & ContractForm.rgneutextuntenrtb.Text & ")", mydbconnection)
             insertquery = mydbcommand.ExecuteNonQuery
 
-            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & zeefaktur.rglstextobenrtb.Text & ")", mydbconnection)
+            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & ContractForm.rglstextobenrtb.Text & ")", mydbconnection)
             insertquery = mydbcommand.ExecuteNonQuery
 
-            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & zeefaktur.rglstextuntenrtb.Text & ")", mydbconnection)
+            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & ContractForm.rglstextuntenrtb.Text & ")", mydbconnection)
             insertquery = mydbcommand.ExecuteNonQuery
 
-            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & zeefaktur.rglsrbtextobenrtb.Text & ")", mydbconnection)
+            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & ContractForm.ListRbTopRichBox.Text & ")", mydbconnection)
             insertquery = mydbcommand.ExecuteNonQuery
 
-            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & zeefaktur.rglsrbtextuntenrtb.Text & ")", mydbconnection)
+            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & ContractForm.ListRbBottomRichBox.Text & ")", mydbconnection)
             insertquery = mydbcommand.ExecuteNonQuery
 
-            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & zeefaktur.rglsrbbanktextobenrtb.Text & ")", mydbconnection)
+            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & ContractForm.TopNoteTextBox.Text & ")", mydbconnection)
             insertquery = mydbcommand.ExecuteNonQuery
 
-            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & zeefaktur.rglsrbbanktextuntenrtb.Text & ")", mydbconnection)
+            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & ContractForm.BottomNoteTextBox.Text & ")", mydbconnection)
             insertquery = mydbcommand.ExecuteNonQuery
 
-            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & zeefaktur.sdlstextuntentb.Text & ")", mydbconnection)
+            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & ContractForm.sdlstextuntentb.Text & ")", mydbconnection)
             insertquery = mydbcommand.ExecuteNonQuery
 
-            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & zeefaktur.sdagtextobentb.Text & ")", mydbconnection)
+            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & ContractForm.sdagtextobentb.Text & ")", mydbconnection)
             insertquery = mydbcommand.ExecuteNonQuery
 
-            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & zeefaktur.sdabtextobentb.Text & ")", mydbconnection)
+            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & ContractForm.sdabtextobentb.Text & ")", mydbconnection)
             insertquery = mydbcommand.ExecuteNonQuery
 
             mydbconnection.Close()
 
-            zeefaktur.DefaultRate = ReplaceDashesWithSlash(zeefaktur.KryptonTextBox57.Text)
+            ContractForm.DefaultRate = ReplaceDashesWithSlash(ContractForm.KryptonTextBox57.Text)
             InsertLogEntry("wurde hinzugefgt")
 
         Catch ex As Exception
@@ -133,11 +133,11 @@ Partial Module FormDataLoader
             Dim mydbconnection As New SqlConnection
             Dim mydbconstringBuilder As New SqlConnectionStringBuilder
 
-            mydbconstringBuilder.DataSource = zeefaktur.DatabaseServer
-            mydbconstringBuilder.InitialCatalog = zeefaktur.DatabaseName
+            mydbconstringBuilder.DataSource = ContractForm.ServerName
+            mydbconstringBuilder.InitialCatalog = ContractForm.DatabaseName
             mydbconstringBuilder.IntegratedSecurity = False
-            mydbconstringBuilder.UserID = zeefaktur.DatabaseUser
-            mydbconstringBuilder.Password = zeefaktur.DatabasePassword
+            mydbconstringBuilder.UserID = ContractForm.UserName
+            mydbconstringBuilder.Password = ContractForm.Password
             mydbconnection.ConnectionString = mydbconstringBuilder.ConnectionString
             mydbconnection.Open()
 
@@ -146,37 +146,37 @@ Partial Module FormDataLoader
 
             'sindere BemerkungsTexte erfassen
 
-            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & zeefaktur.rgneutextobenrtb.Text & ")", mydbconnection)
+            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & ContractForm.rgneutextobenrtb.Text & ")", mydbconnection)
             insertquery = mydbcommand.ExecuteNonQuery
 
-            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & zeefaktur.rgneutextuntenrtb.Text & ")", mydbconnection)
+            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & ContractForm.rgneutextuntenrtb.Text & ")", mydbconnection)
             insertquery = mydbcommand.ExecuteNonQuery
 
-            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & zeefaktur.rglstextobenrtb.Text & ")", mydbconnection)
+            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & ContractForm.rglstextobenrtb.Text & ")", mydbconnection)
             insertquery = mydbcommand.ExecuteNonQuery
 
-            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & zeefaktur.rglstextuntenrtb.Text & ")", mydbconnection)
+            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & ContractForm.rglstextuntenrtb.Text & ")", mydbconnection)
             insertquery = mydbcommand.ExecuteNonQuery
 
-            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & zeefaktur.rglsrbtextobenrtb.Text & ")", mydbconnection)
+            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & ContractForm.ListRbTopRichBox.Text & ")", mydbconnection)
             insertquery = mydbcommand.ExecuteNonQuery
 
-            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & zeefaktur.rglsrbtextuntenrtb.Text & ")", mydbconnection)
+            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & ContractForm.ListRbBottomRichBox.Text & ")", mydbconnection)
             insertquery = mydbcommand.ExecuteNonQuery
 
-            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & zeefaktur.rglsrbbanktextobenrtb.Text & ")", mydbconnection)
+            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & ContractForm.TopNoteTextBox.Text & ")", mydbconnection)
             insertquery = mydbcommand.ExecuteNonQuery
 
-            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & zeefaktur.rglsrbbanktextuntenrtb.Text & ")", mydbconnection)
+            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & ContractForm.BottomNoteTextBox.Text & ")", mydbconnection)
             insertquery = mydbcommand.ExecuteNonQuery
 
-            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & zeefaktur.sdlstextuntentb.Text & ")", mydbconnection)
+            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & ContractForm.sdlstextuntentb.Text & ")", mydbconnection)
             insertquery = mydbcommand.ExecuteNonQuery
 
-            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & zeefaktur.sdagtextobentb.Text & ")", mydbconnection)
+            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & ContractForm.sdagtextobentb.Text & ")", mydbconnection)
             insertquery = mydbcommand.ExecuteNonQuery
 
-            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & zeefaktur.sdabtextobentb.Text & ")", mydbconnection)
+            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & ContractForm.sdabtextobentb.Text & ")", mydbconnection)
             insertquery = mydbcommand.ExecuteNonQuery
 
             mydbconnection.Close()
@@ -198,11 +198,11 @@ Partial Module FormDataLoader
             Dim mydbconnection As New SqlConnection
             Dim mydbconstringBuilder As New SqlConnectionStringBuilder
 
-            mydbconstringBuilder.DataSource = zeefaktur.DatabaseServer
-            mydbconstringBuilder.InitialCatalog = zeefaktur.DatabaseName
+            mydbconstringBuilder.DataSource = ContractForm.ServerName
+            mydbconstringBuilder.InitialCatalog = ContractForm.DatabaseName
             mydbconstringBuilder.IntegratedSecurity = False
-            mydbconstringBuilder.UserID = zeefaktur.DatabaseUser
-            mydbconstringBuilder.Password = zeefaktur.DatabasePassword
+            mydbconstringBuilder.UserID = ContractForm.UserName
+            mydbconstringBuilder.Password = ContractForm.Password
             mydbconnection.ConnectionString = mydbconstringBuilder.ConnectionString
             mydbconnection.Open()
 
@@ -211,25 +211,25 @@ Partial Module FormDataLoader
             Dim Id As Long
 
 
-            If zeefaktur.DatabaseMode = 1 Then
+            If ContractForm.DatabaseMode = 1 Then
                 'Id aus Firma bestimmma abholen
-                mydbcommand = New SqlCommand("select mwst from firma where name = '" & zeefaktur.KryptonLabel78.Text & "' order by id desc", mydbconnection)
+                mydbcommand = New SqlCommand("select mwst from firma where name = '" & ContractForm.KryptonLabel78.Text & "' order by id desc", mydbconnection)
                 Id = mydbcommand.ExecuteScalar()
             End If
 
 
             insertquery = ""
-            insertquery = insertquery & "" & ReplaceDashesWithSlash(zeefaktur.KryptonTextBox44.Text) 'standardkontoInhaber
-            insertquery = insertquery & " ," & ReplaceDashesWithSlash(zeefaktur.KryptonTextBox67.Text) 'standardkontoBank
-            insertquery = insertquery & " ," & ReplaceDashesWithSlash(zeefaktur.KryptonTextBox60.Text) 'standardkontoIBAN
-            insertquery = insertquery & " ," & ReplaceDashesWithSlash(zeefaktur.KryptonTextBox46.Text) 'standardkontoBIC
-            insertquery = insertquery & " ," & ReplaceDashesWithSlash(zeefaktur.KryptonTextBox45.Text) 'standardkontoCreditorId
+            insertquery = insertquery & "" & ReplaceDashesWithSlash(ContractForm.KryptonTextBox44.Text) 'standardkontoInhaber
+            insertquery = insertquery & " ," & ReplaceDashesWithSlash(ContractForm.KryptonTextBox67.Text) 'standardkontoBank
+            insertquery = insertquery & " ," & ReplaceDashesWithSlash(ContractForm.KryptonTextBox60.Text) 'standardkontoIBAN
+            insertquery = insertquery & " ," & ReplaceDashesWithSlash(ContractForm.KryptonTextBox46.Text) 'standardkontoBIC
+            insertquery = insertquery & " ," & ReplaceDashesWithSlash(ContractForm.KryptonTextBox45.Text) 'standardkontoCreditorId
 
-            insertquery = insertquery & " ," & ReplaceDashesWithSlash(zeefaktur.stammskontoprozenttb.Text) 'standardkontoProzent
-            insertquery = insertquery & " ," & zeefaktur.stammskontotagetb.Text 'standardkontoTage
+            insertquery = insertquery & " ," & ReplaceDashesWithSlash(ContractForm.stammskontoprozenttb.Text) 'standardkontoProzent
+            insertquery = insertquery & " ," & ContractForm.stammskontotagetb.Text 'standardkontoTage
 
-            If zeefaktur.DatabaseMode = 1 Then
-                insertquery = insertquery & " where standardkontoStandard = " & ReplaceDashesWithSlash(zeefaktur.KryptonTextBox68.Text) 'standardkontoStandard
+            If ContractForm.DatabaseMode = 1 Then
+                insertquery = insertquery & " where standardkontoStandard = " & ReplaceDashesWithSlash(ContractForm.KryptonTextBox68.Text) 'standardkontoStandard
                 insertquery = insertquery & " and standardkontoFirma = " & Id
             End If
 

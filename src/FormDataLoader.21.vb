@@ -2,68 +2,68 @@ Imports System.Data.SqlClient
 
 Partial Module FormDataLoader
     Friend Sub ApplyContractMonths()
-        Dim monat_erster& = CInt(zeefaktur.vertragbeginnmonatcombo.SelectedItem)
-        Dim dauer& = zeefaktur.vertraglaufzeitdauercombo.SelectedIndex
+        Dim monat_erster& = CInt(ContractForm.vertragbeginnmonatcombo.SelectedItem)
+        Dim dauer& = ContractForm.vertraglaufzeitdauercombo.SelectedIndex
 
         Dim monatcounter% = monat_erster
 
-        zeefaktur.rlcb01.Checked = False
-        zeefaktur.rlcb02.Checked = False
-        zeefaktur.rlcb03.Checked = False
-        zeefaktur.rlcb04.Checked = False
-        zeefaktur.rlcb05.Checked = False
-        zeefaktur.rlcb06.Checked = False
-        zeefaktur.rlcb07.Checked = False
-        zeefaktur.rlcb08.Checked = False
-        zeefaktur.rlcb09.Checked = False
-        zeefaktur.rlcb10.Checked = False
-        zeefaktur.rlcb11.Checked = False
-        zeefaktur.rlcb12.Checked = False
+        ContractForm.PrintHeaderCheckBox.Checked = False
+        ContractForm.PrintItemsCheckBox.Checked = False
+        ContractForm.PrintTermsCheckBox.Checked = False
+        ContractForm.PrintSignatureCheckBox.Checked = False
+        ContractForm.OptionCheckBox052.Checked = False
+        ContractForm.OptionCheckBox062.Checked = False
+        ContractForm.OptionCheckBox072.Checked = False
+        ContractForm.OptionCheckBox08.Checked = False
+        ContractForm.OptionCheckBox09.Checked = False
+        ContractForm.OptionCheckBox102.Checked = False
+        ContractForm.OptionCheckBox11.Checked = False
+        ContractForm.OptionCheckBox12.Checked = False
 
         Do Until monatcounter > monat_erster + dauer
             Dim tempmonat% = monatcounter
             If tempmonat > 12 Then tempmonat -= 12
 
-            If tempmonat = 1 Then zeefaktur.rlcb01.Checked = True
-            If tempmonat = 2 Then zeefaktur.rlcb02.Checked = True
-            If tempmonat = 3 Then zeefaktur.rlcb03.Checked = True
-            If tempmonat = 4 Then zeefaktur.rlcb04.Checked = True
-            If tempmonat = 5 Then zeefaktur.rlcb05.Checked = True
-            If tempmonat = 6 Then zeefaktur.rlcb06.Checked = True
-            If tempmonat = 7 Then zeefaktur.rlcb07.Checked = True
-            If tempmonat = 8 Then zeefaktur.rlcb08.Checked = True
-            If tempmonat = 9 Then zeefaktur.rlcb09.Checked = True
-            If tempmonat = 10 Then zeefaktur.rlcb10.Checked = True
-            If tempmonat = 11 Then zeefaktur.rlcb11.Checked = True
-            If tempmonat = 12 Then zeefaktur.rlcb12.Checked = True
+            If tempmonat = 1 Then ContractForm.PrintHeaderCheckBox.Checked = True
+            If tempmonat = 2 Then ContractForm.PrintItemsCheckBox.Checked = True
+            If tempmonat = 3 Then ContractForm.PrintTermsCheckBox.Checked = True
+            If tempmonat = 4 Then ContractForm.PrintSignatureCheckBox.Checked = True
+            If tempmonat = 5 Then ContractForm.OptionCheckBox052.Checked = True
+            If tempmonat = 6 Then ContractForm.OptionCheckBox062.Checked = True
+            If tempmonat = 7 Then ContractForm.OptionCheckBox072.Checked = True
+            If tempmonat = 8 Then ContractForm.OptionCheckBox08.Checked = True
+            If tempmonat = 9 Then ContractForm.OptionCheckBox09.Checked = True
+            If tempmonat = 10 Then ContractForm.OptionCheckBox102.Checked = True
+            If tempmonat = 11 Then ContractForm.OptionCheckBox11.Checked = True
+            If tempmonat = 12 Then ContractForm.OptionCheckBox12.Checked = True
             monatcounter += 1
         Loop
     End Sub
 
 
     Friend Sub RecalculateContractDuration()
-        zeefaktur.UpdatingDuration = True
+        ContractForm.IsCompressed = True
         Dim counterletzter& = 0
         Dim counter& = 0
-        Dim monat_nvorletzter& = CInt(zeefaktur.vertragbeginnmonatcombo.SelectedItem)
+        Dim monat_nvorletzter& = CInt(ContractForm.vertragbeginnmonatcombo.SelectedItem)
 
         Dim monatcounter(12) As Boolean
 
         For i& = 1 To 12
             monatcounter(i) = False
         Next
-        If zeefaktur.rlcb01.Checked = True Then monatcounter(1) = True
-        If zeefaktur.rlcb02.Checked = True Then monatcounter(2) = True
-        If zeefaktur.rlcb03.Checked = True Then monatcounter(3) = True
-        If zeefaktur.rlcb04.Checked = True Then monatcounter(4) = True
-        If zeefaktur.rlcb05.Checked = True Then monatcounter(5) = True
-        If zeefaktur.rlcb06.Checked = True Then monatcounter(6) = True
-        If zeefaktur.rlcb07.Checked = True Then monatcounter(7) = True
-        If zeefaktur.rlcb08.Checked = True Then monatcounter(8) = True
-        If zeefaktur.rlcb09.Checked = True Then monatcounter(9) = True
-        If zeefaktur.rlcb10.Checked = True Then monatcounter(10) = True
-        If zeefaktur.rlcb11.Checked = True Then monatcounter(11) = True
-        If zeefaktur.rlcb12.Checked = True Then monatcounter(12) = True
+        If ContractForm.PrintHeaderCheckBox.Checked = True Then monatcounter(1) = True
+        If ContractForm.PrintItemsCheckBox.Checked = True Then monatcounter(2) = True
+        If ContractForm.PrintTermsCheckBox.Checked = True Then monatcounter(3) = True
+        If ContractForm.PrintSignatureCheckBox.Checked = True Then monatcounter(4) = True
+        If ContractForm.OptionCheckBox052.Checked = True Then monatcounter(5) = True
+        If ContractForm.OptionCheckBox062.Checked = True Then monatcounter(6) = True
+        If ContractForm.OptionCheckBox072.Checked = True Then monatcounter(7) = True
+        If ContractForm.OptionCheckBox08.Checked = True Then monatcounter(8) = True
+        If ContractForm.OptionCheckBox09.Checked = True Then monatcounter(9) = True
+        If ContractForm.OptionCheckBox102.Checked = True Then monatcounter(10) = True
+        If ContractForm.OptionCheckBox11.Checked = True Then monatcounter(11) = True
+        If ContractForm.OptionCheckBox12.Checked = True Then monatcounter(12) = True
 
         For i& = monat_nvorletzter& To 12
             counter += 1
@@ -80,39 +80,39 @@ Partial Module FormDataLoader
         Next
 
 
-        If zeefaktur.vertraglaufzeitdauercombo.SelectedIndex < counterletzter& - 1 Then
-            zeefaktur.vertraglaufzeitdauercombo.SelectedIndex = counterletzter& - 1
+        If ContractForm.vertraglaufzeitdauercombo.SelectedIndex < counterletzter& - 1 Then
+            ContractForm.vertraglaufzeitdauercombo.SelectedIndex = counterletzter& - 1
         End If
 
-        zeefaktur.UpdatingDuration = False
+        ContractForm.IsCompressed = False
 
         UpdateDiscountIfUnlocked()
     End Sub
 
 
     Friend Sub UpdateDiscountIfUnlocked()
-        If zeefaktur.LoadingContract = True Then Exit Sub
+        If ContractForm.IsWrapped = True Then Exit Sub
         RecalculateContractInvoice()
         Exit Sub
     End Sub
 
     Friend Sub LookupArticleDiscount()
-        If zeefaktur.LoadingContract = True Then Exit Sub
+        If ContractForm.IsWrapped = True Then Exit Sub
         Try
             Dim sql02$ = StringDecoder.Decode("")
             Dim fuumm As Boolean = False
             Dim verbindung As New SqlConnection
 
             Dim verbindungs_generator As New SqlConnectionStringBuilder
-            verbindungs_generator.DataSource = zeefaktur.DatabaseServer
-            verbindungs_generator.InitialCatalog = zeefaktur.DatabaseName
+            verbindungs_generator.DataSource = ContractForm.ServerName
+            verbindungs_generator.InitialCatalog = ContractForm.DatabaseName
             verbindungs_generator.IntegratedSecurity = False
-            verbindungs_generator.UserID = zeefaktur.DatabaseUser
-            verbindungs_generator.Password = zeefaktur.DatabasePassword
+            verbindungs_generator.UserID = ContractForm.UserName
+            verbindungs_generator.Password = ContractForm.Password
             verbindung.ConnectionString = verbindungs_generator.ConnectionString
             verbindung.Open()
             Dim vvver$ 'Artikelname
-            If zeefaktur.vertragartikelcombo.Visible = True Then vvver$ = (zeefaktur.vertragartikelcombo.SelectedItem).ToString Else vvver$ = zeefaktur.vertragartikellabel.Text
+            If ContractForm.vertragartikelcombo.Visible = True Then vvver$ = (ContractForm.vertragartikelcombo.SelectedItem).ToString Else vvver$ = ContractForm.vertragartikellabel.Text
 
             For ffz% = 0 To vvver$.Length - 1
                 If fuumm = False Then
@@ -128,18 +128,18 @@ Partial Module FormDataLoader
 
                 Dim hhgjh& = 0
 
-                If zeefaktur.rlcb01.Checked Then hhgjh& += 1
-                If zeefaktur.rlcb02.Checked Then hhgjh& += 1
-                If zeefaktur.rlcb03.Checked Then hhgjh& += 1
-                If zeefaktur.rlcb04.Checked Then hhgjh& += 1
-                If zeefaktur.rlcb05.Checked Then hhgjh& += 1
-                If zeefaktur.rlcb06.Checked Then hhgjh& += 1
-                If zeefaktur.rlcb07.Checked Then hhgjh& += 1
-                If zeefaktur.rlcb08.Checked Then hhgjh& += 1
-                If zeefaktur.rlcb09.Checked Then hhgjh& += 1
-                If zeefaktur.rlcb10.Checked Then hhgjh& += 1
-                If zeefaktur.rlcb11.Checked Then hhgjh& += 1
-                If zeefaktur.rlcb12.Checked Then hhgjh& += 1
+                If ContractForm.PrintHeaderCheckBox.Checked Then hhgjh& += 1
+                If ContractForm.PrintItemsCheckBox.Checked Then hhgjh& += 1
+                If ContractForm.PrintTermsCheckBox.Checked Then hhgjh& += 1
+                If ContractForm.PrintSignatureCheckBox.Checked Then hhgjh& += 1
+                If ContractForm.OptionCheckBox052.Checked Then hhgjh& += 1
+                If ContractForm.OptionCheckBox062.Checked Then hhgjh& += 1
+                If ContractForm.OptionCheckBox072.Checked Then hhgjh& += 1
+                If ContractForm.OptionCheckBox08.Checked Then hhgjh& += 1
+                If ContractForm.OptionCheckBox09.Checked Then hhgjh& += 1
+                If ContractForm.OptionCheckBox102.Checked Then hhgjh& += 1
+                If ContractForm.OptionCheckBox11.Checked Then hhgjh& += 1
+                If ContractForm.OptionCheckBox12.Checked Then hhgjh& += 1
 
                 If hhgjh& = 2 Or hhgjh& = 3 Then vvver$ = StringDecoder.Decode("iŢɮ̰")
                 If hhgjh& = 4 Or hhgjh& = 5 Then vvver$ = StringDecoder.Decode("iŢɮ̳")
@@ -155,9 +155,9 @@ Partial Module FormDataLoader
                 End If
 
 
-                If CDec(zeefaktur.vertragartikelmrabattbox.Text) <> neuerrabatt@ Then
+                If CDec(ContractForm.vertragartikelmrabattbox.Text) <> neuerrabatt@ Then
 
-                    zeefaktur.vertragartikelmrabattbox.Text = FormatFixedLengthCode(CStr(neuerrabatt@), 5, 2)
+                    ContractForm.vertragartikelmrabattbox.Text = FormatFixedLengthCode(CStr(neuerrabatt@), 5, 2)
                     RecalculateContractInvoice()
                 End If
             End If
@@ -168,22 +168,22 @@ Partial Module FormDataLoader
     End Sub
 
     Friend Sub LoadContractRows()
-        zeefaktur.vertragsgrid.Enabled = True
-        zeefaktur.vertragsgrid.Rows.Clear()
+        ContractForm.vertragsgrid.Enabled = True
+        ContractForm.vertragsgrid.Rows.Clear()
         Try
             Dim fuumm As Boolean = False
             Dim verbindung As New SqlConnection
             Dim counter& = 0
             Dim verbindungs_generator As New SqlConnectionStringBuilder
-            verbindungs_generator.DataSource = zeefaktur.DatabaseServer
-            verbindungs_generator.InitialCatalog = zeefaktur.DatabaseName
+            verbindungs_generator.DataSource = ContractForm.ServerName
+            verbindungs_generator.InitialCatalog = ContractForm.DatabaseName
             verbindungs_generator.IntegratedSecurity = False
-            verbindungs_generator.UserID = zeefaktur.DatabaseUser
-            verbindungs_generator.Password = zeefaktur.DatabasePassword
+            verbindungs_generator.UserID = ContractForm.UserName
+            verbindungs_generator.Password = ContractForm.Password
             verbindung.ConnectionString = verbindungs_generator.ConnectionString
             verbindung.Open()
 
-            Dim myScoutCommand As New SqlCommand(StringDecoder.Decode("") + zeefaktur.ContractNumber + StringDecoder.Decode(""), verbindung)
+            Dim myScoutCommand As New SqlCommand(StringDecoder.Decode("") + ContractForm.ContractNumber + StringDecoder.Decode(""), verbindung)
             Dim myReader As SqlDataReader
             myReader = myScoutCommand.ExecuteReader
             Do While myReader.Read()
@@ -244,19 +244,19 @@ Partial Module FormDataLoader
                     vertrag_mit_einschr = False
                 End If
 
-                zeefaktur.vertragsgrid.Rows.Add(myReader(StringDecoder.Decode("kť")).ToString,
+                ContractForm.vertragsgrid.Rows.Add(myReader(StringDecoder.Decode("kť")).ToString,
                                                 myReader(StringDecoder.Decode("")),
                                                 myReader(StringDecoder.Decode("kť")), retard$, neuerrabatt$, brabstffdatum, brabendedatum, beide_akt_vert, vertrag_mit_einschr)
             Loop
             myReader.Close()
-            If zeefaktur.vertragsgrid.RowCount = 0 Then
-                zeefaktur.vneubutton.Text = StringDecoder.Decode("mŧɴ")
-                zeefaktur.vloeschenbutton.Visible = False
-                zeefaktur.vaendernbutton.Visible = False
-                zeefaktur.vertragaktivbox.Visible = False
-                zeefaktur.vertragsnavigator.Visible = False
-                zeefaktur.vertragvorgaengerbutton.Visible = False
-                zeefaktur.vertragnachfolgerbutton.Visible = False
+            If ContractForm.vertragsgrid.RowCount = 0 Then
+                ContractForm.vneubutton.Text = StringDecoder.Decode("mŧɴ")
+                ContractForm.vloeschenbutton.Visible = False
+                ContractForm.vaendernbutton.Visible = False
+                ContractForm.vertragaktivbox.Visible = False
+                ContractForm.vertragsnavigator.Visible = False
+                ContractForm.vertragvorgaengerbutton.Visible = False
+                ContractForm.vertragnachfolgerbutton.Visible = False
             End If
             verbindung.Close()
         Catch ex As Exception
@@ -269,11 +269,11 @@ Partial Module FormDataLoader
             Dim verbindung As New SqlConnection
 
             Dim verbindungs_generator As New SqlConnectionStringBuilder
-            verbindungs_generator.DataSource = zeefaktur.DatabaseServer
-            verbindungs_generator.InitialCatalog = zeefaktur.DatabaseName
+            verbindungs_generator.DataSource = ContractForm.ServerName
+            verbindungs_generator.InitialCatalog = ContractForm.DatabaseName
             verbindungs_generator.IntegratedSecurity = False
-            verbindungs_generator.UserID = zeefaktur.DatabaseUser
-            verbindungs_generator.Password = zeefaktur.DatabasePassword
+            verbindungs_generator.UserID = ContractForm.UserName
+            verbindungs_generator.Password = ContractForm.Password
             verbindung.ConnectionString = verbindungs_generator.ConnectionString
             verbindung.Open()
 
@@ -291,11 +291,11 @@ Partial Module FormDataLoader
             Dim verbindung As New SqlConnection
 
             Dim verbindungs_generator As New SqlConnectionStringBuilder
-            verbindungs_generator.DataSource = zeefaktur.DatabaseServer
-            verbindungs_generator.InitialCatalog = zeefaktur.DatabaseName
+            verbindungs_generator.DataSource = ContractForm.ServerName
+            verbindungs_generator.InitialCatalog = ContractForm.DatabaseName
             verbindungs_generator.IntegratedSecurity = False
-            verbindungs_generator.UserID = zeefaktur.DatabaseUser
-            verbindungs_generator.Password = zeefaktur.DatabasePassword
+            verbindungs_generator.UserID = ContractForm.UserName
+            verbindungs_generator.Password = ContractForm.Password
             verbindung.ConnectionString = verbindungs_generator.ConnectionString
             verbindung.Open()
             Dim myScoutCommand As New SqlCommand(StringDecoder.Decode("") & eingabe%, verbindung)

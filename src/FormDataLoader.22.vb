@@ -9,11 +9,11 @@ Partial Module FormDataLoader
         Dim connstringbuild As New SqlConnectionStringBuilder
 
         Try
-            connstringbuild.DataSource = zeefaktur.DatabaseServer
-            connstringbuild.InitialCatalog = zeefaktur.DatabaseName
+            connstringbuild.DataSource = ContractForm.ServerName
+            connstringbuild.InitialCatalog = ContractForm.DatabaseName
             connstringbuild.IntegratedSecurity = False
-            connstringbuild.UserID = zeefaktur.DatabaseUser
-            connstringbuild.Password = zeefaktur.DatabasePassword
+            connstringbuild.UserID = ContractForm.UserName
+            connstringbuild.Password = ContractForm.Password
             conn.ConnectionString = connstringbuild.ConnectionString
             conn.Open()
 
@@ -38,14 +38,14 @@ Partial Module FormDataLoader
 
     Sub UpdateArticleTotals()
         Dim pvartname As String = StringDecoder.Decode("ʼήѮתղ")
-        zeefaktur.vertragartikelanzahlbox.Text = CStr(CInt(zeefaktur.QuantityInput.Text) * CInt(zeefaktur.PriceInput.Text))
-        If CInt(zeefaktur.QuantityInput.Text) = 1 Then
-            pvartname = StringDecoder.Decode("˫ϭѦժ") + zeefaktur.PriceInput.Text + StringDecoder.Decode("#ůɬ")
+        ContractForm.vertragartikelanzahlbox.Text = CStr(CInt(ContractForm.AmountTextBox.Text) * CInt(ContractForm.CalcFieldBox4.Text))
+        If CInt(ContractForm.AmountTextBox.Text) = 1 Then
+            pvartname = StringDecoder.Decode("˫ϭѦժ") + ContractForm.CalcFieldBox4.Text + StringDecoder.Decode("#ůɬ")
         Else
-            pvartname = zeefaktur.QuantityInput.Text + StringDecoder.Decode("˫ϭѦժ") + zeefaktur.PriceInput.Text + StringDecoder.Decode("#ůɬ")
+            pvartname = ContractForm.AmountTextBox.Text + StringDecoder.Decode("˫ϭѦժ") + ContractForm.CalcFieldBox4.Text + StringDecoder.Decode("#ůɬ")
 
         End If
-        zeefaktur.vertragartikelbeschreibungsbox.Text = pvartname
+        ContractForm.vertragartikelbeschreibungsbox.Text = pvartname
         RecalculateContractInvoice()
     End Sub
 
@@ -58,15 +58,15 @@ Partial Module FormDataLoader
 
         Try
 
-            connstringbuild.DataSource = zeefaktur.DatabaseServer
-            connstringbuild.InitialCatalog = zeefaktur.DatabaseName
+            connstringbuild.DataSource = ContractForm.ServerName
+            connstringbuild.InitialCatalog = ContractForm.DatabaseName
             connstringbuild.IntegratedSecurity = False
-            connstringbuild.UserID = zeefaktur.DatabaseUser
-            connstringbuild.Password = zeefaktur.DatabasePassword
+            connstringbuild.UserID = ContractForm.UserName
+            connstringbuild.Password = ContractForm.Password
             conn.ConnectionString = connstringbuild.ConnectionString
             conn.Open()
 
-            Dim comm_speichern As New SqlCommand(StringDecoder.Decode("ĥΩ˪Ϊϧус՚ٖ֕ڝۖܟܜݒ") + QuoteLiteralText(CStr(zeefaktur.ContractNumber)) + StringDecoder.Decode("&"), conn)
+            Dim comm_speichern As New SqlCommand(StringDecoder.Decode("ĥΩ˪Ϊϧус՚ٖ֕ڝۖܟܜݒ") + QuoteLiteralText(CStr(ContractForm.ContractNumber)) + StringDecoder.Decode("&"), conn)
             Dim reader As SqlDataReader = comm_speichern.ExecuteReader()
 
             While reader.Read()
@@ -101,11 +101,11 @@ Partial Module FormDataLoader
         Dim mid_text As String = ""
 
         Try
-            connstringbuild.DataSource = zeefaktur.DatabaseServer
-            connstringbuild.InitialCatalog = zeefaktur.DatabaseName
+            connstringbuild.DataSource = ContractForm.ServerName
+            connstringbuild.InitialCatalog = ContractForm.DatabaseName
             connstringbuild.IntegratedSecurity = False
-            connstringbuild.UserID = zeefaktur.DatabaseUser
-            connstringbuild.Password = zeefaktur.DatabasePassword
+            connstringbuild.UserID = ContractForm.UserName
+            connstringbuild.Password = ContractForm.Password
             conn.ConnectionString = connstringbuild.ConnectionString
             conn.Open()
 
@@ -130,11 +130,11 @@ Partial Module FormDataLoader
         Dim mid_text As String = ""
 
         Try
-            connstringbuild.DataSource = zeefaktur.DatabaseServer
-            connstringbuild.InitialCatalog = zeefaktur.DatabaseName
+            connstringbuild.DataSource = ContractForm.ServerName
+            connstringbuild.InitialCatalog = ContractForm.DatabaseName
             connstringbuild.IntegratedSecurity = False
-            connstringbuild.UserID = zeefaktur.DatabaseUser
-            connstringbuild.Password = zeefaktur.DatabasePassword
+            connstringbuild.UserID = ContractForm.UserName
+            connstringbuild.Password = ContractForm.Password
             conn.ConnectionString = connstringbuild.ConnectionString
             conn.Open()
 
@@ -156,11 +156,11 @@ Partial Module FormDataLoader
         Dim connstringbuild As New SqlConnectionStringBuilder
 
         Try
-            connstringbuild.DataSource = zeefaktur.DatabaseServer
-            connstringbuild.InitialCatalog = zeefaktur.DatabaseName
+            connstringbuild.DataSource = ContractForm.ServerName
+            connstringbuild.InitialCatalog = ContractForm.DatabaseName
             connstringbuild.IntegratedSecurity = False
-            connstringbuild.UserID = zeefaktur.DatabaseUser
-            connstringbuild.Password = zeefaktur.DatabasePassword
+            connstringbuild.UserID = ContractForm.UserName
+            connstringbuild.Password = ContractForm.Password
             conn.ConnectionString = connstringbuild.ConnectionString
             conn.Open()
 
@@ -168,11 +168,11 @@ Partial Module FormDataLoader
             Dim pvert As Integer = CInt(comm_speichern.ExecuteScalar)
             Dim bare As Boolean = pvert > 0
             If bare Then
-                zeefaktur.ribvertragspruefung.ImageLarge = App.Resources.Resources2.column_tree_star
-                zeefaktur.ribvertragspruefung.TextLine2 = StringDecoder.Decode("$ģȪ̡") + CStr(pvert) + StringDecoder.Decode("""Ĩ")
+                ContractForm.ribvertragspruefung.ImageLarge = App.Resources.Resources2.column_tree_star
+                ContractForm.ribvertragspruefung.TextLine2 = StringDecoder.Decode("$ģȪ̡") + CStr(pvert) + StringDecoder.Decode("""Ĩ")
             Else
-                zeefaktur.ribvertragspruefung.ImageLarge = App.Resources.Resources2.column_tree
-                zeefaktur.ribvertragspruefung.TextLine2 = StringDecoder.Decode("!")
+                ContractForm.ribvertragspruefung.ImageLarge = App.Resources.Resources2.column_tree
+                ContractForm.ribvertragspruefung.TextLine2 = StringDecoder.Decode("!")
             End If
 
             pvert = 0
@@ -183,18 +183,18 @@ Partial Module FormDataLoader
 
             bare = pvert > 0
             If bare Then
-                zeefaktur.ribdruckstapel.TextLine2 = StringDecoder.Decode("$ģȪ̡") + CStr(pvert) + StringDecoder.Decode("""Ĩ")
+                ContractForm.ribdruckstapel.TextLine2 = StringDecoder.Decode("$ģȪ̡") + CStr(pvert) + StringDecoder.Decode("""Ĩ")
             Else
-                zeefaktur.ribdruckstapel.TextLine2 = StringDecoder.Decode("!")
+                ContractForm.ribdruckstapel.TextLine2 = StringDecoder.Decode("!")
             End If
             pvert = 0
             comm_speichern = New SqlCommand(StringDecoder.Decode("đ˧о٧ڷۼᖍvĿᖃvĸᖅᖂᓓᓏᓋᓕҿᓇҿᓎᓀᖚᖊܵᖅᖁࡣࠫᓗᓀᓔᓓᓏᓋᓕҿᓇҿᓉᓕᓀᓑᓇ"), conn)
             pvert += comm_speichern.ExecuteScalar
             bare = pvert > 0
             If bare Then
-                zeefaktur.ribfakturierung.TextLine2 = StringDecoder.Decode("$ģȪ̡") + CStr(pvert) + StringDecoder.Decode("""Ĩ")
+                ContractForm.ribfakturierung.TextLine2 = StringDecoder.Decode("$ģȪ̡") + CStr(pvert) + StringDecoder.Decode("""Ĩ")
             Else
-                zeefaktur.ribfakturierung.TextLine2 = StringDecoder.Decode("!")
+                ContractForm.ribfakturierung.TextLine2 = StringDecoder.Decode("!")
             End If
 
             pvert = 0
@@ -204,9 +204,9 @@ Partial Module FormDataLoader
             pvert += comm_speichern.ExecuteScalar
             bare = pvert > 0
             If bare Then
-                zeefaktur.ribrw.TextLine2 = StringDecoder.Decode("$ģȪ̡") + CStr(pvert) + StringDecoder.Decode("""Ĩ")
+                ContractForm.ribrw.TextLine2 = StringDecoder.Decode("$ģȪ̡") + CStr(pvert) + StringDecoder.Decode("""Ĩ")
             Else
-                zeefaktur.ribrw.TextLine2 = StringDecoder.Decode("!")
+                ContractForm.ribrw.TextLine2 = StringDecoder.Decode("!")
             End If
 
             conn.Close()

@@ -11,11 +11,11 @@ Partial Module FormDataLoader
             Dim SqlCon1 As New SqlConnection
             Dim SqlCon2 As New SqlConnection
             Dim cs As New SqlConnectionStringBuilder
-            cs.DataSource = My.Forms.zeefaktur.DatabaseServer
-            cs.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            cs.DataSource = My.Forms.ContractForm.ServerName
+            cs.InitialCatalog = My.Forms.ContractForm.DatabaseName
             cs.IntegratedSecurity = False
-            cs.UserID = My.Forms.zeefaktur.DatabaseUser
-            cs.Password = My.Forms.zeefaktur.DatabasePassword
+            cs.UserID = My.Forms.ContractForm.UserName
+            cs.Password = My.Forms.ContractForm.Password
             SqlCon1.ConnectionString = cs.ConnectionString
             SqlCon1.Open()
             SqlCon2.ConnectionString = cs.ConnectionString
@@ -71,7 +71,7 @@ Partial Module FormDataLoader
                     sr1.Close()
                 End If
 
-                SqlComm = New SqlCommand(StringDecoder.Decode("") & My.Forms.zeefaktur.equipmentid, SqlCon1)
+                SqlComm = New SqlCommand(StringDecoder.Decode("") & My.Forms.ContractForm.equipmentid, SqlCon1)
                 s = SqlComm.ExecuteNonQuery
                 s = StringDecoder.Decode("")
                 SqlComm = New SqlCommand(StringDecoder.Decode(""), SqlCon1)
@@ -250,13 +250,13 @@ Partial Module FormDataLoader
                         SqlComm2 = New SqlCommand(StringDecoder.Decode(""), SqlCon2)
                         eqdnr = SqlComm2.ExecuteScalar
                         Application.DoEvents()
-                        SqlComm2 = New SqlCommand(StringDecoder.Decode("") & My.Forms.zeefaktur.equipmentid & StringDecoder.Decode("-") & sr1(StringDecoder.Decode("kť")).ToString & StringDecoder.Decode("-") & eqdnr & StringDecoder.Decode("("), SqlCon2)
+                        SqlComm2 = New SqlCommand(StringDecoder.Decode("") & My.Forms.ContractForm.equipmentid & StringDecoder.Decode("-") & sr1(StringDecoder.Decode("kť")).ToString & StringDecoder.Decode("-") & eqdnr & StringDecoder.Decode("("), SqlCon2)
                         s = SqlComm2.ExecuteNonQuery
                     End If
                 End While
                 sr1.Close()
                 Application.DoEvents()
-                SqlComm = New SqlCommand(StringDecoder.Decode("") & My.Forms.zeefaktur.equipmentid, SqlCon1)
+                SqlComm = New SqlCommand(StringDecoder.Decode("") & My.Forms.ContractForm.equipmentid, SqlCon1)
                 sr1 = SqlComm.ExecuteReader
                 While sr1.Read
                     SqlComm2 = New SqlCommand(StringDecoder.Decode("") & CStr(sr1(StringDecoder.Decode("kĳ"))) & StringDecoder.Decode("") & sr1(StringDecoder.Decode("kİ")).ToString, SqlCon2)
@@ -266,7 +266,7 @@ Partial Module FormDataLoader
 
                 SynchronizeInvoices()
 
-                SqlComm = New SqlCommand(StringDecoder.Decode("") & My.Forms.zeefaktur.equipmentid.ToString, SqlCon1)
+                SqlComm = New SqlCommand(StringDecoder.Decode("") & My.Forms.ContractForm.equipmentid.ToString, SqlCon1)
                 s = SqlComm.ExecuteNonQuery
 
 
@@ -330,7 +330,7 @@ Partial Module FormDataLoader
                                     SqlComm2 = New SqlCommand(StringDecoder.Decode("") & nieuwId.ToString, SqlCon2)
                                     s = SqlComm2.ExecuteNonQuery
                                 End If
-                                SqlComm2 = New SqlCommand(StringDecoder.Decode("") & My.Forms.zeefaktur.equipmentid.ToString & StringDecoder.Decode("-") & sr1(StringDecoder.Decode("kť")).ToString & StringDecoder.Decode("-") & m.ToString & StringDecoder.Decode("("), SqlCon2)
+                                SqlComm2 = New SqlCommand(StringDecoder.Decode("") & My.Forms.ContractForm.equipmentid.ToString & StringDecoder.Decode("-") & sr1(StringDecoder.Decode("kť")).ToString & StringDecoder.Decode("-") & m.ToString & StringDecoder.Decode("("), SqlCon2)
                                 s = SqlComm2.ExecuteNonQuery
                                 s = StringDecoder.Decode("") & Date.Now.ToString & StringDecoder.Decode("") & sr1(StringDecoder.Decode("kť")).ToString & StringDecoder.Decode("[ĢȨ̤ХԨ")
                                 SqlComm2 = New SqlCommand(s, SqlCon2)
@@ -339,13 +339,13 @@ Partial Module FormDataLoader
                         End While
                         sr1.Close()
                     Next
-                    SqlComm = New SqlCommand(StringDecoder.Decode("") & My.Forms.zeefaktur.equipmentid.ToString, SqlCon1)
+                    SqlComm = New SqlCommand(StringDecoder.Decode("") & My.Forms.ContractForm.equipmentid.ToString, SqlCon1)
                     sr1 = SqlComm.ExecuteReader
                     While sr1.Read
                         SetBit(CLng(sr1(StringDecoder.Decode("kİ"))), CLng(sr1(StringDecoder.Decode("kĳ"))))
                     End While
                     sr1.Close()
-                    SqlComm = New SqlCommand(StringDecoder.Decode("") & My.Forms.zeefaktur.equipmentid.ToString, SqlCon1)
+                    SqlComm = New SqlCommand(StringDecoder.Decode("") & My.Forms.ContractForm.equipmentid.ToString, SqlCon1)
                     s = SqlComm.ExecuteNonQuery
                 End If
 

@@ -31,47 +31,47 @@ Partial Module FormDataLoader
         Try
             Dim connection As New SqlConnection
             Dim builder As New SqlConnectionStringBuilder
-            builder.DataSource = My.Forms.zeefaktur.DatabaseServer
-            builder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            builder.DataSource = My.Forms.ContractForm.ServerName
+            builder.InitialCatalog = My.Forms.ContractForm.DatabaseName
             builder.IntegratedSecurity = False
-            builder.UserID = My.Forms.zeefaktur.DatabaseUser
-            builder.Password = My.Forms.zeefaktur.DatabasePassword
+            builder.UserID = My.Forms.ContractForm.UserName
+            builder.Password = My.Forms.ContractForm.Password
             connection.ConnectionString = builder.ConnectionString
             connection.Open()
 
             Dim result As String
-            Dim command As New SqlCommand("" + My.Forms.zeefaktur.CurrentIssue.ToString, connection)
+            Dim command As New SqlCommand("" + My.Forms.ContractForm.CurrentIssue.ToString, connection)
             result = command.ExecuteNonQuery
             'inventar auffüllen
             command = New SqlCommand("", connection)
             Dim reader As SqlDataReader = command.ExecuteReader
-            My.Forms.zeefaktur.zebugrid.Rows.Clear()
+            My.Forms.ContractForm.zebugrid.Rows.Clear()
             While reader.Read()
-                My.Forms.zeefaktur.zebugrid.Rows.Add(reader("aExemplarID"), reader("oSortiment"), 0.0, 0.0, reader("oBundwert"), reader("pBundwert"))
+                My.Forms.ContractForm.zebugrid.Rows.Add(reader("aExemplarID"), reader("oSortiment"), 0.0, 0.0, reader("oBundwert"), reader("pBundwert"))
 
             End While
             reader.Close()
-            For Each bundleRow As DataGridViewRow In My.Forms.zeefaktur.bundzettelgrid.Rows
+            For Each bundleRow As DataGridViewRow In My.Forms.ContractForm.bundzettelgrid.Rows
                 command = New SqlCommand("" + bundleRow.Cells(0).Value.ToString, connection)
                 result = command.ExecuteScalar.ToString.Substring(0, 2)
                 Dim found As Boolean = False
-                For Each gridRow As DataGridViewRow In My.Forms.zeefaktur.zebugrid.Rows
+                For Each gridRow As DataGridViewRow In My.Forms.ContractForm.zebugrid.Rows
                     If gridRow.Cells(0).Value.ToString.Substring(0, 2) = result Then
                         gridRow.Cells(2).Value += 1
                         found = True
                     End If
                 Next
                 If found = False Then
-                    command = New SqlCommand("" + bundleRow.Cells(0).Value.ToString + "-" + My.Forms.zeefaktur.CurrentIssue.ToString + "(", connection)
+                    command = New SqlCommand("" + bundleRow.Cells(0).Value.ToString + "-" + My.Forms.ContractForm.CurrentIssue.ToString + "(", connection)
                     result = command.ExecuteNonQuery
                 End If
 
             Next
-            For Each row As DataGridViewRow In My.Forms.zeefaktur.zebugrid.Rows
+            For Each row As DataGridViewRow In My.Forms.ContractForm.zebugrid.Rows
                 If CInt(row.Cells(2).Value) = 0 Then
                     row.Cells(3).Value = 0.0
                 Else
-                    row.Cells(3).Value = CDbl(Math.Ceiling(row.Cells(2).Value / CInt(My.Forms.zeefaktur.bundexemplarebox.Text)))
+                    row.Cells(3).Value = CDbl(Math.Ceiling(row.Cells(2).Value / CInt(My.Forms.ContractForm.bundexemplarebox.Text)))
                 End If
             Next
 
@@ -82,22 +82,22 @@ Partial Module FormDataLoader
     End Sub
     Sub ConfirmAndPostBundles()
 
-        If My.Forms.zeefaktur.PermissionFlag1 = True And My.Forms.zeefaktur.PermissionFlag2 = True And My.Forms.zeefaktur.PermissionFlag3 = True Then
+        If My.Forms.ContractForm.BarcodeLabelsPrinted = True And My.Forms.ContractForm.ReceiptSlipsPrinted = True And My.Forms.ContractForm.ReceiptListPrinted = True Then
             If KryptonMessageBox.Show("Bundzettel löschen?", "!", MessageBoxButtons.YesNo) = DialogResult.Yes Then
                 Try
 
                     Dim connection As New SqlConnection
                     Dim builder As New SqlConnectionStringBuilder
-                    builder.DataSource = My.Forms.zeefaktur.DatabaseServer
-                    builder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+                    builder.DataSource = My.Forms.ContractForm.ServerName
+                    builder.InitialCatalog = My.Forms.ContractForm.DatabaseName
                     builder.IntegratedSecurity = False
-                    builder.UserID = My.Forms.zeefaktur.DatabaseUser
-                    builder.Password = My.Forms.zeefaktur.DatabasePassword
+                    builder.UserID = My.Forms.ContractForm.UserName
+                    builder.Password = My.Forms.ContractForm.Password
 
                     connection.ConnectionString = builder.ConnectionString
                     connection.Open()
                     Dim result As String
-                    For Each bundleRow As DataGridViewRow In My.Forms.zeefaktur.bundzettelgrid.Rows
+                    For Each bundleRow As DataGridViewRow In My.Forms.ContractForm.bundzettelgrid.Rows
                         Dim deleteCommand As New SqlCommand("Delete from [2] where aExemplarID = @id", connection)
                         deleteCommand.Parameters.AddWithValue("@id", CStr(bundleRow.Cells(0).Value))
                         result = deleteCommand.ExecuteNonQuery

@@ -31,11 +31,11 @@ Partial Module FormDataLoader
             Dim writeConnection As New SqlClient.SqlConnection
             Dim journalConnection As New SqlClient.SqlConnection
             Dim builder As New SqlConnectionStringBuilder With {
-                .DataSource = zeefaktur.DatabaseServer,
-                .InitialCatalog = zeefaktur.DatabaseName,
+                .DataSource = ContractForm.ServerName,
+                .InitialCatalog = ContractForm.DatabaseName,
                 .IntegratedSecurity = False,
-                .UserID = zeefaktur.DatabaseUser,
-                .Password = zeefaktur.DatabasePassword
+                .UserID = ContractForm.UserName,
+                .Password = ContractForm.Password
             }
             Dim typeNumber As String = ""
             Dim calcDate As String = ""

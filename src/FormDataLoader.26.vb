@@ -11,16 +11,16 @@ Partial Module FormDataLoader
             Dim sqlcon As New SqlConnection
             Dim sqlcon2 As New SqlConnection
             Dim sqlconstr As New SqlConnectionStringBuilder
-            sqlconstr.DataSource = My.Forms.zeefaktur.DatabaseServer
-            sqlconstr.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            sqlconstr.DataSource = My.Forms.ContractForm.ServerName
+            sqlconstr.InitialCatalog = My.Forms.ContractForm.DatabaseName
             sqlconstr.IntegratedSecurity = False
-            sqlconstr.UserID = My.Forms.zeefaktur.DatabaseUser
-            sqlconstr.Password = My.Forms.zeefaktur.DatabasePassword
+            sqlconstr.UserID = My.Forms.ContractForm.UserName
+            sqlconstr.Password = My.Forms.ContractForm.Password
             sqlcon.ConnectionString = sqlconstr.ConnectionString
             sqlcon.Open()
             sqlcon2.ConnectionString = sqlconstr.ConnectionString
             sqlcon2.Open()
-            My.Forms.zeefaktur.fakrgautogrid.Rows.Clear()
+            My.Forms.ContractForm.fakrgautogrid.Rows.Clear()
             '-------rechn 1. bis letzter------
             Dim sqlcmd1 As New SqlCommand("select * from rechn", sqlcon)
             Dim rdr1 As SqlDataReader
@@ -62,17 +62,17 @@ Partial Module FormDataLoader
                     gesbog += zwsumme
                 End While
                 rdrbog.Close()
-                My.Forms.zeefaktur.fakrgautogrid.Rows.Add(rdr1(StringDecoder.Decode("kť")).ToString, (rdr1(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode(".ġ") + rdr1("name")), rdr1("datum"), CDbl(posi), zpwann, audruk, zp, CDbl(Math.Round(gesbog, 2)))
+                My.Forms.ContractForm.fakrgautogrid.Rows.Add(rdr1(StringDecoder.Decode("kť")).ToString, (rdr1(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode(".ġ") + rdr1("name")), rdr1("datum"), CDbl(posi), zpwann, audruk, zp, CDbl(Math.Round(gesbog, 2)))
             End While
             rdr1.Close()
             sqlcon2.Close()
             sqlcon.Close()
-            If My.Forms.zeefaktur.fakrgautogrid.Rows.Count = 0 Then
-                My.Forms.zeefaktur.autofaknavigator.Visible = False
-                My.Forms.zeefaktur.fakvertragswesenpage.Text = StringDecoder.Decode("ţŶŧűš'ɭślēɨ")
+            If My.Forms.ContractForm.fakrgautogrid.Rows.Count = 0 Then
+                My.Forms.ContractForm.autofaknavigator.Visible = False
+                My.Forms.ContractForm.fakvertragswesenpage.Text = StringDecoder.Decode("ţŶŧűš'ɭślēɨ")
             Else
-                My.Forms.zeefaktur.autofaknavigator.Visible = True
-                My.Forms.zeefaktur.fakvertragswesenpage.Text = StringDecoder.Decode("ţŶŧűš'ť ") & My.Forms.zeefaktur.fakrgautogrid.Rows.Count & StringDecoder.Decode("""Ĩ")
+                My.Forms.ContractForm.autofaknavigator.Visible = True
+                My.Forms.ContractForm.fakvertragswesenpage.Text = StringDecoder.Decode("ţŶŧűš'ť ") & My.Forms.ContractForm.fakrgautogrid.Rows.Count & StringDecoder.Decode("""Ĩ")
             End If
         Catch ex As Exception
             ReportError(ex)
@@ -85,83 +85,83 @@ Partial Module FormDataLoader
             Dim sqlconstr As New SqlConnectionStringBuilder
             Dim sqlcmd1 As SqlCommand
             Dim rdr1 As SqlDataReader
-            sqlconstr.DataSource = My.Forms.zeefaktur.DatabaseServer
-            sqlconstr.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            sqlconstr.DataSource = My.Forms.ContractForm.ServerName
+            sqlconstr.InitialCatalog = My.Forms.ContractForm.DatabaseName
             sqlconstr.IntegratedSecurity = False
-            sqlconstr.UserID = My.Forms.zeefaktur.DatabaseUser
-            sqlconstr.Password = My.Forms.zeefaktur.DatabasePassword
+            sqlconstr.UserID = My.Forms.ContractForm.UserName
+            sqlconstr.Password = My.Forms.ContractForm.Password
             sqlcon.ConnectionString = sqlconstr.ConnectionString
             sqlcon.Open()
             sqlcmd1 = New SqlCommand("select * from autofaknamen where locationid = @locationid", sqlcon)
             sqlcmd1.Parameters.AddWithValue("@locationid", kunde)
             rdr1 = sqlcmd1.ExecuteReader
             While rdr1.Read
-                My.Forms.zeefaktur.autofaknamlab.Text = rdr1(StringDecoder.Decode("jŢɯͤ"))
-                My.Forms.zeefaktur.autofakvornamlab.Text = rdr1("vorname")
-                My.Forms.zeefaktur.autofakanschriftlab.Text = rdr1("anschrift")
-                My.Forms.zeefaktur.autofakortlab.Text = rdr1(StringDecoder.Decode("oũɻ")) + StringDecoder.Decode("#įȡ") + rdr1(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + rdr1(StringDecoder.Decode("lŰɵ"))
-                My.Forms.zeefaktur.autofakrgradio.Checked = True
-                My.Forms.zeefaktur.autofakktotb.Text = ""
-                My.Forms.zeefaktur.autofakbanktb.Text = ""
-                My.Forms.zeefaktur.autofakblztb.Text = ""
-                My.Forms.zeefaktur.autofakinhabertb.Text = ""
+                My.Forms.ContractForm.autofaknamlab.Text = rdr1(StringDecoder.Decode("jŢɯͤ"))
+                My.Forms.ContractForm.autofakvornamlab.Text = rdr1("vorname")
+                My.Forms.ContractForm.autofakanschriftlab.Text = rdr1("anschrift")
+                My.Forms.ContractForm.autofakortlab.Text = rdr1(StringDecoder.Decode("oũɻ")) + StringDecoder.Decode("#įȡ") + rdr1(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + rdr1(StringDecoder.Decode("lŰɵ"))
+                My.Forms.ContractForm.autofakrgradio.Checked = True
+                My.Forms.ContractForm.AccountNumberBox.Text = ""
+                My.Forms.ContractForm.autofakbanktb.Text = ""
+                My.Forms.ContractForm.BankCodeBox.Text = ""
+                My.Forms.ContractForm.autofakinhabertb.Text = ""
             End While
-            My.Forms.zeefaktur.autofakkdnrlab.Text = StringDecoder.Decode("ŮĕŤġtĒɽĢűƟ ") & kunde
+            My.Forms.ContractForm.AutoInvoicingCustomerNumberLabel.Text = StringDecoder.Decode("ŮĕŤġtĒɽĢűƟ ") & kunde
             rdr1.Close()
             sqlcon.Close()
-            My.Forms.zeefaktur.autofakspeichernbutton.Visible = True
+            My.Forms.ContractForm.autofakspeichernbutton.Visible = True
         Catch ex As Exception
             ReportError(ex)
         End Try
     End Sub
 
     Public Sub SaveInvoice()
-        If My.Forms.zeefaktur.fkf = True Then
+        If My.Forms.ContractForm.AutoRefresh = True Then
             Try
 
                 Dim sqlcon As New SqlConnection
                 Dim sqlconstr As New SqlConnectionStringBuilder
-                sqlconstr.DataSource = My.Forms.zeefaktur.DatabaseServer
-                sqlconstr.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+                sqlconstr.DataSource = My.Forms.ContractForm.ServerName
+                sqlconstr.InitialCatalog = My.Forms.ContractForm.DatabaseName
                 sqlconstr.IntegratedSecurity = False
-                sqlconstr.UserID = My.Forms.zeefaktur.DatabaseUser
-                sqlconstr.Password = My.Forms.zeefaktur.DatabasePassword
+                sqlconstr.UserID = My.Forms.ContractForm.UserName
+                sqlconstr.Password = My.Forms.ContractForm.Password
                 sqlcon.ConnectionString = sqlconstr.ConnectionString
                 sqlcon.Open()
                 Dim ss As String
-                ss = "%" & My.Forms.zeefaktur.autofakbembox.Text & "%"
-                ss = ss & StringDecoder.Decode("ƛƚǿƙǨƣǟƘĩ'Ɉİį") & My.Forms.zeefaktur.autofakrgpicker1.Value.Date.ToString.Substring(0, 10) & StringDecoder.Decode("&")
-                ss = ss & StringDecoder.Decode("ƛƚǿƙǨƣǟƘĩ'Ɉİȇ") & My.Forms.zeefaktur.autofakrgpicker1.Value.Date.Year.ToString
-                ss = ss & StringDecoder.Decode("ƛƚǿƙǨƣǟƘĩ'Ɉİĩ ƷũĪ") & My.Forms.zeefaktur.autofakrgpicker1.Value.Date.Month.ToString
-                ss = ss & StringDecoder.Decode("ƟŢĩűūŦƙŵȀt'ǩĹɵɕ1 ") & My.Forms.zeefaktur.autofakrgpicker2.Value.Date.ToString.Substring(0, 10) & StringDecoder.Decode("&")
-                ss = ss & StringDecoder.Decode("ƟŢĩűūŦƙŵȀt'ǩĹɵɕ2 ") & My.Forms.zeefaktur.autofakrgpicker3.Value.Date.ToString.Substring(0, 10) & StringDecoder.Decode("&")
-                ss = ss & StringDecoder.Decode("ƟŢĩűūŦƙŵȀt'ǩĹɵɕ3 ") & My.Forms.zeefaktur.autofakrgpicker4.Value.Date.ToString.Substring(0, 10) & StringDecoder.Decode("&")
-                ss = ss & StringDecoder.Decode("ƟŢĩűūŦƙŵȀt'ǩĹɵɕ4 ") & My.Forms.zeefaktur.autofakrgpicker5.Value.Date.ToString.Substring(0, 10) & StringDecoder.Decode("&")
-                ss = ss & StringDecoder.Decode("ƟƙũŞƙŵ'Ɉİį%") & My.Forms.zeefaktur.autofakfussbox.Text & StringDecoder.Decode("&")
-                If My.Forms.zeefaktur.autofakrgradio.Checked = True Then
+                ss = "%" & My.Forms.ContractForm.autofakbembox.Text & "%"
+                ss = ss & StringDecoder.Decode("ƛƚǿƙǨƣǟƘĩ'Ɉİį") & My.Forms.ContractForm.autofakrgpicker1.Value.Date.ToString.Substring(0, 10) & StringDecoder.Decode("&")
+                ss = ss & StringDecoder.Decode("ƛƚǿƙǨƣǟƘĩ'Ɉİȇ") & My.Forms.ContractForm.autofakrgpicker1.Value.Date.Year.ToString
+                ss = ss & StringDecoder.Decode("ƛƚǿƙǨƣǟƘĩ'Ɉİĩ ƷũĪ") & My.Forms.ContractForm.autofakrgpicker1.Value.Date.Month.ToString
+                ss = ss & StringDecoder.Decode("ƟŢĩűūŦƙŵȀt'ǩĹɵɕ1 ") & My.Forms.ContractForm.autofakrgpicker2.Value.Date.ToString.Substring(0, 10) & StringDecoder.Decode("&")
+                ss = ss & StringDecoder.Decode("ƟŢĩűūŦƙŵȀt'ǩĹɵɕ2 ") & My.Forms.ContractForm.autofakrgpicker3.Value.Date.ToString.Substring(0, 10) & StringDecoder.Decode("&")
+                ss = ss & StringDecoder.Decode("ƟŢĩűūŦƙŵȀt'ǩĹɵɕ3 ") & My.Forms.ContractForm.autofakrgpicker4.Value.Date.ToString.Substring(0, 10) & StringDecoder.Decode("&")
+                ss = ss & StringDecoder.Decode("ƟŢĩűūŦƙŵȀt'ǩĹɵɕ4 ") & My.Forms.ContractForm.autofakrgpicker5.Value.Date.ToString.Substring(0, 10) & StringDecoder.Decode("&")
+                ss = ss & StringDecoder.Decode("ƟƙũŞƙŵ'Ɉİį%") & My.Forms.ContractForm.autofakfussbox.Text & StringDecoder.Decode("&")
+                If My.Forms.ContractForm.autofakrgradio.Checked = True Then
                     ss = ss & StringDecoder.Decode("ƩũŦŮƍūŤűƪɥũƜƩ'Ɉİį%%ij")
                 Else
                     ss = ss & StringDecoder.Decode("ƩũŦŮƍūŤűƪɥũƜƩ'Ɉİį!ij")
-                    If My.Forms.zeefaktur.autofakrglsbox.Checked = True Then
+                    If My.Forms.ContractForm.DirectDebitCheckBox.Checked = True Then
                         ss = ss & StringDecoder.Decode("ƏĪĩƣƙƙŞġ'Ɉİį%ij")
                     Else
                         ss = ss & StringDecoder.Decode("ƏĪĩƣƙƙŞġ'Ɉİį!ij")
                     End If
-                    ss = ss & StringDecoder.Decode("ƏĶũŤƝũƹ'Ɉİį%") & My.Forms.zeefaktur.autofakktotb.Text & StringDecoder.Decode("&")
-                    ss = ss & StringDecoder.Decode("ƏĶũŤƩũŦ'Ɉİį%") & My.Forms.zeefaktur.autofakblztb.Text & StringDecoder.Decode("&")
-                    ss = ss & StringDecoder.Decode("ƏĲĩŦİġŜ'Ɉİį%") & My.Forms.zeefaktur.autofakbanktb.Text & StringDecoder.Decode("&")
-                    ss = ss & StringDecoder.Decode("ƏĩŢɻűƟũŦ'Ɉİį%") & My.Forms.zeefaktur.autofakinhabertb.Text & StringDecoder.Decode("&")
+                    ss = ss & StringDecoder.Decode("ƏĶũŤƝũƹ'Ɉİį%") & My.Forms.ContractForm.AccountNumberBox.Text & StringDecoder.Decode("&")
+                    ss = ss & StringDecoder.Decode("ƏĶũŤƩũŦ'Ɉİį%") & My.Forms.ContractForm.BankCodeBox.Text & StringDecoder.Decode("&")
+                    ss = ss & StringDecoder.Decode("ƏĲĩŦİġŜ'Ɉİį%") & My.Forms.ContractForm.autofakbanktb.Text & StringDecoder.Decode("&")
+                    ss = ss & StringDecoder.Decode("ƏĩŢɻűƟũŦ'Ɉİį%") & My.Forms.ContractForm.autofakinhabertb.Text & StringDecoder.Decode("&")
                 End If
-                If My.Forms.zeefaktur.autofaknoskontoradio.Checked = True Or CDec(My.Forms.zeefaktur.autofakskontoprozenttb.Text) = 0 Then
+                If My.Forms.ContractForm.autofaknoskontoradio.Checked = True Or CDec(My.Forms.ContractForm.autofakskontoprozenttb.Text) = 0 Then
                     ss = ss & StringDecoder.Decode("ǎƚɿƛɼűƞ'Ɉİį!ij")
                     ss = ss & StringDecoder.Decode("ǎƚɿƛɼűƞŮǨŲĩŦĩ'Ɉİį1ij")
                 Else
-                    ss = ss & StringDecoder.Decode("ǎƚɿƛɼűƞŮǨŲĩŦĩ'Ɉİį") & ReplaceDashesWithSlash(My.Forms.zeefaktur.autofakskontoprozenttb.Text)
-                    ss = ss & StringDecoder.Decode("ijǎƚɿƛɼűƞŮƠũĭ'Ɉİį") & My.Forms.zeefaktur.autofakskontotagetb.Text
+                    ss = ss & StringDecoder.Decode("ǎƚɿƛɼűƞŮǨŲĩŦĩ'Ɉİį") & ReplaceDashesWithSlash(My.Forms.ContractForm.autofakskontoprozenttb.Text)
+                    ss = ss & StringDecoder.Decode("ijǎƚɿƛɼűƞŮƠũĭ'Ɉİį") & My.Forms.ContractForm.autofakskontotagetb.Text
                     ss = ss & StringDecoder.Decode("ij")
                 End If
 
-                ss = ss & StringDecoder.Decode("ŧɿƚǨƣƮƘĩƣ'Ɉİē") & My.Forms.zeefaktur.flp
+                ss = ss & StringDecoder.Decode("ŧɿƚǨƣƮƘĩƣ'Ɉİē") & My.Forms.ContractForm.RecordId
                 Dim it As SqlCommand
                 it = New SqlCommand(ss, sqlcon)
                 ss = it.ExecuteNonQuery
@@ -173,16 +173,16 @@ Partial Module FormDataLoader
     End Sub
 
     Public Sub RefreshGridTotals()
-        If My.Forms.zeefaktur.fkf = True Then
-            For Each zeile As DataGridViewRow In My.Forms.zeefaktur.fakrgautogrid.Rows
-                If CInt(zeile.Cells(0).Value) = My.Forms.zeefaktur.flp Then
+        If My.Forms.ContractForm.AutoRefresh = True Then
+            For Each zeile As DataGridViewRow In My.Forms.ContractForm.fakrgautogrid.Rows
+                If CInt(zeile.Cells(0).Value) = My.Forms.ContractForm.RecordId Then
 
                     Dim pruk As Boolean
                     Dim lserklz As Boolean
-                    If My.Forms.zeefaktur.autofakrgradio.Checked = True Then
+                    If My.Forms.ContractForm.autofakrgradio.Checked = True Then
                         pruk = True
                         lserklz = False
-                    ElseIf My.Forms.zeefaktur.autofakrglsbox.Checked = True Then
+                    ElseIf My.Forms.ContractForm.DirectDebitCheckBox.Checked = True Then
                         pruk = True
                         lserklz = True
                     Else
@@ -190,12 +190,12 @@ Partial Module FormDataLoader
                         lserklz = True
                     End If
                     Dim zp As String
-                    If My.Forms.zeefaktur.autofaknoskontoradio.Checked = True Or CDec(My.Forms.zeefaktur.autofakskontoprozenttb.Text) = 0 Then
+                    If My.Forms.ContractForm.autofaknoskontoradio.Checked = True Or CDec(My.Forms.ContractForm.autofakskontoprozenttb.Text) = 0 Then
                         zp = ""
                     Else
-                        zp = My.Forms.zeefaktur.autofakskontoprozenttb.Text
+                        zp = My.Forms.ContractForm.autofakskontoprozenttb.Text
                     End If
-                    zeile.Cells(2).Value = My.Forms.zeefaktur.autofakrgpicker1.Value.ToString.Substring(0, 10)
+                    zeile.Cells(2).Value = My.Forms.ContractForm.autofakrgpicker1.Value.ToString.Substring(0, 10)
                     zeile.Cells(5).Value = pruk
                     zeile.Cells(6).Value = lserklz
                     zeile.Cells(4).Value = zp
@@ -204,17 +204,17 @@ Partial Module FormDataLoader
 
                         Dim sqlcon2 As New SqlConnection
                         Dim sqlconstr2 As New SqlConnectionStringBuilder
-                        sqlconstr2.DataSource = My.Forms.zeefaktur.DatabaseServer
-                        sqlconstr2.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+                        sqlconstr2.DataSource = My.Forms.ContractForm.ServerName
+                        sqlconstr2.InitialCatalog = My.Forms.ContractForm.DatabaseName
                         sqlconstr2.IntegratedSecurity = False
-                        sqlconstr2.UserID = My.Forms.zeefaktur.DatabaseUser
-                        sqlconstr2.Password = My.Forms.zeefaktur.DatabasePassword
+                        sqlconstr2.UserID = My.Forms.ContractForm.UserName
+                        sqlconstr2.Password = My.Forms.ContractForm.Password
                         sqlcon2.ConnectionString = sqlconstr2.ConnectionString
                         sqlcon2.Open()
                         Dim sqlcmd2 As SqlCommand
                         Dim sqldr2 As SqlDataReader
                         Dim summe As Decimal = 0
-                        sqlcmd2 = New SqlCommand("select * from rechab where rechid = " & My.Forms.zeefaktur.flp, sqlcon2)
+                        sqlcmd2 = New SqlCommand("select * from rechab where rechid = " & My.Forms.ContractForm.RecordId, sqlcon2)
                         sqldr2 = sqlcmd2.ExecuteReader
                         While sqldr2.Read
                             Dim zwsumme As Decimal
@@ -226,7 +226,7 @@ Partial Module FormDataLoader
                             summe += zwsumme
                         End While
                         sqldr2.Close()
-                        sqlcmd2 = New SqlCommand("update rechn set brkb =  where rechid = " & My.Forms.zeefaktur.flp, sqlcon2)
+                        sqlcmd2 = New SqlCommand("update rechn set brkb =  where rechid = " & My.Forms.ContractForm.RecordId, sqlcon2)
                         Dim ss As String
                         ss = sqlcmd2.ExecuteNonQuery
                         zeile.Cells(7).Value = FormatCodeWithComma(CStr(summe), 5, 2)
@@ -240,36 +240,36 @@ Partial Module FormDataLoader
     End Sub
 
     Public Sub HidePositionControls()
-        My.Forms.zeefaktur.fkg = False
-        My.Forms.zeefaktur.autofakposdelbutton.Visible = False
-        My.Forms.zeefaktur.autofakpostb5.Visible = False
-        My.Forms.zeefaktur.autofakpostb4.Visible = False
-        My.Forms.zeefaktur.autofakpostb3.Visible = False
-        My.Forms.zeefaktur.autofakpostb1.Visible = False
-        My.Forms.zeefaktur.autofakpostb6.Visible = False
-        My.Forms.zeefaktur.autofakpostb7.Visible = False
-        My.Forms.zeefaktur.autofakpostb9.Visible = False
-        My.Forms.zeefaktur.autofakpostb8.Visible = False
-        My.Forms.zeefaktur.autofakpostb2.Visible = False
-        My.Forms.zeefaktur.autofakposartikelcombo.Visible = False
-        My.Forms.zeefaktur.autofakposlab12.Visible = False
-        My.Forms.zeefaktur.autofakposlab14.Visible = False
-        My.Forms.zeefaktur.autofakposlab10.Visible = False
-        My.Forms.zeefaktur.autofakposlab13.Visible = False
-        My.Forms.zeefaktur.autofakposlab8.Visible = False
-        My.Forms.zeefaktur.autofakposlab16.Visible = False
-        My.Forms.zeefaktur.autofakposlab6.Visible = False
-        My.Forms.zeefaktur.autofakposlab5.Visible = False
-        My.Forms.zeefaktur.autofakposlab4.Visible = False
-        My.Forms.zeefaktur.autofakposlab15.Visible = False
-        My.Forms.zeefaktur.autofakposlab11.Visible = False
-        My.Forms.zeefaktur.autofakposlab9.Visible = False
-        My.Forms.zeefaktur.autofakposlab7.Visible = False
-        My.Forms.zeefaktur.autofakposlab1.Visible = False
-        My.Forms.zeefaktur.autofakposlab3.Visible = False
-        My.Forms.zeefaktur.autofakposlab2.Visible = False
-        My.Forms.zeefaktur.autofakpospb.Visible = False
-        My.Forms.zeefaktur.autofakposgruppecombo.Visible = False
+        My.Forms.ContractForm.IsReady = False
+        My.Forms.ContractForm.autofakposdelbutton.Visible = False
+        My.Forms.ContractForm.autofakpostb5.Visible = False
+        My.Forms.ContractForm.autofakpostb4.Visible = False
+        My.Forms.ContractForm.autofakpostb3.Visible = False
+        My.Forms.ContractForm.autofakpostb1.Visible = False
+        My.Forms.ContractForm.autofakpostb6.Visible = False
+        My.Forms.ContractForm.autofakpostb7.Visible = False
+        My.Forms.ContractForm.autofakpostb9.Visible = False
+        My.Forms.ContractForm.autofakpostb8.Visible = False
+        My.Forms.ContractForm.autofakpostb2.Visible = False
+        My.Forms.ContractForm.autofakposartikelcombo.Visible = False
+        My.Forms.ContractForm.autofakposlab12.Visible = False
+        My.Forms.ContractForm.autofakposlab14.Visible = False
+        My.Forms.ContractForm.autofakposlab10.Visible = False
+        My.Forms.ContractForm.autofakposlab13.Visible = False
+        My.Forms.ContractForm.autofakposlab8.Visible = False
+        My.Forms.ContractForm.autofakposlab16.Visible = False
+        My.Forms.ContractForm.autofakposlab6.Visible = False
+        My.Forms.ContractForm.autofakposlab5.Visible = False
+        My.Forms.ContractForm.autofakposlab4.Visible = False
+        My.Forms.ContractForm.autofakposlab15.Visible = False
+        My.Forms.ContractForm.autofakposlab11.Visible = False
+        My.Forms.ContractForm.autofakposlab9.Visible = False
+        My.Forms.ContractForm.autofakposlab7.Visible = False
+        My.Forms.ContractForm.autofakposlab1.Visible = False
+        My.Forms.ContractForm.autofakposlab3.Visible = False
+        My.Forms.ContractForm.autofakposlab2.Visible = False
+        My.Forms.ContractForm.autofakpospb.Visible = False
+        My.Forms.ContractForm.autofakposgruppecombo.Visible = False
     End Sub
 
 End Module

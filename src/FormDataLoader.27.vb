@@ -11,43 +11,43 @@ Partial Module FormDataLoader
 
     Sub ShowAutoPositionControls()
 
-        zeefaktur.AutoPositionsVisible = True
-        zeefaktur.autofakposdelbutton.Visible = True
-        zeefaktur.autofakpostb5.Visible = True
-        zeefaktur.autofakpostb4.Visible = True
-        zeefaktur.autofakpostb3.Visible = True
-        zeefaktur.autofakpostb1.Visible = True
-        zeefaktur.autofakpostb6.Visible = True
-        zeefaktur.autofakpostb7.Visible = True
-        zeefaktur.autofakpostb9.Visible = True
-        zeefaktur.autofakpostb8.Visible = True
-        zeefaktur.autofakpostb2.Visible = True
-        zeefaktur.autofakposartikelcombo.Visible = True
-        zeefaktur.autofakposlab12.Visible = True
-        zeefaktur.autofakposlab14.Visible = True
-        zeefaktur.autofakposlab10.Visible = True
-        zeefaktur.autofakposlab13.Visible = True
-        zeefaktur.autofakposlab8.Visible = True
-        zeefaktur.autofakposlab16.Visible = True
-        zeefaktur.autofakposlab6.Visible = True
-        zeefaktur.autofakposlab5.Visible = True
-        zeefaktur.autofakposlab4.Visible = True
-        zeefaktur.autofakposlab15.Visible = True
-        zeefaktur.autofakposlab11.Visible = True
-        zeefaktur.autofakposlab9.Visible = True
-        zeefaktur.autofakposlab7.Visible = True
-        zeefaktur.autofakposlab1.Visible = True
-        zeefaktur.autofakposlab3.Visible = True
-        zeefaktur.autofakposlab2.Visible = True
-        zeefaktur.autofakpospb.Visible = True
-        zeefaktur.autofakposgruppecombo.Visible = True
+        ContractForm.IsReady = True
+        ContractForm.autofakposdelbutton.Visible = True
+        ContractForm.autofakpostb5.Visible = True
+        ContractForm.autofakpostb4.Visible = True
+        ContractForm.autofakpostb3.Visible = True
+        ContractForm.autofakpostb1.Visible = True
+        ContractForm.autofakpostb6.Visible = True
+        ContractForm.autofakpostb7.Visible = True
+        ContractForm.autofakpostb9.Visible = True
+        ContractForm.autofakpostb8.Visible = True
+        ContractForm.autofakpostb2.Visible = True
+        ContractForm.autofakposartikelcombo.Visible = True
+        ContractForm.autofakposlab12.Visible = True
+        ContractForm.autofakposlab14.Visible = True
+        ContractForm.autofakposlab10.Visible = True
+        ContractForm.autofakposlab13.Visible = True
+        ContractForm.autofakposlab8.Visible = True
+        ContractForm.autofakposlab16.Visible = True
+        ContractForm.autofakposlab6.Visible = True
+        ContractForm.autofakposlab5.Visible = True
+        ContractForm.autofakposlab4.Visible = True
+        ContractForm.autofakposlab15.Visible = True
+        ContractForm.autofakposlab11.Visible = True
+        ContractForm.autofakposlab9.Visible = True
+        ContractForm.autofakposlab7.Visible = True
+        ContractForm.autofakposlab1.Visible = True
+        ContractForm.autofakposlab3.Visible = True
+        ContractForm.autofakposlab2.Visible = True
+        ContractForm.autofakpospb.Visible = True
+        ContractForm.autofakposgruppecombo.Visible = True
 
     End Sub
 
 
     Sub LoadAutoPositions()
 
-        zeefaktur.fakrgautoposgrid.Enabled = False
+        ContractForm.fakrgautoposgrid.Enabled = False
 
         Dim nomen As String
 
@@ -65,18 +65,18 @@ Partial Module FormDataLoader
 
             sqlCon = New SqlConnection
             stringBuilder = New SqlConnectionStringBuilder
-            stringBuilder.DataSource = zeefaktur.DatabaseServer
-            stringBuilder.InitialCatalog = zeefaktur.DatabaseName
+            stringBuilder.DataSource = ContractForm.ServerName
+            stringBuilder.InitialCatalog = ContractForm.DatabaseName
             stringBuilder.IntegratedSecurity = False
-            stringBuilder.UserID = zeefaktur.DatabaseUser
-            stringBuilder.Password = zeefaktur.DatabasePassword
+            stringBuilder.UserID = ContractForm.UserName
+            stringBuilder.Password = ContractForm.Password
             sqlCon.ConnectionString = stringBuilder.ConnectionString
             sqlCon.Open()
 
-            bg_w = New SqlCommand("" & zeefaktur.AutoPositionsQuery & "", sqlCon)
+            bg_w = New SqlCommand("" & ContractForm.AutoPositionsQuery & "", sqlCon)
             reader = bg_w.ExecuteReader
 
-            zeefaktur.fakrgautoposgrid.Rows.Clear()
+            ContractForm.fakrgautoposgrid.Rows.Clear()
 
             Do While reader.Read
 
@@ -111,7 +111,7 @@ Partial Module FormDataLoader
                     nomen = nomen.Substring(0, nomen.Length - 2)
                 End If
 
-                zeefaktur.fakrgautoposgrid.Rows.Add(CStr(reader("ITEM_NAME")), nomen, reader("UNITS"), reader("UNIT_NAME"), FormatCodeWithComma(Math.Round(r_Cadd, 2), 6, 2), FormatCodeWithComma(Math.Round(grossValue, 2), 6, 2), r_Parentid, reader("Discount1"), reader("Discount2").ToString, reader("Discount3").ToString, reader("Group_id").ToString, reader("ITEM_ID").ToString, reader("LEDGER_ID").ToString)
+                ContractForm.fakrgautoposgrid.Rows.Add(CStr(reader("ITEM_NAME")), nomen, reader("UNITS"), reader("UNIT_NAME"), FormatCodeWithComma(Math.Round(r_Cadd, 2), 6, 2), FormatCodeWithComma(Math.Round(grossValue, 2), 6, 2), r_Parentid, reader("Discount1"), reader("Discount2").ToString, reader("Discount3").ToString, reader("Group_id").ToString, reader("ITEM_ID").ToString, reader("LEDGER_ID").ToString)
 
             Loop
 
@@ -124,11 +124,11 @@ Partial Module FormDataLoader
 
         End Try
 
-        If zeefaktur.fakrgautoposgrid.Rows.Count > 0 Then
+        If ContractForm.fakrgautoposgrid.Rows.Count > 0 Then
 
             ShowAutoPositionControls()
-            zeefaktur.fakrgautoposgrid.ScrollBars = ScrollBars.None
-            zeefaktur.fakrgautoposgrid.ScrollBars = ScrollBars.Vertical
+            ContractForm.fakrgautoposgrid.ScrollBars = ScrollBars.None
+            ContractForm.fakrgautoposgrid.ScrollBars = ScrollBars.Vertical
 
         Else
 
@@ -136,7 +136,7 @@ Partial Module FormDataLoader
 
         End If
 
-        zeefaktur.fakrgautoposgrid.Enabled = True
+        ContractForm.fakrgautoposgrid.Enabled = True
 
     End Sub
 
@@ -158,16 +158,16 @@ Partial Module FormDataLoader
 
             sqlCon = New SqlConnection
             stringBuilder = New SqlConnectionStringBuilder
-            stringBuilder.DataSource = zeefaktur.DatabaseServer
-            stringBuilder.InitialCatalog = zeefaktur.DatabaseName
+            stringBuilder.DataSource = ContractForm.ServerName
+            stringBuilder.InitialCatalog = ContractForm.DatabaseName
             stringBuilder.IntegratedSecurity = False
-            stringBuilder.UserID = zeefaktur.DatabaseUser
-            stringBuilder.Password = zeefaktur.DatabasePassword
+            stringBuilder.UserID = ContractForm.UserName
+            stringBuilder.Password = ContractForm.Password
             sqlCon.ConnectionString = stringBuilder.ConnectionString
             sqlCon.Open()
 
             bg_w = New SqlCommand("select * from ITEM_MASTER where ITEM_NAME = @ItemName", sqlCon)
-            bg_w.Parameters.AddWithValue("@ItemName", If(CStr(zeefaktur.fakrgautoposgrid.SelectedCells(0).Value), ""))
+            bg_w.Parameters.AddWithValue("@ItemName", If(CStr(ContractForm.fakrgautoposgrid.SelectedCells(0).Value), ""))
             reader = bg_w.ExecuteReader
 
             Do While reader.Read
@@ -193,11 +193,11 @@ Partial Module FormDataLoader
                     nomen = nomen.Substring(0, nomen.Length - 2)
                 End If
 
-                zeefaktur.fakrgautoposgrid.SelectedCells(1).Value = nomen
-                zeefaktur.fakrgautoposgrid.SelectedCells(2).Value = reader("UNITS")
-                zeefaktur.fakrgautoposgrid.SelectedCells(3).Value = reader("UNIT_NAME")
-                zeefaktur.fakrgautoposgrid.SelectedCells(4).Value = FormatCodeWithComma(Math.Round(r_Cadd, 2), 6, 2)
-                zeefaktur.fakrgautoposgrid.SelectedCells(5).Value = FormatCodeWithComma(Math.Round(grossValue, 2), 6, 2)
+                ContractForm.fakrgautoposgrid.SelectedCells(1).Value = nomen
+                ContractForm.fakrgautoposgrid.SelectedCells(2).Value = reader("UNITS")
+                ContractForm.fakrgautoposgrid.SelectedCells(3).Value = reader("UNIT_NAME")
+                ContractForm.fakrgautoposgrid.SelectedCells(4).Value = FormatCodeWithComma(Math.Round(r_Cadd, 2), 6, 2)
+                ContractForm.fakrgautoposgrid.SelectedCells(5).Value = FormatCodeWithComma(Math.Round(grossValue, 2), 6, 2)
 
             Loop
 
@@ -217,71 +217,71 @@ Partial Module FormDataLoader
 
     Sub HideManualPositionControls()
 
-        zeefaktur.ManualPositionsVisible = False
-        zeefaktur.manfakposdelbutton.Visible = False
-        zeefaktur.manfakpostb5.Visible = False
-        zeefaktur.manfakpostb4.Visible = False
-        zeefaktur.manfakpostb3.Visible = False
-        zeefaktur.manfakpostb1.Visible = False
-        zeefaktur.manfakpostb6.Visible = False
-        zeefaktur.manfakpostb7.Visible = False
-        zeefaktur.manfakpostb9.Visible = False
-        zeefaktur.manfakpostb8.Visible = False
-        zeefaktur.manfakpostb2.Visible = False
-        zeefaktur.manfakposartikelcombo.Visible = False
-        zeefaktur.manfakposlab12.Visible = False
-        zeefaktur.manfakposlab14.Visible = False
-        zeefaktur.manfakposlab10.Visible = False
-        zeefaktur.manfakposlab13.Visible = False
-        zeefaktur.manfakposlab8.Visible = False
-        zeefaktur.manfakposlab16.Visible = False
-        zeefaktur.manfakposlab6.Visible = False
-        zeefaktur.manfakposlab5.Visible = False
-        zeefaktur.manfakposlab4.Visible = False
-        zeefaktur.manfakposlab15.Visible = False
-        zeefaktur.manfakposlab11.Visible = False
-        zeefaktur.manfakposlab9.Visible = False
-        zeefaktur.manfakposlab7.Visible = False
-        zeefaktur.manfakposlab1.Visible = False
-        zeefaktur.manfakposlab3.Visible = False
-        zeefaktur.manfakposlab2.Visible = False
-        zeefaktur.manfakpospb.Visible = False
-        zeefaktur.manfakposgruppecombo.Visible = False
+        ContractForm.IsActive = False
+        ContractForm.manfakposdelbutton.Visible = False
+        ContractForm.manfakpostb5.Visible = False
+        ContractForm.manfakpostb4.Visible = False
+        ContractForm.manfakpostb3.Visible = False
+        ContractForm.manfakpostb1.Visible = False
+        ContractForm.manfakpostb6.Visible = False
+        ContractForm.manfakpostb7.Visible = False
+        ContractForm.manfakpostb9.Visible = False
+        ContractForm.manfakpostb8.Visible = False
+        ContractForm.manfakpostb2.Visible = False
+        ContractForm.manfakposartikelcombo.Visible = False
+        ContractForm.manfakposlab12.Visible = False
+        ContractForm.manfakposlab14.Visible = False
+        ContractForm.manfakposlab10.Visible = False
+        ContractForm.manfakposlab13.Visible = False
+        ContractForm.manfakposlab8.Visible = False
+        ContractForm.manfakposlab16.Visible = False
+        ContractForm.manfakposlab6.Visible = False
+        ContractForm.manfakposlab5.Visible = False
+        ContractForm.manfakposlab4.Visible = False
+        ContractForm.manfakposlab15.Visible = False
+        ContractForm.manfakposlab11.Visible = False
+        ContractForm.manfakposlab9.Visible = False
+        ContractForm.manfakposlab7.Visible = False
+        ContractForm.manfakposlab1.Visible = False
+        ContractForm.manfakposlab3.Visible = False
+        ContractForm.manfakposlab2.Visible = False
+        ContractForm.manfakpospb.Visible = False
+        ContractForm.manfakposgruppecombo.Visible = False
 
     End Sub
 
     Sub ShowManualPositionControls()
 
-        zeefaktur.ManualPositionsVisible = True
-        zeefaktur.manfakposdelbutton.Visible = True
-        zeefaktur.manfakpostb5.Visible = True
-        zeefaktur.manfakpostb4.Visible = True
-        zeefaktur.manfakpostb3.Visible = True
-        zeefaktur.manfakpostb1.Visible = True
-        zeefaktur.manfakpostb6.Visible = True
-        zeefaktur.manfakpostb7.Visible = True
-        zeefaktur.manfakpostb9.Visible = True
-        zeefaktur.manfakpostb8.Visible = True
-        zeefaktur.manfakpostb2.Visible = True
-        zeefaktur.manfakposartikelcombo.Visible = True
-        zeefaktur.manfakposlab12.Visible = True
-        zeefaktur.manfakposlab14.Visible = True
-        zeefaktur.manfakposlab10.Visible = True
-        zeefaktur.manfakposlab13.Visible = True
-        zeefaktur.manfakposlab8.Visible = True
-        zeefaktur.manfakposlab16.Visible = True
-        zeefaktur.manfakposlab6.Visible = True
-        zeefaktur.manfakposlab5.Visible = True
-        zeefaktur.manfakposlab4.Visible = True
-        zeefaktur.manfakposlab15.Visible = True
-        zeefaktur.manfakposlab11.Visible = True
-        zeefaktur.manfakposlab9.Visible = True
-        zeefaktur.manfakposlab7.Visible = True
-        zeefaktur.manfakposlab1.Visible = True
-        zeefaktur.manfakposlab3.Visible = True
-        zeefaktur.manfakposlab2.Visible = True
-        zeefaktur.manfakpospb.Visible = True
-        zeefaktur.manfakposgruppecombo.Visible = True
+        ContractForm.IsActive = True
+        ContractForm.manfakposdelbutton.Visible = True
+        ContractForm.manfakpostb5.Visible = True
+        ContractForm.manfakpostb4.Visible = True
+        ContractForm.manfakpostb3.Visible = True
+        ContractForm.manfakpostb1.Visible = True
+        ContractForm.manfakpostb6.Visible = True
+        ContractForm.manfakpostb7.Visible = True
+        ContractForm.manfakpostb9.Visible = True
+        ContractForm.manfakpostb8.Visible = True
+        ContractForm.manfakpostb2.Visible = True
+        ContractForm.manfakposartikelcombo.Visible = True
+        ContractForm.manfakposlab12.Visible = True
+        ContractForm.manfakposlab14.Visible = True
+        ContractForm.manfakposlab10.Visible = True
+        ContractForm.manfakposlab13.Visible = True
+        ContractForm.manfakposlab8.Visible = True
+        ContractForm.manfakposlab16.Visible = True
+        ContractForm.manfakposlab6.Visible = True
+        ContractForm.manfakposlab5.Visible = True
+        ContractForm.manfakposlab4.Visible = True
+        ContractForm.manfakposlab15.Visible = True
+        ContractForm.manfakposlab11.Visible = True
+        ContractForm.manfakposlab9.Visible = True
+        ContractForm.manfakposlab7.Visible = True
+        ContractForm.manfakposlab1.Visible = True
+        ContractForm.manfakposlab3.Visible = True
+        ContractForm.manfakposlab2.Visible = True
+        ContractForm.manfakpospb.Visible = True
+        ContractForm.manfakposgruppecombo.Visible = True
 
     End Sub
 

@@ -22,18 +22,18 @@ Partial Module FormDataLoader
          Dim kdscnn As New SqlConnection
          Dim rgposcnn As New SqlConnection
          Dim kdsconstr As New SqlConnectionStringBuilder
-         kdsconstr.DataSource = zeefaktur.DatabaseServer
-         kdsconstr.InitialCatalog = zeefaktur.DatabaseName
+         kdsconstr.DataSource = ContractForm.ServerName
+         kdsconstr.InitialCatalog = ContractForm.DatabaseName
          kdsconstr.IntegratedSecurity = False
-         kdsconstr.UserID = zeefaktur.DatabaseUser
-         kdsconstr.Password = zeefaktur.DatabasePassword
+         kdsconstr.UserID = ContractForm.UserName
+         kdsconstr.Password = ContractForm.Password
          kdscnn.ConnectionString = kdsconstr.ConnectionString
 
          kdscnn.Open()
          rgposcnn.ConnectionString = kdsconstr.ConnectionString
          rgposcnn.Open()
 
-         zeefaktur.fakrgmangrid.Rows.Clear()
+         ContractForm.fakrgmangrid.Rows.Clear()
 
          Dim lcd = New SqlCommand("", kdscnn)
          Dim kdsrd As SqlDataReader = lcd.ExecuteReader
@@ -70,26 +70,26 @@ Partial Module FormDataLoader
                rgsum += rgsumrg
             End While
             rgposrdsum.Close()
-            zeefaktur.fakrgmangrid.Rows.Add(kdsrd(StringDecoder.Decode("kť")).ToString, kdsrd(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode(".ġ") + kdsrd("Vorname"), kdsrd("Adresse"), "", ls, llj, ski, CDbl(Math.Round(rgsum, 2)))
+            ContractForm.fakrgmangrid.Rows.Add(kdsrd(StringDecoder.Decode("kť")).ToString, kdsrd(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode(".ġ") + kdsrd("Vorname"), kdsrd("Adresse"), "", ls, llj, ski, CDbl(Math.Round(rgsum, 2)))
          End While
 
          kdsrd.Close()
          rgposcnn.Close()
          kdscnn.Close()
 
-         If zeefaktur.fakrgmangrid.Rows.Count = 0 Then
-            zeefaktur.manfaknavigator.Visible = False
-            zeefaktur.fakmanuellpage.Text = ""
-            zeefaktur.KryptonButton81.Visible = False
-            zeefaktur.KryptonButton82.Visible = False
-            zeefaktur.KryptonButton83.Visible = False
+         If ContractForm.fakrgmangrid.Rows.Count = 0 Then
+            ContractForm.manfaknavigator.Visible = False
+            ContractForm.fakmanuellpage.Text = ""
+            ContractForm.KryptonButton81.Visible = False
+            ContractForm.KryptonButton82.Visible = False
+            ContractForm.KryptonButton83.Visible = False
          Else
-            zeefaktur.KryptonButton81.Visible = True
-            zeefaktur.KryptonButton82.Visible = True
-            zeefaktur.KryptonButton83.Visible = True
-            zeefaktur.manfaknavigator.Visible = True
+            ContractForm.KryptonButton81.Visible = True
+            ContractForm.KryptonButton82.Visible = True
+            ContractForm.KryptonButton83.Visible = True
+            ContractForm.manfaknavigator.Visible = True
 
-            zeefaktur.fakmanuellpage.Text = "" + CType(zeefaktur.fakrgmangrid.Rows.Count, String) + StringDecoder.Decode("""Ĩ")
+            ContractForm.fakmanuellpage.Text = "" + CType(ContractForm.fakrgmangrid.Rows.Count, String) + StringDecoder.Decode("""Ĩ")
          End If
 
          RefreshRibbonCounts()
@@ -108,11 +108,11 @@ Partial Module FormDataLoader
          Dim cmsql As SqlCommand
          Dim kdsconstr As New SqlConnectionStringBuilder
          Dim kdscnn As New SqlConnection
-         kdsconstr.DataSource = zeefaktur.DatabaseServer
-         kdsconstr.InitialCatalog = zeefaktur.DatabaseName
+         kdsconstr.DataSource = ContractForm.ServerName
+         kdsconstr.InitialCatalog = ContractForm.DatabaseName
          kdsconstr.IntegratedSecurity = False
-         kdsconstr.UserID = zeefaktur.DatabaseUser
-         kdsconstr.Password = zeefaktur.DatabasePassword
+         kdsconstr.UserID = ContractForm.UserName
+         kdsconstr.Password = ContractForm.Password
          kdscnn.ConnectionString = kdsconstr.ConnectionString
          kdscnn.Open()
 
@@ -122,24 +122,24 @@ Partial Module FormDataLoader
 
          While KdsRd.Read
 
-            zeefaktur.manfakkdnrlab.Text = "" + customerNumber
-            zeefaktur.manfaknamlab.Text = KdsRd(StringDecoder.Decode("jŢɯͤ"))
-            zeefaktur.manfakvornamlab.Text = KdsRd("Vorname")
-            zeefaktur.manfakanschriftlab.Text = KdsRd("Adresse")
-            zeefaktur.manfakortlab.Text = KdsRd(StringDecoder.Decode("oũɻ")) + StringDecoder.Decode("#įȡ") + KdsRd(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + KdsRd(StringDecoder.Decode("lŰɵ"))
-            zeefaktur.manfakrgradio.Checked = True
+            ContractForm.CustomerNumberLabel2.Text = "" + customerNumber
+            ContractForm.manfaknamlab.Text = KdsRd(StringDecoder.Decode("jŢɯͤ"))
+            ContractForm.manfakvornamlab.Text = KdsRd("Vorname")
+            ContractForm.manfakanschriftlab.Text = KdsRd("Adresse")
+            ContractForm.manfakortlab.Text = KdsRd(StringDecoder.Decode("oũɻ")) + StringDecoder.Decode("#įȡ") + KdsRd(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + KdsRd(StringDecoder.Decode("lŰɵ"))
+            ContractForm.manfakrgradio.Checked = True
 
-            zeefaktur.manfakktotb.Text = ""
-            zeefaktur.manfakbanktb.Text = ""
-            zeefaktur.manfakblztb.Text = ""
-            zeefaktur.manfakinhabertb.Text = ""
+            ContractForm.manfakktotb.Text = ""
+            ContractForm.manfakbanktb.Text = ""
+            ContractForm.BankCodeTextBox.Text = ""
+            ContractForm.manfakinhabertb.Text = ""
 
          End While
          KdsRd.Close()
 
          cmsql = New SqlCommand("" + customerNumber + StringDecoder.Decode("&"), kdscnn)
          If cmsql.ExecuteScalar = StringDecoder.Decode("Pűɷͤ") Then
-            For Each grrow As DataGridViewRow In zeefaktur.fakrgmanposgrid.Rows
+            For Each grrow As DataGridViewRow In ContractForm.fakrgmanposgrid.Rows
                fma = QueryDecimalValue(ExecuteScalarLong(grrow.Cells(2).Value.ToString))
                grrow.Cells(9).Value = fma.ToString
                grrow.Selected = True
@@ -148,7 +148,7 @@ Partial Module FormDataLoader
                grrow.Cells(5).Value = FormatFixedLengthCode(CDec(grrow.Cells(4).Value) * (1 + (CDec(grrow.Cells(7).Value) / 100)), 6, 2)
             Next
          Else
-            For Each grrow As DataGridViewRow In zeefaktur.fakrgmanposgrid.Rows
+            For Each grrow As DataGridViewRow In ContractForm.fakrgmanposgrid.Rows
                grrow.Cells(9).Value = StringDecoder.Decode("1")
                grrow.Selected = True
                grrow.Selected = False
@@ -158,7 +158,7 @@ Partial Module FormDataLoader
          End If
 
          kdscnn.Close()
-         zeefaktur.manfakspeichernbutton.Visible = True
+         ContractForm.manfakspeichernbutton.Visible = True
       Catch ex As System.Exception
          ReportError(ex)
       End Try
@@ -168,55 +168,55 @@ Partial Module FormDataLoader
 
    Public Sub SaveInvoiceRecord2()
 
-      If zeefaktur.InvoiceModified = True Then
+      If ContractForm.IsReadOnly = True Then
 
          Try
             Dim cmsql As SqlCommand
             Dim kdsconstr As New SqlConnectionStringBuilder
             Dim kdscnn As New SqlConnection
-            kdsconstr.DataSource = zeefaktur.DatabaseServer
-            kdsconstr.InitialCatalog = zeefaktur.DatabaseName
+            kdsconstr.DataSource = ContractForm.ServerName
+            kdsconstr.InitialCatalog = ContractForm.DatabaseName
             kdsconstr.IntegratedSecurity = False
-            kdsconstr.UserID = zeefaktur.DatabaseUser
-            kdsconstr.Password = zeefaktur.DatabasePassword
+            kdsconstr.UserID = ContractForm.UserName
+            kdsconstr.Password = ContractForm.Password
             kdscnn.ConnectionString = kdsconstr.ConnectionString
             kdscnn.Open()
 
             Dim kdssql As String
-            kdssql = "" + zeefaktur.manfakbembox.Text + StringDecoder.Decode("&") + _
-            "" + zeefaktur.manfakrgpicker1.Value.Date.ToString.Substring(0, 10) + StringDecoder.Decode("&") + _
-            "" + zeefaktur.manfakrgpicker1.Value.Date.Year.ToString + _
-            "" + zeefaktur.manfakrgpicker1.Value.Date.Month.ToString + _
-            "" + zeefaktur.manfakrgpicker2.Value.Date.ToString.Substring(0, 10) + StringDecoder.Decode("&") + _
-            "" + zeefaktur.manfakrgpicker3.Value.Date.ToString.Substring(0, 10) + StringDecoder.Decode("&") + _
-            "" + zeefaktur.manfakrgpicker4.Value.Date.ToString.Substring(0, 10) + StringDecoder.Decode("&") + _
-            "" + zeefaktur.manfakrgpicker5.Value.Date.ToString.Substring(0, 10) + StringDecoder.Decode("&") + _
-            "" + zeefaktur.manfakfussbox.Text + StringDecoder.Decode("&")
+            kdssql = "" + ContractForm.manfakbembox.Text + StringDecoder.Decode("&") + _
+            "" + ContractForm.manfakrgpicker1.Value.Date.ToString.Substring(0, 10) + StringDecoder.Decode("&") + _
+            "" + ContractForm.manfakrgpicker1.Value.Date.Year.ToString + _
+            "" + ContractForm.manfakrgpicker1.Value.Date.Month.ToString + _
+            "" + ContractForm.manfakrgpicker2.Value.Date.ToString.Substring(0, 10) + StringDecoder.Decode("&") + _
+            "" + ContractForm.manfakrgpicker3.Value.Date.ToString.Substring(0, 10) + StringDecoder.Decode("&") + _
+            "" + ContractForm.manfakrgpicker4.Value.Date.ToString.Substring(0, 10) + StringDecoder.Decode("&") + _
+            "" + ContractForm.manfakrgpicker5.Value.Date.ToString.Substring(0, 10) + StringDecoder.Decode("&") + _
+            "" + ContractForm.manfakfussbox.Text + StringDecoder.Decode("&")
 
-            If zeefaktur.manfakrgradio.Checked = True Then
+            If ContractForm.manfakrgradio.Checked = True Then
                kdssql = kdssql + ""
             Else
                kdssql = kdssql + ""
-               If zeefaktur.manfakrglsbox.Checked = True Then
+               If ContractForm.RuleCheckBox.Checked = True Then
                   kdssql = kdssql + ""
                Else
                   kdssql = kdssql + ""
                End If
-               kdssql = kdssql + "" + zeefaktur.manfakktotb.Text + StringDecoder.Decode("&")
-               kdssql = kdssql + "" + zeefaktur.manfakblztb.Text + StringDecoder.Decode("&")
-               kdssql = kdssql + "" + zeefaktur.manfakbanktb.Text + StringDecoder.Decode("&")
-               kdssql = kdssql + "" + zeefaktur.manfakinhabertb.Text + StringDecoder.Decode("&")
+               kdssql = kdssql + "" + ContractForm.manfakktotb.Text + StringDecoder.Decode("&")
+               kdssql = kdssql + "" + ContractForm.BankCodeTextBox.Text + StringDecoder.Decode("&")
+               kdssql = kdssql + "" + ContractForm.manfakbanktb.Text + StringDecoder.Decode("&")
+               kdssql = kdssql + "" + ContractForm.manfakinhabertb.Text + StringDecoder.Decode("&")
             End If
-            If zeefaktur.manfaknoskontoradio.Checked = True Or CDec(zeefaktur.manfakskontoprozenttb.Text) = 0 Then
+            If ContractForm.manfaknoskontoradio.Checked = True Or CDec(ContractForm.manfakskontoprozenttb.Text) = 0 Then
                kdssql = kdssql + ""
                kdssql = kdssql + ""
             Else
-               kdssql = kdssql + "" + ReplaceDashesWithSlash(zeefaktur.manfakskontoprozenttb.Text)
-               kdssql = kdssql + "" + zeefaktur.manfakskontotagetb.Text
+               kdssql = kdssql + "" + ReplaceDashesWithSlash(ContractForm.manfakskontoprozenttb.Text)
+               kdssql = kdssql + "" + ContractForm.manfakskontotagetb.Text
                kdssql = kdssql + ""
             End If
 
-            kdssql = kdssql + "" + CStr(zeefaktur.CurrentInvoiceId)
+            kdssql = kdssql + "" + CStr(ContractForm.CurrentInvoiceId)
 
             cmsql = New SqlCommand(kdssql, kdscnn)
             kdssql = CType(cmsql.ExecuteNonQuery, String)

@@ -1,18 +1,18 @@
 Partial Module FormDataLoader
     Sub UpdateGridTotals()
 
-        If My.Forms.zeefaktur.fkh = True Then
-            For Each fakrgmangridzelle As DataGridViewRow In My.Forms.zeefaktur.fakrgmangrid.Rows
+        If My.Forms.ContractForm.IsReadOnly = True Then
+            For Each fakrgmangridzelle As DataGridViewRow In My.Forms.ContractForm.fakrgmangrid.Rows
 
                 'Preis ermitteln
-                If CInt(fakrgmangridzelle.Cells(0).Value) = My.Forms.zeefaktur.flq Then
+                If CInt(fakrgmangridzelle.Cells(0).Value) = My.Forms.ContractForm.CurrentInvoiceId Then
                     Dim preisvomy As Boolean
                     Dim platvomy As Boolean
-                    If My.Forms.zeefaktur.manfakrgradio.Checked = True Then
+                    If My.Forms.ContractForm.manfakrgradio.Checked = True Then
                         preisvomy = True
                         platvomy = False
                     Else
-                        If My.Forms.zeefaktur.manfakrglsbox.Checked = True Then
+                        If My.Forms.ContractForm.RuleCheckBox.Checked = True Then
                             preisvomy = True
                         Else
                             preisvomy = False
@@ -21,28 +21,28 @@ Partial Module FormDataLoader
                     End If
 
                     Dim ffskontoproz As String
-                    If My.Forms.zeefaktur.manfaknoskontoradio.Checked = True Or CDec(My.Forms.zeefaktur.manfakskontoprozenttb.Text) = 0 Then
+                    If My.Forms.ContractForm.manfaknoskontoradio.Checked = True Or CDec(My.Forms.ContractForm.manfakskontoprozenttb.Text) = 0 Then
                         ffskontoproz = StringDecoder.Decode("")
                     Else
-                        ffskontoproz = My.Forms.zeefaktur.manfakskontoprozenttb.Text
+                        ffskontoproz = My.Forms.ContractForm.manfakskontoprozenttb.Text
                     End If
 
-                    fakrgmangridzelle.Cells(2).Value = CDate(My.Forms.zeefaktur.manfakrgpicker1.Value).ToString.Substring(0, 10)
+                    fakrgmangridzelle.Cells(2).Value = CDate(My.Forms.ContractForm.manfakrgpicker1.Value).ToString.Substring(0, 10)
                     fakrgmangridzelle.Cells(5).Value = preisvomy
                     fakrgmangridzelle.Cells(6).Value = platvomy
                     fakrgmangridzelle.Cells(4).Value = ffskontoproz
                     Try
                         Dim fapreissql As New SqlClient.SqlConnection
                         Dim fapreissqlcstr As New SqlClient.SqlConnectionStringBuilder
-                        fapreissqlcstr.DataSource = My.Forms.zeefaktur.DatabaseServer
-                        fapreissqlcstr.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+                        fapreissqlcstr.DataSource = My.Forms.ContractForm.ServerName
+                        fapreissqlcstr.InitialCatalog = My.Forms.ContractForm.DatabaseName
                         fapreissqlcstr.IntegratedSecurity = False
-                        fapreissqlcstr.UserID = My.Forms.zeefaktur.DatabaseUser
-                        fapreissqlcstr.Password = My.Forms.zeefaktur.DatabasePassword
+                        fapreissqlcstr.UserID = My.Forms.ContractForm.UserName
+                        fapreissqlcstr.Password = My.Forms.ContractForm.Password
                         fapreissql.ConnectionString = fapreissqlcstr.ConnectionString
                         fapreissql.Open()
                         Dim fagesamtbetrag As Decimal = 0
-                        Dim faptcommand As New SqlClient.SqlCommand(StringDecoder.Decode("") & My.Forms.zeefaktur.flq, fapreissql)
+                        Dim faptcommand As New SqlClient.SqlCommand(StringDecoder.Decode("") & My.Forms.ContractForm.CurrentInvoiceId, fapreissql)
                         Dim faptreader As SqlClient.SqlDataReader = faptcommand.ExecuteReader
                         While (faptreader.Read = True)
 
@@ -69,21 +69,21 @@ Partial Module FormDataLoader
 
     Sub LoadPositionGrid()
 
-        My.Forms.zeefaktur.fakrgmanposgrid.Enabled = False
+        My.Forms.ContractForm.fakrgmanposgrid.Enabled = False
         Try
             Dim fapreissql As New SqlClient.SqlConnection
             Dim fapreissqlcstr As New SqlClient.SqlConnectionStringBuilder
-            fapreissqlcstr.DataSource = My.Forms.zeefaktur.DatabaseServer
-            fapreissqlcstr.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            fapreissqlcstr.DataSource = My.Forms.ContractForm.ServerName
+            fapreissqlcstr.InitialCatalog = My.Forms.ContractForm.DatabaseName
             fapreissqlcstr.IntegratedSecurity = False
-            fapreissqlcstr.UserID = My.Forms.zeefaktur.DatabaseUser
-            fapreissqlcstr.Password = My.Forms.zeefaktur.DatabasePassword
+            fapreissqlcstr.UserID = My.Forms.ContractForm.UserName
+            fapreissqlcstr.Password = My.Forms.ContractForm.Password
             fapreissql.ConnectionString = fapreissqlcstr.ConnectionString
             fapreissql.Open()
-            Dim faptcommand As New SqlClient.SqlCommand(StringDecoder.Decode("") & My.Forms.zeefaktur.flq & StringDecoder.Decode(""), fapreissql)
+            Dim faptcommand As New SqlClient.SqlCommand(StringDecoder.Decode("") & My.Forms.ContractForm.CurrentInvoiceId & StringDecoder.Decode(""), fapreissql)
             Dim faptreader As SqlClient.SqlDataReader = faptcommand.ExecuteReader
 
-            My.Forms.zeefaktur.fakrgmanposgrid.Rows.Clear()
+            My.Forms.ContractForm.fakrgmanposgrid.Rows.Clear()
 
             Dim faartpreisminty, faartpreisminty1 As Decimal
 
@@ -107,7 +107,7 @@ Partial Module FormDataLoader
                     ccstr12 = ccstr12.Substring(0, ccstr12.Length - 2)
                 End If
 
-                My.Forms.zeefaktur.fakrgmanposgrid.Rows.Add(CStr(faptreader(StringDecoder.Decode("kť"))) _
+                My.Forms.ContractForm.fakrgmanposgrid.Rows.Add(CStr(faptreader(StringDecoder.Decode("kť"))) _
                                                                , ccstr12 _
                                                                , faptreader(StringDecoder.Decode("")) _
                                                                , faptreader(StringDecoder.Decode("jŢɯͤ")) _
@@ -128,14 +128,14 @@ Partial Module FormDataLoader
 
         End Try
 
-        If My.Forms.zeefaktur.fakrgmanposgrid.Rows.Count > 0 Then
+        If My.Forms.ContractForm.fakrgmanposgrid.Rows.Count > 0 Then
             Call ShowManualPositionControls()
-            My.Forms.zeefaktur.fakrgmanposgrid.ScrollBars = ScrollBars.None
-            My.Forms.zeefaktur.fakrgmanposgrid.ScrollBars = ScrollBars.Vertical
+            My.Forms.ContractForm.fakrgmanposgrid.ScrollBars = ScrollBars.None
+            My.Forms.ContractForm.fakrgmanposgrid.ScrollBars = ScrollBars.Vertical
         Else
             HideManualPositionControls()
         End If
-        My.Forms.zeefaktur.fakrgmanposgrid.Enabled = True
+        My.Forms.ContractForm.fakrgmanposgrid.Enabled = True
 
     End Sub
 
@@ -145,14 +145,14 @@ Partial Module FormDataLoader
         Try
             Dim fapreissql As New SqlClient.SqlConnection
             Dim fapreissqlcstr As New SqlClient.SqlConnectionStringBuilder
-            fapreissqlcstr.DataSource = My.Forms.zeefaktur.DatabaseServer
-            fapreissqlcstr.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            fapreissqlcstr.DataSource = My.Forms.ContractForm.ServerName
+            fapreissqlcstr.InitialCatalog = My.Forms.ContractForm.DatabaseName
             fapreissqlcstr.IntegratedSecurity = False
-            fapreissqlcstr.UserID = My.Forms.zeefaktur.DatabaseUser
-            fapreissqlcstr.Password = My.Forms.zeefaktur.DatabasePassword
+            fapreissqlcstr.UserID = My.Forms.ContractForm.UserName
+            fapreissqlcstr.Password = My.Forms.ContractForm.Password
             fapreissql.ConnectionString = fapreissqlcstr.ConnectionString
             fapreissql.Open()
-            Dim faptcommand As New SqlClient.SqlCommand(StringDecoder.Decode("") & CStr(My.Forms.zeefaktur.fakrgmanposgrid.SelectedCells(0).Value), fapreissql)
+            Dim faptcommand As New SqlClient.SqlCommand(StringDecoder.Decode("") & CStr(My.Forms.ContractForm.fakrgmanposgrid.SelectedCells(0).Value), fapreissql)
             Dim faptreader As SqlClient.SqlDataReader = faptcommand.ExecuteReader
 
             Dim faartpreisminty, faartpreisminty1 As Decimal
@@ -178,11 +178,11 @@ Partial Module FormDataLoader
                     ccstr12 = ccstr12.Substring(0, ccstr12.Length - 2)
                 End If
 
-                My.Forms.zeefaktur.fakrgmanposgrid.SelectedCells(1).Value = ccstr12
-                My.Forms.zeefaktur.fakrgmanposgrid.SelectedCells(2).Value = faptreader(StringDecoder.Decode(""))
-                My.Forms.zeefaktur.fakrgmanposgrid.SelectedCells(3).Value = faptreader(StringDecoder.Decode("jŢɯͤ"))
-                My.Forms.zeefaktur.fakrgmanposgrid.SelectedCells(4).Value = FormatCodeWithComma(CStr(Math.Round(faartpreisminty1, 2)), 6, 2)
-                My.Forms.zeefaktur.fakrgmanposgrid.SelectedCells(5).Value = FormatCodeWithComma(CStr(Math.Round(faartpreisminty, 2)), 6, 2)
+                My.Forms.ContractForm.fakrgmanposgrid.SelectedCells(1).Value = ccstr12
+                My.Forms.ContractForm.fakrgmanposgrid.SelectedCells(2).Value = faptreader(StringDecoder.Decode(""))
+                My.Forms.ContractForm.fakrgmanposgrid.SelectedCells(3).Value = faptreader(StringDecoder.Decode("jŢɯͤ"))
+                My.Forms.ContractForm.fakrgmanposgrid.SelectedCells(4).Value = FormatCodeWithComma(CStr(Math.Round(faartpreisminty1, 2)), 6, 2)
+                My.Forms.ContractForm.fakrgmanposgrid.SelectedCells(5).Value = FormatCodeWithComma(CStr(Math.Round(faartpreisminty, 2)), 6, 2)
 
             End While
             faptreader.Close()
@@ -197,22 +197,22 @@ Partial Module FormDataLoader
         Try
             Dim fapreissql As New SqlClient.SqlConnection
             Dim fapreissqlcstr As New SqlClient.SqlConnectionStringBuilder
-            fapreissqlcstr.DataSource = My.Forms.zeefaktur.DatabaseServer
-            fapreissqlcstr.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            fapreissqlcstr.DataSource = My.Forms.ContractForm.ServerName
+            fapreissqlcstr.InitialCatalog = My.Forms.ContractForm.DatabaseName
             fapreissqlcstr.IntegratedSecurity = False
-            fapreissqlcstr.UserID = My.Forms.zeefaktur.DatabaseUser
-            fapreissqlcstr.Password = My.Forms.zeefaktur.DatabasePassword
+            fapreissqlcstr.UserID = My.Forms.ContractForm.UserName
+            fapreissqlcstr.Password = My.Forms.ContractForm.Password
             fapreissql.ConnectionString = fapreissqlcstr.ConnectionString
             fapreissql.Open()
             Dim faptcommand As New SqlClient.SqlCommand(StringDecoder.Decode("") & Byval_fakrabattnr & StringDecoder.Decode("&"), fapreissql)
             Dim faptreader As SqlClient.SqlDataReader = faptcommand.ExecuteReader
             While (faptreader.Read = True)
 
-                My.Forms.zeefaktur.KryptonLabel78.Text = faptreader(StringDecoder.Decode(""))
-                My.Forms.zeefaktur.KryptonLabel82.Text = faptreader(StringDecoder.Decode("jŢɯͤ"))
-                My.Forms.zeefaktur.KryptonLabel81.Text = faptreader(StringDecoder.Decode(""))
-                My.Forms.zeefaktur.KryptonLabel80.Text = faptreader(StringDecoder.Decode(""))
-                My.Forms.zeefaktur.KryptonLabel79.Text = faptreader(StringDecoder.Decode("oũɻ")) + StringDecoder.Decode(",") + faptreader(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + faptreader(StringDecoder.Decode("lŰɵ"))
+                My.Forms.ContractForm.KryptonLabel78.Text = faptreader(StringDecoder.Decode(""))
+                My.Forms.ContractForm.KryptonLabel82.Text = faptreader(StringDecoder.Decode("jŢɯͤ"))
+                My.Forms.ContractForm.KryptonLabel81.Text = faptreader(StringDecoder.Decode(""))
+                My.Forms.ContractForm.KryptonLabel80.Text = faptreader(StringDecoder.Decode(""))
+                My.Forms.ContractForm.KryptonLabel79.Text = faptreader(StringDecoder.Decode("oũɻ")) + StringDecoder.Decode(",") + faptreader(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + faptreader(StringDecoder.Decode("lŰɵ"))
 
             End While
             faptreader.Close()
@@ -220,7 +220,7 @@ Partial Module FormDataLoader
         Catch ex As Exception
             Call ReportError(ex)
         End Try
-        My.Forms.zeefaktur.sdrabattespeichernbutton.Visible = True
+        My.Forms.ContractForm.sdrabattespeichernbutton.Visible = True
     End Sub
 
 
@@ -228,22 +228,22 @@ Partial Module FormDataLoader
         Try
             Dim fapreissql As New SqlClient.SqlConnection
             Dim fapreissqlcstr As New SqlClient.SqlConnectionStringBuilder
-            fapreissqlcstr.DataSource = My.Forms.zeefaktur.DatabaseServer
-            fapreissqlcstr.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            fapreissqlcstr.DataSource = My.Forms.ContractForm.ServerName
+            fapreissqlcstr.InitialCatalog = My.Forms.ContractForm.DatabaseName
             fapreissqlcstr.IntegratedSecurity = False
-            fapreissqlcstr.UserID = My.Forms.zeefaktur.DatabaseUser
-            fapreissqlcstr.Password = My.Forms.zeefaktur.DatabasePassword
+            fapreissqlcstr.UserID = My.Forms.ContractForm.UserName
+            fapreissqlcstr.Password = My.Forms.ContractForm.Password
             fapreissql.ConnectionString = fapreissqlcstr.ConnectionString
             fapreissql.Open()
             Dim faptcommand As New SqlClient.SqlCommand(StringDecoder.Decode("") & Byval_fakrabattnr & StringDecoder.Decode("&"), fapreissql)
             Dim faptreader As SqlClient.SqlDataReader = faptcommand.ExecuteReader
             While (faptreader.Read = True)
 
-                My.Forms.zeefaktur.kgkdnrlab.Text = faptreader(StringDecoder.Decode(""))
-                My.Forms.zeefaktur.kgname1lab.Text = faptreader(StringDecoder.Decode("jŢɯͤ"))
-                My.Forms.zeefaktur.kgname2lab.Text = faptreader(StringDecoder.Decode(""))
-                My.Forms.zeefaktur.kgadr1lab.Text = faptreader(StringDecoder.Decode(""))
-                My.Forms.zeefaktur.kgadr2lab.Text = faptreader(StringDecoder.Decode("oũɻ")) + StringDecoder.Decode(",") + faptreader(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + faptreader(StringDecoder.Decode("lŰɵ"))
+                My.Forms.ContractForm.CustomerNumberLabel.Text = faptreader(StringDecoder.Decode(""))
+                My.Forms.ContractForm.kgname1lab.Text = faptreader(StringDecoder.Decode("jŢɯͤ"))
+                My.Forms.ContractForm.kgname2lab.Text = faptreader(StringDecoder.Decode(""))
+                My.Forms.ContractForm.kgadr1lab.Text = faptreader(StringDecoder.Decode(""))
+                My.Forms.ContractForm.kgadr2lab.Text = faptreader(StringDecoder.Decode("oũɻ")) + StringDecoder.Decode(",") + faptreader(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + faptreader(StringDecoder.Decode("lŰɵ"))
 
             End While
             faptreader.Close()

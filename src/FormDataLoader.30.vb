@@ -23,11 +23,11 @@ Partial Module FormDataLoader
             sqz = New SqlConnection
             sqc = New SqlConnectionStringBuilder
             pp = StringDecoder.Decode("")
-            sqc.DataSource = My.Forms.zeefaktur.DatabaseServer
-            sqc.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            sqc.DataSource = My.Forms.ContractForm.ServerName
+            sqc.InitialCatalog = My.Forms.ContractForm.DatabaseName
             sqc.IntegratedSecurity = False
-            sqc.UserID = My.Forms.zeefaktur.DatabaseUser
-            sqc.Password = My.Forms.zeefaktur.DatabasePassword
+            sqc.UserID = My.Forms.ContractForm.UserName
+            sqc.Password = My.Forms.ContractForm.Password
             sqz.ConnectionString = sqc.ConnectionString
             sqz.Open()
             cmd = New SqlCommand(StringDecoder.Decode("") & addressId, sqz)
@@ -131,17 +131,17 @@ Partial Module FormDataLoader
             sqz = New SqlConnection
             sqc = New SqlConnectionStringBuilder
             anza = 0
-            sqc.DataSource = My.Forms.zeefaktur.DatabaseServer
-            sqc.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            sqc.DataSource = My.Forms.ContractForm.ServerName
+            sqc.InitialCatalog = My.Forms.ContractForm.DatabaseName
             sqc.IntegratedSecurity = False
-            sqc.UserID = My.Forms.zeefaktur.DatabaseUser
-            sqc.Password = My.Forms.zeefaktur.DatabasePassword
+            sqc.UserID = My.Forms.ContractForm.UserName
+            sqc.Password = My.Forms.ContractForm.Password
             sqz.ConnectionString = sqc.ConnectionString
             sqz.Open()
 
             text = StringDecoder.Decode("")
             text2 = StringDecoder.Decode("")
-            My.Forms.zeefaktur.lastschriftgrid.Rows.Clear()
+            My.Forms.ContractForm.lastschriftgrid.Rows.Clear()
             cmd = New SqlCommand(StringDecoder.Decode(""), sqz)
             reader = cmd.ExecuteReader()
             While reader.Read()
@@ -154,7 +154,7 @@ Partial Module FormDataLoader
                 If text2.Length > 27 Then
                     text2 = text2.Substring(0, 27)
                 End If
-                My.Forms.zeefaktur.lastschriftgrid.Rows.Add(reader(StringDecoder.Decode("kť")).ToString(), reader(StringDecoder.Decode("")).ToString().Substring(0, 10), text, reader(StringDecoder.Decode("hŶɮ")), reader(StringDecoder.Decode("aŮɻ")), Math.Round(reader(StringDecoder.Decode("")), 2).ToString(), text2)
+                My.Forms.ContractForm.lastschriftgrid.Rows.Add(reader(StringDecoder.Decode("kť")).ToString(), reader(StringDecoder.Decode("")).ToString().Substring(0, 10), text, reader(StringDecoder.Decode("hŶɮ")), reader(StringDecoder.Decode("aŮɻ")), Math.Round(reader(StringDecoder.Decode("")), 2).ToString(), text2)
             End While
             reader.Close()
 
@@ -163,14 +163,14 @@ Partial Module FormDataLoader
             If Not IsDBNull(cmd.ExecuteScalar) Then
 
 
-                My.Forms.zeefaktur.lssumlab.Text = StringDecoder.Decode("") + FormatFixedLengthCode(Math.Round(cmd.ExecuteScalar(), 2).ToString(), 6, 2) + StringDecoder.Decode("")
+                My.Forms.ContractForm.lssumlab.Text = StringDecoder.Decode("") + FormatFixedLengthCode(Math.Round(cmd.ExecuteScalar(), 2).ToString(), 6, 2) + StringDecoder.Decode("")
             End If
             If anza = 0 Then
-                My.Forms.zeefaktur.rglastschriftpage.Visible = False
+                My.Forms.ContractForm.rglastschriftpage.Visible = False
             Else
-                If IsFeatureBitSet(My.Forms.zeefaktur.FeatureFlags, 14) = True Then
-                    My.Forms.zeefaktur.rglastschriftpage.Visible = True
-                    My.Forms.zeefaktur.rglastschriftpage.Text = StringDecoder.Decode("") + CStr(anza) + StringDecoder.Decode("""Ĩ")
+                If IsFeatureBitSet(My.Forms.ContractForm.AccessRights, 14) = True Then
+                    My.Forms.ContractForm.rglastschriftpage.Visible = True
+                    My.Forms.ContractForm.rglastschriftpage.Text = StringDecoder.Decode("") + CStr(anza) + StringDecoder.Decode("""Ĩ")
                 End If
 
             End If
@@ -188,66 +188,66 @@ Partial Module FormDataLoader
         Dim sqc As SqlConnectionStringBuilder
         Dim text As String
         Dim sqz As SqlConnection
-        If My.Forms.zeefaktur.FormLoaded Then
+        If My.Forms.ContractForm.IsSelected Then
             Try
 
                 sqz = New SqlConnection
                 sqc = New SqlConnectionStringBuilder
 
-                sqc.DataSource = My.Forms.zeefaktur.DatabaseServer
-                sqc.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+                sqc.DataSource = My.Forms.ContractForm.ServerName
+                sqc.InitialCatalog = My.Forms.ContractForm.DatabaseName
                 sqc.IntegratedSecurity = False
-                sqc.UserID = My.Forms.zeefaktur.DatabaseUser
-                sqc.Password = My.Forms.zeefaktur.DatabasePassword
+                sqc.UserID = My.Forms.ContractForm.UserName
+                sqc.Password = My.Forms.ContractForm.Password
                 sqz.ConnectionString = sqc.ConnectionString
                 sqz.Open()
 
-                My.Forms.zeefaktur.lsinhaberbox.Text = RemoveAmpersands(My.Forms.zeefaktur.lsinhaberbox.Text)
-                My.Forms.zeefaktur.lsktobox.Text = RemoveAmpersands(My.Forms.zeefaktur.lsktobox.Text)
-                My.Forms.zeefaktur.lsblzbox.Text = RemoveAmpersands(My.Forms.zeefaktur.lsblzbox.Text)
-                My.Forms.zeefaktur.lszweckbox.Text = RemoveAmpersands(My.Forms.zeefaktur.lszweckbox.Text)
-                My.Forms.zeefaktur.lsbetragbox.Text = FormatFixedLengthCode(My.Forms.zeefaktur.lsbetragbox.Text, 6, 2)
-                If My.Forms.zeefaktur.lsinhaberbox.Text.Length > 27 Then
-                    My.Forms.zeefaktur.lsinhaberbox.Text = My.Forms.zeefaktur.lsinhaberbox.Text.Substring(0, 27)
+                My.Forms.ContractForm.lsinhaberbox.Text = RemoveAmpersands(My.Forms.ContractForm.lsinhaberbox.Text)
+                My.Forms.ContractForm.AccountNumberBox2.Text = RemoveAmpersands(My.Forms.ContractForm.AccountNumberBox2.Text)
+                My.Forms.ContractForm.BankCodeBox2.Text = RemoveAmpersands(My.Forms.ContractForm.BankCodeBox2.Text)
+                My.Forms.ContractForm.PurposeBox.Text = RemoveAmpersands(My.Forms.ContractForm.PurposeBox.Text)
+                My.Forms.ContractForm.lsbetragbox.Text = FormatFixedLengthCode(My.Forms.ContractForm.lsbetragbox.Text, 6, 2)
+                If My.Forms.ContractForm.lsinhaberbox.Text.Length > 27 Then
+                    My.Forms.ContractForm.lsinhaberbox.Text = My.Forms.ContractForm.lsinhaberbox.Text.Substring(0, 27)
                 End If
-                If My.Forms.zeefaktur.lsktobox.Text.Length > 10 Then
-                    My.Forms.zeefaktur.lsktobox.Text = My.Forms.zeefaktur.lsktobox.Text.Substring(0, 10)
+                If My.Forms.ContractForm.AccountNumberBox2.Text.Length > 10 Then
+                    My.Forms.ContractForm.AccountNumberBox2.Text = My.Forms.ContractForm.AccountNumberBox2.Text.Substring(0, 10)
                 End If
-                If My.Forms.zeefaktur.lsblzbox.Text.Length > 8 Then
-                    My.Forms.zeefaktur.lsblzbox.Text = My.Forms.zeefaktur.lsblzbox.Text.Substring(0, 8)
+                If My.Forms.ContractForm.BankCodeBox2.Text.Length > 8 Then
+                    My.Forms.ContractForm.BankCodeBox2.Text = My.Forms.ContractForm.BankCodeBox2.Text.Substring(0, 8)
                 End If
-                If My.Forms.zeefaktur.lszweckbox.Text.Length > 27 Then
-                    My.Forms.zeefaktur.lszweckbox.Text = My.Forms.zeefaktur.lszweckbox.Text.Substring(0, 27)
+                If My.Forms.ContractForm.PurposeBox.Text.Length > 27 Then
+                    My.Forms.ContractForm.PurposeBox.Text = My.Forms.ContractForm.PurposeBox.Text.Substring(0, 27)
                 End If
 
-                cmd = New SqlCommand(StringDecoder.Decode("") + Replace(My.Forms.zeefaktur.lsblzbox.Text, "'", "''") + StringDecoder.Decode("&"), sqz)
+                cmd = New SqlCommand(StringDecoder.Decode("") + Replace(My.Forms.ContractForm.BankCodeBox2.Text, "'", "''") + StringDecoder.Decode("&"), sqz)
                 If Not IsNothing(cmd.ExecuteScalar()) Then
-                    My.Forms.zeefaktur.lsbanklab.Text = cmd.ExecuteScalar().ToString()
+                    My.Forms.ContractForm.lsbanklab.Text = cmd.ExecuteScalar().ToString()
                 Else
-                    My.Forms.zeefaktur.lsbanklab.Text = StringDecoder.Decode("")
+                    My.Forms.ContractForm.lsbanklab.Text = StringDecoder.Decode("")
                 End If
 
 
-                text = StringDecoder.Decode("") + StringDecoder.Decode("") + My.Forms.zeefaktur.lspicker.Value.ToString().Substring(0, 10) + StringDecoder.Decode("&")
-                text = text + StringDecoder.Decode("") + Replace(My.Forms.zeefaktur.lsblzbox.Text, "'", "''") + StringDecoder.Decode("&")
-                text = text + StringDecoder.Decode("*ŮɰͬпԦ") + Replace(My.Forms.zeefaktur.lsktobox.Text, "'", "''") + StringDecoder.Decode("&")
-                text = text + StringDecoder.Decode("") + Replace(My.Forms.zeefaktur.lsinhaberbox.Text, "'", "''") + StringDecoder.Decode("&")
-                text = text + StringDecoder.Decode("") + Replace(My.Forms.zeefaktur.lszweckbox.Text, "'", "''") + StringDecoder.Decode("&")
-                text = text + StringDecoder.Decode("") + Replace(ReplaceDashesWithSlash(My.Forms.zeefaktur.lsbetragbox.Text), "'", "''")
-                text = text + StringDecoder.Decode("") + CStr(My.Forms.zeefaktur.lastschriftgrid.SelectedCells(0).Value)
+                text = StringDecoder.Decode("") + StringDecoder.Decode("") + My.Forms.ContractForm.lspicker.Value.ToString().Substring(0, 10) + StringDecoder.Decode("&")
+                text = text + StringDecoder.Decode("") + Replace(My.Forms.ContractForm.BankCodeBox2.Text, "'", "''") + StringDecoder.Decode("&")
+                text = text + StringDecoder.Decode("*ŮɰͬпԦ") + Replace(My.Forms.ContractForm.AccountNumberBox2.Text, "'", "''") + StringDecoder.Decode("&")
+                text = text + StringDecoder.Decode("") + Replace(My.Forms.ContractForm.lsinhaberbox.Text, "'", "''") + StringDecoder.Decode("&")
+                text = text + StringDecoder.Decode("") + Replace(My.Forms.ContractForm.PurposeBox.Text, "'", "''") + StringDecoder.Decode("&")
+                text = text + StringDecoder.Decode("") + Replace(ReplaceDashesWithSlash(My.Forms.ContractForm.lsbetragbox.Text), "'", "''")
+                text = text + StringDecoder.Decode("") + CStr(My.Forms.ContractForm.lastschriftgrid.SelectedCells(0).Value)
                 cmd = New SqlCommand(text, sqz)
                 text = cmd.ExecuteNonQuery()
-                My.Forms.zeefaktur.lastschriftgrid.SelectedCells(1).Value = My.Forms.zeefaktur.lspicker.Value.ToString().Substring(0, 10)
-                My.Forms.zeefaktur.lastschriftgrid.SelectedCells(2).Value = My.Forms.zeefaktur.lsinhaberbox.Text
-                My.Forms.zeefaktur.lastschriftgrid.SelectedCells(3).Value = My.Forms.zeefaktur.lsktobox.Text
-                My.Forms.zeefaktur.lastschriftgrid.SelectedCells(4).Value = My.Forms.zeefaktur.lsblzbox.Text
-                My.Forms.zeefaktur.lastschriftgrid.SelectedCells(5).Value = My.Forms.zeefaktur.lsbetragbox.Text
-                My.Forms.zeefaktur.lastschriftgrid.SelectedCells(6).Value = My.Forms.zeefaktur.lszweckbox.Text
+                My.Forms.ContractForm.lastschriftgrid.SelectedCells(1).Value = My.Forms.ContractForm.lspicker.Value.ToString().Substring(0, 10)
+                My.Forms.ContractForm.lastschriftgrid.SelectedCells(2).Value = My.Forms.ContractForm.lsinhaberbox.Text
+                My.Forms.ContractForm.lastschriftgrid.SelectedCells(3).Value = My.Forms.ContractForm.AccountNumberBox2.Text
+                My.Forms.ContractForm.lastschriftgrid.SelectedCells(4).Value = My.Forms.ContractForm.BankCodeBox2.Text
+                My.Forms.ContractForm.lastschriftgrid.SelectedCells(5).Value = My.Forms.ContractForm.lsbetragbox.Text
+                My.Forms.ContractForm.lastschriftgrid.SelectedCells(6).Value = My.Forms.ContractForm.PurposeBox.Text
                 cmd = New SqlCommand(StringDecoder.Decode(""), sqz)
 
                 If Not IsDBNull(cmd.ExecuteScalar) Then
 
-                    My.Forms.zeefaktur.lssumlab.Text = StringDecoder.Decode("") + FormatFixedLengthCode(Math.Round(cmd.ExecuteScalar(), 2).ToString(), 6, 2) + StringDecoder.Decode("")
+                    My.Forms.ContractForm.lssumlab.Text = StringDecoder.Decode("") + FormatFixedLengthCode(Math.Round(cmd.ExecuteScalar(), 2).ToString(), 6, 2) + StringDecoder.Decode("")
                 End If
 
                 sqz.Close()

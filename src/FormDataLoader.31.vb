@@ -6,11 +6,11 @@ Partial Module FormDataLoader
             Dim connection As New System.Data.SqlClient.SqlConnection
             Dim builder As New System.Data.SqlClient.SqlConnectionStringBuilder
             Dim rowCount As Integer = 0
-            builder.DataSource = My.Forms.meltalio.DatabaseServer
-            builder.InitialCatalog = My.Forms.meltalio.DatabaseName
+            builder.DataSource = My.Forms.ContractForm.ServerName
+            builder.InitialCatalog = My.Forms.ContractForm.DatabaseName
             builder.IntegratedSecurity = False
-            builder.UserID = My.Forms.meltalio.DatabaseUser
-            builder.Password = My.Forms.meltalio.DatabasePassword
+            builder.UserID = My.Forms.ContractForm.UserName
+            builder.Password = My.Forms.ContractForm.Password
             connection.ConnectionString = builder.ConnectionString
             connection.Open()
             Dim codeTotal As Long = 0
@@ -163,11 +163,11 @@ Partial Module FormDataLoader
             Dim connection As New System.Data.SqlClient.SqlConnection
             Dim builder As New System.Data.SqlClient.SqlConnectionStringBuilder
             Dim total As Decimal = 0
-            builder.DataSource = My.Forms.meltalio.DatabaseServer
-            builder.InitialCatalog = My.Forms.meltalio.DatabaseName
+            builder.DataSource = My.Forms.ContractForm.ServerName
+            builder.InitialCatalog = My.Forms.ContractForm.DatabaseName
             builder.IntegratedSecurity = False
-            builder.UserID = My.Forms.meltalio.DatabaseUser
-            builder.Password = My.Forms.meltalio.DatabasePassword
+            builder.UserID = My.Forms.ContractForm.UserName
+            builder.Password = My.Forms.ContractForm.Password
             connection.ConnectionString = builder.ConnectionString
             connection.Open()
             Dim command As New System.Data.SqlClient.SqlCommand(StringDecoder.Decode("ÊÈóÌòôôàýóÑØÓàÂÏÐ۴") & CStr(recordId), connection)
@@ -201,11 +201,11 @@ Partial Module FormDataLoader
             Dim connection As New System.Data.SqlClient.SqlConnection
             Dim builder As New System.Data.SqlClient.SqlConnectionStringBuilder
             Dim total As Decimal = 0
-            builder.DataSource = My.Forms.meltalio.DatabaseServer
-            builder.InitialCatalog = My.Forms.meltalio.DatabaseName
+            builder.DataSource = My.Forms.ContractForm.ServerName
+            builder.InitialCatalog = My.Forms.ContractForm.DatabaseName
             builder.IntegratedSecurity = False
-            builder.UserID = My.Forms.meltalio.DatabaseUser
-            builder.Password = My.Forms.meltalio.DatabasePassword
+            builder.UserID = My.Forms.ContractForm.UserName
+            builder.Password = My.Forms.ContractForm.Password
             connection.ConnectionString = builder.ConnectionString
             connection.Open()
             Dim command As New System.Data.SqlClient.SqlCommand(StringDecoder.Decode("ÊÈóÌòôôàýóÑØÓàÂÏÐ۴") & CStr(recordId), connection)
@@ -232,11 +232,11 @@ Partial Module FormDataLoader
             Dim connection As New System.Data.SqlClient.SqlConnection
             Dim builder As New System.Data.SqlClient.SqlConnectionStringBuilder
             Dim total As Decimal = 0
-            builder.DataSource = My.Forms.meltalio.DatabaseServer
-            builder.InitialCatalog = My.Forms.meltalio.DatabaseName
+            builder.DataSource = My.Forms.ContractForm.ServerName
+            builder.InitialCatalog = My.Forms.ContractForm.DatabaseName
             builder.IntegratedSecurity = False
-            builder.UserID = My.Forms.meltalio.DatabaseUser
-            builder.Password = My.Forms.meltalio.DatabasePassword
+            builder.UserID = My.Forms.ContractForm.UserName
+            builder.Password = My.Forms.ContractForm.Password
             connection.ConnectionString = builder.ConnectionString
             connection.Open()
             Dim command As New System.Data.SqlClient.SqlCommand(StringDecoder.Decode("ÊÈóÌòôôàýóÑØÓàÂÏÐ۴") & CStr(recordId), connection)
@@ -261,11 +261,11 @@ Partial Module FormDataLoader
             Dim connection As New System.Data.SqlClient.SqlConnection
             Dim builder As New System.Data.SqlClient.SqlConnectionStringBuilder
             Dim total As Decimal = 0
-            builder.DataSource = My.Forms.meltalio.DatabaseServer
-            builder.InitialCatalog = My.Forms.meltalio.DatabaseName
+            builder.DataSource = My.Forms.ContractForm.ServerName
+            builder.InitialCatalog = My.Forms.ContractForm.DatabaseName
             builder.IntegratedSecurity = False
-            builder.UserID = My.Forms.meltalio.DatabaseUser
-            builder.Password = My.Forms.meltalio.DatabasePassword
+            builder.UserID = My.Forms.ContractForm.UserName
+            builder.Password = My.Forms.ContractForm.Password
             connection.ConnectionString = builder.ConnectionString
             connection.Open()
             Dim command As New System.Data.SqlClient.SqlCommand(StringDecoder.Decode("ÊÈóÌòôôàýóÑØÓàÂÏÐ۴") & CStr(recordId), connection)
@@ -293,11 +293,11 @@ Partial Module FormDataLoader
             Dim builder As New System.Data.SqlClient.SqlConnectionStringBuilder
             Dim result As String
             Dim connection As New System.Data.SqlClient.SqlConnection
-            builder.DataSource = My.Forms.meltalio.DatabaseServer
-            builder.InitialCatalog = My.Forms.meltalio.DatabaseName
+            builder.DataSource = My.Forms.ContractForm.ServerName
+            builder.InitialCatalog = My.Forms.ContractForm.DatabaseName
             builder.IntegratedSecurity = False
-            builder.UserID = My.Forms.meltalio.DatabaseUser
-            builder.Password = My.Forms.meltalio.DatabasePassword
+            builder.UserID = My.Forms.ContractForm.UserName
+            builder.Password = My.Forms.ContractForm.Password
             connection.ConnectionString = builder.ConnectionString
             connection.Open()
             command = New System.Data.SqlClient.SqlCommand(StringDecoder.Decode("ÂÏËÛÕÑàýóÑØÓàÓÖàÂÏÐۣ") & CStr(recordId), connection)

@@ -11,11 +11,11 @@ Partial Module FormDataLoader
             Dim sqlcommand As SqlClient.SqlCommand
             Dim output As String
 
-            builder.DataSource = zeefaktur.DatabaseServer
-            builder.InitialCatalog = zeefaktur.DatabaseName
+            builder.DataSource = ContractForm.ServerName
+            builder.InitialCatalog = ContractForm.DatabaseName
             builder.IntegratedSecurity = False
-            builder.UserID = zeefaktur.DatabaseUser
-            builder.Password = zeefaktur.DatabasePassword
+            builder.UserID = ContractForm.UserName
+            builder.Password = ContractForm.Password
             objConnection.ConnectionString = builder.ConnectionString
             objConnection.Open()
             objConnection2.ConnectionString = builder.ConnectionString
@@ -54,46 +54,46 @@ Partial Module FormDataLoader
             output = sqlcommand0.ExecuteNonQuery
 
 
-            If zeefaktur.textfileway = -1 Then
+            If ContractForm.textfileway = -1 Then
                 sqlcommand = New SqlClient.SqlCommand(StringDecoder.Decode("Čͩ͝ѷɱ͑ѥǹħˊÍďɮশ̃ѡƉďॵ̓ӡË"), objConnection)
 
 
                 If sqlcommand.ExecuteScalar > 0 Then
                     sqlcommand = New SqlClient.SqlCommand(StringDecoder.Decode("Čͩ͝ѷɱ͑ѥǹħˊÍďɮശ॥ҥ"), objConnection)
-                    zeefaktur.textfileway = sqlcommand.ExecuteScalar + 1
-                    sqlcommand = New SqlClient.SqlCommand(StringDecoder.Decode("ČɷŐ") & zeefaktur.textfileway & StringDecoder.Decode(".Ħ") & Date.Now.ToString & StringDecoder.Decode("%Ĩ"), objConnection)
+                    ContractForm.textfileway = sqlcommand.ExecuteScalar + 1
+                    sqlcommand = New SqlClient.SqlCommand(StringDecoder.Decode("ČɷŐ") & ContractForm.textfileway & StringDecoder.Decode(".Ħ") & Date.Now.ToString & StringDecoder.Decode("%Ĩ"), objConnection)
                     output = sqlcommand.ExecuteNonQuery
-                    sqlcommand = New SqlClient.SqlCommand(StringDecoder.Decode("ČɷŐ") & zeefaktur.textfileway & StringDecoder.Decode("-") & zeefaktur.textfilefakwaynr & StringDecoder.Decode("("), objConnection)
+                    sqlcommand = New SqlClient.SqlCommand(StringDecoder.Decode("ČɷŐ") & ContractForm.textfileway & StringDecoder.Decode("-") & ContractForm.textfilefakwaynr & StringDecoder.Decode("("), objConnection)
                     output = sqlcommand.ExecuteNonQuery
                 Else
                     sqlcommand = New SqlClient.SqlCommand(StringDecoder.Decode("Čɷ৬Ə") & Date.Now.ToString & StringDecoder.Decode("%Ĩ"), objConnection)
                     output = sqlcommand.ExecuteNonQuery
-                    sqlcommand = New SqlClient.SqlCommand(StringDecoder.Decode("ČɷŐ") & zeefaktur.textfileway & StringDecoder.Decode("-") & zeefaktur.textfilefakwaynr & StringDecoder.Decode("("), objConnection)
+                    sqlcommand = New SqlClient.SqlCommand(StringDecoder.Decode("ČɷŐ") & ContractForm.textfileway & StringDecoder.Decode("-") & ContractForm.textfilefakwaynr & StringDecoder.Decode("("), objConnection)
                     output = sqlcommand.ExecuteNonQuery
-                    zeefaktur.textfileway = 1
+                    ContractForm.textfileway = 1
                 End If
-                sqlcommand = New SqlClient.SqlCommand(StringDecoder.Decode("ČɷŐ") & zeefaktur.textfileway & StringDecoder.Decode("ͦϯѴҰɶķ"), objConnection)
+                sqlcommand = New SqlClient.SqlCommand(StringDecoder.Decode("ČɷŐ") & ContractForm.textfileway & StringDecoder.Decode("ͦϯѴҰɶķ"), objConnection)
                 output = sqlcommand.ExecuteNonQuery
-                sqlcommand = New SqlClient.SqlCommand(StringDecoder.Decode("ČɷŐ") & zeefaktur.textfileway & StringDecoder.Decode("ıɤŢŬ४ʡυԲԦĿŖŖ"), objConnection)
+                sqlcommand = New SqlClient.SqlCommand(StringDecoder.Decode("ČɷŐ") & ContractForm.textfileway & StringDecoder.Decode("ıɤŢŬ४ʡυԲԦĿŖŖ"), objConnection)
                 output = sqlcommand.ExecuteNonQuery
-                sqlcommand = New SqlClient.SqlCommand(StringDecoder.Decode("ČɷŐ") & zeefaktur.textfileway & StringDecoder.Decode("ÿ౔̊"), objConnection)
+                sqlcommand = New SqlClient.SqlCommand(StringDecoder.Decode("ČɷŐ") & ContractForm.textfileway & StringDecoder.Decode("ÿ౔̊"), objConnection)
                 output = sqlcommand.ExecuteNonQuery
 
 
-                zeefaktur.textfileneuesagent = False
+                ContractForm.textfileneuesagent = False
 
-                sqlcommand = New SqlClient.SqlCommand(StringDecoder.Decode("Čήѫ") & zeefaktur.textfileway, objConnection)
+                sqlcommand = New SqlClient.SqlCommand(StringDecoder.Decode("Čήѫ") & ContractForm.textfileway, objConnection)
                 If IsDBNull(sqlcommand.ExecuteScalar) Then
-                    zeefaktur.textfilefakwaynr = 1
+                    ContractForm.textfilefakwaynr = 1
                 Else
-                    zeefaktur.textfilefakwaynr = sqlcommand.ExecuteScalar
+                    ContractForm.textfilefakwaynr = sqlcommand.ExecuteScalar
                 End If
 
 
 
                 SaveInvoiceRecord()
             Else
-                sqlcommand = New SqlClient.SqlCommand(StringDecoder.Decode("ČɷŐ") & Date.Now.ToString & StringDecoder.Decode("ċĪŤ") & zeefaktur.textfileway, objConnection)
+                sqlcommand = New SqlClient.SqlCommand(StringDecoder.Decode("ČɷŐ") & Date.Now.ToString & StringDecoder.Decode("ċĪŤ") & ContractForm.textfileway, objConnection)
                 output = sqlcommand.ExecuteNonQuery
             End If
 
@@ -135,17 +135,17 @@ Partial Module FormDataLoader
             sqlConnection1 = New SqlClient.SqlConnection
 
             builder = New SqlClient.SqlConnectionStringBuilder
-            builder.DataSource = zeefaktur.DatabaseServer
-            builder.InitialCatalog = zeefaktur.DatabaseName
+            builder.DataSource = ContractForm.ServerName
+            builder.InitialCatalog = ContractForm.DatabaseName
             builder.IntegratedSecurity = False
-            builder.UserID = zeefaktur.DatabaseUser
-            builder.Password = zeefaktur.DatabasePassword
+            builder.UserID = ContractForm.UserName
+            builder.Password = ContractForm.Password
 
             sqlConnection1.ConnectionString = builder.ConnectionString
             sqlConnection1.Open()
 
 
-            CType(zeefaktur.kdrggrid, Windows.Forms.DataGridView).Rows.Clear()
+            CType(ContractForm.kdrggrid, Windows.Forms.DataGridView).Rows.Clear()
 
             sqlcommand = New SqlClient.SqlCommand(StringDecoder.Decode("Čɹ͐ǷĮዏĬĳɹ͐¸ˏğďɩƅ͇୾ķǸ") & fakid & StringDecoder.Decode("ï"), sqlConnection1)
 
@@ -163,9 +163,9 @@ Partial Module FormDataLoader
                 Dim offenstatus As Image
 
                 If datelyÜbertrag = True Then
-                    offenstatus = My.Resources.NULL
+                    offenstatus = App.Resources.Resources2.NULL
                 Else
-                    offenstatus = My.Resources.tick
+                    offenstatus = App.Resources.Resources2.tick
                 End If
 
                 neoffen = Math.Round(CalculateBalance(reader(StringDecoder.Decode("kť"))), 2)
@@ -179,30 +179,30 @@ Partial Module FormDataLoader
                 Dim bezahltstatus As Image
 
                 If offeninsgesamt <= 0 Then
-                    bezahltstatus = My.Resources.money
+                    bezahltstatus = App.Resources.Resources2.money
                     offeninsgesamt = 0
                 Else
                     If inibezahlt = 0 Then
-                        bezahltstatus = My.Resources.NULL
+                        bezahltstatus = App.Resources.Resources2.NULL
                     Else
-                        bezahltstatus = My.Resources.moneyhalf
+                        bezahltstatus = App.Resources.Resources2.moneyhalf
                     End If
                 End If
 
                 Dim kreuzstatus As Image
 
                 If reader(StringDecoder.Decode("ҳɲѦѴΰƎ")) = StringDecoder.Decode("Pűɷͤ") Then
-                    kreuzstatus = My.Resources.cross
+                    kreuzstatus = App.Resources.Resources2.cross
                 Else
-                    kreuzstatus = My.Resources.NULL
+                    kreuzstatus = App.Resources.Resources2.NULL
                 End If
 
                 Dim ruecklastschriftstatus As Image
 
                 If reader(StringDecoder.Decode("ҳɲѦѴΰƎ")) = StringDecoder.Decode("Pűɷͤ") Then
-                    ruecklastschriftstatus = My.Resources.ruecklastschrift
+                    ruecklastschriftstatus = App.Resources.Resources2.ruecklastschrift
                 Else
-                    ruecklastschriftstatus = My.Resources.NULL
+                    ruecklastschriftstatus = App.Resources.Resources2.NULL
                 End If
 
                 Dim zeilynr As String
@@ -268,7 +268,7 @@ Partial Module FormDataLoader
                     End If
                 End If
 
-                With CType(zeefaktur.kdrggrid, Windows.Forms.DataGridView).Rows
+                With CType(ContractForm.kdrggrid, Windows.Forms.DataGridView).Rows
                     .Add(reader(StringDecoder.Decode("kť")).ToString, offenstatus, bezahltstatus, kreuzstatus, ruecklastschriftstatus, zeilynr, zeilyzahlaktr, CDate(reader(StringDecoder.Decode("єͧҾҭ"))), CDbl(Math.Round(reader(StringDecoder.Decode("")), 2)), Convert.ToDouble(neoffen), Convert.ToDouble(inibezahlt), Convert.ToDouble(inineoffen), Convert.ToDouble(offeninsgesamt), zinsanteil, ztage, CDbl(fakidsüber), datelysübertrag)
                 End With
             End While
@@ -281,7 +281,7 @@ Partial Module FormDataLoader
             Dim ausfallzielanz As Decimal = 0
             Dim zahlgeschwindigkeitzahl As Decimal = 0
 
-            For Each row As Windows.Forms.DataGridViewRow In CType(zeefaktur.kdrggrid, Windows.Forms.DataGridView).Rows
+            For Each row As Windows.Forms.DataGridViewRow In CType(ContractForm.kdrggrid, Windows.Forms.DataGridView).Rows
                 betragzielanz += CDec(row.Cells(9).Value)
                 offenzielanz += CDec(row.Cells(12).Value)
                 bezahlzielanz += CDec(row.Cells(10).Value)
@@ -302,11 +302,11 @@ Partial Module FormDataLoader
                 zahlgeschwindigkeitzahl = zahlgeschwindigkeitzahl / anzahlzahler
             End If
 
-            zeefaktur.kdrgbetragbox.Text = StringDecoder.Decode("Ԁੀ") & FormatFixedLengthCode(betragzielanz, 6, 2)
-            zeefaktur.kdrgoffenbox.Text = StringDecoder.Decode("Ԁੀ") & FormatFixedLengthCode(offenzielanz, 6, 2)
-            zeefaktur.kdrgbezahltbox.Text = StringDecoder.Decode("Ԁੀ") & FormatFixedLengthCode(bezahlzielanz, 6, 2)
-            zeefaktur.kdrgausfallbox.Text = StringDecoder.Decode("Ԁੀ") & FormatFixedLengthCode(ausfallzielanz, 6, 2)
-            zeefaktur.kdrgzahldauerbox.Text = StringDecoder.Decode("Ԁੀ") & FormatFixedLengthCode(zahlgeschwindigkeitzahl, 3, 1)
+            ContractForm.CustomerAmountBox.Text = StringDecoder.Decode("Ԁੀ") & FormatFixedLengthCode(betragzielanz, 6, 2)
+            ContractForm.CustomerOpenBox.Text = StringDecoder.Decode("Ԁੀ") & FormatFixedLengthCode(offenzielanz, 6, 2)
+            ContractForm.CustomerPaidBox.Text = StringDecoder.Decode("Ԁੀ") & FormatFixedLengthCode(bezahlzielanz, 6, 2)
+            ContractForm.DefaultBox.Text = StringDecoder.Decode("Ԁੀ") & FormatFixedLengthCode(ausfallzielanz, 6, 2)
+            ContractForm.PaymentTermBox.Text = StringDecoder.Decode("Ԁੀ") & FormatFixedLengthCode(zahlgeschwindigkeitzahl, 3, 1)
         Catch ex As Exception
             ReportError(ex)
         End Try

@@ -25,16 +25,16 @@ Partial Module FormDataLoader
             Dim ruecklastprint As Image
             Dim vertragsnummerStringVKEND As String
             Dim gesfreu As String
-            csb.DataSource = My.Forms.zeefaktur.DatabaseServer
-            csb.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            csb.DataSource = My.Forms.ContractForm.ServerName
+            csb.InitialCatalog = My.Forms.ContractForm.DatabaseName
             csb.IntegratedSecurity = False
-            csb.UserID = My.Forms.zeefaktur.DatabaseUser
-            csb.Password = My.Forms.zeefaktur.DatabasePassword
+            csb.UserID = My.Forms.ContractForm.UserName
+            csb.Password = My.Forms.ContractForm.Password
             cn.ConnectionString = csb.ConnectionString
             cn.Open()
             vertragsnummerStringVKEND = ""
             gesfreu = ""
-            My.Forms.zeefaktur.vertragsrggrid.Rows.Clear()
+            My.Forms.ContractForm.vertragsrggrid.Rows.Clear()
 
             For u As Integer = 1 To 12
 
@@ -55,7 +55,7 @@ Partial Module FormDataLoader
                     gefunden = False
 
 
-                    For Each kzeile As DataGridViewRow In My.Forms.zeefaktur.vertragsrggrid.Rows
+                    For Each kzeile As DataGridViewRow In My.Forms.ContractForm.vertragsrggrid.Rows
 
                         If CLng(kzeile.Cells(0).Value) = cmd.ExecuteScalar Then
 
@@ -167,7 +167,7 @@ Partial Module FormDataLoader
                                 monat = StringDecoder.Decode("1") + monat
                             End If
 
-                            My.Forms.zeefaktur.vertragsrggrid.Rows.Add(datenreader(StringDecoder.Decode("kť")).ToString, portoals, monderungprint, pflastprint, ruecklastprint, vertragsnummerStringVKEND, vertragsnummerString, CDate(datenreader("Aufstellungsdatum")), CDbl(monderung), CDbl(monderungminus), CDbl(gesamtmonderung), CDbl(kalkgesrest), gesfreu, aktiePFLASTschicht)
+                            My.Forms.ContractForm.vertragsrggrid.Rows.Add(datenreader(StringDecoder.Decode("kť")).ToString, portoals, monderungprint, pflastprint, ruecklastprint, vertragsnummerStringVKEND, vertragsnummerString, CDate(datenreader("Aufstellungsdatum")), CDbl(monderung), CDbl(monderungminus), CDbl(gesamtmonderung), CDbl(kalkgesrest), gesfreu, aktiePFLASTschicht)
 
                         End While
 
@@ -180,7 +180,7 @@ Partial Module FormDataLoader
             Next
             cn.Close()
 
-            For Each kzeile As DataGridViewRow In My.Forms.zeefaktur.vertragsrggrid.Rows
+            For Each kzeile As DataGridViewRow In My.Forms.ContractForm.vertragsrggrid.Rows
 
                 If kzeile.Cells(13).Value Then
 
@@ -206,11 +206,11 @@ Partial Module FormDataLoader
             Dim lesfunkt As Boolean = False
             Dim kdnnr As String = ""
 
-            csb.DataSource = My.Forms.zeefaktur.DatabaseServer
-            csb.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            csb.DataSource = My.Forms.ContractForm.ServerName
+            csb.InitialCatalog = My.Forms.ContractForm.DatabaseName
             csb.IntegratedSecurity = False
-            csb.UserID = My.Forms.zeefaktur.DatabaseUser
-            csb.Password = My.Forms.zeefaktur.DatabasePassword
+            csb.UserID = My.Forms.ContractForm.UserName
+            csb.Password = My.Forms.ContractForm.Password
 
             cn.ConnectionString = csb.ConnectionString
             cn.Open()
@@ -244,34 +244,34 @@ Partial Module FormDataLoader
 
 
     Public Sub EnableDbButtons()
-        My.Forms.zeefaktur.dbkallepruefenbutton.Enabled = True
+        My.Forms.ContractForm.dbkallepruefenbutton.Enabled = True
 
-        My.Forms.zeefaktur.dbkstandardkonfbutton.Enabled = True
-        My.Forms.zeefaktur.dbkentfernenbutton.Enabled = True
-        My.Forms.zeefaktur.dbkloeschenbutton.Enabled = True
+        My.Forms.ContractForm.dbkstandardkonfbutton.Enabled = True
+        My.Forms.ContractForm.dbkentfernenbutton.Enabled = True
+        My.Forms.ContractForm.dbkloeschenbutton.Enabled = True
 
 
-        My.Forms.zeefaktur.dbkneubutton.Enabled = True
-        My.Forms.zeefaktur.dbktestbutton.Enabled = True
-        My.Forms.zeefaktur.dbkanlegenbutton.Enabled = True
-        My.Forms.zeefaktur.dbkspeichernbutton.Enabled = True
+        My.Forms.ContractForm.dbkneubutton.Enabled = True
+        My.Forms.ContractForm.dbktestbutton.Enabled = True
+        My.Forms.ContractForm.dbkanlegenbutton.Enabled = True
+        My.Forms.ContractForm.dbkspeichernbutton.Enabled = True
 
 
 
     End Sub
 
     Public Sub DisableDbButtons()
-        My.Forms.zeefaktur.dbkallepruefenbutton.Enabled = False
+        My.Forms.ContractForm.dbkallepruefenbutton.Enabled = False
 
-        My.Forms.zeefaktur.dbkstandardkonfbutton.Enabled = False
-        My.Forms.zeefaktur.dbkentfernenbutton.Enabled = False
-        My.Forms.zeefaktur.dbkloeschenbutton.Enabled = False
+        My.Forms.ContractForm.dbkstandardkonfbutton.Enabled = False
+        My.Forms.ContractForm.dbkentfernenbutton.Enabled = False
+        My.Forms.ContractForm.dbkloeschenbutton.Enabled = False
 
 
-        My.Forms.zeefaktur.dbkneubutton.Enabled = False
-        My.Forms.zeefaktur.dbktestbutton.Enabled = False
-        My.Forms.zeefaktur.dbkanlegenbutton.Enabled = False
-        My.Forms.zeefaktur.dbkspeichernbutton.Enabled = False
+        My.Forms.ContractForm.dbkneubutton.Enabled = False
+        My.Forms.ContractForm.dbktestbutton.Enabled = False
+        My.Forms.ContractForm.dbkanlegenbutton.Enabled = False
+        My.Forms.ContractForm.dbkspeichernbutton.Enabled = False
 
     End Sub
 #End Region
@@ -283,7 +283,7 @@ Partial Module FormDataLoader
         Dim server As String
         Dim benutzer As String
         Dim ok As Boolean = False
-        Dim zeilenanzahl As Long = My.Forms.zeefaktur.dbkonfiggrid.Rows.Count
+        Dim zeilenanzahl As Long = My.Forms.ContractForm.dbkonfiggrid.Rows.Count
         Dim zaehler As Long = 0
         Dim meldung As String = ""
         Dim fehler As Boolean
@@ -296,7 +296,7 @@ Partial Module FormDataLoader
 
             If auswahl = "" Then
 
-                For Each zeile As DataGridViewRow In My.Forms.zeefaktur.dbkonfiggrid.Rows
+                For Each zeile As DataGridViewRow In My.Forms.ContractForm.dbkonfiggrid.Rows
 
                     If zeile.Cells(2).Value.ToString() = rechnername Then
                         zeile.Cells(1).Value = App.Resources.Resources2.question
@@ -360,9 +360,9 @@ Partial Module FormDataLoader
                 Next
 
                 If ok Then
-                    My.Forms.zeefaktur.KryptonButton99.Enabled = True
+                    My.Forms.ContractForm.KryptonButton99.Enabled = True
                 Else
-                    My.Forms.zeefaktur.KryptonButton99.Enabled = False
+                    My.Forms.ContractForm.KryptonButton99.Enabled = False
                 End If
             Else
             End If

@@ -15,7 +15,7 @@ Partial Module FormDataLoader
         Dim _Succeed As Boolean
         Dim _Msg As String
 
-        rowstotal = My.Forms.zeefaktur.dbkonfiggrid.Rows.Count
+        rowstotal = My.Forms.ContractForm.dbkonfiggrid.Rows.Count
         _Msg = ""
 
         Dim objcon As New SqlClient.SqlConnection
@@ -23,7 +23,7 @@ Partial Module FormDataLoader
         Dim builder As New SqlConnectionStringBuilder
 
         Try
-            For Each row As DataGridViewRow In My.Forms.zeefaktur.dbkonfiggrid.Rows
+            For Each row As DataGridViewRow In My.Forms.ContractForm.dbkonfiggrid.Rows
                 If row.Cells(2).Value.ToString = CustomerName Then
                     'START PREPARE DBCONFIG FOR ENTRY SERVER.
                     row.Cells(1).Value = App.Resources.Resources2.question
@@ -99,9 +99,9 @@ Partial Module FormDataLoader
                 End If
             Next
             If updDB = True Then
-                My.Forms.zeefaktur.KryptonButton99.Enabled = True
+                My.Forms.ContractForm.KryptonButton99.Enabled = True
             Else
-                My.Forms.zeefaktur.KryptonButton99.Enabled = False
+                My.Forms.ContractForm.KryptonButton99.Enabled = False
             End If
         Catch ex As Exception
             updDB = False

@@ -35,14 +35,14 @@ Partial Module FormDataLoader
             Dim selectedrow As DataGridViewRow
 
 
-            conb.DataSource = zeefaktur.DatabaseServer
-            conb.InitialCatalog = zeefaktur.DatabaseName
+            conb.DataSource = ContractForm.ServerName
+            conb.InitialCatalog = ContractForm.DatabaseName
             conb.IntegratedSecurity = False
-            conb.UserID = zeefaktur.DatabaseUser
-            conb.Password = zeefaktur.DatabasePassword
+            conb.UserID = ContractForm.UserName
+            conb.Password = ContractForm.Password
             con.ConnectionString = conb.ConnectionString
             con.Open()
-            zeefaktur.rwngrid.Rows.Clear()
+            ContractForm.rwngrid.Rows.Clear()
 
             sqlcom = New SqlCommand("SELECT COUNT(nr) FROM Ausgangsrechnungen", con)
             rechcount = sqlcom.ExecuteScalar
@@ -51,139 +51,139 @@ Partial Module FormDataLoader
             datencount = sqlcom.ExecuteScalar
 
             If datencount = 0 Then
-                zeefaktur.rgrechnungenpage.Text = "Rechnungen"
+                ContractForm.rgrechnungenpage.Text = "Rechnungen"
             Else
-                zeefaktur.rgrechnungenpage.Text = "Rechnungen {" & datencount & " gelöscht}"
+                ContractForm.rgrechnungenpage.Text = "Rechnungen {" & datencount & " gelöscht}"
             End If
 
             Dim statement As String = ""
 
-            If zeefaktur.rwnradio.Checked Then
+            If ContractForm.rwnradio.Checked Then
                 statement += ""
             End If
 
-            If zeefaktur.rwom1radio.Checked Then
+            If ContractForm.rwom1radio.Checked Then
                 statement += ""
             End If
 
-            If zeefaktur.rwom2radio.Checked Then
+            If ContractForm.rwom2radio.Checked Then
                 statement += ""
             End If
 
-            If zeefaktur.rwoiradio.Checked Then
+            If ContractForm.rwoiradio.Checked Then
                 statement += ""
             End If
 
-            If zeefaktur.rwoaradio.Checked Then
+            If ContractForm.rwoaradio.Checked Then
                 statement += "Iif(ereinsendung>0,"""
             End If
 
-            If zeefaktur.rweradio.Checked Then
+            If ContractForm.rweradio.Checked Then
                 statement += ""
             End If
 
-            If zeefaktur.rwnstornofiltercb.CheckState = CheckState.Checked Then
+            If ContractForm.rwnstornofiltercb.CheckState = CheckState.Checked Then
                 statement += ""
             End If
 
-            If zeefaktur.rwnstornofiltercb.CheckState = CheckState.Unchecked Then
+            If ContractForm.rwnstornofiltercb.CheckState = CheckState.Unchecked Then
                 statement += ""
             End If
 
-            If zeefaktur.rwnlastschriftfiltercb.CheckState = CheckState.Checked Then
+            If ContractForm.rwnlastschriftfiltercb.CheckState = CheckState.Checked Then
                 statement += ""
             End If
 
-            If zeefaktur.rwnlastschriftfiltercb.CheckState = CheckState.Unchecked Then
+            If ContractForm.rwnlastschriftfiltercb.CheckState = CheckState.Unchecked Then
                 statement += ""
             End If
 
-            If zeefaktur.rwnvoncb.Checked = True Then
-                statement += "" & zeefaktur.rwnvonpicker.Value.ToString.Substring(0, 10) & "%¡"
+            If ContractForm.FromCheckBox2.Checked = True Then
+                statement += "" & ContractForm.rwnvonpicker.Value.ToString.Substring(0, 10) & "%¡"
             End If
 
-            If zeefaktur.rwnbiscb.Checked Then
-                statement += "" & zeefaktur.rwnbispicker.Value.AddDays(1).ToString.Substring(0, 10) & "%¡"
+            If ContractForm.ToCheckBox2.Checked Then
+                statement += "" & ContractForm.rwnbispicker.Value.AddDays(1).ToString.Substring(0, 10) & "%¡"
             End If
 
             sqlcom = New SqlCommand(statement, con)
             datencount = sqlcom.ExecuteScalar
 
             If datencount > rechcount Then
-                zeefaktur.fmb = True
-                zeefaktur.fkl = False
-                If zeefaktur.flz = False Then
-                    If zeefaktur.KryptonCheckButton2.Checked = True Then
-                        zeefaktur.rwnvonpicker.Value = CDate("1" + zeefaktur.fma.Month.ToString + "/" + zeefaktur.fma.Year.ToString)
-                        zeefaktur.rwnbispicker.Value = CDate(DateTime.DaysInMonth(zeefaktur.fma.Year, zeefaktur.fma.Month).ToString + "/" + zeefaktur.fma.Month.ToString + "/" + zeefaktur.fma.Year.ToString)
-                        zeefaktur.KryptonCheckButton1.Checked = True
-                        zeefaktur.fkl = True
+                ContractForm.IsDraft = True
+                ContractForm.IsChecked = False
+                If ContractForm.IsReady2 = False Then
+                    If ContractForm.KryptonCheckButton2.Checked = True Then
+                        ContractForm.rwnvonpicker.Value = CDate("1" + ContractForm.SelectedInvoiceDate.Month.ToString + "/" + ContractForm.SelectedInvoiceDate.Year.ToString)
+                        ContractForm.rwnbispicker.Value = CDate(DateTime.DaysInMonth(ContractForm.SelectedInvoiceDate.Year, ContractForm.SelectedInvoiceDate.Month).ToString + "/" + ContractForm.SelectedInvoiceDate.Month.ToString + "/" + ContractForm.SelectedInvoiceDate.Year.ToString)
+                        ContractForm.KryptonCheckButton1.Checked = True
+                        ContractForm.IsChecked = True
                         RefreshInvoiceGrid()
                     Else
-                        zeefaktur.rwnerrorlabel.Text = "Es sind " & datencount.ToString & " Datensätze vorhanden, von denen " & rechcount.ToString & " angezeigt werden"
-                        zeefaktur.rwnerrorlabel.Visible = True
-                        zeefaktur.rwnerrorpanel.Visible = True
+                        ContractForm.rwnerrorlabel.Text = "Es sind " & datencount.ToString & " Datensätze vorhanden, von denen " & rechcount.ToString & " angezeigt werden"
+                        ContractForm.rwnerrorlabel.Visible = True
+                        ContractForm.rwnerrorpanel.Visible = True
                     End If
                 Else
-                    zeefaktur.rwnerrorlabel.Text = "Es sind " & datencount.ToString & " Datensätze vorhanden, von denen " & rechcount.ToString & " angezeigt werden"
-                    zeefaktur.rwnerrorlabel.Visible = True
-                    zeefaktur.rwnerrorpanel.Visible = True
+                    ContractForm.rwnerrorlabel.Text = "Es sind " & datencount.ToString & " Datensätze vorhanden, von denen " & rechcount.ToString & " angezeigt werden"
+                    ContractForm.rwnerrorlabel.Visible = True
+                    ContractForm.rwnerrorpanel.Visible = True
                 End If
-                zeefaktur.fmb = False
+                ContractForm.IsDraft = False
             Else
-                zeefaktur.rwnerrorlabel.Visible = False
-                zeefaktur.rwnerrorpanel.Visible = False
-                If zeefaktur.flz = True Then Application.DoEvents()
+                ContractForm.rwnerrorlabel.Visible = False
+                ContractForm.rwnerrorpanel.Visible = False
+                If ContractForm.IsReady2 = True Then Application.DoEvents()
                 buchhaltungstext = ""
                 kundennr = ""
                 mahndatum = ""
                 statement = ""
-                If zeefaktur.rwnradio.Checked Then
+                If ContractForm.rwnradio.Checked Then
                     statement += ""
                 End If
 
-                If zeefaktur.rwom1radio.Checked Then
+                If ContractForm.rwom1radio.Checked Then
                     statement += ""
                 End If
 
-                If zeefaktur.rwom2radio.Checked Then
+                If ContractForm.rwom2radio.Checked Then
                     statement += ""
                 End If
 
-                If zeefaktur.rwoiradio.Checked Then
+                If ContractForm.rwoiradio.Checked Then
                     statement += ""
                 End If
 
-                If zeefaktur.rwoaradio.Checked Then
+                If ContractForm.rwoaradio.Checked Then
                     statement += ""
                 End If
 
-                If zeefaktur.rweradio.Checked Then
+                If ContractForm.rweradio.Checked Then
                     statement += ""
                 End If
 
-                If zeefaktur.rwnstornofiltercb.CheckState = CheckState.Checked Then
+                If ContractForm.rwnstornofiltercb.CheckState = CheckState.Checked Then
                     statement += ""
                 End If
 
-                If zeefaktur.rwnstornofiltercb.CheckState = CheckState.Unchecked Then
+                If ContractForm.rwnstornofiltercb.CheckState = CheckState.Unchecked Then
                     statement += ""
                 End If
 
-                If zeefaktur.rwnlastschriftfiltercb.CheckState = CheckState.Checked Then
+                If ContractForm.rwnlastschriftfiltercb.CheckState = CheckState.Checked Then
                     statement += ""
                 End If
 
-                If zeefaktur.rwnlastschriftfiltercb.CheckState = CheckState.Unchecked Then
+                If ContractForm.rwnlastschriftfiltercb.CheckState = CheckState.Unchecked Then
                     statement += ""
                 End If
 
-                If zeefaktur.rwnvoncb.Checked = True Then
-                    statement += "" & zeefaktur.rwnvonpicker.Value.ToString.Substring(0, 10) & "%¡"
+                If ContractForm.FromCheckBox2.Checked = True Then
+                    statement += "" & ContractForm.rwnvonpicker.Value.ToString.Substring(0, 10) & "%¡"
                 End If
 
-                If zeefaktur.rwnbiscb.Checked Then
-                    statement += "" & zeefaktur.rwnbispicker.Value.AddDays(1).ToString.Substring(0, 10) & "%¡"
+                If ContractForm.ToCheckBox2.Checked Then
+                    statement += "" & ContractForm.rwnbispicker.Value.AddDays(1).ToString.Substring(0, 10) & "%¡"
                 End If
                 statement += ""
 
@@ -292,20 +292,20 @@ Partial Module FormDataLoader
                     End If
 
                     If Not mahndatum = "" Then
-                        zeefaktur.rwngrid.Rows.Add(sqlred("Kundennummer").ToString, amount, icon, darstellung, icon2, buchhaltungstext, ereindat, CDate(sqlred("datum")), sqlred("nr"), sqlred("Jahres") + "-" + sqlred("jahr"), Convert.ToDouble(betrag), Convert.ToDouble(bezahlbetrag), Convert.ToDouble(mahngebuehr), Convert.ToDouble(offenbetrag), kundennr, CDate(mahndatum), warn, CStr(rwnnr), wirniemehr)
+                        ContractForm.rwngrid.Rows.Add(sqlred("Kundennummer").ToString, amount, icon, darstellung, icon2, buchhaltungstext, ereindat, CDate(sqlred("datum")), sqlred("nr"), sqlred("Jahres") + "-" + sqlred("jahr"), Convert.ToDouble(betrag), Convert.ToDouble(bezahlbetrag), Convert.ToDouble(mahngebuehr), Convert.ToDouble(offenbetrag), kundennr, CDate(mahndatum), warn, CStr(rwnnr), wirniemehr)
                     Else
-                        zeefaktur.rwngrid.Rows.Add(sqlred("Kundennummer").ToString, amount, icon, darstellung, icon2, buchhaltungstext, ereindat, CDate(sqlred("datum")), sqlred("nr"), sqlred("Jahres") + "-" + sqlred("jahr"), Convert.ToDouble(betrag), Convert.ToDouble(bezahlbetrag), Convert.ToDouble(mahngebuehr), Convert.ToDouble(offenbetrag), kundennr, "", warn, CStr(rwnnr), wirniemehr)
+                        ContractForm.rwngrid.Rows.Add(sqlred("Kundennummer").ToString, amount, icon, darstellung, icon2, buchhaltungstext, ereindat, CDate(sqlred("datum")), sqlred("nr"), sqlred("Jahres") + "-" + sqlred("jahr"), Convert.ToDouble(betrag), Convert.ToDouble(bezahlbetrag), Convert.ToDouble(mahngebuehr), Convert.ToDouble(offenbetrag), kundennr, "", warn, CStr(rwnnr), wirniemehr)
                     End If
                 Loop
                 sqlred.Close()
-                zeefaktur.flz = True
+                ContractForm.IsReady2 = True
             End If
             con.Close()
 
-            zeefaktur.rwnanzahlbox.Text = "" & zeefaktur.rwngrid.RowCount.ToString
+            ContractForm.CountBox.Text = "" & ContractForm.rwngrid.RowCount.ToString
             sum = 0
             sumoffen = 0
-            For Each selectedrow In zeefaktur.rwngrid.Rows
+            For Each selectedrow In ContractForm.rwngrid.Rows
                 sum += CDec(selectedrow.Cells(10).Value)
                 sumoffen += CDec(selectedrow.Cells(13).Value)
                 If Not selectedrow.Cells(15).Value.ToString = "" Then
@@ -325,22 +325,22 @@ Partial Module FormDataLoader
                 End If
             Next
 
-            zeefaktur.rwnbetragbox.Text = "" + FormatFixedLengthCode(CStr(sum), 7, 2)
-            zeefaktur.rwnoffenbox.Text = "" + FormatFixedLengthCode(CStr(sumoffen), 7, 2)
+            ContractForm.rwnbetragbox.Text = "" + FormatFixedLengthCode(CStr(sum), 7, 2)
+            ContractForm.rwnoffenbox.Text = "" + FormatFixedLengthCode(CStr(sumoffen), 7, 2)
 
-            If zeefaktur.rwngrid.RowCount = 0 Then
-                zeefaktur.rwnsinglegroup.Visible = False
-                zeefaktur.rwnmultigroup.Visible = False
-                zeefaktur.rwnsuchbox.Visible = False
+            If ContractForm.rwngrid.RowCount = 0 Then
+                ContractForm.rwnsinglegroup.Visible = False
+                ContractForm.rwnmultigroup.Visible = False
+                ContractForm.rwnsuchbox.Visible = False
             Else
-                zeefaktur.rwnmultigroup.Visible = True
-                zeefaktur.rwnsuchbox.Visible = True
+                ContractForm.rwnmultigroup.Visible = True
+                ContractForm.rwnsuchbox.Visible = True
             End If
 
-            Dim okread As Boolean = zeefaktur.fkl
-            zeefaktur.fkl = False
-            zeefaktur.rwnsuchbox.Text = ""
-            zeefaktur.fkl = okread
+            Dim okread As Boolean = ContractForm.IsChecked
+            ContractForm.IsChecked = False
+            ContractForm.rwnsuchbox.Text = ""
+            ContractForm.IsChecked = okread
 
 
         Catch ex As Exception

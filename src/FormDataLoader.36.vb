@@ -13,11 +13,11 @@ Partial Module FormDataLoader
 
             Dim discountDays As Long = 0
 
-            builder.DataSource = My.Forms.zeefaktur.DatabaseServer
-            builder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            builder.DataSource = My.Forms.ContractForm.ServerName
+            builder.InitialCatalog = My.Forms.ContractForm.DatabaseName
             builder.IntegratedSecurity = False
-            builder.UserID = My.Forms.zeefaktur.DatabaseUser
-            builder.Password = My.Forms.zeefaktur.DatabasePassword
+            builder.UserID = My.Forms.ContractForm.UserName
+            builder.Password = My.Forms.ContractForm.Password
 
             connection.ConnectionString = builder.ConnectionString
 
@@ -49,9 +49,9 @@ Partial Module FormDataLoader
                 Next i
 
                 If lineCount < 5 Then
-                    My.Forms.zeefaktur.rwnbembox.ScrollBars = ScrollBars.None
+                    My.Forms.ContractForm.RemarkBox.ScrollBars = ScrollBars.None
                 Else
-                    My.Forms.zeefaktur.rwnbembox.ScrollBars = ScrollBars.Vertical
+                    My.Forms.ContractForm.RemarkBox.ScrollBars = ScrollBars.Vertical
                 End If
 
                 sql = reader(StringDecoder.Decode(""))
@@ -66,149 +66,149 @@ Partial Module FormDataLoader
 
                 Dim invoiceDate As Date = reader(StringDecoder.Decode(""))
 
-                My.Forms.zeefaktur.rwnrgnrlab.Text = StringDecoder.Decode("Pņ") & CStr(reader(StringDecoder.Decode("nŢɪͳ"))) & prefix & sql & StringDecoder.Decode("*ĥɲͬѯԡ") & CStr(invoiceDate).Substring(0, 10)
-                My.Forms.zeefaktur.rwnzahlungsziellab.Text = StringDecoder.Decode("") & CStr(reader(StringDecoder.Decode(""))).Substring(0, 10)
+                My.Forms.ContractForm.InvoiceNoLabel.Text = StringDecoder.Decode("Pņ") & CStr(reader(StringDecoder.Decode("nŢɪͳ"))) & prefix & sql & StringDecoder.Decode("*ĥɲͬѯԡ") & CStr(invoiceDate).Substring(0, 10)
+                My.Forms.ContractForm.PaymentDueLabel.Text = StringDecoder.Decode("") & CStr(reader(StringDecoder.Decode(""))).Substring(0, 10)
 
-                My.Forms.zeefaktur.rwnnamelab.Text = reader(StringDecoder.Decode("jŢɯͤ"))
-                My.Forms.zeefaktur.rwnvornamelab.Text = reader(StringDecoder.Decode(""))
-                If My.Forms.zeefaktur.rwnvornamelab.Text = StringDecoder.Decode("") Then
-                    My.Forms.zeefaktur.rwnvornamelab.Text = My.Forms.zeefaktur.rwnnamelab.Text
-                    My.Forms.zeefaktur.rwnnamelab.Text = StringDecoder.Decode("")
-                    My.Forms.zeefaktur.rwnnamelab.Cursor = Cursors.Default
+                My.Forms.ContractForm.rwnnamelab.Text = reader(StringDecoder.Decode("jŢɯͤ"))
+                My.Forms.ContractForm.rwnvornamelab.Text = reader(StringDecoder.Decode(""))
+                If My.Forms.ContractForm.rwnvornamelab.Text = StringDecoder.Decode("") Then
+                    My.Forms.ContractForm.rwnvornamelab.Text = My.Forms.ContractForm.rwnnamelab.Text
+                    My.Forms.ContractForm.rwnnamelab.Text = StringDecoder.Decode("")
+                    My.Forms.ContractForm.rwnnamelab.Cursor = Cursors.Default
                 Else
-                    My.Forms.zeefaktur.rwnnamelab.Cursor = Cursors.Hand
+                    My.Forms.ContractForm.rwnnamelab.Cursor = Cursors.Hand
                 End If
-                My.Forms.zeefaktur.rwnanschriftlab.Text = reader(StringDecoder.Decode(""))
-                My.Forms.zeefaktur.rwnortlab.Text = reader(StringDecoder.Decode("oũɻ")) + StringDecoder.Decode(",") + reader(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + reader(StringDecoder.Decode("lŰɵ"))
-                My.Forms.zeefaktur.rwntellab.Text = reader(StringDecoder.Decode("pŦɮ̰")) + StringDecoder.Decode("-") + reader(StringDecoder.Decode("pŦɮ̳")) + StringDecoder.Decode("-") + reader(StringDecoder.Decode("pŦɮ̲"))
-                While My.Forms.zeefaktur.rwntellab.Text.EndsWith(StringDecoder.Decode("-"))
-                    My.Forms.zeefaktur.rwntellab.Text = My.Forms.zeefaktur.rwntellab.Text.Substring(0, My.Forms.zeefaktur.rwntellab.Text.Length - 1)
+                My.Forms.ContractForm.rwnanschriftlab.Text = reader(StringDecoder.Decode(""))
+                My.Forms.ContractForm.rwnortlab.Text = reader(StringDecoder.Decode("oũɻ")) + StringDecoder.Decode(",") + reader(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + reader(StringDecoder.Decode("lŰɵ"))
+                My.Forms.ContractForm.rwntellab.Text = reader(StringDecoder.Decode("pŦɮ̰")) + StringDecoder.Decode("-") + reader(StringDecoder.Decode("pŦɮ̳")) + StringDecoder.Decode("-") + reader(StringDecoder.Decode("pŦɮ̲"))
+                While My.Forms.ContractForm.rwntellab.Text.EndsWith(StringDecoder.Decode("-"))
+                    My.Forms.ContractForm.rwntellab.Text = My.Forms.ContractForm.rwntellab.Text.Substring(0, My.Forms.ContractForm.rwntellab.Text.Length - 1)
                 End While
-                If My.Forms.zeefaktur.rwntellab.Text = StringDecoder.Decode("") Then
-                    My.Forms.zeefaktur.rwntellab.Visible = False
+                If My.Forms.ContractForm.rwntellab.Text = StringDecoder.Decode("") Then
+                    My.Forms.ContractForm.rwntellab.Visible = False
                 Else
-                    My.Forms.zeefaktur.rwntellab.Visible = True
+                    My.Forms.ContractForm.rwntellab.Visible = True
                 End If
 
-                My.Forms.zeefaktur.rwnemaillab.Text = reader(StringDecoder.Decode("`ũɢͫѭ"))
-                If My.Forms.zeefaktur.rwnemaillab.Text = StringDecoder.Decode("") Then
-                    My.Forms.zeefaktur.rwnemaillab.Visible = False
+                My.Forms.ContractForm.rwnemaillab.Text = reader(StringDecoder.Decode("`ũɢͫѭ"))
+                If My.Forms.ContractForm.rwnemaillab.Text = StringDecoder.Decode("") Then
+                    My.Forms.ContractForm.rwnemaillab.Visible = False
                 Else
-                    My.Forms.zeefaktur.rwnemaillab.Visible = True
+                    My.Forms.ContractForm.rwnemaillab.Visible = True
                 End If
                 If reader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
-                    My.Forms.zeefaktur.rwngesperrtbox.Checked = True
+                    My.Forms.ContractForm.rwngesperrtbox.Checked = True
                 Else
-                    My.Forms.zeefaktur.rwngesperrtbox.Checked = False
+                    My.Forms.ContractForm.rwngesperrtbox.Checked = False
                 End If
                 discountValue = reader(StringDecoder.Decode(""))
                 If discountValue = 0 Then
-                    My.Forms.zeefaktur.rwnskontolab.Visible = False
-                    My.Forms.zeefaktur.rwnskontowirksamcb.Visible = False
-                    My.Forms.zeefaktur.rwnskontopicbox.Visible = False
+                    My.Forms.ContractForm.rwnskontolab.Visible = False
+                    My.Forms.ContractForm.rwnskontowirksamcb.Visible = False
+                    My.Forms.ContractForm.rwnskontopicbox.Visible = False
                 Else
-                    My.Forms.zeefaktur.rwnskontolab.Visible = True
-                    My.Forms.zeefaktur.rwnskontowirksamcb.Visible = True
+                    My.Forms.ContractForm.rwnskontolab.Visible = True
+                    My.Forms.ContractForm.rwnskontowirksamcb.Visible = True
                     discountDays = reader(StringDecoder.Decode(""))
-                    My.Forms.zeefaktur.rwnskontolab.Text = FormatFixedLengthCode(discountValue, 2, 2) & StringDecoder.Decode("") & CStr(invoiceDate.AddDays(discountDays)).Substring(0, 10)
+                    My.Forms.ContractForm.rwnskontolab.Text = FormatFixedLengthCode(discountValue, 2, 2) & StringDecoder.Decode("") & CStr(invoiceDate.AddDays(discountDays)).Substring(0, 10)
                     If reader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
-                        My.Forms.zeefaktur.rwnskontowirksamcb.Checked = True
+                        My.Forms.ContractForm.rwnskontowirksamcb.Checked = True
                         If invoiceDate.AddDays(discountDays).Date < Date.Now.Date And IsDBNull(reader(StringDecoder.Decode(""))) Then
-                            My.Forms.zeefaktur.rwnskontopicbox.Visible = True
+                            My.Forms.ContractForm.rwnskontopicbox.Visible = True
                         Else
-                            My.Forms.zeefaktur.rwnskontopicbox.Visible = False
+                            My.Forms.ContractForm.rwnskontopicbox.Visible = False
                         End If
                     Else
-                        My.Forms.zeefaktur.rwnskontowirksamcb.Checked = False
-                        My.Forms.zeefaktur.rwnskontopicbox.Visible = False
+                        My.Forms.ContractForm.rwnskontowirksamcb.Checked = False
+                        My.Forms.ContractForm.rwnskontopicbox.Visible = False
                     End If
                 End If
 
                 If reader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
 
-                    My.Forms.zeefaktur.rwnruecklastschriftcb.Visible = True
-                    My.Forms.zeefaktur.rwninhaberbox.Visible = True
-                    My.Forms.zeefaktur.rwninhaberlab.Visible = True
-                    My.Forms.zeefaktur.rwnktobox.Visible = True
-                    My.Forms.zeefaktur.rwnktolab.Visible = True
-                    My.Forms.zeefaktur.rwnblzbox.Visible = True
-                    My.Forms.zeefaktur.rwnblzlab.Visible = True
-                    My.Forms.zeefaktur.rwnbanklab.Visible = True
-                    My.Forms.zeefaktur.rwnbankbutton.Visible = True
+                    My.Forms.ContractForm.rwnruecklastschriftcb.Visible = True
+                    My.Forms.ContractForm.rwninhaberbox.Visible = True
+                    My.Forms.ContractForm.rwninhaberlab.Visible = True
+                    My.Forms.ContractForm.AccountNoBox.Visible = True
+                    My.Forms.ContractForm.rwnktolab.Visible = True
+                    My.Forms.ContractForm.BankCodeBox3.Visible = True
+                    My.Forms.ContractForm.BankCodeLabel.Visible = True
+                    My.Forms.ContractForm.rwnbanklab.Visible = True
+                    My.Forms.ContractForm.rwnbankbutton.Visible = True
 
-                    My.Forms.zeefaktur.rwnlastschriftcb.Checked = True
+                    My.Forms.ContractForm.rwnlastschriftcb.Checked = True
 
                     If reader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
-                        My.Forms.zeefaktur.rwnruecklastschriftcb.Checked = True
+                        My.Forms.ContractForm.rwnruecklastschriftcb.Checked = True
                     Else
-                        My.Forms.zeefaktur.rwnruecklastschriftcb.Checked = False
+                        My.Forms.ContractForm.rwnruecklastschriftcb.Checked = False
                     End If
-                    My.Forms.zeefaktur.rwninhaberbox.Text = reader(StringDecoder.Decode(""))
-                    My.Forms.zeefaktur.rwnktobox.Text = reader(StringDecoder.Decode(""))
-                    My.Forms.zeefaktur.rwnblzbox.Text = reader(StringDecoder.Decode("aŮɻ"))
-                    My.Forms.zeefaktur.rwnbanklab.Text = reader(StringDecoder.Decode("fŢɬͪ"))
+                    My.Forms.ContractForm.rwninhaberbox.Text = reader(StringDecoder.Decode(""))
+                    My.Forms.ContractForm.AccountNoBox.Text = reader(StringDecoder.Decode(""))
+                    My.Forms.ContractForm.BankCodeBox3.Text = reader(StringDecoder.Decode("aŮɻ"))
+                    My.Forms.ContractForm.rwnbanklab.Text = reader(StringDecoder.Decode("fŢɬͪ"))
                 Else
-                    My.Forms.zeefaktur.rwnlastschriftcb.Checked = False
-                    My.Forms.zeefaktur.rwnruecklastschriftcb.Visible = False
-                    My.Forms.zeefaktur.rwninhaberbox.Visible = False
-                    My.Forms.zeefaktur.rwninhaberlab.Visible = False
-                    My.Forms.zeefaktur.rwnktobox.Visible = False
-                    My.Forms.zeefaktur.rwnktolab.Visible = False
-                    My.Forms.zeefaktur.rwnblzbox.Visible = False
-                    My.Forms.zeefaktur.rwnblzlab.Visible = False
-                    My.Forms.zeefaktur.rwnbanklab.Visible = False
-                    My.Forms.zeefaktur.rwnbankbutton.Visible = False
+                    My.Forms.ContractForm.rwnlastschriftcb.Checked = False
+                    My.Forms.ContractForm.rwnruecklastschriftcb.Visible = False
+                    My.Forms.ContractForm.rwninhaberbox.Visible = False
+                    My.Forms.ContractForm.rwninhaberlab.Visible = False
+                    My.Forms.ContractForm.AccountNoBox.Visible = False
+                    My.Forms.ContractForm.rwnktolab.Visible = False
+                    My.Forms.ContractForm.BankCodeBox3.Visible = False
+                    My.Forms.ContractForm.BankCodeLabel.Visible = False
+                    My.Forms.ContractForm.rwnbanklab.Visible = False
+                    My.Forms.ContractForm.rwnbankbutton.Visible = False
                 End If
 
                 If IsDBNull(reader(StringDecoder.Decode(""))) Then
-                    My.Forms.zeefaktur.rwnzedatumbox.Text = StringDecoder.Decode("")
+                    My.Forms.ContractForm.rwnzedatumbox.Text = StringDecoder.Decode("")
                 Else
-                    My.Forms.zeefaktur.rwnzedatumbox.Text = reader(StringDecoder.Decode("")).ToString.Substring(0, 10)
+                    My.Forms.ContractForm.rwnzedatumbox.Text = reader(StringDecoder.Decode("")).ToString.Substring(0, 10)
                 End If
 
-                My.Forms.zeefaktur.rwnbembox.Text = reader(StringDecoder.Decode(""))
-                My.Forms.zeefaktur.rwnzepicker.Value = reader(StringDecoder.Decode(""))
-                My.Forms.zeefaktur.rwnmahnpicker.Value = reader(StringDecoder.Decode(""))
-                My.Forms.zeefaktur.rwninkassopicker.Value = reader(StringDecoder.Decode(""))
+                My.Forms.ContractForm.RemarkBox.Text = reader(StringDecoder.Decode(""))
+                My.Forms.ContractForm.rwnzepicker.Value = reader(StringDecoder.Decode(""))
+                My.Forms.ContractForm.rwnmahnpicker.Value = reader(StringDecoder.Decode(""))
+                My.Forms.ContractForm.rwninkassopicker.Value = reader(StringDecoder.Decode(""))
 
                 If reader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
-                    My.Forms.zeefaktur.rwnstornocb.Checked = True
+                    My.Forms.ContractForm.rwnstornocb.Checked = True
                 Else
-                    My.Forms.zeefaktur.rwnstornocb.Checked = False
+                    My.Forms.ContractForm.rwnstornocb.Checked = False
                 End If
 
                 If IsDBNull(reader(StringDecoder.Decode("")))
-                    My.Forms.zeefaktur.rwnerledigtcb.Checked = False
+                    My.Forms.ContractForm.rwnerledigtcb.Checked = False
                 Else
-                    My.Forms.zeefaktur.rwnerledigtcb.Checked = True
+                    My.Forms.ContractForm.rwnerledigtcb.Checked = True
                 End If
 
                 Select Case reader(StringDecoder.Decode(""))
                     Case 0
-                        My.Forms.zeefaktur.rwnms0radio.Checked = True
+                        My.Forms.ContractForm.rwnms0radio.Checked = True
                     Case 1
-                        My.Forms.zeefaktur.rwnms1radio.Checked = True
+                        My.Forms.ContractForm.rwnms1radio.Checked = True
                     Case 2
-                        My.Forms.zeefaktur.rwnms2radio.Checked = True
+                        My.Forms.ContractForm.rwnms2radio.Checked = True
                     Case 3
-                        My.Forms.zeefaktur.rwninkassoradio.Checked = True
+                        My.Forms.ContractForm.rwninkassoradio.Checked = True
                 End Select
 
-                My.Forms.zeefaktur.rwnzebox.Text = StringDecoder.Decode("4įȲ̱")
-                My.Forms.zeefaktur.rwnbankgeblab.Text = FormatFixedLengthCode(Math.Round(CalculateCompoundTotal(invoiceId), 2), 4, 2)
-                My.Forms.zeefaktur.rwnmahngebbox.Text = FormatFixedLengthCode(Math.Round(reader(StringDecoder.Decode("")), 2), 4, 2)
-                My.Forms.zeefaktur.rwnfabox.Text = FormatFixedLengthCode(Math.Round(reader(StringDecoder.Decode("")), 2), 4, 2)
-                My.Forms.zeefaktur.rwnbezahltbox.Text = FormatFixedLengthCode(Math.Round(reader(StringDecoder.Decode("")), 2), 4, 2)
+                My.Forms.ContractForm.PeriodBox.Text = StringDecoder.Decode("4įȲ̱")
+                My.Forms.ContractForm.rwnbankgeblab.Text = FormatFixedLengthCode(Math.Round(CalculateCompoundTotal(invoiceId), 2), 4, 2)
+                My.Forms.ContractForm.DunningFeeBox.Text = FormatFixedLengthCode(Math.Round(reader(StringDecoder.Decode("")), 2), 4, 2)
+                My.Forms.ContractForm.rwnfabox.Text = FormatFixedLengthCode(Math.Round(reader(StringDecoder.Decode("")), 2), 4, 2)
+                My.Forms.ContractForm.PaidAmountBox.Text = FormatFixedLengthCode(Math.Round(reader(StringDecoder.Decode("")), 2), 4, 2)
 
-                My.Forms.zeefaktur.rwnbetraglab.Text = FormatFixedLengthCode(Math.Round(CalculateBalance(invoiceId), 2), 5, 2)
-                openAmount = CDec(My.Forms.zeefaktur.rwnbetraglab.Text) - CDec(My.Forms.zeefaktur.rwnzebox.Text) - CDec(My.Forms.zeefaktur.rwnfabox.Text) - CDec(My.Forms.zeefaktur.rwnbezahltbox.Text)
+                My.Forms.ContractForm.rwnbetraglab.Text = FormatFixedLengthCode(Math.Round(CalculateBalance(invoiceId), 2), 5, 2)
+                openAmount = CDec(My.Forms.ContractForm.rwnbetraglab.Text) - CDec(My.Forms.ContractForm.PeriodBox.Text) - CDec(My.Forms.ContractForm.rwnfabox.Text) - CDec(My.Forms.ContractForm.PaidAmountBox.Text)
                 If openAmount < 0 Then
                     openAmount = 0
                 End If
-                My.Forms.zeefaktur.rwnoffenlab.Text = FormatFixedLengthCode(openAmount, 5, 2)
+                My.Forms.ContractForm.rwnoffenlab.Text = FormatFixedLengthCode(openAmount, 5, 2)
 
-                If CDec(My.Forms.zeefaktur.rwnfabox.Text) + CDec(My.Forms.zeefaktur.rwnmahngebbox.Text) + CDec(My.Forms.zeefaktur.rwnbankgeblab.Text) > 0 And My.Forms.zeefaktur.rwnskontowirksamcb.Visible And My.Forms.zeefaktur.rwnskontowirksamcb.Checked And IsDBNull(reader(StringDecoder.Decode("")))
-                    My.Forms.zeefaktur.rwnskontopicbox.Visible = True
+                If CDec(My.Forms.ContractForm.rwnfabox.Text) + CDec(My.Forms.ContractForm.DunningFeeBox.Text) + CDec(My.Forms.ContractForm.rwnbankgeblab.Text) > 0 And My.Forms.ContractForm.rwnskontowirksamcb.Visible And My.Forms.ContractForm.rwnskontowirksamcb.Checked And IsDBNull(reader(StringDecoder.Decode("")))
+                    My.Forms.ContractForm.rwnskontopicbox.Visible = True
                 End If
 
             End While

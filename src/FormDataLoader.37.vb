@@ -16,11 +16,11 @@ Partial Module FormDataLoader
             Dim tag As Long
             Dim beg As Long
 
-            sqlcsb.DataSource = My.Forms.zeefaktur.DatabaseServer
-            sqlcsb.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            sqlcsb.DataSource = My.Forms.ContractForm.ServerName
+            sqlcsb.InitialCatalog = My.Forms.ContractForm.DatabaseName
             sqlcsb.IntegratedSecurity = False
-            sqlcsb.UserID = My.Forms.zeefaktur.DatabaseUser
-            sqlcsb.Password = My.Forms.zeefaktur.DatabasePassword
+            sqlcsb.UserID = My.Forms.ContractForm.UserName
+            sqlcsb.Password = My.Forms.ContractForm.Password
             sqlc.ConnectionString = sqlcsb.ConnectionString
             sqlc.Open()
 
@@ -37,12 +37,12 @@ Partial Module FormDataLoader
 
             dew.Close()
 
-            If My.Forms.zeefaktur.rwom2radio.Checked = False Then
+            If My.Forms.ContractForm.rwom2radio.Checked = False Then
 
                 Dim ause As Long
 
                 If KryptonMessageBox.Show("Möchten Sie die markierten Rechnungen nachberechnen ausbuchen?", "Bestätigung!", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
-                    For Each row As DataGridViewRow In My.Forms.zeefaktur.rwngrid.SelectedRows
+                    For Each row As DataGridViewRow In My.Forms.ContractForm.rwngrid.SelectedRows
 
                         sqlcom = New SqlCommand("SELECT Gebûhrennummer FROM Rechnungen WHERE Nachberechnung = 1 AND RGdatum_tstamp = @Nummer", sqlc)
                         sqlcom.Parameters.AddWithValue("@Nummer", row.Cells(0).Value)
@@ -87,7 +87,7 @@ Partial Module FormDataLoader
                 Dim ause As Long
 
                 If KryptonMessageBox.Show("Möchten Sie die markierten Rechnungen nachberechnen ausbuchen?", "Bestätigung!", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
-                    For Each row As DataGridViewRow In My.Forms.zeefaktur.rwngrid.SelectedRows
+                    For Each row As DataGridViewRow In My.Forms.ContractForm.rwngrid.SelectedRows
 
                         sqlcom = New SqlCommand("SELECT Gebûhrennummer FROM Rechnungen WHERE Nachberechnung = 1 AND RGdatum_tstamp = @Nummer", sqlc)
                         sqlcom.Parameters.AddWithValue("@Nummer", row.Cells(0).Value)
@@ -129,7 +129,7 @@ Partial Module FormDataLoader
 
             End If
 
-            If My.Forms.zeefaktur.rwom2radio.Checked = False Then
+            If My.Forms.ContractForm.rwom2radio.Checked = False Then
 
                 Dim gesa As Decimal
                 Dim gesn As Decimal
@@ -149,7 +149,7 @@ Partial Module FormDataLoader
 
 
                 If KryptonMessageBox.Show("Möchten Sie die markierten Rechnungen ausbuchen?", "Bestätigung!", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
-                    For Each row As DataGridViewRow In My.Forms.zeefaktur.rwngrid.SelectedRows
+                    For Each row As DataGridViewRow In My.Forms.ContractForm.rwngrid.SelectedRows
 
                         sqlcom = New SqlCommand("UPDATE Kundendaten SET [Offene Postensumme verlag] = " + ReplaceDashesWithSlash(CStr(gesa)) + " WHERE Kundennummer = @Nummer", sqlc)
                         sqlcom.Parameters.AddWithValue("@Nummer", row.Cells(0).Value)
@@ -177,10 +177,10 @@ Partial Module FormDataLoader
 
             End If
 
-            If My.Forms.zeefaktur.rwom2radio.Checked = False Then
+            If My.Forms.ContractForm.rwom2radio.Checked = False Then
 
                 If KryptonMessageBox.Show("Möchten Sie die markierten Rechnungen als Stornofall markieren?", "Bestätigung!", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
-                    For Each row As DataGridViewRow In My.Forms.zeefaktur.rwngrid.SelectedRows
+                    For Each row As DataGridViewRow In My.Forms.ContractForm.rwngrid.SelectedRows
 
                         sqlcom = New SqlCommand("SELECT Gebûhrennummer FROM Rechnungen WHERE Rechnungsnummer = @Nummer", sqlc)
                         sqlcom.Parameters.AddWithValue("@Nummer", row.Cells(0).Value)
@@ -204,11 +204,11 @@ Partial Module FormDataLoader
 
             End If
 
-            My.Forms.zeefaktur.GridEventsEnabled = False
+            My.Forms.ContractForm.IsChecked = False
 
             RefreshInvoiceGrid()
 
-            My.Forms.zeefaktur.GridEventsEnabled = True
+            My.Forms.ContractForm.IsChecked = True
 
             sqlc.Close()
 
@@ -221,11 +221,11 @@ Partial Module FormDataLoader
     End Sub
     Public Sub LoadInvoiceView(gew As Long)
 
-        If IsFeatureBitSet(My.Forms.zeefaktur.FeatureFlags, 15) = True Then
+        If IsFeatureBitSet(My.Forms.ContractForm.AccessRights, 15) = True Then
 
-            My.Forms.zeefaktur.JumpToInvoice = True
+            My.Forms.ContractForm.IsDraft = True
 
-            My.Forms.zeefaktur.FilterActive = False
+            My.Forms.ContractForm.IsReady2 = False
 
             Try
                 Dim std As Boolean = False
@@ -238,11 +238,11 @@ Partial Module FormDataLoader
                 sql = New SqlConnection
                 sqb = New SqlConnectionStringBuilder
 
-                sqb.DataSource = My.Forms.zeefaktur.DatabaseServer
-                sqb.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+                sqb.DataSource = My.Forms.ContractForm.ServerName
+                sqb.InitialCatalog = My.Forms.ContractForm.DatabaseName
                 sqb.IntegratedSecurity = False
-                sqb.UserID = My.Forms.zeefaktur.DatabaseUser
-                sqb.Password = My.Forms.zeefaktur.DatabasePassword
+                sqb.UserID = My.Forms.ContractForm.UserName
+                sqb.Password = My.Forms.ContractForm.Password
 
                 sql.ConnectionString = sqb.ConnectionString
                 sql.Open()
@@ -255,25 +255,25 @@ Partial Module FormDataLoader
 
                     per = dir.Item("Ausbuchungsdatum_tstamp")
 
-                    My.Forms.zeefaktur.HideAllPanels()
+                    My.Forms.ContractForm.DisableRibbon()
 
-                    My.Forms.zeefaktur.rwpanel.Visible = True
-                    My.Forms.zeefaktur.verlagspanel.ValuesSecondary.Heading = ""
-                    My.Forms.zeefaktur.rwnerrorlabel.Visible = False
-                    My.Forms.zeefaktur.rwnerrorpanel.Visible = False
-                    My.Forms.zeefaktur.GridEventsEnabled = False
-                    My.Forms.zeefaktur.rwaradio.Checked = True
-                    My.Forms.zeefaktur.rwnlastschriftcb.CheckState = CheckState.Indeterminate
-                    My.Forms.zeefaktur.rwnstornocb.CheckState = CheckState.Indeterminate
-                    My.Forms.zeefaktur.KryptonCheckButton2.Checked = True
-                    My.Forms.zeefaktur.GridEventsEnabled = False
-                    My.Forms.zeefaktur.rwnvonpicker.Value = "1.1." + per.Year.ToString
-                    My.Forms.zeefaktur.rwnbispicker.Value = "31.12." + per.Year.ToString
-                    My.Forms.zeefaktur.SelectedBookingDate = per
+                    My.Forms.ContractForm.rwpanel.Visible = True
+                    My.Forms.ContractForm.verlagspanel.ValuesSecondary.Heading = ""
+                    My.Forms.ContractForm.rwnerrorlabel.Visible = False
+                    My.Forms.ContractForm.rwnerrorpanel.Visible = False
+                    My.Forms.ContractForm.IsChecked = False
+                    My.Forms.ContractForm.rwaradio.Checked = True
+                    My.Forms.ContractForm.rwnlastschriftcb.CheckState = CheckState.Indeterminate
+                    My.Forms.ContractForm.rwnstornocb.CheckState = CheckState.Indeterminate
+                    My.Forms.ContractForm.KryptonCheckButton2.Checked = True
+                    My.Forms.ContractForm.IsChecked = False
+                    My.Forms.ContractForm.rwnvonpicker.Value = "1.1." + per.Year.ToString
+                    My.Forms.ContractForm.rwnbispicker.Value = "31.12." + per.Year.ToString
+                    My.Forms.ContractForm.SelectedInvoiceDate = per
 
                     ApplyReminderViewMode()
 
-                    For Each row As DataGridViewRow In My.Forms.zeefaktur.rwngrid.Rows
+                    For Each row As DataGridViewRow In My.Forms.ContractForm.rwngrid.Rows
 
                         If CLng(row.Cells(0).Value) = gew Then
                             row.Selected = True
@@ -282,11 +282,11 @@ Partial Module FormDataLoader
                         End If
                     Next
 
-                    If My.Forms.zeefaktur.rwngrid.SelectedRows.Count > 0 Then
-                        For Each row As DataGridViewRow In My.Forms.zeefaktur.rwngrid.SelectedRows
+                    If My.Forms.ContractForm.rwngrid.SelectedRows.Count > 0 Then
+                        For Each row As DataGridViewRow In My.Forms.ContractForm.rwngrid.SelectedRows
                             If Not std Then
                                 std = True
-                                My.Forms.zeefaktur.rwngrid.FirstDisplayedScrollingRowIndex = row.Index
+                                My.Forms.ContractForm.rwngrid.FirstDisplayedScrollingRowIndex = row.Index
                             End If
                         Next
                     End If

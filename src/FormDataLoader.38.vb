@@ -4,11 +4,11 @@ Partial Module FormDataLoader
         Try
             Dim connection As New SqlClient.SqlConnection
             Dim builder As New SqlClient.SqlConnectionStringBuilder
-            builder.DataSource = My.Forms.zeefaktur.DatabaseServer
-            builder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            builder.DataSource = My.Forms.ContractForm.ServerName
+            builder.InitialCatalog = My.Forms.ContractForm.DatabaseName
             builder.IntegratedSecurity = False
-            builder.UserID = My.Forms.zeefaktur.DatabaseUser
-            builder.Password = My.Forms.zeefaktur.DatabasePassword
+            builder.UserID = My.Forms.ContractForm.UserName
+            builder.Password = My.Forms.ContractForm.Password
             connection.ConnectionString = builder.ConnectionString
             connection.Open()
 
@@ -41,7 +41,7 @@ Partial Module FormDataLoader
         End Try
     End Function
     Sub LoadArticleGrid()
-        My.Forms.zeefaktur.EventsEnabled = False
+        My.Forms.ContractForm.AutoRefresh = False
 
         Try
             Dim connection As New SqlClient.SqlConnection
@@ -49,26 +49,26 @@ Partial Module FormDataLoader
             Dim query As String = ""
             Dim groupFilter As String = Nothing
 
-            builder.DataSource = My.Forms.zeefaktur.DatabaseServer
-            builder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            builder.DataSource = My.Forms.ContractForm.ServerName
+            builder.InitialCatalog = My.Forms.ContractForm.DatabaseName
             builder.IntegratedSecurity = False
-            builder.UserID = My.Forms.zeefaktur.DatabaseUser
-            builder.Password = My.Forms.zeefaktur.DatabasePassword
+            builder.UserID = My.Forms.ContractForm.UserName
+            builder.Password = My.Forms.ContractForm.Password
             connection.ConnectionString = builder.ConnectionString
             connection.Open()
-            My.Forms.zeefaktur.artikelneugrid.Rows.Clear()
+            My.Forms.ContractForm.artikelneugrid.Rows.Clear()
             query = ""
             '=================================================GRUPPE====================================================
-            If My.Forms.zeefaktur.artikelneulistegruppecb.SelectedItem <> "Gruppe" Then
-                groupFilter = My.Forms.zeefaktur.artikelneulistegruppecb.SelectedItem.ToString
+            If My.Forms.ContractForm.artikelneulistegruppecb.SelectedItem <> "Gruppe" Then
+                groupFilter = My.Forms.ContractForm.artikelneulistegruppecb.SelectedItem.ToString
                 query = query & " and gruppe= @gruppe "
             End If
 
             '=================================================AKTIV_INAKTIVE=================================================
-            If My.Forms.zeefaktur.artikelneulisteaktivcb.CheckState = CheckState.Checked Then
+            If My.Forms.ContractForm.artikelneulisteaktivcb.CheckState = CheckState.Checked Then
                 query = query & " and aktiv=0"
             End If
-            If My.Forms.zeefaktur.artikelneulisteaktivcb.CheckState = CheckState.Unchecked Then
+            If My.Forms.ContractForm.artikelneulisteaktivcb.CheckState = CheckState.Unchecked Then
                 query = query & " and aktiv=1"
             End If
             query = query & " order by artikelnummer asc"
@@ -87,7 +87,7 @@ Partial Module FormDataLoader
                     isActive = False
                 End If
 
-                My.Forms.zeefaktur.artikelneugrid.Rows.Add(reader("id").ToString, reader("artikelnummer").ToString, reader("name").ToString, reader("einzelpreis"), isActive)
+                My.Forms.ContractForm.artikelneugrid.Rows.Add(reader("id").ToString, reader("artikelnummer").ToString, reader("name").ToString, reader("einzelpreis"), isActive)
 
             End While
             reader.Close()
@@ -97,19 +97,19 @@ Partial Module FormDataLoader
             Dim errorInfo As Exception = ex
             ReportError(errorInfo)
         End Try
-        If My.Forms.zeefaktur.artikelneugrid.RowCount > 0 Then
-            My.Forms.zeefaktur.artikelneugrid.Rows(0).Selected = True
-            My.Forms.zeefaktur.artikelneugroup.Visible = True
-            My.Forms.zeefaktur.artikelneuloeschenbutton.Visible = True
-            My.Forms.zeefaktur.artikelneuaendernbutton.Visible = False
-            LoadArticleDetails(My.Forms.zeefaktur.artikelneugrid.SelectedCells(0).Value)
+        If My.Forms.ContractForm.artikelneugrid.RowCount > 0 Then
+            My.Forms.ContractForm.artikelneugrid.Rows(0).Selected = True
+            My.Forms.ContractForm.artikelneugroup.Visible = True
+            My.Forms.ContractForm.artikelneuloeschenbutton.Visible = True
+            My.Forms.ContractForm.artikelneuaendernbutton.Visible = False
+            LoadArticleDetails(My.Forms.ContractForm.artikelneugrid.SelectedCells(0).Value)
         Else
-            My.Forms.zeefaktur.artikelneugroup.Visible = False
-            My.Forms.zeefaktur.artikelneuloeschenbutton.Visible = False
-            My.Forms.zeefaktur.artikelneuaendernbutton.Visible = False
+            My.Forms.ContractForm.artikelneugroup.Visible = False
+            My.Forms.ContractForm.artikelneuloeschenbutton.Visible = False
+            My.Forms.ContractForm.artikelneuaendernbutton.Visible = False
 
         End If
-        My.Forms.zeefaktur.EventsEnabled = True
+        My.Forms.ContractForm.AutoRefresh = True
     End Sub
 
     Sub LoadArticleDetails(ByVal id As Long)
@@ -118,11 +118,11 @@ Partial Module FormDataLoader
             Dim builder As New SqlClient.SqlConnectionStringBuilder
             Dim query As String = ""
 
-            builder.DataSource = My.Forms.zeefaktur.DatabaseServer
-            builder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            builder.DataSource = My.Forms.ContractForm.ServerName
+            builder.InitialCatalog = My.Forms.ContractForm.DatabaseName
             builder.IntegratedSecurity = False
-            builder.UserID = My.Forms.zeefaktur.DatabaseUser
-            builder.Password = My.Forms.zeefaktur.DatabasePassword
+            builder.UserID = My.Forms.ContractForm.UserName
+            builder.Password = My.Forms.ContractForm.Password
             connection.ConnectionString = builder.ConnectionString
             connection.Open()
             Dim command As New SqlClient.SqlCommand("" & id, connection)
@@ -130,57 +130,57 @@ Partial Module FormDataLoader
 
             reader = command.ExecuteReader
             While reader.Read
-                My.Forms.zeefaktur.artikelneunametb.Text = reader("name")
-                My.Forms.zeefaktur.artikelneuartikelnummertb.Text = reader("artikelnummer")
+                My.Forms.ContractForm.artikelneunametb.Text = reader("name")
+                My.Forms.ContractForm.artikelneuartikelnummertb.Text = reader("artikelnummer")
                 If reader("aktiv") = "1" Then
-                    My.Forms.zeefaktur.artikelneuaktivcb.Checked = True
+                    My.Forms.ContractForm.artikelneuaktivcb.Checked = True
                 Else
-                    My.Forms.zeefaktur.artikelneuaktivcb.Checked = False
+                    My.Forms.ContractForm.artikelneuaktivcb.Checked = False
                 End If
-                My.Forms.zeefaktur.artikelneubeschreibungtb.Text = reader("beschreibung")
+                My.Forms.ContractForm.artikelneubeschreibungtb.Text = reader("beschreibung")
                 If reader("brutto") = "1" Then
-                    My.Forms.zeefaktur.artikelneunettoradio.Checked = True
+                    My.Forms.ContractForm.artikelneunettoradio.Checked = True
                 Else
-                    My.Forms.zeefaktur.artikelneubruttoradio.Checked = True
+                    My.Forms.ContractForm.artikelneubruttoradio.Checked = True
                 End If
-                My.Forms.zeefaktur.artikelneupreistb.Text = reader("einzelpreis")
-                My.Forms.zeefaktur.artikelneumengetb.Text = reader("menge")
-                My.Forms.zeefaktur.artikelneuversandtb.Text = reader("versand")
-                My.Forms.zeefaktur.artikelneuartikelgruppecb.SelectedItem = reader("gruppe")
-                My.Forms.zeefaktur.artikelneumwstgruppecb.SelectedItem = reader("mwstsatz")
-                My.Forms.zeefaktur.artikelneuversandgruppecb.SelectedItem = reader("versandgruppe")
-                My.Forms.zeefaktur.artikelneulaufzeitgruppecb.SelectedItem = reader("versandlaufzeit")
+                My.Forms.ContractForm.artikelneupreistb.Text = reader("einzelpreis")
+                My.Forms.ContractForm.artikelneumengetb.Text = reader("menge")
+                My.Forms.ContractForm.artikelneuversandtb.Text = reader("versand")
+                My.Forms.ContractForm.artikelneuartikelgruppecb.SelectedItem = reader("gruppe")
+                My.Forms.ContractForm.NewArticleVatGroupComboBox.SelectedItem = reader("mwstsatz")
+                My.Forms.ContractForm.artikelneuversandgruppecb.SelectedItem = reader("versandgruppe")
+                My.Forms.ContractForm.artikelneulaufzeitgruppecb.SelectedItem = reader("versandlaufzeit")
                 If Not IsDBNull(reader("image")) Then
                     'lade bild
                     Try
                         Dim imageBytes As Byte() = reader("image")
-                        My.Forms.zeefaktur.artikelneubildpb.Image = BytesToImage(imageBytes)
-                        My.Forms.zeefaktur.artikelneubildpb.AccessibleDescription = "vorhanden"
-                        My.Forms.zeefaktur.artikelneubildentfernenbutton.Visible = True
+                        My.Forms.ContractForm.artikelneubildpb.Image = BytesToImage(imageBytes)
+                        My.Forms.ContractForm.artikelneubildpb.AccessibleDescription = "vorhanden"
+                        My.Forms.ContractForm.artikelneubildentfernenbutton.Visible = True
                     Catch imageError As Exception
-                        My.Forms.zeefaktur.artikelneubildpb.Image = App.Resources.Resources2.keinbild
-                        My.Forms.zeefaktur.artikelneubildpb.AccessibleDescription = "nicht vorhanden"
-                        My.Forms.zeefaktur.artikelneubildentfernenbutton.Visible = False
+                        My.Forms.ContractForm.artikelneubildpb.Image = App.Resources.Resources2.keinbild
+                        My.Forms.ContractForm.artikelneubildpb.AccessibleDescription = "nicht vorhanden"
+                        My.Forms.ContractForm.artikelneubildentfernenbutton.Visible = False
                     End Try
 
                 Else
-                    My.Forms.zeefaktur.artikelneubildpb.Image = App.Resources.Resources2.keinbild
-                    My.Forms.zeefaktur.artikelneubildpb.AccessibleDescription = "nicht vorhanden"
-                    My.Forms.zeefaktur.artikelneubildentfernenbutton.Visible = False
+                    My.Forms.ContractForm.artikelneubildpb.Image = App.Resources.Resources2.keinbild
+                    My.Forms.ContractForm.artikelneubildpb.AccessibleDescription = "nicht vorhanden"
+                    My.Forms.ContractForm.artikelneubildentfernenbutton.Visible = False
                 End If
-                My.Forms.zeefaktur.artikelneustdrglegungscombo.SelectedIndex = reader("standart") - 1
-                My.Forms.zeefaktur.artikelneustdzahlweisecombo.SelectedIndex = reader("zahlungsweise") - 1
+                My.Forms.ContractForm.artikelneustdrglegungscombo.SelectedIndex = reader("standart") - 1
+                My.Forms.ContractForm.artikelneustdzahlweisecombo.SelectedIndex = reader("zahlungsweise") - 1
 
             End While
             reader.Close()
             connection.Close()
 
-            My.Forms.zeefaktur.artikelneuloeschenbutton.Visible = True
-            My.Forms.zeefaktur.artikelneuaendernbutton.Text = ""
-            My.Forms.zeefaktur.artikelneuaendernbutton.Values.Image = App.Resources.Resources2.disk
-            My.Forms.zeefaktur.artikelneuneubutton.Text = "Neu anlegen"
-            My.Forms.zeefaktur.artikelneuneubutton.Values.Image = App.Resources.Resources2.page_white_star
-            My.Forms.zeefaktur.artikelneuaendernbutton.Visible = False
+            My.Forms.ContractForm.artikelneuloeschenbutton.Visible = True
+            My.Forms.ContractForm.artikelneuaendernbutton.Text = ""
+            My.Forms.ContractForm.artikelneuaendernbutton.Values.Image = App.Resources.Resources2.disk
+            My.Forms.ContractForm.artikelneuneubutton.Text = "Neu anlegen"
+            My.Forms.ContractForm.artikelneuneubutton.Values.Image = App.Resources.Resources2.page_white_star
+            My.Forms.ContractForm.artikelneuaendernbutton.Visible = False
         Catch ex As Exception
             ReportError(ex)
         End Try
@@ -208,54 +208,54 @@ Partial Module FormDataLoader
 
 
     Sub LoadCustomerGrid()
-        My.Forms.zeefaktur.EventsEnabled = False
+        My.Forms.ContractForm.AutoRefresh = False
         Try
 
             Dim connection As New SqlClient.SqlConnection
             Dim builder As New SqlClient.SqlConnectionStringBuilder
             Dim query As String = ""
 
-            builder.DataSource = My.Forms.zeefaktur.DatabaseServer
-            builder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            builder.DataSource = My.Forms.ContractForm.ServerName
+            builder.InitialCatalog = My.Forms.ContractForm.DatabaseName
             builder.IntegratedSecurity = False
-            builder.UserID = My.Forms.zeefaktur.DatabaseUser
-            builder.Password = My.Forms.zeefaktur.DatabasePassword
+            builder.UserID = My.Forms.ContractForm.UserName
+            builder.Password = My.Forms.ContractForm.Password
             connection.ConnectionString = builder.ConnectionString
             connection.Open()
-            My.Forms.zeefaktur.kggrid.Rows.Clear()
+            My.Forms.ContractForm.kggrid.Rows.Clear()
             Dim command As New SqlClient.SqlCommand("", connection)
             Dim reader As SqlClient.SqlDataReader
 
             reader = command.ExecuteReader
             While reader.Read
-                My.Forms.zeefaktur.kggrid.Rows.Add(reader("id").ToString, reader("name").ToString, reader("abwerbender").ToString)
+                My.Forms.ContractForm.kggrid.Rows.Add(reader("id").ToString, reader("name").ToString, reader("abwerbender").ToString)
             End While
             reader.Close()
-            If My.Forms.zeefaktur.kggrid.SelectedRows.Count = 0 Then
-                My.Forms.zeefaktur.kgdatengroup.Visible = False
-                My.Forms.zeefaktur.kgloeschenbutton.Visible = False
-                My.Forms.zeefaktur.kgaendernbutton.Visible = False
+            If My.Forms.ContractForm.kggrid.SelectedRows.Count = 0 Then
+                My.Forms.ContractForm.kgdatengroup.Visible = False
+                My.Forms.ContractForm.kgloeschenbutton.Visible = False
+                My.Forms.ContractForm.kgaendernbutton.Visible = False
             Else
-                My.Forms.zeefaktur.kgdatengroup.Visible = True
-                My.Forms.zeefaktur.kgloeschenbutton.Visible = True
-                My.Forms.zeefaktur.kgaendernbutton.Visible = False
+                My.Forms.ContractForm.kgdatengroup.Visible = True
+                My.Forms.ContractForm.kgloeschenbutton.Visible = True
+                My.Forms.ContractForm.kgaendernbutton.Visible = False
 
-                My.Forms.zeefaktur.kgnametb.Text = My.Forms.zeefaktur.kggrid.SelectedCells(1).Value.ToString
-                If My.Forms.zeefaktur.kggrid.SelectedCells(2).Value.ToString = "" Then
-                    My.Forms.zeefaktur.kgabwrgempfcb.Checked = False
+                My.Forms.ContractForm.CustomerNameTextBox.Text = My.Forms.ContractForm.kggrid.SelectedCells(1).Value.ToString
+                If My.Forms.ContractForm.kggrid.SelectedCells(2).Value.ToString = "" Then
+                    My.Forms.ContractForm.ConfirmationCheckBox.Checked = False
                 Else
-                    My.Forms.zeefaktur.kgabwrgempfcb.Checked = True
+                    My.Forms.ContractForm.ConfirmationCheckBox.Checked = True
                     Dim customerCommand As New SqlClient.SqlCommand("select * from kunde where id=@id", connection)
-                    customerCommand.Parameters.AddWithValue("@id", My.Forms.zeefaktur.kggrid.SelectedCells(2).Value.ToString)
+                    customerCommand.Parameters.AddWithValue("@id", My.Forms.ContractForm.kggrid.SelectedCells(2).Value.ToString)
                     Dim customerReader As SqlClient.SqlDataReader
 
                     customerReader = customerCommand.ExecuteReader
                     While customerReader.Read
-                        My.Forms.zeefaktur.kgname1lab.Text = customerReader("name").ToString
-                        My.Forms.zeefaktur.kgname2lab.Text = customerReader("").ToString
-                        My.Forms.zeefaktur.kgadr1lab.Text = customerReader("").ToString
-                        My.Forms.zeefaktur.kgadr2lab.Text = customerReader("").ToString & " " & customerReader("").ToString & "  " & customerReader("").ToString
-                        My.Forms.zeefaktur.kgkdnrlab.Text = customerReader("").ToString
+                        My.Forms.ContractForm.kgname1lab.Text = customerReader("name").ToString
+                        My.Forms.ContractForm.kgname2lab.Text = customerReader("").ToString
+                        My.Forms.ContractForm.kgadr1lab.Text = customerReader("").ToString
+                        My.Forms.ContractForm.kgadr2lab.Text = customerReader("").ToString & " " & customerReader("").ToString & "  " & customerReader("").ToString
+                        My.Forms.ContractForm.CustomerNumberLabel.Text = customerReader("").ToString
                     End While
                     customerReader.Close()
                 End If
@@ -265,7 +265,7 @@ Partial Module FormDataLoader
         Catch ex As Exception
             ReportError(ex)
         End Try
-        My.Forms.zeefaktur.EventsEnabled = True
+        My.Forms.ContractForm.AutoRefresh = True
 
     End Sub
 

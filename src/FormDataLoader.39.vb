@@ -7,22 +7,22 @@ Partial Module FormDataLoader
             Dim anfrage As String = StringDecoder.Decode("")
             Dim lieferschein_typ As String = StringDecoder.Decode("")
             Dim bearbeitungszustand_fakt As String = StringDecoder.Decode("")
-            builder.DataSource = My.Forms.zeefaktur.DatabaseServer
-            builder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            builder.DataSource = My.Forms.ContractForm.ServerName
+            builder.InitialCatalog = My.Forms.ContractForm.DatabaseName
             builder.IntegratedSecurity = False
-            builder.UserID = My.Forms.zeefaktur.DatabaseUser
-            builder.Password = My.Forms.zeefaktur.DatabasePassword
+            builder.UserID = My.Forms.ContractForm.UserName
+            builder.Password = My.Forms.ContractForm.Password
             verbindung.ConnectionString = builder.ConnectionString
             verbindung.Open()
-            My.Forms.zeefaktur.lieferscheingrid.Rows.Clear()
-            anfrage = StringDecoder.Decode("") & My.Forms.zeefaktur.lsbispicker.Value.AddDays(1).ToString().Substring(0, 10) & StringDecoder.Decode("") & My.Forms.zeefaktur.lsvonpicker.Value.ToString().Substring(0, 10) & StringDecoder.Decode("%ġ")
-            Select Case My.Forms.zeefaktur.lsgedrucktcb.CheckState
+            My.Forms.ContractForm.lieferscheingrid.Rows.Clear()
+            anfrage = StringDecoder.Decode("") & My.Forms.ContractForm.lsbispicker.Value.AddDays(1).ToString().Substring(0, 10) & StringDecoder.Decode("") & My.Forms.ContractForm.lsvonpicker.Value.ToString().Substring(0, 10) & StringDecoder.Decode("%ġ")
+            Select Case My.Forms.ContractForm.PrintedCheckBox.CheckState
                 Case CheckState.Checked
                     anfrage = anfrage & StringDecoder.Decode("")
                 Case CheckState.Unchecked
                     anfrage = anfrage & StringDecoder.Decode("")
             End Select
-            Select Case My.Forms.zeefaktur.lsgesperrtcb.CheckState
+            Select Case My.Forms.ContractForm.lsgesperrtcb.CheckState
                 Case CheckState.Checked
                     anfrage = anfrage & StringDecoder.Decode("")
                 Case CheckState.Unchecked
@@ -35,7 +35,7 @@ Partial Module FormDataLoader
             Dim leser As SqlClient.SqlDataReader = befehl.ExecuteReader
             While leser.Read
                 lieferschein_typ = GetDocumentType(leser(StringDecoder.Decode("kť")))
-                If lieferschein_typ = StringDecoder.Decode("CŃ") And My.Forms.zeefaktur.lsauftragradio.Checked = True Or lieferschein_typ = StringDecoder.Decode("Cņ") And My.Forms.zeefaktur.lsangebotradio.Checked = True Or lieferschein_typ = StringDecoder.Decode("W") And My.Forms.zeefaktur.lsvertragradio.Checked = True Or lieferschein_typ = StringDecoder.Decode("S") And My.Forms.zeefaktur.lsrechnungradio.Checked = True Or lieferschein_typ = StringDecoder.Decode("L") And My.Forms.zeefaktur.lsmanuellradio.Checked = True Or lieferschein_typ = StringDecoder.Decode("J") And My.Forms.zeefaktur.lskombiradio.Checked = True Or My.Forms.zeefaktur.lsegalradio.Checked = True Then
+                If lieferschein_typ = StringDecoder.Decode("CŃ") And My.Forms.ContractForm.lsauftragradio.Checked = True Or lieferschein_typ = StringDecoder.Decode("Cņ") And My.Forms.ContractForm.lsangebotradio.Checked = True Or lieferschein_typ = StringDecoder.Decode("W") And My.Forms.ContractForm.lsvertragradio.Checked = True Or lieferschein_typ = StringDecoder.Decode("S") And My.Forms.ContractForm.lsrechnungradio.Checked = True Or lieferschein_typ = StringDecoder.Decode("L") And My.Forms.ContractForm.lsmanuellradio.Checked = True Or lieferschein_typ = StringDecoder.Decode("J") And My.Forms.ContractForm.lskombiradio.Checked = True Or My.Forms.ContractForm.lsegalradio.Checked = True Then
 
                     If leser(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
                         bild_ls = App.Resources.Resources2.lock_small
@@ -51,7 +51,7 @@ Partial Module FormDataLoader
 
                     bearbeitungszustand_fakt = leser(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode("-") + leser(StringDecoder.Decode("")) + StringDecoder.Decode("-") + leser(StringDecoder.Decode("")) + StringDecoder.Decode("-") + leser(StringDecoder.Decode("oũɻ")) + StringDecoder.Decode(",") + leser(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + leser(StringDecoder.Decode("lŰɵ"))
 
-                    My.Forms.zeefaktur.lieferscheingrid.Rows.Add(leser(StringDecoder.Decode("kť")).ToString, bild_ls, bild_rechnung, lieferschein_typ, CDbl(leser(StringDecoder.Decode("kť"))), leser(StringDecoder.Decode("")), bearbeitungszustand_fakt)
+                    My.Forms.ContractForm.lieferscheingrid.Rows.Add(leser(StringDecoder.Decode("kť")).ToString, bild_ls, bild_rechnung, lieferschein_typ, CDbl(leser(StringDecoder.Decode("kť"))), leser(StringDecoder.Decode("")), bearbeitungszustand_fakt)
                 End If
             End While
             leser.Close()
@@ -62,18 +62,18 @@ Partial Module FormDataLoader
     End Sub
 
     Public Sub ShowCustomerDetails(ByVal mfk_nummer As Long)
-        My.Forms.zeefaktur.DeliveryNoteDetailsLoaded = False
+        My.Forms.ContractForm.AutoRefresh = False
         Try
             Dim verbindung As New SqlClient.SqlConnection
             Dim builder As New SqlClient.SqlConnectionStringBuilder
             Dim anfrage As String = StringDecoder.Decode("")
             Dim lieferschein_typ As String = StringDecoder.Decode("")
             Dim bezahlzustand As String = StringDecoder.Decode("")
-            builder.DataSource = My.Forms.zeefaktur.DatabaseServer
-            builder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            builder.DataSource = My.Forms.ContractForm.ServerName
+            builder.InitialCatalog = My.Forms.ContractForm.DatabaseName
             builder.IntegratedSecurity = False
-            builder.UserID = My.Forms.zeefaktur.DatabaseUser
-            builder.Password = My.Forms.zeefaktur.DatabasePassword
+            builder.UserID = My.Forms.ContractForm.UserName
+            builder.Password = My.Forms.ContractForm.Password
             verbindung.ConnectionString = builder.ConnectionString
             verbindung.Open()
             anfrage = StringDecoder.Decode("") & mfk_nummer.ToString
@@ -81,65 +81,65 @@ Partial Module FormDataLoader
             Dim leser As SqlClient.SqlDataReader = befehl.ExecuteReader
             While leser.Read
                 If leser(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
-                    My.Forms.zeefaktur.lsanschriftaendernbutton.Visible = False
-                    My.Forms.zeefaktur.lsbemerkungentb.ReadOnly = True
-                    My.Forms.zeefaktur.lstexttb.ReadOnly = True
-                    My.Forms.zeefaktur.lsdatumpicker.Enabled = False
+                    My.Forms.ContractForm.lsanschriftaendernbutton.Visible = False
+                    My.Forms.ContractForm.lsbemerkungentb.ReadOnly = True
+                    My.Forms.ContractForm.lstexttb.ReadOnly = True
+                    My.Forms.ContractForm.lsdatumpicker.Enabled = False
                 Else
-                    My.Forms.zeefaktur.lsanschriftaendernbutton.Visible = True
-                    My.Forms.zeefaktur.lsbemerkungentb.ReadOnly = False
-                    My.Forms.zeefaktur.lstexttb.ReadOnly = False
-                    My.Forms.zeefaktur.lsdatumpicker.Enabled = True
+                    My.Forms.ContractForm.lsanschriftaendernbutton.Visible = True
+                    My.Forms.ContractForm.lsbemerkungentb.ReadOnly = False
+                    My.Forms.ContractForm.lstexttb.ReadOnly = False
+                    My.Forms.ContractForm.lsdatumpicker.Enabled = True
                 End If
-                My.Forms.zeefaktur.lskundennummerlab.Text = leser(StringDecoder.Decode("")) + StringDecoder.Decode("#ĭȡ") + leser(StringDecoder.Decode("lų")).ToString
-                My.Forms.zeefaktur.lsnamelab.Text = leser(StringDecoder.Decode("jŢɯͤ"))
-                My.Forms.zeefaktur.lsvornamelab.Text = leser(StringDecoder.Decode(""))
-                My.Forms.zeefaktur.lsanschriftlab.Text = leser(StringDecoder.Decode(""))
-                My.Forms.zeefaktur.lsortlab.Text = leser(StringDecoder.Decode("oũɻ")) + StringDecoder.Decode(",") + leser(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + leser(StringDecoder.Decode("lŰɵ"))
-                My.Forms.zeefaktur.lsdatumpicker.Value = leser(StringDecoder.Decode(""))
-                My.Forms.zeefaktur.lsbemerkungentb.Text = leser(StringDecoder.Decode(""))
-                My.Forms.zeefaktur.lstexttb.Text = leser(StringDecoder.Decode("pŦɺ͵"))
+                My.Forms.ContractForm.lskundennummerlab.Text = leser(StringDecoder.Decode("")) + StringDecoder.Decode("#ĭȡ") + leser(StringDecoder.Decode("lų")).ToString
+                My.Forms.ContractForm.lsnamelab.Text = leser(StringDecoder.Decode("jŢɯͤ"))
+                My.Forms.ContractForm.lsvornamelab.Text = leser(StringDecoder.Decode(""))
+                My.Forms.ContractForm.lsanschriftlab.Text = leser(StringDecoder.Decode(""))
+                My.Forms.ContractForm.lsortlab.Text = leser(StringDecoder.Decode("oũɻ")) + StringDecoder.Decode(",") + leser(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + leser(StringDecoder.Decode("lŰɵ"))
+                My.Forms.ContractForm.lsdatumpicker.Value = leser(StringDecoder.Decode(""))
+                My.Forms.ContractForm.lsbemerkungentb.Text = leser(StringDecoder.Decode(""))
+                My.Forms.ContractForm.lstexttb.Text = leser(StringDecoder.Decode("pŦɺ͵"))
             End While
             leser.Close()
             verbindung.Close()
         Catch ex As Exception
             ReportError(ex)
         End Try
-        My.Forms.zeefaktur.DeliveryNoteDetailsLoaded = True
+        My.Forms.ContractForm.AutoRefresh = True
     End Sub
 
     Public Sub LoadPositions()
-        If HasMatchingRecord(My.Forms.zeefaktur.lieferscheingrid.SelectedCells(0).Value) = False Then
-            My.Forms.zeefaktur.lsposartikelgruppecombo.Enabled = True
-            My.Forms.zeefaktur.lsposartikelnummercombo.Enabled = True
-            My.Forms.zeefaktur.lsposanzahltb.ReadOnly = False
-            My.Forms.zeefaktur.lsposnametb.ReadOnly = False
-            My.Forms.zeefaktur.lsposbeschreibungtb.ReadOnly = False
+        If HasMatchingRecord(My.Forms.ContractForm.lieferscheingrid.SelectedCells(0).Value) = False Then
+            My.Forms.ContractForm.lsposartikelgruppecombo.Enabled = True
+            My.Forms.ContractForm.lsposartikelnummercombo.Enabled = True
+            My.Forms.ContractForm.PositionQuantityBox.ReadOnly = False
+            My.Forms.ContractForm.lsposnametb.ReadOnly = False
+            My.Forms.ContractForm.lsposbeschreibungtb.ReadOnly = False
         Else
-            My.Forms.zeefaktur.lsposartikelgruppecombo.Enabled = False
-            My.Forms.zeefaktur.lsposartikelnummercombo.Enabled = False
-            My.Forms.zeefaktur.lsposanzahltb.ReadOnly = True
-            My.Forms.zeefaktur.lsposnametb.ReadOnly = True
-            My.Forms.zeefaktur.lsposbeschreibungtb.ReadOnly = True
+            My.Forms.ContractForm.lsposartikelgruppecombo.Enabled = False
+            My.Forms.ContractForm.lsposartikelnummercombo.Enabled = False
+            My.Forms.ContractForm.PositionQuantityBox.ReadOnly = True
+            My.Forms.ContractForm.lsposnametb.ReadOnly = True
+            My.Forms.ContractForm.lsposbeschreibungtb.ReadOnly = True
         End If
-        My.Forms.zeefaktur.DeliveryNotePositionsLoaded = False
+        My.Forms.ContractForm.IsReady = False
         Try
             Dim verbindung As New SqlClient.SqlConnection
             Dim verbindung2 As New SqlClient.SqlConnection
             Dim builder As New SqlClient.SqlConnectionStringBuilder
-            Dim fak_nummer As Long = My.Forms.zeefaktur.lieferscheingrid.SelectedCells(0).Value
-            builder.DataSource = My.Forms.zeefaktur.DatabaseServer
-            builder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            Dim fak_nummer As Long = My.Forms.ContractForm.lieferscheingrid.SelectedCells(0).Value
+            builder.DataSource = My.Forms.ContractForm.ServerName
+            builder.InitialCatalog = My.Forms.ContractForm.DatabaseName
             builder.IntegratedSecurity = False
-            builder.UserID = My.Forms.zeefaktur.DatabaseUser
-            builder.Password = My.Forms.zeefaktur.DatabasePassword
+            builder.UserID = My.Forms.ContractForm.UserName
+            builder.Password = My.Forms.ContractForm.Password
             verbindung.ConnectionString = builder.ConnectionString
             verbindung.Open()
             verbindung2.ConnectionString = builder.ConnectionString
             verbindung2.Open()
             Dim befehl As New SqlClient.SqlCommand(StringDecoder.Decode("") & fak_nummer & StringDecoder.Decode(""), verbindung)
             Dim leser As SqlClient.SqlDataReader = befehl.ExecuteReader
-            My.Forms.zeefaktur.lsposgrid.Rows.Clear()
+            My.Forms.ContractForm.lsposgrid.Rows.Clear()
             Dim menge_mpm As String
             Dim referenznummer As String
             Dim position As String
@@ -183,21 +183,21 @@ Partial Module FormDataLoader
                 If CDec(CInt(menge_mpm)) = CDec(menge_mpm) Then
                     menge_mpm = menge_mpm.Substring(0, menge_mpm.Length - 2)
                 End If
-                My.Forms.zeefaktur.lsposgrid.Rows.Add(CStr(leser(StringDecoder.Decode("kť"))), menge_mpm, leser(StringDecoder.Decode("")), leser(StringDecoder.Decode("jŢɯͤ")), referenznummer, leser(StringDecoder.Decode("")))
+                My.Forms.ContractForm.lsposgrid.Rows.Add(CStr(leser(StringDecoder.Decode("kť"))), menge_mpm, leser(StringDecoder.Decode("")), leser(StringDecoder.Decode("jŢɯͤ")), referenznummer, leser(StringDecoder.Decode("")))
             End While
             leser.Close()
             verbindung2.Close()
             verbindung.Close()
         Catch ex As Exception
         End Try
-        If My.Forms.zeefaktur.lsposgrid.Rows.Count > 0 Then
-            My.Forms.zeefaktur.lsposuntengroup.Visible = True
-            My.Forms.zeefaktur.lsposgrid.ScrollBars = ScrollBars.None
-            My.Forms.zeefaktur.lsposgrid.ScrollBars = ScrollBars.Vertical
+        If My.Forms.ContractForm.lsposgrid.Rows.Count > 0 Then
+            My.Forms.ContractForm.lsposuntengroup.Visible = True
+            My.Forms.ContractForm.lsposgrid.ScrollBars = ScrollBars.None
+            My.Forms.ContractForm.lsposgrid.ScrollBars = ScrollBars.Vertical
         Else
-            My.Forms.zeefaktur.lsposuntengroup.Visible = False
+            My.Forms.ContractForm.lsposuntengroup.Visible = False
         End If
-        My.Forms.zeefaktur.DeliveryNotePositionsLoaded = True
+        My.Forms.ContractForm.IsReady = True
     End Sub
 
 End Module

@@ -13,9 +13,9 @@ Imports App.Resources
 
 Partial Module FormDataLoader
     Public Sub LoadInvoiceForm()
-        meltalio.stammdatenpanel.ValuesPrimary.Heading = ""
-        meltalio.KryptonNavigator5.SelectedPage = meltalio.KryptonPage14
-        meltalio.KryptonNavigator12.SelectedPage = meltalio.KryptonPage49
+        ContractForm.stammdatenpanel.ValuesPrimary.Heading = ""
+        ContractForm.KryptonNavigator5.SelectedPage = ContractForm.KryptonPage14
+        ContractForm.KryptonNavigator12.SelectedPage = ContractForm.KryptonPage49
         Try
             Dim bcon As New SqlClient.SqlConnection
             Dim csb As New SqlConnectionStringBuilder
@@ -23,76 +23,76 @@ Partial Module FormDataLoader
             Dim breader As SqlDataReader
 
             Dim idkunde As Integer
-            csb.DataSource = meltalio.DatabaseServer
-            csb.InitialCatalog = meltalio.DatabaseName
+            csb.DataSource = ContractForm.ServerName
+            csb.InitialCatalog = ContractForm.DatabaseName
             csb.IntegratedSecurity = False
-            csb.UserID = meltalio.DatabaseUser
-            csb.Password = meltalio.DatabasePassword
+            csb.UserID = ContractForm.UserName
+            csb.Password = ContractForm.Password
             bcon.ConnectionString = csb.ConnectionString
             bcon.Open()
-            meltalio.ladeprozedur = False
+            ContractForm.AutoRefresh = False
             bcmd = New SqlCommand("SELECT * FROM firma", bcon)
             breader = bcmd.ExecuteReader
             While breader.Read
-                meltalio.KryptonTextBox2.Text = breader.Item("firma")
-                meltalio.KryptonTextBox3.Text = breader.Item("firzus")
-                meltalio.KryptonTextBox4.Text = breader.Item("fox")
-                meltalio.KryptonTextBox1.Text = breader.Item("strasse")
-                meltalio.KryptonTextBox5.Text = breader.Item("plz")
-                meltalio.KryptonTextBox6.Text = breader.Item("ort")
-                meltalio.KryptonTextBox13.Text = breader.Item("telefon")
-                meltalio.KryptonTextBox14.Text = breader.Item("fax")
-                meltalio.KryptonTextBox15.Text = breader.Item("email")
-                meltalio.KryptonTextBox69.Text = breader.Item("internet")
-                meltalio.mahntextbox1.Text = breader.Item("mahn1")
-                meltalio.mahntextbox2.Text = breader.Item("mahn2")
-                meltalio.KryptonTextBox25.Text = breader.Item("stasteuer").ToString
-                meltalio.KryptonTextBox26.Text = breader.Item("stasteuernr").ToString
-                meltalio.KryptonTextBox29.Text = breader.Item("stvoranmeldung").ToString
-                meltalio.stammdatenruecklastzztb.Text = breader.Item("lastzz").ToString
-                meltalio.KryptonTextBox39.Text = breader.Item("kreissparkasse").ToString
-                meltalio.KryptonTextBox27.Text = breader.Item("volksbank").ToString
-                meltalio.KryptonTextBox28.Text = breader.Item("sparda").ToString
-                meltalio.KryptonTextBox88.Text = breader.Item("ust")
-                meltalio.KryptonTextBox91.Text = breader.Item("ustid")
-                meltalio.KryptonTextBox89.Text = breader.Item("fonr")
-                meltalio.KryptonTextBox86.Text = breader.Item("vostnr")
-                meltalio.KryptonTextBox85.Text = breader.Item("zhrreg")
-                meltalio.KryptonTextBox87.Text = breader.Item("hrnr")
-                meltalio.KryptonTextBox84.Text = breader.Item("bew")
-                meltalio.KryptonTextBox83.Text = breader.Item("bezwen")
-                meltalio.KryptonTextBox57.Text = breader.Item("kbiz").ToString
+                ContractForm.KryptonTextBox2.Text = breader.Item("firma")
+                ContractForm.KryptonTextBox3.Text = breader.Item("firzus")
+                ContractForm.KryptonTextBox4.Text = breader.Item("fox")
+                ContractForm.KryptonTextBox1.Text = breader.Item("strasse")
+                ContractForm.KryptonTextBox5.Text = breader.Item("plz")
+                ContractForm.KryptonTextBox6.Text = breader.Item("ort")
+                ContractForm.KryptonTextBox13.Text = breader.Item("telefon")
+                ContractForm.KryptonTextBox14.Text = breader.Item("fax")
+                ContractForm.KryptonTextBox15.Text = breader.Item("email")
+                ContractForm.KryptonTextBox69.Text = breader.Item("internet")
+                ContractForm.mahntextbox1.Text = breader.Item("mahn1")
+                ContractForm.mahntextbox2.Text = breader.Item("mahn2")
+                ContractForm.KryptonTextBox25.Text = breader.Item("stasteuer").ToString
+                ContractForm.KryptonTextBox26.Text = breader.Item("stasteuernr").ToString
+                ContractForm.KryptonTextBox29.Text = breader.Item("stvoranmeldung").ToString
+                ContractForm.stammdatenruecklastzztb.Text = breader.Item("lastzz").ToString
+                ContractForm.KryptonTextBox39.Text = breader.Item("kreissparkasse").ToString
+                ContractForm.KryptonTextBox27.Text = breader.Item("volksbank").ToString
+                ContractForm.KryptonTextBox28.Text = breader.Item("sparda").ToString
+                ContractForm.KryptonTextBox88.Text = breader.Item("ust")
+                ContractForm.KryptonTextBox91.Text = breader.Item("ustid")
+                ContractForm.KryptonTextBox89.Text = breader.Item("fonr")
+                ContractForm.KryptonTextBox86.Text = breader.Item("vostnr")
+                ContractForm.KryptonTextBox85.Text = breader.Item("zhrreg")
+                ContractForm.KryptonTextBox87.Text = breader.Item("hrnr")
+                ContractForm.KryptonTextBox84.Text = breader.Item("bew")
+                ContractForm.KryptonTextBox83.Text = breader.Item("bezwen")
+                ContractForm.KryptonTextBox57.Text = breader.Item("kbiz").ToString
             End While
 
             breader.Close()
             bcmd = New SqlCommand("SELECT max(lzz) FROM firma", bcon)
-            meltalio.stammdatenruecklasttb.Text = bcmd.ExecuteScalar.ToString
+            ContractForm.stammdatenruecklasttb.Text = bcmd.ExecuteScalar.ToString
             bcmd = New SqlCommand("SELECT * FROM konten", bcon)
             breader = bcmd.ExecuteReader
             While breader.Read
-                meltalio.KryptonTextBox44.Text = breader.Item("kontonr").ToString
-                meltalio.KryptonTextBox67.Text = breader.Item("iban1").ToString
-                meltalio.KryptonTextBox60.Text = breader.Item("iban2").ToString
-                meltalio.KryptonTextBox46.Text = breader.Item("bic").ToString
-                meltalio.KryptonTextBox45.Text = breader.Item("ktoinh").ToString
-                meltalio.stammskontoprozenttb.Text = breader.Item("pzt").ToString
-                meltalio.stammskontotagetb.Text = breader.Item("tzv").ToString
-                If meltalio.aktiveskonto = 1 Then
-                    meltalio.KryptonTextBox68.Text = breader.Item("verwendungszweck").ToString
+                ContractForm.KryptonTextBox44.Text = breader.Item("kontonr").ToString
+                ContractForm.KryptonTextBox67.Text = breader.Item("iban1").ToString
+                ContractForm.KryptonTextBox60.Text = breader.Item("iban2").ToString
+                ContractForm.KryptonTextBox46.Text = breader.Item("bic").ToString
+                ContractForm.KryptonTextBox45.Text = breader.Item("ktoinh").ToString
+                ContractForm.stammskontoprozenttb.Text = breader.Item("pzt").ToString
+                ContractForm.stammskontotagetb.Text = breader.Item("tzv").ToString
+                If ContractForm.aktiveskonto = 1 Then
+                    ContractForm.KryptonTextBox68.Text = breader.Item("verwendungszweck").ToString
                     idkunde = CInt(breader.Item("idkunde"))
                 End If
 
             End While
             breader.Close()
-            If meltalio.aktiveskonto = 1 Then
+            If ContractForm.aktiveskonto = 1 Then
                 bcmd = New SqlClient.SqlCommand("SELECT * from kunden where idkunden=" & idkunde, bcon)
                 breader = bcmd.ExecuteReader
                 While breader.Read
-                    meltalio.KryptonLabel78.Text = breader.Item("firma")
-                    meltalio.KryptonLabel82.Text = breader.Item("titel")
-                    meltalio.KryptonLabel81.Text = breader.Item("vorname")
-                    meltalio.KryptonLabel80.Text = breader.Item("name")
-                    meltalio.KryptonLabel79.Text = breader.Item("strasse") + "," + breader.Item("plz") + " " + breader.Item("ort")
+                    ContractForm.KryptonLabel78.Text = breader.Item("firma")
+                    ContractForm.KryptonLabel82.Text = breader.Item("titel")
+                    ContractForm.KryptonLabel81.Text = breader.Item("vorname")
+                    ContractForm.KryptonLabel80.Text = breader.Item("name")
+                    ContractForm.KryptonLabel79.Text = breader.Item("strasse") + "," + breader.Item("plz") + " " + breader.Item("ort")
 
                 End While
                 breader.Close()
@@ -103,40 +103,40 @@ Partial Module FormDataLoader
             While breader.Read
                 Select Case breader.Item("geldabbuchen")
                     Case 1
-                        meltalio.rgneutextobenrtb.Text = breader.Item("text")
+                        ContractForm.rgneutextobenrtb.Text = breader.Item("text")
                     Case 2
-                        meltalio.rgneutextuntenrtb.Text = breader.Item("text")
+                        ContractForm.rgneutextuntenrtb.Text = breader.Item("text")
                     Case 3
-                        meltalio.rglstextobenrtb.Text = breader.Item("text")
+                        ContractForm.rglstextobenrtb.Text = breader.Item("text")
 
                     Case 4
-                        meltalio.rglstextuntenrtb.Text = breader.Item("text")
+                        ContractForm.rglstextuntenrtb.Text = breader.Item("text")
 
                     Case 5
-                        meltalio.rglsrbtextobenrtb.Text = breader.Item("text")
+                        ContractForm.ListRbTopRichBox.Text = breader.Item("text")
                     Case 6
-                        meltalio.rglsrbtextuntenrtb.Text = breader.Item("text")
+                        ContractForm.ListRbBottomRichBox.Text = breader.Item("text")
                     Case 7
-                        meltalio.rglsrbbanktextobenrtb.Text = breader.Item("text")
+                        ContractForm.TopNoteTextBox.Text = breader.Item("text")
                     Case 8
-                        meltalio.rglsrbbanktextuntenrtb.Text = breader.Item("text")
+                        ContractForm.BottomNoteTextBox.Text = breader.Item("text")
                     Case 9
-                        meltalio.sdlstextuntentb.Text = breader.Item("text")
+                        ContractForm.sdlstextuntentb.Text = breader.Item("text")
 
                     Case 10
-                        meltalio.sdagtextobentb.Text = breader.Item("text")
+                        ContractForm.sdagtextobentb.Text = breader.Item("text")
 
                     Case 11
-                        meltalio.sdabtextobentb.Text = breader.Item("text")
+                        ContractForm.sdabtextobentb.Text = breader.Item("text")
 
 
                 End Select
             End While
             breader.Close()
             LoadCustomerGrid()
-            meltalio.ladeprozedur = True
+            ContractForm.AutoRefresh = True
             bcon.Close()
-            meltalio.KryptonNavigator4.SelectedPage = meltalio.KryptonPage12
+            ContractForm.KryptonNavigator4.SelectedPage = ContractForm.KryptonPage12
         Catch ex As Exception
             ReportError(ex)
         End Try
@@ -144,10 +144,10 @@ Partial Module FormDataLoader
 
 
 
-        meltalio.sdfirmaspeichernbutton.Visible = False
-        meltalio.sdmahnwesenspeichernbutton.Visible = False
-        meltalio.sdrabattespeichernbutton.Visible = False
-        meltalio.sdtextespeichernbutton.Visible = False
+        ContractForm.sdfirmaspeichernbutton.Visible = False
+        ContractForm.sdmahnwesenspeichernbutton.Visible = False
+        ContractForm.sdrabattespeichernbutton.Visible = False
+        ContractForm.sdtextespeichernbutton.Visible = False
     End Sub
 
     Public Sub LoadFormLists()
@@ -157,53 +157,53 @@ Partial Module FormDataLoader
             Dim csb As New SqlConnectionStringBuilder
             Dim bcmd As SqlCommand
             Dim breader As SqlDataReader
-            csb.DataSource = meltalio.DatabaseServer
-            csb.InitialCatalog = meltalio.DatabaseName
+            csb.DataSource = ContractForm.ServerName
+            csb.InitialCatalog = ContractForm.DatabaseName
             csb.IntegratedSecurity = False
-            csb.UserID = meltalio.DatabaseUser
-            csb.Password = meltalio.DatabasePassword
+            csb.UserID = ContractForm.UserName
+            csb.Password = ContractForm.Password
             bcon.ConnectionString = csb.ConnectionString
             bcon.Open()
             bcmd = New SqlCommand("SELECT iduser FROM users WHERE username=@username", bcon)
             bcmd.Parameters.AddWithValue("@username", FilterUserName())
-            meltalio.sortaktuser = bcmd.ExecuteScalar
+            ContractForm.sortaktuser = bcmd.ExecuteScalar
 
 
 
 
             Dim aktbuch As Integer
-            meltalio.zuordnungsBox.Items.Clear()
+            ContractForm.zuordnungsBox.Items.Clear()
             bcmd = New SqlCommand("SELECT * FROM buchungen order by id_b asc", bcon)
             breader = bcmd.ExecuteReader()
             While breader.Read
-                meltalio.zuordnungsBox.Items.Add(breader.Item("buchung"))
+                ContractForm.zuordnungsBox.Items.Add(breader.Item("buchung"))
             End While
             breader.Close()
 
             bcmd = New SqlCommand("SELECT aktbuch from users where username =@username", bcon)
             bcmd.Parameters.AddWithValue("@username", FilterUserName())
             If IsDBNull(bcmd.ExecuteScalar) Then
-                meltalio.filteraktbuch = 1
+                ContractForm.filteraktbuch = 1
             Else
-                meltalio.filteraktbuch = bcmd.ExecuteScalar
+                ContractForm.filteraktbuch = bcmd.ExecuteScalar
             End If
-            Select Case meltalio.filteraktbuch
+            Select Case ContractForm.filteraktbuch
                 Case 1
-                    meltalio.KryptonButton17.Values.Image = Resources2.sortname
-                    meltalio.KryptonButton15.Values.Image = Resources2.sortnrgrau
-                    meltalio.KryptonButton18.Values.Image = Resources2.sortortgrau
+                    ContractForm.KryptonButton17.Values.Image = Resources2.sortname
+                    ContractForm.KryptonButton15.Values.Image = Resources2.sortnrgrau
+                    ContractForm.KryptonButton18.Values.Image = Resources2.sortortgrau
 
 
                 Case 2
-                    meltalio.KryptonButton17.Values.Image = Resources2.sortnamegrau
-                    meltalio.KryptonButton15.Values.Image = Resources2.sortnr
-                    meltalio.KryptonButton18.Values.Image = Resources2.sortortgrau
+                    ContractForm.KryptonButton17.Values.Image = Resources2.sortnamegrau
+                    ContractForm.KryptonButton15.Values.Image = Resources2.sortnr
+                    ContractForm.KryptonButton18.Values.Image = Resources2.sortortgrau
 
 
                 Case 3
-                    meltalio.KryptonButton17.Values.Image = Resources2.sortnamegrau
-                    meltalio.KryptonButton15.Values.Image = Resources2.sortnrgrau
-                    meltalio.KryptonButton18.Values.Image = Resources2.sortort
+                    ContractForm.KryptonButton17.Values.Image = Resources2.sortnamegrau
+                    ContractForm.KryptonButton15.Values.Image = Resources2.sortnrgrau
+                    ContractForm.KryptonButton18.Values.Image = Resources2.sortort
 
 
             End Select
@@ -211,9 +211,9 @@ Partial Module FormDataLoader
             bcmd.Parameters.AddWithValue("@username", FilterUserName())
             aktbuch = bcmd.ExecuteScalar
             If aktbuch = 0 Then
-                meltalio.filterboolean = False
-                meltalio.filterbutton.Values.Text = ""
-                meltalio.filterbutton.Values.Image = Resources2.filter
+                ContractForm.AutoRefresh = False
+                ContractForm.filterbutton.Values.Text = ""
+                ContractForm.filterbutton.Values.Image = Resources2.filter
                 If QueryNextNumber() > 0 Then
                     SaveInvoiceRecord()
                 End If
@@ -222,15 +222,15 @@ Partial Module FormDataLoader
             Else
                 bcmd = New SqlCommand("SELECT aktbuch from users where username =''", bcon)
                 If aktbuch <> bcmd.ExecuteScalar Then
-                    meltalio.filterboolean = True
-                    meltalio.filterbutton.Values.Text = ""
-                    meltalio.filterbutton.Values.Image = Resources2.filteron
+                    ContractForm.AutoRefresh = True
+                    ContractForm.filterbutton.Values.Text = ""
+                    ContractForm.filterbutton.Values.Image = Resources2.filteron
 
 
                 Else
-                    meltalio.filterboolean = False
-                    meltalio.filterbutton.Values.Text = ""
-                    meltalio.filterbutton.Values.Image = Resources2.filter
+                    ContractForm.AutoRefresh = False
+                    ContractForm.filterbutton.Values.Text = ""
+                    ContractForm.filterbutton.Values.Image = Resources2.filter
 
                 End If
 
@@ -240,29 +240,29 @@ Partial Module FormDataLoader
             befehl = befehl & " "
             bcmd = New SqlCommand(befehl, bcon)
             breader = bcmd.ExecuteReader
-            meltalio.vertragartikelgruppecombo.Items.Clear()
+            ContractForm.vertragartikelgruppecombo.Items.Clear()
             While breader.Read
-                meltalio.vertragartikelgruppecombo.Items.Add(breader.Item("artbezeichnung"))
+                ContractForm.vertragartikelgruppecombo.Items.Add(breader.Item("artbezeichnung"))
 
             End While
 
             breader.Close()
             bcmd = New SqlCommand("SELECT * FROM vertraglaufzeiten", bcon)
             breader = bcmd.ExecuteReader
-            meltalio.vertraglaufzeitgruppecombo.Items.Clear()
+            ContractForm.vertraglaufzeitgruppecombo.Items.Clear()
             While breader.Read
-                meltalio.vertraglaufzeitgruppecombo.Items.Add(breader.Item("lfzt_bezeichnung"))
+                ContractForm.vertraglaufzeitgruppecombo.Items.Add(breader.Item("lfzt_bezeichnung"))
             End While
             breader.Close()
-            meltalio.vertragbeginnjahrcombo.Items.Clear()
+            ContractForm.vertragbeginnjahrcombo.Items.Clear()
             For i = 2000 To 2100
-                meltalio.vertragbeginnjahrcombo.Items.Add(CStr(i))
+                ContractForm.vertragbeginnjahrcombo.Items.Add(CStr(i))
             Next i
             bcon.Close()
-            meltalio.vertragsnavigator.SelectedPage = meltalio.KryptonPage23
+            ContractForm.vertragsnavigator.SelectedPage = ContractForm.KryptonPage23
 
-            If meltalio.kdstammdatenpage.Visible = True Then
-                meltalio.KryptonNavigator1.SelectedPage = meltalio.kdstammdatenpage
+            If ContractForm.kdstammdatenpage.Visible = True Then
+                ContractForm.KryptonNavigator1.SelectedPage = ContractForm.kdstammdatenpage
             End If
         Catch ex As Exception
             ReportError(ex)
@@ -270,7 +270,7 @@ Partial Module FormDataLoader
     End Sub
 
     Private Function FilterUserName() As String
-        Dim name As String = If(meltalio.filteruser, "")
+        Dim name As String = If(ContractForm.filteruser, "")
         If name.EndsWith("'") Then
             name = name.Substring(0, name.Length - 1)
         End If

@@ -10,11 +10,11 @@ Partial Module FormDataLoader
             Dim sqlConn As New SqlConnection
             Dim connSB As New SqlConnectionStringBuilder
 
-            connSB.DataSource = My.Forms.zeefaktur.DatabaseServer
-            connSB.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            connSB.DataSource = My.Forms.ContractForm.ServerName
+            connSB.InitialCatalog = My.Forms.ContractForm.DatabaseName
             connSB.IntegratedSecurity = False
-            connSB.UserID = My.Forms.zeefaktur.DatabaseUser
-            connSB.Password = My.Forms.zeefaktur.DatabasePassword
+            connSB.UserID = My.Forms.ContractForm.UserName
+            connSB.Password = My.Forms.ContractForm.Password
 
             sqlConn.ConnectionString = connSB.ConnectionString
             sqlConn.Open()
@@ -84,11 +84,11 @@ Partial Module FormDataLoader
             Dim sqlConn As New SqlConnection
             Dim connSB As New SqlConnectionStringBuilder
 
-            connSB.DataSource = My.Forms.zeefaktur.DatabaseServer
-            connSB.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            connSB.DataSource = My.Forms.ContractForm.ServerName
+            connSB.InitialCatalog = My.Forms.ContractForm.DatabaseName
             connSB.IntegratedSecurity = False
-            connSB.UserID = My.Forms.zeefaktur.DatabaseUser
-            connSB.Password = My.Forms.zeefaktur.DatabasePassword
+            connSB.UserID = My.Forms.ContractForm.UserName
+            connSB.Password = My.Forms.ContractForm.Password
 
             sqlConn.ConnectionString = connSB.ConnectionString
             sqlConn.Open()
@@ -99,11 +99,11 @@ Partial Module FormDataLoader
             MySqlCommand.Parameters.AddWithValue("@lnummer", lnummer)
             sqlReader = MySqlCommand.ExecuteReader()
             While sqlReader.Read()
-                My.Forms.zeefaktur.lskundennummerlab.Text = sqlReader("lnummer") + StringDecoder.Decode("#ĭȡ") + sqlReader(StringDecoder.Decode("lų")).ToString()
-                My.Forms.zeefaktur.lsnamelab.Text = sqlReader(StringDecoder.Decode("jŢɯͤ"))
-                My.Forms.zeefaktur.lsvornamelab.Text = sqlReader("name2")
-                My.Forms.zeefaktur.lsanschriftlab.Text = sqlReader("strasse")
-                My.Forms.zeefaktur.lsortlab.Text = sqlReader(StringDecoder.Decode("oũɻ")) + "," + sqlReader(StringDecoder.Decode("sŮɻ")) + "!" + sqlReader(StringDecoder.Decode("lŰɵ"))
+                My.Forms.ContractForm.lskundennummerlab.Text = sqlReader("lnummer") + StringDecoder.Decode("#ĭȡ") + sqlReader(StringDecoder.Decode("lų")).ToString()
+                My.Forms.ContractForm.lsnamelab.Text = sqlReader(StringDecoder.Decode("jŢɯͤ"))
+                My.Forms.ContractForm.lsvornamelab.Text = sqlReader("name2")
+                My.Forms.ContractForm.lsanschriftlab.Text = sqlReader("strasse")
+                My.Forms.ContractForm.lsortlab.Text = sqlReader(StringDecoder.Decode("oũɻ")) + "," + sqlReader(StringDecoder.Decode("sŮɻ")) + "!" + sqlReader(StringDecoder.Decode("lŰɵ"))
             End While
 
             sqlReader.Close()
@@ -127,11 +127,11 @@ Partial Module FormDataLoader
         Dim connSB As New SqlConnectionStringBuilder
 
         Try
-            connSB.DataSource = My.Forms.zeefaktur.DatabaseServer
-            connSB.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            connSB.DataSource = My.Forms.ContractForm.ServerName
+            connSB.InitialCatalog = My.Forms.ContractForm.DatabaseName
             connSB.IntegratedSecurity = False
-            connSB.UserID = My.Forms.zeefaktur.DatabaseUser
-            connSB.Password = My.Forms.zeefaktur.DatabasePassword
+            connSB.UserID = My.Forms.ContractForm.UserName
+            connSB.Password = My.Forms.ContractForm.Password
 
             sqlConn.ConnectionString = connSB.ConnectionString
             sqlConn.Open()
@@ -163,11 +163,11 @@ Partial Module FormDataLoader
         Try
             Dim belart0 As Boolean = False
 
-            connSB.DataSource = My.Forms.zeefaktur.DatabaseServer
-            connSB.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            connSB.DataSource = My.Forms.ContractForm.ServerName
+            connSB.InitialCatalog = My.Forms.ContractForm.DatabaseName
             connSB.IntegratedSecurity = False
-            connSB.UserID = My.Forms.zeefaktur.DatabaseUser
-            connSB.Password = My.Forms.zeefaktur.DatabasePassword
+            connSB.UserID = My.Forms.ContractForm.UserName
+            connSB.Password = My.Forms.ContractForm.Password
 
             sqlConn.ConnectionString = connSB.ConnectionString
             sqlConn.Open()
@@ -213,11 +213,11 @@ Partial Module FormDataLoader
 
             Dim jhw As Integer
 
-            connSB.DataSource = My.Forms.zeefaktur.DatabaseServer
-            connSB.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            connSB.DataSource = My.Forms.ContractForm.ServerName
+            connSB.InitialCatalog = My.Forms.ContractForm.DatabaseName
             connSB.IntegratedSecurity = False
-            connSB.UserID = My.Forms.zeefaktur.DatabaseUser
-            connSB.Password = My.Forms.zeefaktur.DatabasePassword
+            connSB.UserID = My.Forms.ContractForm.UserName
+            connSB.Password = My.Forms.ContractForm.Password
 
             sqlConn.ConnectionString = connSB.ConnectionString
             sqlConn.Open()
@@ -257,11 +257,11 @@ Partial Module FormDataLoader
             Dim jhw As Integer
             Dim lhw As Long
 
-            connSB.DataSource = My.Forms.zeefaktur.DatabaseServer
-            connSB.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            connSB.DataSource = My.Forms.ContractForm.ServerName
+            connSB.InitialCatalog = My.Forms.ContractForm.DatabaseName
             connSB.IntegratedSecurity = False
-            connSB.UserID = My.Forms.zeefaktur.DatabaseUser
-            connSB.Password = My.Forms.zeefaktur.DatabasePassword
+            connSB.UserID = My.Forms.ContractForm.UserName
+            connSB.Password = My.Forms.ContractForm.Password
 
             Dim as_Nachricht As String
 
@@ -317,18 +317,18 @@ Partial Module FormDataLoader
             sqlConn = New SqlConnection
             connSB = New SqlConnectionStringBuilder
 
-            connSB.DataSource = My.Forms.zeefaktur.DatabaseServer
-            connSB.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            connSB.DataSource = My.Forms.ContractForm.ServerName
+            connSB.InitialCatalog = My.Forms.ContractForm.DatabaseName
             connSB.IntegratedSecurity = False
-            connSB.UserID = My.Forms.zeefaktur.DatabaseUser
-            connSB.Password = My.Forms.zeefaktur.DatabasePassword
+            connSB.UserID = My.Forms.ContractForm.UserName
+            connSB.Password = My.Forms.ContractForm.Password
 
             sqlConn.ConnectionString = connSB.ConnectionString
             sqlConn.Open()
 
-            My.Forms.zeefaktur.auftragsgrid.Rows.Clear()
+            My.Forms.ContractForm.auftragsgrid.Rows.Clear()
 
-            as_text = "SELECT * FROM zefa_anfragekopf WHERE ebene0='Pű' AND abtim<='" & (My.Forms.zeefaktur.abbispicker.Value).AddDays(1).ToString.Substring(0, 10) & "' AND abtim>='" & (My.Forms.zeefaktur.abvonpicker.Value).ToString.Substring(0, 10) & StringDecoder.Decode("%ġ")
+            as_text = "SELECT * FROM zefa_anfragekopf WHERE ebene0='Pű' AND abtim<='" & (My.Forms.ContractForm.abbispicker.Value).AddDays(1).ToString.Substring(0, 10) & "' AND abtim>='" & (My.Forms.ContractForm.abvonpicker.Value).ToString.Substring(0, 10) & StringDecoder.Decode("%ġ")
 
             as_text = as_text & " ORDER BY anr DESC"
 
@@ -337,11 +337,11 @@ Partial Module FormDataLoader
             While sqlReader.Read()
                 as_wk = GetStatusCode(sqlReader(StringDecoder.Decode("kť")))
                 as_bk = GetDocumentFlags(sqlReader(StringDecoder.Decode("kť")))
-                If ((as_wk = "@" And My.Forms.zeefaktur.abangebotradio.Checked) Or (as_wk = "L" And My.Forms.zeefaktur.abmanuellradio.Checked) Or (as_wk = "J" And My.Forms.zeefaktur.abkombiradio.Checked) Or My.Forms.zeefaktur.abegalradio.Checked) _
-                         And ((My.Forms.zeefaktur.abrgerzeugtcb.CheckState = CheckState.Checked And as_bk.Contains("S")) Or (My.Forms.zeefaktur.abrgerzeugtcb.CheckState = CheckState.Unchecked And Not as_bk.Contains("S")) Or (My.Forms.zeefaktur.abrgerzeugtcb.CheckState = CheckState.Indeterminate)) _
-                         And ((My.Forms.zeefaktur.ablserzeugtcb.CheckState = CheckState.Checked And as_bk.Contains("M")) Or (My.Forms.zeefaktur.ablserzeugtcb.CheckState = CheckState.Unchecked And Not as_bk.Contains("M")) Or (My.Forms.zeefaktur.ablserzeugtcb.CheckState = CheckState.Indeterminate)) Then
+                If ((as_wk = "@" And My.Forms.ContractForm.abangebotradio.Checked) Or (as_wk = "L" And My.Forms.ContractForm.abmanuellradio.Checked) Or (as_wk = "J" And My.Forms.ContractForm.abkombiradio.Checked) Or My.Forms.ContractForm.abegalradio.Checked) _
+                         And ((My.Forms.ContractForm.DocumentCreatedCheckBox.CheckState = CheckState.Checked And as_bk.Contains("S")) Or (My.Forms.ContractForm.DocumentCreatedCheckBox.CheckState = CheckState.Unchecked And Not as_bk.Contains("S")) Or (My.Forms.ContractForm.DocumentCreatedCheckBox.CheckState = CheckState.Indeterminate)) _
+                         And ((My.Forms.ContractForm.DeliveryCreatedCheckBox.CheckState = CheckState.Checked And as_bk.Contains("M")) Or (My.Forms.ContractForm.DeliveryCreatedCheckBox.CheckState = CheckState.Unchecked And Not as_bk.Contains("M")) Or (My.Forms.ContractForm.DeliveryCreatedCheckBox.CheckState = CheckState.Indeterminate)) Then
                     as_filter = sqlReader(StringDecoder.Decode("jŢɯͤ")) + "-" + sqlReader("name2") + "-" + sqlReader("ort") + "-" + sqlReader(StringDecoder.Decode("oũɻ")) + "," + sqlReader(StringDecoder.Decode("sŮɻ")) + "!" + sqlReader(StringDecoder.Decode("lŰɵ"))
-                    My.Forms.zeefaktur.auftragsgrid.Rows.Add(sqlReader(StringDecoder.Decode("kť")).ToString, as_wk, as_bk, CDbl(sqlReader(StringDecoder.Decode("kť"))), sqlReader("lnummer"), as_filter, Convert.ToDouble(CalculateNetTotal(sqlReader(StringDecoder.Decode("kť")))))
+                    My.Forms.ContractForm.auftragsgrid.Rows.Add(sqlReader(StringDecoder.Decode("kť")).ToString, as_wk, as_bk, CDbl(sqlReader(StringDecoder.Decode("kť"))), sqlReader("lnummer"), as_filter, Convert.ToDouble(CalculateNetTotal(sqlReader(StringDecoder.Decode("kť")))))
                 End If
             End While
             sqlReader.Close()
@@ -360,11 +360,11 @@ Partial Module FormDataLoader
         as_bstpos = ""
 
         Try
-            connSB.DataSource = My.Forms.zeefaktur.DatabaseServer
-            connSB.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            connSB.DataSource = My.Forms.ContractForm.ServerName
+            connSB.InitialCatalog = My.Forms.ContractForm.DatabaseName
             connSB.IntegratedSecurity = False
-            connSB.UserID = My.Forms.zeefaktur.DatabaseUser
-            connSB.Password = My.Forms.zeefaktur.DatabasePassword
+            connSB.UserID = My.Forms.ContractForm.UserName
+            connSB.Password = My.Forms.ContractForm.Password
 
             sqlConn.ConnectionString = connSB.ConnectionString
             sqlConn.Open()

@@ -5,11 +5,11 @@ Partial Module FormDataLoader
             Dim connection As New SqlClient.SqlConnection
             Dim builder As New SqlClient.SqlConnectionStringBuilder
             Dim query As String = String.Empty
-            builder.DataSource = zeefaktur.DatabaseServer
-            builder.InitialCatalog = zeefaktur.DatabaseName
+            builder.DataSource = ContractForm.ServerName
+            builder.InitialCatalog = ContractForm.DatabaseName
             builder.IntegratedSecurity = False
-            builder.UserID = zeefaktur.DatabaseUser
-            builder.Password = zeefaktur.DatabasePassword
+            builder.UserID = ContractForm.UserName
+            builder.Password = ContractForm.Password
             connection.ConnectionString = builder.ConnectionString
             connection.Open()
             Dim command As New SqlClient.SqlCommand(impex.bd & documentId, connection)
@@ -23,50 +23,50 @@ Partial Module FormDataLoader
         Return flags
     End Function
     Public Sub LoadCustomerDetails(ByVal documentId As Long)
-        zeefaktur.fkf = False
+        ContractForm.AutoRefresh = False
         Try
             Dim connection As New SqlClient.SqlConnection
             Dim builder As New SqlClient.SqlConnectionStringBuilder
             Dim query As String = String.Empty
             Dim text1 As String = String.Empty
             Dim text2 As String = String.Empty
-            builder.DataSource = zeefaktur.DatabaseServer
-            builder.InitialCatalog = zeefaktur.DatabaseName
+            builder.DataSource = ContractForm.ServerName
+            builder.InitialCatalog = ContractForm.DatabaseName
             builder.IntegratedSecurity = False
-            builder.UserID = zeefaktur.DatabaseUser
-            builder.Password = zeefaktur.DatabasePassword
+            builder.UserID = ContractForm.UserName
+            builder.Password = ContractForm.Password
             connection.ConnectionString = builder.ConnectionString
             connection.Open()
             query = impex.c & documentId.ToString()
             Dim command As New SqlClient.SqlCommand(query, connection)
             Dim reader As SqlClient.SqlDataReader = command.ExecuteReader
             While reader.Read
-                zeefaktur.abkundennummerlab.Text = CStr(reader(impex.d))
-                zeefaktur.abnamelab.Text = reader(StringDecoder.Decode("jŢɯͤ"))
-                zeefaktur.abvornamelab.Text = reader(impex.f)
-                zeefaktur.abanschriftlab.Text = reader(impex.g)
-                zeefaktur.abortlab.Text = reader(StringDecoder.Decode("oũɻ")) + StringDecoder.Decode(",") + reader(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + reader(StringDecoder.Decode("lŰɵ"))
-                zeefaktur.abdatumpicker.Value = CDate(reader(impex.h))
-                zeefaktur.abbemerkungentb.Text = reader(impex.i)
-                zeefaktur.abtexttb.Text = CStr(reader(StringDecoder.Decode("pŦɺ͵")))
+                ContractForm.abkundennummerlab.Text = CStr(reader(impex.d))
+                ContractForm.abnamelab.Text = reader(StringDecoder.Decode("jŢɯͤ"))
+                ContractForm.abvornamelab.Text = reader(impex.f)
+                ContractForm.abanschriftlab.Text = reader(impex.g)
+                ContractForm.abortlab.Text = reader(StringDecoder.Decode("oũɻ")) + StringDecoder.Decode(",") + reader(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + reader(StringDecoder.Decode("lŰɵ"))
+                ContractForm.abdatumpicker.Value = CDate(reader(impex.h))
+                ContractForm.abbemerkungentb.Text = reader(impex.i)
+                ContractForm.abtexttb.Text = CStr(reader(StringDecoder.Decode("pŦɺ͵")))
                 If CDec(reader(impex.z)) = 0 Then
-                    zeefaktur.abkeinskontoradio.Checked = True
-                    zeefaktur.abskontoprozenttb.Visible = False
-                    zeefaktur.abskontotagetb.Visible = False
-                    zeefaktur.abskontolab1.Visible = False
-                    zeefaktur.abskontolab2.Visible = False
-                    zeefaktur.abskontolab3.Visible = False
-                    zeefaktur.abskontoprozenttb.Text = StringDecoder.Decode("1")
-                    zeefaktur.abskontotagetb.Text = StringDecoder.Decode("1")
+                    ContractForm.abkeinskontoradio.Checked = True
+                    ContractForm.abskontoprozenttb.Visible = False
+                    ContractForm.abskontotagetb.Visible = False
+                    ContractForm.abskontolab1.Visible = False
+                    ContractForm.abskontolab2.Visible = False
+                    ContractForm.abskontolab3.Visible = False
+                    ContractForm.abskontoprozenttb.Text = StringDecoder.Decode("1")
+                    ContractForm.abskontotagetb.Text = StringDecoder.Decode("1")
                 Else
-                    zeefaktur.abskontoradio.Checked = True
-                    zeefaktur.abskontoprozenttb.Visible = True
-                    zeefaktur.abskontotagetb.Visible = True
-                    zeefaktur.abskontolab1.Visible = True
-                    zeefaktur.abskontolab2.Visible = True
-                    zeefaktur.abskontolab3.Visible = True
-                    zeefaktur.abskontoprozenttb.Text = reader(impex.z).ToString
-                    zeefaktur.abskontotagetb.Text = reader(impex.aa).ToString
+                    ContractForm.abskontoradio.Checked = True
+                    ContractForm.abskontoprozenttb.Visible = True
+                    ContractForm.abskontotagetb.Visible = True
+                    ContractForm.abskontolab1.Visible = True
+                    ContractForm.abskontolab2.Visible = True
+                    ContractForm.abskontolab3.Visible = True
+                    ContractForm.abskontoprozenttb.Text = reader(impex.z).ToString
+                    ContractForm.abskontotagetb.Text = reader(impex.aa).ToString
                 End If
             End While
             reader.Close()
@@ -74,29 +74,29 @@ Partial Module FormDataLoader
         Catch ex As Exception
             ReportError(ex)
         End Try
-        zeefaktur.fkf = True
+        ContractForm.AutoRefresh = True
     End Sub
     Public Sub LoadPositionGrid2()
-        zeefaktur.fkg = False
+        ContractForm.IsReady = False
         Try
             Dim connection As New SqlClient.SqlConnection
             Dim builder As New SqlClient.SqlConnectionStringBuilder
-            Dim orderId As Long = CLng(zeefaktur.auftragsgrid.SelectedCells(0).Value)
+            Dim orderId As Long = CLng(ContractForm.auftragsgrid.SelectedCells(0).Value)
             Dim amount As Decimal
             Dim netAmount As Decimal
             Dim grossAmount As Decimal
             Dim quantityText As String
             Dim discountText As String
-            builder.DataSource = zeefaktur.DatabaseServer
-            builder.InitialCatalog = zeefaktur.DatabaseName
+            builder.DataSource = ContractForm.ServerName
+            builder.InitialCatalog = ContractForm.DatabaseName
             builder.IntegratedSecurity = False
-            builder.UserID = zeefaktur.DatabaseUser
-            builder.Password = zeefaktur.DatabasePassword
+            builder.UserID = ContractForm.UserName
+            builder.Password = ContractForm.Password
             connection.ConnectionString = builder.ConnectionString
             connection.Open()
             Dim command As New SqlClient.SqlCommand(StringDecoder.Decode("") & orderId & StringDecoder.Decode(""), connection)
             Dim reader As SqlClient.SqlDataReader = command.ExecuteReader
-            zeefaktur.abposgrid.Rows.Clear()
+            ContractForm.abposgrid.Rows.Clear()
             While reader.Read
                 discountText = StringDecoder.Decode("")
                 If Not IsDBNull(reader(StringDecoder.Decode(""))) Then discountText = StringDecoder.Decode("@") & reader(StringDecoder.Decode("")).ToString
@@ -111,45 +111,45 @@ Partial Module FormDataLoader
                 If CDec(quantityText) = CDec(quantityText.Substring(0, quantityText.Length - 1)) Then quantityText = quantityText.Substring(0, quantityText.Length - 1)
                 If CDec(quantityText) = CDec(quantityText.Substring(0, quantityText.Length - 1)) Then quantityText = quantityText.Substring(0, quantityText.Length - 1)
                 If CInt(quantityText) = CDec(quantityText) Then quantityText = quantityText.Substring(0, quantityText.Length - 2)
-                zeefaktur.abposgrid.Rows.Add(New Object() {CStr(reader(StringDecoder.Decode("kť"))), quantityText, reader(StringDecoder.Decode("")), reader(StringDecoder.Decode("jŢɯͤ")), FormatCodeWithComma(CStr(Math.Round(netAmount, 2)), 6, 2), FormatCodeWithComma(CStr(Math.Round(grossAmount, 2)), 6, 2), discountText, reader(StringDecoder.Decode("")), reader(StringDecoder.Decode("")).ToString, reader(StringDecoder.Decode("")).ToString, reader(StringDecoder.Decode("")).ToString, reader(StringDecoder.Decode("")).ToString, reader(StringDecoder.Decode("")).ToString})
+                ContractForm.abposgrid.Rows.Add(New Object() {CStr(reader(StringDecoder.Decode("kť"))), quantityText, reader(StringDecoder.Decode("")), reader(StringDecoder.Decode("jŢɯͤ")), FormatCodeWithComma(CStr(Math.Round(netAmount, 2)), 6, 2), FormatCodeWithComma(CStr(Math.Round(grossAmount, 2)), 6, 2), discountText, reader(StringDecoder.Decode("")), reader(StringDecoder.Decode("")).ToString, reader(StringDecoder.Decode("")).ToString, reader(StringDecoder.Decode("")).ToString, reader(StringDecoder.Decode("")).ToString, reader(StringDecoder.Decode("")).ToString})
             End While
             reader.Close()
             connection.Close()
         Catch ex As Exception
         End Try
-        If zeefaktur.abposgrid.Rows.Count > 0 Then
-            zeefaktur.abposuntengroup.Visible = True
-            zeefaktur.abposgrid.ScrollBars = ScrollBars.None
-            zeefaktur.abposgrid.ScrollBars = ScrollBars.Vertical
+        If ContractForm.abposgrid.Rows.Count > 0 Then
+            ContractForm.abposuntengroup.Visible = True
+            ContractForm.abposgrid.ScrollBars = ScrollBars.None
+            ContractForm.abposgrid.ScrollBars = ScrollBars.Vertical
         Else
-            zeefaktur.abposuntengroup.Visible = False
+            ContractForm.abposuntengroup.Visible = False
         End If
-        zeefaktur.fkg = True
+        ContractForm.IsReady = True
     End Sub
     Public Sub RefreshPositionRows(ByVal customerNumber As String)
         Try
             Dim connection As New SqlClient.SqlConnection
             Dim builder As New SqlClient.SqlConnectionStringBuilder
-            builder.DataSource = zeefaktur.DatabaseServer
-            builder.InitialCatalog = zeefaktur.DatabaseName
+            builder.DataSource = ContractForm.ServerName
+            builder.InitialCatalog = ContractForm.DatabaseName
             builder.IntegratedSecurity = False
-            builder.UserID = zeefaktur.DatabaseUser
-            builder.Password = zeefaktur.DatabasePassword
+            builder.UserID = ContractForm.UserName
+            builder.Password = ContractForm.Password
             connection.ConnectionString = builder.ConnectionString
             connection.Open()
             Dim command As New SqlClient.SqlCommand(impex.bs & customerNumber & StringDecoder.Decode("&"), connection)
             Dim reader As SqlClient.SqlDataReader = command.ExecuteReader
             While reader.Read
-                zeefaktur.abkundennummerlab.Text = CStr(reader(impex.d))
-                zeefaktur.abnamelab.Text = reader(StringDecoder.Decode("jŢɯͤ"))
-                zeefaktur.abvornamelab.Text = reader(impex.f)
-                zeefaktur.abanschriftlab.Text = reader(impex.g)
-                zeefaktur.abortlab.Text = reader(StringDecoder.Decode("oũɻ")) + StringDecoder.Decode(",") + reader(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + reader(StringDecoder.Decode("lŰɵ"))
+                ContractForm.abkundennummerlab.Text = CStr(reader(impex.d))
+                ContractForm.abnamelab.Text = reader(StringDecoder.Decode("jŢɯͤ"))
+                ContractForm.abvornamelab.Text = reader(impex.f)
+                ContractForm.abanschriftlab.Text = reader(impex.g)
+                ContractForm.abortlab.Text = reader(StringDecoder.Decode("oũɻ")) + StringDecoder.Decode(",") + reader(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + reader(StringDecoder.Decode("lŰɵ"))
             End While
             reader.Close()
             command = New SqlClient.SqlCommand(impex.bs & customerNumber & StringDecoder.Decode("&"), connection)
             If command.ExecuteScalar = StringDecoder.Decode("Pűɷͤ") Then
-                For Each row As DataGridViewRow In zeefaktur.abposgrid.Rows
+                For Each row As DataGridViewRow In ContractForm.abposgrid.Rows
                     Dim rowDiscount As Decimal = QueryDecimalValue(ExecuteScalarLong(row.Cells(2).Value.ToString))
                     row.Cells(10).Value = rowDiscount.ToString
                     row.Selected = True
@@ -158,7 +158,7 @@ Partial Module FormDataLoader
                     row.Cells(5).Value = FormatFixedLengthCode(CStr(CDec(row.Cells(4).Value) * (1 + CDec(row.Cells(8).Value) / 100)), 6, 2)
                 Next
             Else
-                For Each row As DataGridViewRow In zeefaktur.abposgrid.Rows
+                For Each row As DataGridViewRow In ContractForm.abposgrid.Rows
                     row.Cells(10).Value = StringDecoder.Decode("1")
                     row.Selected = True
                     row.Selected = False
@@ -178,11 +178,11 @@ Partial Module FormDataLoader
             Dim connection As New SqlClient.SqlConnection
             Dim builder As New SqlClient.SqlConnectionStringBuilder
             Dim total As Decimal = CDec(0)
-            builder.DataSource = zeefaktur.DatabaseServer
-            builder.InitialCatalog = zeefaktur.DatabaseName
+            builder.DataSource = ContractForm.ServerName
+            builder.InitialCatalog = ContractForm.DatabaseName
             builder.IntegratedSecurity = False
-            builder.UserID = zeefaktur.DatabaseUser
-            builder.Password = zeefaktur.DatabasePassword
+            builder.UserID = ContractForm.UserName
+            builder.Password = ContractForm.Password
             connection.ConnectionString = builder.ConnectionString
             connection.Open()
             Dim command As New SqlClient.SqlCommand(impex.c & documentId, connection)

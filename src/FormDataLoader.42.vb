@@ -9,16 +9,16 @@ Partial Module FormDataLoader
             Dim read As SqlDataReader
             Dim strabs As String = ""
             Dim cmd As String
-            connectionString.DataSource = My.Forms.zeefaktur.DatabaseServer
-            connectionString.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            connectionString.DataSource = My.Forms.ContractForm.ServerName
+            connectionString.InitialCatalog = My.Forms.ContractForm.DatabaseName
             connectionString.IntegratedSecurity = False
-            connectionString.UserID = My.Forms.zeefaktur.DatabaseUser
-            connectionString.Password = My.Forms.zeefaktur.DatabasePassword
+            connectionString.UserID = My.Forms.ContractForm.UserName
+            connectionString.Password = My.Forms.ContractForm.Password
             connection.ConnectionString = connectionString.ConnectionString
             connection.Open()
-            My.Forms.zeefaktur.agkgrid.Rows.Clear()
-            Dim von As String = My.Forms.zeefaktur.agkvonpicker.Value.ToString.Substring(0, 10)
-            Dim bis As String = My.Forms.zeefaktur.agkbispicker.Value.AddDays(1).ToString.Substring(0, 10)
+            My.Forms.ContractForm.agkgrid.Rows.Clear()
+            Dim von As String = My.Forms.ContractForm.agkvonpicker.Value.ToString.Substring(0, 10)
+            Dim bis As String = My.Forms.ContractForm.agkbispicker.Value.AddDays(1).ToString.Substring(0, 10)
             cmd = "SELECT RgkID, RgkKundenID, RgNummer, RgDatum, RgEndpreis, RgMwstTxt, RgBrutto, RgMwst, RgSkontoTage, RgSkontoProzent, RgTextKopf, RgTextEnde, RgBemerkungen, RgVersendet, RgBezahlt, RgNetto, RgSkonto, RgGesprochen, RgBriefVorlage, RgHbmID, RgKtoID, RgLnwID, RgKdnlstID, RgUntergruppe, RgUntergruppeName FROM AgghRgKopf WHERE  (RgDatum>='" + bis + "' AND RgDatum<='" + von + "%ġ"
             cmd = cmd + "') ORDER BY RgKopfID DESC"
             command = New SqlCommand(cmd, connection)
@@ -27,21 +27,21 @@ Partial Module FormDataLoader
             Do While read.Read()
                 Dim anr As String = GetDocumentFlags2(CLng(read("RgkID")))
 
-                If ((My.Forms.zeefaktur.agkrechnungerzeugtcb.CheckState = CheckState.Checked And anr.Contains("S")) Or
-                        (My.Forms.zeefaktur.agkrechnungerzeugtcb.CheckState = CheckState.Unchecked And Not anr.Contains("S")) Or
-                        (My.Forms.zeefaktur.agkrechnungerzeugtcb.CheckState = CheckState.Indeterminate)) And
-                        ((My.Forms.zeefaktur.agklieferscheinerzeugtcb.CheckState = CheckState.Checked And anr.Contains("M")) Or
-                        (My.Forms.zeefaktur.agklieferscheinerzeugtcb.CheckState = CheckState.Unchecked And Not anr.Contains("M")) Or
-                        (My.Forms.zeefaktur.agklieferscheinerzeugtcb.CheckState = CheckState.Indeterminate)) And
-                        ((My.Forms.zeefaktur.agkauftragerzeugtcb.CheckState = CheckState.Checked And anr.Contains("@")) Or
-                        (My.Forms.zeefaktur.agkauftragerzeugtcb.CheckState = CheckState.Unchecked And Not anr.Contains("@")) Or
-                        (My.Forms.zeefaktur.agkauftragerzeugtcb.CheckState = CheckState.Indeterminate)) Then
+                If ((My.Forms.ContractForm.InvoiceCreatedCheckBox.CheckState = CheckState.Checked And anr.Contains("S")) Or
+                        (My.Forms.ContractForm.InvoiceCreatedCheckBox.CheckState = CheckState.Unchecked And Not anr.Contains("S")) Or
+                        (My.Forms.ContractForm.InvoiceCreatedCheckBox.CheckState = CheckState.Indeterminate)) And
+                        ((My.Forms.ContractForm.DeliveryNoteCreatedCheckBox.CheckState = CheckState.Checked And anr.Contains("M")) Or
+                        (My.Forms.ContractForm.DeliveryNoteCreatedCheckBox.CheckState = CheckState.Unchecked And Not anr.Contains("M")) Or
+                        (My.Forms.ContractForm.DeliveryNoteCreatedCheckBox.CheckState = CheckState.Indeterminate)) And
+                        ((My.Forms.ContractForm.OrderCreatedCheckBox.CheckState = CheckState.Checked And anr.Contains("@")) Or
+                        (My.Forms.ContractForm.OrderCreatedCheckBox.CheckState = CheckState.Unchecked And Not anr.Contains("@")) Or
+                        (My.Forms.ContractForm.OrderCreatedCheckBox.CheckState = CheckState.Indeterminate)) Then
 
 
                     strabs = read("KunNachname") + "-" + read("RgNachwort") + "-" + read("RgKopfzahlen") + "-" + read("KunPLZ") + "," + read("KunOrt") + "!" + read("KunLand")
 
 
-                    My.Forms.zeefaktur.agkgrid.Rows.Add(read("RgkID").ToString, anr, CDbl(read("RgkID")), read("RgDatum"), strabs, Convert.ToDouble(CalculateTotal(CType(read("RgkID"), Long))))
+                    My.Forms.ContractForm.agkgrid.Rows.Add(read("RgkID").ToString, anr, CDbl(read("RgkID")), read("RgDatum"), strabs, Convert.ToDouble(CalculateTotal(CType(read("RgkID"), Long))))
                 End If
 
             Loop
@@ -59,11 +59,11 @@ Partial Module FormDataLoader
             Dim commando As SqlCommand
 
 
-            verbindungString.DataSource = My.Forms.zeefaktur.DatabaseServer
-            verbindungString.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            verbindungString.DataSource = My.Forms.ContractForm.ServerName
+            verbindungString.InitialCatalog = My.Forms.ContractForm.DatabaseName
             verbindungString.IntegratedSecurity = False
-            verbindungString.UserID = My.Forms.zeefaktur.DatabaseUser
-            verbindungString.Password = My.Forms.zeefaktur.DatabasePassword
+            verbindungString.UserID = My.Forms.ContractForm.UserName
+            verbindungString.Password = My.Forms.ContractForm.Password
             verbindung.ConnectionString = verbindungString.ConnectionString
             verbindung.Open()
 
@@ -98,11 +98,11 @@ Partial Module FormDataLoader
             Dim verbindung As New SqlConnection()
             Dim verbindungString As New SqlConnectionStringBuilder()
             Dim ganzerpreis As Decimal = 0
-            verbindungString.DataSource = My.Forms.zeefaktur.DatabaseServer
-            verbindungString.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            verbindungString.DataSource = My.Forms.ContractForm.ServerName
+            verbindungString.InitialCatalog = My.Forms.ContractForm.DatabaseName
             verbindungString.IntegratedSecurity = False
-            verbindungString.UserID = My.Forms.zeefaktur.DatabaseUser
-            verbindungString.Password = My.Forms.zeefaktur.DatabasePassword
+            verbindungString.UserID = My.Forms.ContractForm.UserName
+            verbindungString.Password = My.Forms.ContractForm.Password
             verbindung.ConnectionString = verbindungString.ConnectionString
             verbindung.Open()
 
@@ -138,18 +138,18 @@ Partial Module FormDataLoader
     End Function
 
     Sub LoadCustomer(elf As Long)
-        My.Forms.zeefaktur.CustomerLoaded = False
+        My.Forms.ContractForm.AutoRefresh = False
         Try
             Dim commando As SqlCommand
             Dim read As SqlDataReader
             Dim verbindung As New SqlConnection()
             Dim verbindungString As New SqlConnectionStringBuilder()
             Dim cmd As String = ""
-            verbindungString.DataSource = My.Forms.zeefaktur.DatabaseServer
-            verbindungString.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            verbindungString.DataSource = My.Forms.ContractForm.ServerName
+            verbindungString.InitialCatalog = My.Forms.ContractForm.DatabaseName
             verbindungString.IntegratedSecurity = False
-            verbindungString.UserID = My.Forms.zeefaktur.DatabaseUser
-            verbindungString.Password = My.Forms.zeefaktur.DatabasePassword
+            verbindungString.UserID = My.Forms.ContractForm.UserName
+            verbindungString.Password = My.Forms.ContractForm.Password
             verbindung.ConnectionString = verbindungString.ConnectionString
             verbindung.Open()
             cmd = "SELECT * FROM KunKunden WHERE KunID='" + elf.ToString
@@ -157,36 +157,36 @@ Partial Module FormDataLoader
             read = commando.ExecuteReader
             Do While read.Read()
 
-                My.Forms.zeefaktur.agkkundennummerlab.Text = read("KunIDExtern")
-                My.Forms.zeefaktur.agknamelab.Text = read("KunNachname")
-                My.Forms.zeefaktur.agkvornamelab.Text = read("KunVorname")
-                My.Forms.zeefaktur.agkanschriftlab.Text = read("KunStrasse")
-                My.Forms.zeefaktur.agkortlab.Text = read("KunPLZ") + "," + read("KunOrt") + "!" + read("KunLand")
+                My.Forms.ContractForm.agkkundennummerlab.Text = read("KunIDExtern")
+                My.Forms.ContractForm.agknamelab.Text = read("KunNachname")
+                My.Forms.ContractForm.agkvornamelab.Text = read("KunVorname")
+                My.Forms.ContractForm.agkanschriftlab.Text = read("KunStrasse")
+                My.Forms.ContractForm.agkortlab.Text = read("KunPLZ") + "," + read("KunOrt") + "!" + read("KunLand")
 
-                My.Forms.zeefaktur.agkdatumpicker.Value = read("KunDatumKundeSeit")
-                My.Forms.zeefaktur.agkbemerkungentb.Text = read("KunBemerkung")
-                My.Forms.zeefaktur.agktexttb.Text = read("KunAltKdnnr")
+                My.Forms.ContractForm.agkdatumpicker.Value = read("KunDatumKundeSeit")
+                My.Forms.ContractForm.agkbemerkungentb.Text = read("KunBemerkung")
+                My.Forms.ContractForm.AccountTextBox.Text = read("KunAltKdnnr")
 
                 If CDec(read("KunSkontoProzent")) = 0 Then
-                    My.Forms.zeefaktur.agkkeinskontoradio.Checked = True
-                    My.Forms.zeefaktur.agkskontoprozenttb.Visible = False
-                    My.Forms.zeefaktur.agkskontotagetb.Visible = False
-                    My.Forms.zeefaktur.agkskontolab1.Visible = False
-                    My.Forms.zeefaktur.agkskontolab2.Visible = False
-                    My.Forms.zeefaktur.agkskontolab3.Visible = False
+                    My.Forms.ContractForm.agkkeinskontoradio.Checked = True
+                    My.Forms.ContractForm.agkskontoprozenttb.Visible = False
+                    My.Forms.ContractForm.agkskontotagetb.Visible = False
+                    My.Forms.ContractForm.agkskontolab1.Visible = False
+                    My.Forms.ContractForm.agkskontolab2.Visible = False
+                    My.Forms.ContractForm.agkskontolab3.Visible = False
 
-                    My.Forms.zeefaktur.agkskontoprozenttb.Text = "1"
-                    My.Forms.zeefaktur.agkskontotagetb.Text = "1"
+                    My.Forms.ContractForm.agkskontoprozenttb.Text = "1"
+                    My.Forms.ContractForm.agkskontotagetb.Text = "1"
                 Else
-                    My.Forms.zeefaktur.agkskontoradio.Checked = True
+                    My.Forms.ContractForm.agkskontoradio.Checked = True
 
-                    My.Forms.zeefaktur.agkskontoprozenttb.Visible = True
-                    My.Forms.zeefaktur.agkskontotagetb.Visible = True
-                    My.Forms.zeefaktur.agkskontolab1.Visible = True
-                    My.Forms.zeefaktur.agkskontolab2.Visible = True
-                    My.Forms.zeefaktur.agkskontolab3.Visible = True
-                    My.Forms.zeefaktur.agkskontoprozenttb.Text = read("KunSkontoProzent").ToString
-                    My.Forms.zeefaktur.agkskontotagetb.Text = read("KunSkontoTage").ToString
+                    My.Forms.ContractForm.agkskontoprozenttb.Visible = True
+                    My.Forms.ContractForm.agkskontotagetb.Visible = True
+                    My.Forms.ContractForm.agkskontolab1.Visible = True
+                    My.Forms.ContractForm.agkskontolab2.Visible = True
+                    My.Forms.ContractForm.agkskontolab3.Visible = True
+                    My.Forms.ContractForm.agkskontoprozenttb.Text = read("KunSkontoProzent").ToString
+                    My.Forms.ContractForm.agkskontotagetb.Text = read("KunSkontoTage").ToString
                 End If
 
             Loop
@@ -197,23 +197,23 @@ Partial Module FormDataLoader
         Catch ex As Exception
             ReportError(ex)
         End Try
-        My.Forms.zeefaktur.CustomerLoaded = True
+        My.Forms.ContractForm.AutoRefresh = True
     End Sub
 
     Sub LoadPositions2()
-        My.Forms.zeefaktur.PositionsLoaded = False
+        My.Forms.ContractForm.IsReady = False
         Try
             Dim commando As SqlCommand
             Dim read As SqlDataReader
             Dim verbindung As New SqlConnection()
             Dim verbindungString As New SqlConnectionStringBuilder()
-            Dim nummer As Long = My.Forms.zeefaktur.agkgrid.SelectedCells(0).Value
+            Dim nummer As Long = My.Forms.ContractForm.agkgrid.SelectedCells(0).Value
 
-            verbindungString.DataSource = My.Forms.zeefaktur.DatabaseServer
-            verbindungString.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            verbindungString.DataSource = My.Forms.ContractForm.ServerName
+            verbindungString.InitialCatalog = My.Forms.ContractForm.DatabaseName
             verbindungString.IntegratedSecurity = False
-            verbindungString.UserID = My.Forms.zeefaktur.DatabaseUser
-            verbindungString.Password = My.Forms.zeefaktur.DatabasePassword
+            verbindungString.UserID = My.Forms.ContractForm.UserName
+            verbindungString.Password = My.Forms.ContractForm.Password
             verbindung.ConnectionString = verbindungString.ConnectionString
             verbindung.Open()
 
@@ -221,7 +221,7 @@ Partial Module FormDataLoader
             read = commando.ExecuteReader
 
 
-            My.Forms.zeefaktur.agkposgrid.Rows.Clear()
+            My.Forms.ContractForm.PositionGrid.Rows.Clear()
 
 
             Do While read.Read()
@@ -249,22 +249,22 @@ Partial Module FormDataLoader
                 End If
 
 
-                My.Forms.zeefaktur.agkposgrid.Rows.Add(CStr(read("RgkID")), strmengegeliefert, read("AhPostRabattPosProzent"), read("KunNachname"), FormatCodeWithComma(CStr(Math.Round(münma, 2)), 6, 2), FormatCodeWithComma(CStr(Math.Round(mituma, 2)), 6, 2), "", read("Gebäudenummer"), read("Kostenstelle").ToString, read("Personen").ToString, read("Wohneinheit").ToString, read("Velegart").ToString, read("Heizungsart").ToString)
+                My.Forms.ContractForm.PositionGrid.Rows.Add(CStr(read("RgkID")), strmengegeliefert, read("AhPostRabattPosProzent"), read("KunNachname"), FormatCodeWithComma(CStr(Math.Round(münma, 2)), 6, 2), FormatCodeWithComma(CStr(Math.Round(mituma, 2)), 6, 2), "", read("Gebäudenummer"), read("Kostenstelle").ToString, read("Personen").ToString, read("Wohneinheit").ToString, read("Velegart").ToString, read("Heizungsart").ToString)
             Loop
             read.Close()
             verbindung.Close()
         Catch ex As Exception
         End Try
 
-        If My.Forms.zeefaktur.agkposgrid.Rows.Count > 0 Then
-            My.Forms.zeefaktur.agkposuntengroup.Visible = True
-            My.Forms.zeefaktur.agkposgrid.ScrollBars = ScrollBars.None
-            My.Forms.zeefaktur.agkposgrid.ScrollBars = ScrollBars.Vertical
+        If My.Forms.ContractForm.PositionGrid.Rows.Count > 0 Then
+            My.Forms.ContractForm.agkposuntengroup.Visible = True
+            My.Forms.ContractForm.PositionGrid.ScrollBars = ScrollBars.None
+            My.Forms.ContractForm.PositionGrid.ScrollBars = ScrollBars.Vertical
         Else
-            My.Forms.zeefaktur.agkposuntengroup.Visible = False
+            My.Forms.ContractForm.agkposuntengroup.Visible = False
         End If
 
-        My.Forms.zeefaktur.PositionsLoaded = True
+        My.Forms.ContractForm.IsReady = True
     End Sub
 
 End Module

@@ -7,11 +7,11 @@ Partial Module FormDataLoader
             Dim neuerpreis As Decimal = 0.0
             Dim conn As New SqlConnection
             Dim conmsb As New SqlConnectionStringBuilder
-            conmsb.DataSource = zeefaktur.DatabaseServer
-            conmsb.InitialCatalog = zeefaktur.DatabaseName
+            conmsb.DataSource = ContractForm.ServerName
+            conmsb.InitialCatalog = ContractForm.DatabaseName
             conmsb.IntegratedSecurity = False
-            conmsb.UserID = zeefaktur.DatabaseUser
-            conmsb.Password = zeefaktur.DatabasePassword
+            conmsb.UserID = ContractForm.UserName
+            conmsb.Password = ContractForm.Password
             conn.ConnectionString = conmsb.ConnectionString
             conn.Open()
             Dim befehl As New SqlCommand("" & artnr & "&", conn)
@@ -19,16 +19,16 @@ Partial Module FormDataLoader
 
             While reader.Read
 
-                zeefaktur.agkkundennummerlab.Text = reader.Item("Id")
-                zeefaktur.agknamelab.Text = reader.Item("Name1")
-                zeefaktur.agkvornamelab.Text = reader.Item("Name2")
-                zeefaktur.agkanschriftlab.Text = reader.Item("Strasse")
-                zeefaktur.agkortlab.Text = reader.Item("Plz") + "," + reader.Item("Ort") + "!" + reader.Item("Staat")
+                ContractForm.agkkundennummerlab.Text = reader.Item("Id")
+                ContractForm.agknamelab.Text = reader.Item("Name1")
+                ContractForm.agkvornamelab.Text = reader.Item("Name2")
+                ContractForm.agkanschriftlab.Text = reader.Item("Strasse")
+                ContractForm.agkortlab.Text = reader.Item("Plz") + "," + reader.Item("Ort") + "!" + reader.Item("Staat")
             End While
             reader.Close()
             Dim befehl2 As New SqlCommand("" & artnr & "&", conn)
             If befehl2.ExecuteScalar = "Netto" Then
-                For Each row As DataGridViewRow In zeefaktur.agkposgrid.Rows
+                For Each row As DataGridViewRow In ContractForm.PositionGrid.Rows
                     neuerpreis = QueryDecimalValue(ExecuteScalarLong(row.Cells(2).Value.ToString))
                     row.Cells(10).Value = neuerpreis.ToString
                     row.Selected = True
@@ -37,7 +37,7 @@ Partial Module FormDataLoader
                     row.Cells(5).Value = FormatFixedLengthCode(CType(CType(row.Cells(4).Value, Decimal) * (1 + CType(row.Cells(8).Value, Decimal) / 100), String), 6, 2)
                 Next
             Else
-                For Each row As DataGridViewRow In zeefaktur.agkposgrid.Rows
+                For Each row As DataGridViewRow In ContractForm.PositionGrid.Rows
                     row.Cells(10).Value = "1"
                     row.Selected = True
                     row.Selected = False
@@ -62,19 +62,19 @@ Partial Module FormDataLoader
         Try
             Dim conn As New SqlConnection
             Dim conmsb As New SqlConnectionStringBuilder
-            conmsb.DataSource = zeefaktur.DatabaseServer
-            conmsb.InitialCatalog = zeefaktur.DatabaseName
+            conmsb.DataSource = ContractForm.ServerName
+            conmsb.InitialCatalog = ContractForm.DatabaseName
             conmsb.IntegratedSecurity = False
-            conmsb.UserID = zeefaktur.DatabaseUser
-            conmsb.Password = zeefaktur.DatabasePassword
+            conmsb.UserID = ContractForm.UserName
+            conmsb.Password = ContractForm.Password
             conn.ConnectionString = conmsb.ConnectionString
             conn.Open()
             Dim where As String = ""
 
-            If zeefaktur.diagsrvertraegecb.CheckState = CheckState.Checked Then
+            If ContractForm.diagsrvertraegecb.CheckState = CheckState.Checked Then
                 where = " and vertrag >0"
             End If
-            If zeefaktur.diagsrvertraegecb.CheckState = CheckState.Unchecked Then
+            If ContractForm.diagsrvertraegecb.CheckState = CheckState.Unchecked Then
                 where = " and vertrag=0"
             End If
             Dim summebefehl As New SqlCommand("""and datum >'" & datum.ToString.Substring(0, 10) & "' and datum<'" & datum2.AddDays(1).ToString.Substring(0, 10) & "'" & where, conn)
@@ -100,27 +100,27 @@ Partial Module FormDataLoader
             Dim conn As New SqlConnection
             Dim conmsb As New SqlConnectionStringBuilder
             Dim datum As Date
-            conmsb.DataSource = zeefaktur.DatabaseServer
-            conmsb.InitialCatalog = zeefaktur.DatabaseName
+            conmsb.DataSource = ContractForm.ServerName
+            conmsb.InitialCatalog = ContractForm.DatabaseName
             conmsb.IntegratedSecurity = False
-            conmsb.UserID = zeefaktur.DatabaseUser
-            conmsb.Password = zeefaktur.DatabasePassword
+            conmsb.UserID = ContractForm.UserName
+            conmsb.Password = ContractForm.Password
             conn.ConnectionString = conmsb.ConnectionString
             conn.Open()
-            zeefaktur.festsetzen = False
+            ContractForm.AutoRefresh = False
             Dim befehlerzeugteauftrangh As New SqlCommand("select Datum from Aufträge where ID = " & auftragsnummer.ToString, conn)
             datum = befehlerzeugteauftrangh.ExecuteScalar
-            If datum.Date > zeefaktur.agkbispicker.Value.Date Or datum.Date < zeefaktur.agkvonpicker.Value.Date Then
-                zeefaktur.agkbispicker.Value = CDate("31.12." & datum.Year.ToString)
-                zeefaktur.agkvonpicker.Value = CDate("01.1." & datum.Year.ToString)
+            If datum.Date > ContractForm.agkbispicker.Value.Date Or datum.Date < ContractForm.agkvonpicker.Value.Date Then
+                ContractForm.agkbispicker.Value = CDate("31.12." & datum.Year.ToString)
+                ContractForm.agkvonpicker.Value = CDate("01.1." & datum.Year.ToString)
             End If
 
-            zeefaktur.agkauftragerzeugtcb.CheckState = CheckState.Indeterminate
-            zeefaktur.agklieferscheinerzeugtcb.CheckState = CheckState.Indeterminate
-            zeefaktur.agkrechnungerzeugtcb.CheckState = CheckState.Indeterminate
-            zeefaktur.festsetzen = False
+            ContractForm.OrderCreatedCheckBox.CheckState = CheckState.Indeterminate
+            ContractForm.DeliveryNoteCreatedCheckBox.CheckState = CheckState.Indeterminate
+            ContractForm.InvoiceCreatedCheckBox.CheckState = CheckState.Indeterminate
+            ContractForm.AutoRefresh = False
             LoadInvoices()
-            For Each row As DataGridViewRow In zeefaktur.agkgrid.Rows
+            For Each row As DataGridViewRow In ContractForm.agkgrid.Rows
 
                 If CLng(row.Cells(0).Value) = auftragsnummer Then
                     row.Selected = True
@@ -142,27 +142,27 @@ Partial Module FormDataLoader
             Dim conn As New SqlConnection
             Dim conmsb As New SqlConnectionStringBuilder
             Dim datum As Date
-            conmsb.DataSource = zeefaktur.DatabaseServer
-            conmsb.InitialCatalog = zeefaktur.DatabaseName
+            conmsb.DataSource = ContractForm.ServerName
+            conmsb.InitialCatalog = ContractForm.DatabaseName
             conmsb.IntegratedSecurity = False
-            conmsb.UserID = zeefaktur.DatabaseUser
-            conmsb.Password = zeefaktur.DatabasePassword
+            conmsb.UserID = ContractForm.UserName
+            conmsb.Password = ContractForm.Password
             conn.ConnectionString = conmsb.ConnectionString
             conn.Open()
-            zeefaktur.festsetzen = False
+            ContractForm.AutoRefresh = False
             Dim befehlerzeugteauftrangh As New SqlCommand("select Datum from Aufträge where ID = " & auftragsnummer.ToString, conn)
             datum = befehlerzeugteauftrangh.ExecuteScalar
-            If datum.Date > zeefaktur.abbispicker.Value.Date Or datum.Date < zeefaktur.abvonpicker.Value.Date Then
-                zeefaktur.abbispicker.Value = CDate("31.12." & datum.Year.ToString)
-                zeefaktur.abvonpicker.Value = CDate("01.1." & datum.Year.ToString)
+            If datum.Date > ContractForm.abbispicker.Value.Date Or datum.Date < ContractForm.abvonpicker.Value.Date Then
+                ContractForm.abbispicker.Value = CDate("31.12." & datum.Year.ToString)
+                ContractForm.abvonpicker.Value = CDate("01.1." & datum.Year.ToString)
             End If
 
-            zeefaktur.ablserzeugtcb.CheckState = CheckState.Indeterminate
-            zeefaktur.abrgerzeugtcb.CheckState = CheckState.Indeterminate
-            zeefaktur.abegalradio.Checked = True
-            zeefaktur.festsetzen = False
+            ContractForm.DeliveryCreatedCheckBox.CheckState = CheckState.Indeterminate
+            ContractForm.DocumentCreatedCheckBox.CheckState = CheckState.Indeterminate
+            ContractForm.abegalradio.Checked = True
+            ContractForm.AutoRefresh = False
             LoadOrderGrid()
-            For Each row As DataGridViewRow In zeefaktur.auftragsgrid.Rows
+            For Each row As DataGridViewRow In ContractForm.auftragsgrid.Rows
 
                 If CLng(row.Cells(0).Value) = auftragsnummer Then
                     row.Selected = True
@@ -180,15 +180,15 @@ Partial Module FormDataLoader
 #Region "gehe zu ausgewähltem auftrag reiter vertrag"
 
     Sub SelectContractRows(ByVal auftrno As Long)
-        If IsFeatureBitSet(zeefaktur.freigeschaltetemodule, 2) Then
+        If IsFeatureBitSet(ContractForm.AccessRights, 2) Then
             Try
                 Dim conn As New SqlConnection
                 Dim conmsb As New SqlConnectionStringBuilder
-                conmsb.DataSource = zeefaktur.DatabaseServer
-                conmsb.InitialCatalog = zeefaktur.DatabaseName
+                conmsb.DataSource = ContractForm.ServerName
+                conmsb.InitialCatalog = ContractForm.DatabaseName
                 conmsb.IntegratedSecurity = False
-                conmsb.UserID = zeefaktur.DatabaseUser
-                conmsb.Password = zeefaktur.DatabasePassword
+                conmsb.UserID = ContractForm.UserName
+                conmsb.Password = ContractForm.Password
                 conn.ConnectionString = conmsb.ConnectionString
                 conn.Open()
 
@@ -196,31 +196,31 @@ Partial Module FormDataLoader
 
                 Dim kundenid As Long = FindNumberByKey(ExecuteStringQuery(CInt(summebefehl.ExecuteScalar)))
                 If kundenid = -1 Then
-                    zeefaktur.kundegeladen = False
+                    ContractForm.kundegeladen = False
                     SaveInvoiceRecord()
                     kundenid = FindNumberByKey(ExecuteStringQuery(CInt(summebefehl.ExecuteScalar)))
                 End If
-                zeefaktur.kundenpanel.Visible = True
-                If zeefaktur.kdvertraegepage.Visible = True Then
-                    zeefaktur.KryptonNavigator1.SelectedPage = zeefaktur.kdvertraegepage
+                ContractForm.kundenpanel.Visible = True
+                If ContractForm.kdvertraegepage.Visible = True Then
+                    ContractForm.KryptonNavigator1.SelectedPage = ContractForm.kdvertraegepage
                 End If
 
 
-                zeefaktur.verlagspanel.ValuesSecondary.Heading = "Verträge"
-                zeefaktur.kundenpanel.ValuesPrimary.Heading = "Kunde"
+                ContractForm.verlagspanel.ValuesSecondary.Heading = "Verträge"
+                ContractForm.kundenpanel.ValuesPrimary.Heading = "Kunde"
                 LoadFormLists()
-                zeefaktur.aktuellekundenid = CInt(kundenid)
-                ShowCustomerInvoices(zeefaktur.aktuellekundenid)
+                ContractForm.PositionId = CInt(kundenid)
+                ShowCustomerInvoices(ContractForm.PositionId)
 
 
                 conn.Close()
-                If zeefaktur.kdvertraegepage.Visible = True Then
-                    zeefaktur.KryptonNavigator1.SelectedPage = zeefaktur.kdvertraegepage
+                If ContractForm.kdvertraegepage.Visible = True Then
+                    ContractForm.KryptonNavigator1.SelectedPage = ContractForm.kdvertraegepage
                 End If
-                For Each row As DataGridViewRow In zeefaktur.vertragsgrid.Rows
+                For Each row As DataGridViewRow In ContractForm.vertragsgrid.Rows
                     row.Selected = False
                 Next
-                For Each row As DataGridViewRow In zeefaktur.vertragsgrid.Rows
+                For Each row As DataGridViewRow In ContractForm.vertragsgrid.Rows
                     Dim idwert As Long = CLng(row.Cells(2).Value)
                     If idwert = auftrno Then
                         row.Selected = True

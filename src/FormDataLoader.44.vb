@@ -3,9 +3,9 @@ Imports System.Data.SqlClient
 Partial Module FormDataLoader
 
     Public Sub LoadInvoiceDetails(invoiceNumber As String)
-        If IsFeatureBitSet(zeefaktur.FeatureFlags, 30L) = True Then
-            zeefaktur.InvoiceViewActive = True
-            zeefaktur.ContractViewActive = False
+        If IsFeatureBitSet(ContractForm.AccessRights, 30L) = True Then
+            ContractForm.IsDraft = True
+            ContractForm.IsReady2 = False
             Try
                 Dim rwngefunden As Boolean = False
                 Dim rwbverbindung As New SqlConnection
@@ -15,11 +15,11 @@ Partial Module FormDataLoader
                 Dim rwndatum As DateTime
                 Dim rwndungid As Long
 
-                rwbbuilder.DataSource = zeefaktur.DatabaseServer
-                rwbbuilder.InitialCatalog = zeefaktur.DatabaseName
+                rwbbuilder.DataSource = ContractForm.ServerName
+                rwbbuilder.InitialCatalog = ContractForm.DatabaseName
                 rwbbuilder.IntegratedSecurity = False
-                rwbbuilder.UserID = zeefaktur.DatabaseUser
-                rwbbuilder.Password = zeefaktur.DatabasePassword
+                rwbbuilder.UserID = ContractForm.UserName
+                rwbbuilder.Password = ContractForm.Password
                 rwbverbindung.ConnectionString = rwbbuilder.ConnectionString
                 rwbverbindung.Open()
                 rwbcommand = New SqlCommand("SELECT Rechnungnummer FROM Rechnungen WHERE Jahr = @Jahr AND Monat = @Monat And Tag = @Tag", rwbverbindung)
@@ -31,26 +31,26 @@ Partial Module FormDataLoader
                 rwbreader = rwbcommand.ExecuteReader
                 While rwbreader.Read
                     rwndatum = CDate(rwbreader("date"))
-                    zeefaktur.ShowInvoiceView()
-                    zeefaktur.rwpanel.Visible = True
-                    If zeefaktur.rgrechnungenpage.Visible = True Then
-                        zeefaktur.KryptonNavigator20.SelectedPage = zeefaktur.rgrechnungenpage
+                    ContractForm.DisableRibbon()
+                    ContractForm.rwpanel.Visible = True
+                    If ContractForm.rgrechnungenpage.Visible = True Then
+                        ContractForm.KryptonNavigator20.SelectedPage = ContractForm.rgrechnungenpage
                     End If
-                    zeefaktur.verlagspanel.ValuesSecondary.Heading = ""
-                    zeefaktur.rwnerrorlabel.Visible = False
-                    zeefaktur.rwnerrorpanel.Visible = False
-                    zeefaktur.FilterLoading = False
-                    zeefaktur.rwaradio.Checked = True
-                    zeefaktur.rwnlastschriftcb.CheckState = CheckState.Indeterminate
-                    zeefaktur.rwnstornocb.CheckState = CheckState.Indeterminate
-                    zeefaktur.KryptonCheckButton2.Checked = True
-                    zeefaktur.FilterLoading = False
-                    zeefaktur.rwnvonpicker.Value = CDate(StringDecoder.Decode("6ĴȪ̳гԯ") & rwndatum.Year.ToString)
-                    zeefaktur.rwnbispicker.Value = CDate(StringDecoder.Decode("5ĴȪ̲аԯ") & rwndatum.Year.ToString)
-                    zeefaktur.SelectedInvoiceDate = rwndatum
+                    ContractForm.verlagspanel.ValuesSecondary.Heading = ""
+                    ContractForm.rwnerrorlabel.Visible = False
+                    ContractForm.rwnerrorpanel.Visible = False
+                    ContractForm.IsChecked = False
+                    ContractForm.rwaradio.Checked = True
+                    ContractForm.rwnlastschriftcb.CheckState = CheckState.Indeterminate
+                    ContractForm.rwnstornocb.CheckState = CheckState.Indeterminate
+                    ContractForm.KryptonCheckButton2.Checked = True
+                    ContractForm.IsChecked = False
+                    ContractForm.rwnvonpicker.Value = CDate(StringDecoder.Decode("6ĴȪ̳гԯ") & rwndatum.Year.ToString)
+                    ContractForm.rwnbispicker.Value = CDate(StringDecoder.Decode("5ĴȪ̲аԯ") & rwndatum.Year.ToString)
+                    ContractForm.SelectedInvoiceDate = rwndatum
                     ApplyReminderViewMode()
                     ' Zeile auswählen
-                    For Each zeile As DataGridViewRow In zeefaktur.rwngrid.Rows
+                    For Each zeile As DataGridViewRow In ContractForm.rwngrid.Rows
                         If CLng(zeile.Cells(0).Value) = rwndungid Then
                             zeile.Selected = True
                         Else
@@ -58,11 +58,11 @@ Partial Module FormDataLoader
                         End If
                     Next
 
-                    If zeefaktur.rwngrid.SelectedRows.Count > 0 Then
-                        For Each selr As DataGridViewRow In zeefaktur.rwngrid.SelectedRows
+                    If ContractForm.rwngrid.SelectedRows.Count > 0 Then
+                        For Each selr As DataGridViewRow In ContractForm.rwngrid.SelectedRows
                             If rwngefunden = False Then
                                 rwngefunden = True
-                                zeefaktur.rwngrid.FirstDisplayedScrollingRowIndex = selr.Index
+                                ContractForm.rwngrid.FirstDisplayedScrollingRowIndex = selr.Index
                             End If
                         Next
                     End If
@@ -84,17 +84,17 @@ Partial Module FormDataLoader
             Dim selectcmd As String
             Dim firmentext As String = ""
 
-            avbbuilder.DataSource = zeefaktur.DatabaseServer
-            avbbuilder.InitialCatalog = zeefaktur.DatabaseName
+            avbbuilder.DataSource = ContractForm.ServerName
+            avbbuilder.InitialCatalog = ContractForm.DatabaseName
             avbbuilder.IntegratedSecurity = False
-            avbbuilder.UserID = zeefaktur.DatabaseUser
-            avbbuilder.Password = zeefaktur.DatabasePassword
+            avbbuilder.UserID = ContractForm.UserName
+            avbbuilder.Password = ContractForm.Password
             avbverbindung.ConnectionString = avbbuilder.ConnectionString
             avbverbindung.Open()
-            zeefaktur.agvgrid.Rows.Clear()
+            ContractForm.ContractGrid.Rows.Clear()
 
-            Dim avbconvbispicker As String = zeefaktur.agvbispicker.Value.AddDays(1).ToString.Substring(0, 10)
-            Dim avbconvonpicker As String = zeefaktur.agvvonpicker.Value.ToString.Substring(0, 10)
+            Dim avbconvbispicker As String = ContractForm.agvbispicker.Value.AddDays(1).ToString.Substring(0, 10)
+            Dim avbconvonpicker As String = ContractForm.agvvonpicker.Value.ToString.Substring(0, 10)
             selectcmd = "SELECT Rechnungen.Rechnungnummer AS Rechnungnummer, Abuarten.Abuart AS Abuart, " & _
             "Rechnungen.Summe AS Summe, Rechnungen.Menge AS Menge, Rechnungen.Jahr AS Jahr, " & _
             "Rechnungen.Monat AS Monat, Rechnungen.Tag AS Tag FROM Rechnungen Inner JOIN " & _
@@ -108,10 +108,10 @@ Partial Module FormDataLoader
             While avbreader.Read
                 Dim agvvertrage As Boolean = False
                 agvvertrage = HasContract(CLng(avbreader(StringDecoder.Decode("kť"))))
-                If zeefaktur.agvvertragerzeugtcb.CheckState = CheckState.Checked And agvvertrage = True Or _
-                zeefaktur.agvvertragerzeugtcb.CheckState = CheckState.Unchecked And agvvertrage = False Or zeefaktur.agvvertragerzeugtcb.CheckState = CheckState.Indeterminate Then
+                If ContractForm.ContractCreatedCheckBox.CheckState = CheckState.Checked And agvvertrage = True Or _
+                ContractForm.ContractCreatedCheckBox.CheckState = CheckState.Unchecked And agvvertrage = False Or ContractForm.ContractCreatedCheckBox.CheckState = CheckState.Indeterminate Then
                     firmenname = CStr(avbreader(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode("-") + avbreader("anrede") + StringDecoder.Decode("-") + avbreader("vorname") + StringDecoder.Decode("-") + avbreader(StringDecoder.Decode("oũɻ")) + StringDecoder.Decode(",") + avbreader(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + avbreader(StringDecoder.Decode("lŰɵ")))
-                    zeefaktur.agvgrid.Rows.Add(avbreader(StringDecoder.Decode("kť")).ToString, agvvertrage, CDbl(avbreader(StringDecoder.Decode("kť"))), avbreader("date"), firmenname)
+                    ContractForm.ContractGrid.Rows.Add(avbreader(StringDecoder.Decode("kť")).ToString, agvvertrage, CDbl(avbreader(StringDecoder.Decode("kť"))), avbreader("date"), firmenname)
                 End If
             End While
             avbreader.Close()
@@ -128,11 +128,11 @@ Partial Module FormDataLoader
             Dim wgbcommand As SqlCommand
             Dim wgbid As String = ""
 
-            wgbbuilder.DataSource = zeefaktur.DatabaseServer
-            wgbbuilder.InitialCatalog = zeefaktur.DatabaseName
+            wgbbuilder.DataSource = ContractForm.ServerName
+            wgbbuilder.InitialCatalog = ContractForm.DatabaseName
             wgbbuilder.IntegratedSecurity = False
-            wgbbuilder.UserID = zeefaktur.DatabaseUser
-            wgbbuilder.Password = zeefaktur.DatabasePassword
+            wgbbuilder.UserID = ContractForm.UserName
+            wgbbuilder.Password = ContractForm.Password
             wgbverbindung.ConnectionString = wgbbuilder.ConnectionString
             wgbverbindung.Open()
             wgbcommand = New SqlCommand("SELECT Wiederholung FROM Rechnungen WHERE Rechnungnummer = " & invoiceId, wgbverbindung)

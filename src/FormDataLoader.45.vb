@@ -4,7 +4,7 @@ Imports App.Resources
 Partial Module FormDataLoader
 
     Public Sub LoadInvoice2(ByVal id As Long)
-        My.Forms.zeefaktur.EventsEnabled = False
+        My.Forms.ContractForm.AutoRefresh = False
         Try
 
             Dim sqlCon As New SqlConnection
@@ -18,15 +18,15 @@ Partial Module FormDataLoader
             Dim agvn As Integer
             Dim imageasnd As Byte()
 
-            sqlConString.DataSource = My.Forms.zeefaktur.DatabaseServer
-            sqlConString.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            sqlConString.DataSource = My.Forms.ContractForm.ServerName
+            sqlConString.InitialCatalog = My.Forms.ContractForm.DatabaseName
             sqlConString.IntegratedSecurity = False
-            sqlConString.UserID = My.Forms.zeefaktur.DatabaseUser
-            sqlConString.Password = My.Forms.zeefaktur.DatabasePassword
+            sqlConString.UserID = My.Forms.ContractForm.UserName
+            sqlConString.Password = My.Forms.ContractForm.Password
             sqlCon.ConnectionString = sqlConString.ConnectionString
             sqlCon.Open()
 
-            str = My.Resources.Language.eClxrX + id.ToString
+            str = App.Resources.Language.eClxrX + id.ToString
 
             sqlCom = New SqlCommand(str, sqlCon)
             myreader = sqlCom.ExecuteReader()
@@ -34,35 +34,35 @@ Partial Module FormDataLoader
 
             While myreader.Read()
 
-                My.Forms.zeefaktur.agvkundennummerlab.Text = myreader(My.Resources.Language.eCmHxrsI)
-                My.Forms.zeefaktur.agvnamelab.Text = myreader(My.Resources.Language.eCKDxdj)
-                My.Forms.zeefaktur.agvvornamelab.Text = myreader(My.Resources.Language.eCXwdnmHd)
-                My.Forms.zeefaktur.agvanschriftlab.Text = myreader(My.Resources.Language.eCrxdt)
-                My.Forms.zeefaktur.agvortlab.Text = myreader(My.Resources.Language.eCGxr) + "," + myreader(My.Resources.Language.eCCkrtdmKsb) + "!" + myreader(My.Resources.Language.eCDldtiidK)
-                My.Forms.zeefaktur.agvdatumpicker.Value = myreader(My.Resources.Language.elxeNXb_)
-                My.Forms.zeefaktur.agvbemerkungentb.Text = myreader(My.Resources.Language.eBbrxseXmcI)
-                My.Forms.zeefaktur.agvtexttb.Text = myreader(My.Resources.Language.exexxnB)
+                My.Forms.ContractForm.agvkundennummerlab.Text = myreader(App.Resources.Language.eCmHxrsI)
+                My.Forms.ContractForm.agvnamelab.Text = myreader(App.Resources.Language.eCKDxdj)
+                My.Forms.ContractForm.FirstNameLabel.Text = myreader(App.Resources.Language.eCXwdnmHd)
+                My.Forms.ContractForm.agvanschriftlab.Text = myreader(App.Resources.Language.eCrxdt)
+                My.Forms.ContractForm.agvortlab.Text = myreader(App.Resources.Language.eCGxr) + "," + myreader(App.Resources.Language.eCCkrtdmKsb) + "!" + myreader(App.Resources.Language.eCDldtiidK)
+                My.Forms.ContractForm.agvdatumpicker.Value = myreader(App.Resources.Language.elxeNXb_)
+                My.Forms.ContractForm.agvbemerkungentb.Text = myreader(App.Resources.Language.eBbrxseXmcI)
+                My.Forms.ContractForm.ContentTextBox.Text = myreader(App.Resources.Language.exexxnB)
 
             End While
 
             myreader.Close()
 
-            str = My.Resources.Language.eClxrs
+            str = App.Resources.Language.eClxrs
 
-            str = str + My.Resources.Language.eCH
+            str = str + App.Resources.Language.eCH
 
-            str = str + My.Resources.Language.eCH
+            str = str + App.Resources.Language.eCH
 
-            str = str + My.Resources.Language.eCGt
+            str = str + App.Resources.Language.eCGt
 
-            str = str + My.Resources.Language.eCukyddrsrI
+            str = str + App.Resources.Language.eCukyddrsrI
 
-            str = str + My.Resources.Language.eCusxr
+            str = str + App.Resources.Language.eCusxr
 
-            str = str + My.Resources.Language.elxxcX
+            str = str + App.Resources.Language.elxxcX
 
-            str = str + My.Resources.Language.eCH
-            str = str + (My.Resources.Language.eC + My.Forms.zeefaktur.agvgrid.SelectedCells(0).Value)
+            str = str + App.Resources.Language.eCH
+            str = str + (App.Resources.Language.eC + My.Forms.ContractForm.ContractGrid.SelectedCells(0).Value)
 
             sqlCom = New SqlCommand(str, sqlCon)
             myreader = sqlCom.ExecuteReader()
@@ -70,143 +70,143 @@ Partial Module FormDataLoader
             While myreader.Read()
 
 
-                My.Forms.zeefaktur.agvartikelgruppecombo.SelectedItem = myreader(My.Resources.Language.eBDHxIxMnsrI)
-                My.Forms.zeefaktur.agvartikelcombo.SelectedItem = myreader(My.Resources.Language.esI)
-                My.Forms.zeefaktur.agvnametb.Text = myreader(My.Resources.Language.exbcrI)
-                My.Forms.zeefaktur.agvbeschreibungtb.Text = myreader(My.Resources.Language.eCMnx)
+                My.Forms.ContractForm.agvartikelgruppecombo.SelectedItem = myreader(App.Resources.Language.eBDHxIxMnsrI)
+                My.Forms.ContractForm.agvartikelcombo.SelectedItem = myreader(App.Resources.Language.esI)
+                My.Forms.ContractForm.NameTextBox2.Text = myreader(App.Resources.Language.exbcrI)
+                My.Forms.ContractForm.agvbeschreibungtb.Text = myreader(App.Resources.Language.eCMnx)
 
-                My.Forms.zeefaktur.agvlaufzeitgruppecombo.SelectedItem = myreader(My.Resources.Language.elenKxMnsrI)
-                agvn = myreader(My.Resources.Language.eKxNmxd)
+                My.Forms.ContractForm.TermGroupComboBox.SelectedItem = myreader(App.Resources.Language.elenKxMnsrI)
+                agvn = myreader(App.Resources.Language.eKxNmxd)
 
-                My.Forms.zeefaktur.agvbeginnmonatcombo.SelectedIndex = agvn - 1
+                My.Forms.ContractForm.agvbeginnmonatcombo.SelectedIndex = agvn - 1
 
-                My.Forms.zeefaktur.agvbeginnjahrcombo.SelectedItem = CStr(myreader(My.Resources.Language.elcBnkyr))
+                My.Forms.ContractForm.StartYearComboBox.SelectedItem = CStr(myreader(App.Resources.Language.elcBnkyr))
 
-                agvn = myreader(My.Resources.Language.elcBnkyd) - agvn + 1
+                agvn = myreader(App.Resources.Language.elcBnkyd) - agvn + 1
                 If agvn < 1 Then agvn = agvn + 12
-                My.Forms.zeefaktur.agvlaufzeitdauercombo.SelectedIndex = agvn - 1
+                My.Forms.ContractForm.TermDurationComboBox.SelectedIndex = agvn - 1
 
 
-                If myreader(My.Resources.Language.epxcB) = My.Resources.Language.eCYDpKW Then My.Forms.zeefaktur.agvrlcb01.Checked = True Else My.Forms.zeefaktur.agvrlcb01.Checked = False
-                If myreader(My.Resources.Language.epxcd) = My.Resources.Language.eCYDpKW Then My.Forms.zeefaktur.agvrlcb02.Checked = True Else My.Forms.zeefaktur.agvrlcb02.Checked = False
-                If myreader(My.Resources.Language.epxce) = My.Resources.Language.eCYDpKW Then My.Forms.zeefaktur.agvrlcb03.Checked = True Else My.Forms.zeefaktur.agvrlcb03.Checked = False
-                If myreader(My.Resources.Language.epxcf) = My.Resources.Language.eCYDpKW Then My.Forms.zeefaktur.agvrlcb04.Checked = True Else My.Forms.zeefaktur.agvrlcb04.Checked = False
-                If myreader(My.Resources.Language.epxcG) = My.Resources.Language.eCYDpKW Then My.Forms.zeefaktur.agvrlcb05.Checked = True Else My.Forms.zeefaktur.agvrlcb05.Checked = False
-                If myreader(My.Resources.Language.epxcH) = My.Resources.Language.eCYDpKW Then My.Forms.zeefaktur.agvrlcb06.Checked = True Else My.Forms.zeefaktur.agvrlcb06.Checked = False
-                If myreader(My.Resources.Language.epxcS) = My.Resources.Language.eCYDpKW Then My.Forms.zeefaktur.agvrlcb07.Checked = True Else My.Forms.zeefaktur.agvrlcb07.Checked = False
-                If myreader(My.Resources.Language.epxcT) = My.Resources.Language.eCYDpKW Then My.Forms.zeefaktur.agvrlcb08.Checked = True Else My.Forms.zeefaktur.agvrlcb08.Checked = False
-                If myreader(My.Resources.Language.epxd) = My.Resources.Language.eCYDpKW Then My.Forms.zeefaktur.agvrlcb09.Checked = True Else My.Forms.zeefaktur.agvrlcb09.Checked = False
-                If myreader(My.Resources.Language.epxdd) = My.Resources.Language.eCYDpKW Then My.Forms.zeefaktur.agvrlcb10.Checked = True Else My.Forms.zeefaktur.agvrlcb10.Checked = False
-                If myreader(My.Resources.Language.epxde) = My.Resources.Language.eCYDpKW Then My.Forms.zeefaktur.agvrlcb11.Checked = True Else My.Forms.zeefaktur.agvrlcb11.Checked = False
-                If myreader(My.Resources.Language.epxdf) = My.Resources.Language.eCYDpKW Then My.Forms.zeefaktur.agvrlcb12.Checked = True Else My.Forms.zeefaktur.agvrlcb12.Checked = False
+                If myreader(App.Resources.Language.epxcB) = App.Resources.Language.eCYDpKW Then My.Forms.ContractForm.RowCheckBox01.Checked = True Else My.Forms.ContractForm.RowCheckBox01.Checked = False
+                If myreader(App.Resources.Language.epxcd) = App.Resources.Language.eCYDpKW Then My.Forms.ContractForm.RowCheckBox02.Checked = True Else My.Forms.ContractForm.RowCheckBox02.Checked = False
+                If myreader(App.Resources.Language.epxce) = App.Resources.Language.eCYDpKW Then My.Forms.ContractForm.RowCheckBox03.Checked = True Else My.Forms.ContractForm.RowCheckBox03.Checked = False
+                If myreader(App.Resources.Language.epxcf) = App.Resources.Language.eCYDpKW Then My.Forms.ContractForm.RowCheckBox04.Checked = True Else My.Forms.ContractForm.RowCheckBox04.Checked = False
+                If myreader(App.Resources.Language.epxcG) = App.Resources.Language.eCYDpKW Then My.Forms.ContractForm.RowCheckBox05.Checked = True Else My.Forms.ContractForm.RowCheckBox05.Checked = False
+                If myreader(App.Resources.Language.epxcH) = App.Resources.Language.eCYDpKW Then My.Forms.ContractForm.RowCheckBox06.Checked = True Else My.Forms.ContractForm.RowCheckBox06.Checked = False
+                If myreader(App.Resources.Language.epxcS) = App.Resources.Language.eCYDpKW Then My.Forms.ContractForm.RowCheckBox07.Checked = True Else My.Forms.ContractForm.RowCheckBox07.Checked = False
+                If myreader(App.Resources.Language.epxcT) = App.Resources.Language.eCYDpKW Then My.Forms.ContractForm.RowCheckBox08.Checked = True Else My.Forms.ContractForm.RowCheckBox08.Checked = False
+                If myreader(App.Resources.Language.epxd) = App.Resources.Language.eCYDpKW Then My.Forms.ContractForm.RowCheckBox09.Checked = True Else My.Forms.ContractForm.RowCheckBox09.Checked = False
+                If myreader(App.Resources.Language.epxdd) = App.Resources.Language.eCYDpKW Then My.Forms.ContractForm.RowCheckBox10.Checked = True Else My.Forms.ContractForm.RowCheckBox10.Checked = False
+                If myreader(App.Resources.Language.epxde) = App.Resources.Language.eCYDpKW Then My.Forms.ContractForm.RowCheckBox11.Checked = True Else My.Forms.ContractForm.RowCheckBox11.Checked = False
+                If myreader(App.Resources.Language.epxdf) = App.Resources.Language.eCYDpKW Then My.Forms.ContractForm.RowCheckBox12.Checked = True Else My.Forms.ContractForm.RowCheckBox12.Checked = False
 
-                My.Forms.zeefaktur.agvmwstlab.Text = myreader(My.Resources.Language.eiBmx).ToString + My.Resources.Language.egIb
+                My.Forms.ContractForm.VatLabel.Text = myreader(App.Resources.Language.eiBmx).ToString + App.Resources.Language.egIb
 
-                My.Forms.zeefaktur.agvanzahltb.Text = myreader(My.Resources.Language.eCGh).ToString
-                My.Forms.zeefaktur.agvpreistb.Text = myreader(My.Resources.Language.eCur).ToString
-                My.Forms.zeefaktur.agvmrabatttb.Text = FormatFixedLengthCode(myreader(My.Resources.Language.egBCk).ToString, 5, 2)
-                My.Forms.zeefaktur.agvarabatttb.Text = FormatFixedLengthCode(myreader(My.Resources.Language.exK).ToString, 5, 2)
-                My.Forms.zeefaktur.agvsrabatttb.Text = FormatFixedLengthCode(myreader(My.Resources.Language.eSRbX).ToString, 5, 2)
+                My.Forms.ContractForm.QuantityTextBox.Text = myreader(App.Resources.Language.eCGh).ToString
+                My.Forms.ContractForm.agvpreistb.Text = myreader(App.Resources.Language.eCur).ToString
+                My.Forms.ContractForm.DiscountTextBox.Text = FormatFixedLengthCode(myreader(App.Resources.Language.egBCk).ToString, 5, 2)
+                My.Forms.ContractForm.agvarabatttb.Text = FormatFixedLengthCode(myreader(App.Resources.Language.exK).ToString, 5, 2)
+                My.Forms.ContractForm.SRebateTextBox.Text = FormatFixedLengthCode(myreader(App.Resources.Language.eSRbX).ToString, 5, 2)
 
-                My.Forms.zeefaktur.agvversandtb.Text = FormatFixedLengthCode(myreader(My.Resources.Language.eCscdKxb).ToString, 5, 2)
+                My.Forms.ContractForm.ShippingTextBox.Text = FormatFixedLengthCode(myreader(App.Resources.Language.eCscdKxb).ToString, 5, 2)
 
 
-                If IsDBNull(myreader(My.Resources.Language.esFReq)) = False Then
+                If IsDBNull(myreader(App.Resources.Language.esFReq)) = False Then
 
                     Try
 
-                        imageasnd = myreader(My.Resources.Language.esFReq)
-                        My.Forms.zeefaktur.agvartikelpb.Image = BytesToImage(imageasnd)
+                        imageasnd = myreader(App.Resources.Language.esFReq)
+                        My.Forms.ContractForm.agvartikelpb.Image = BytesToImage(imageasnd)
 
                     Catch ex As Exception
-                        My.Forms.zeefaktur.agvartikelpb.Image = Resources2.keinbild
+                        My.Forms.ContractForm.agvartikelpb.Image = Resources2.keinbild
 
                     End Try
 
                 Else
 
-                    My.Forms.zeefaktur.agvartikelpb.Image = Resources2.keinbild
+                    My.Forms.ContractForm.agvartikelpb.Image = Resources2.keinbild
 
                 End If
 
-                My.Forms.zeefaktur.agvrechnungslegungscombo.SelectedIndex = myreader(My.Resources.Language.ecEwtkH) - 1
+                My.Forms.ContractForm.agvrechnungslegungscombo.SelectedIndex = myreader(App.Resources.Language.ecEwtkH) - 1
 
-                If IsDBNull(myreader(My.Resources.Language.eCtxwi_)) = False Then My.Forms.zeefaktur.agvparametertb1.Text = myreader(My.Resources.Language.eKxWK) 'Wert Parameter1
-                If IsDBNull(myreader(My.Resources.Language.esemcc)) = False Then My.Forms.zeefaktur.agvparametertb2.Text = myreader(My.Resources.Language.edG) 'Wert Parameter2
+                If IsDBNull(myreader(App.Resources.Language.eCtxwi_)) = False Then My.Forms.ContractForm.agvparametertb1.Text = myreader(App.Resources.Language.eKxWK) 'Wert Parameter1
+                If IsDBNull(myreader(App.Resources.Language.esemcc)) = False Then My.Forms.ContractForm.agvparametertb2.Text = myreader(App.Resources.Language.edG) 'Wert Parameter2
 
 
-                If myreader(My.Resources.Language.ePxkqcm) = My.Resources.Language.eCYDpKW Then
-                    My.Forms.zeefaktur.agvlsradio.Checked = True
-                    If myreader(My.Resources.Language.exkBH) = My.Resources.Language.eCYDpKW Then My.Forms.zeefaktur.agvrgbeilscb.Checked = True Else My.Forms.zeefaktur.agvrgbeilscb.Checked = False
+                If myreader(App.Resources.Language.ePxkqcm) = App.Resources.Language.eCYDpKW Then
+                    My.Forms.ContractForm.DeliveryNoteRadioButton.Checked = True
+                    If myreader(App.Resources.Language.exkBH) = App.Resources.Language.eCYDpKW Then My.Forms.ContractForm.EnclosureCheckBox.Checked = True Else My.Forms.ContractForm.EnclosureCheckBox.Checked = False
                 Else
-                    My.Forms.zeefaktur.agvrgradio.Checked = True
+                    My.Forms.ContractForm.agvrgradio.Checked = True
                 End If
 
-                If myreader(My.Resources.Language.exkLwtkks) = My.Resources.Language.eCYDpKW Then My.Forms.zeefaktur.agvgekuendigtcb.Checked = True Else My.Forms.zeefaktur.agvgekuendigtcb.Checked = False
+                If myreader(App.Resources.Language.exkLwtkks) = App.Resources.Language.eCYDpKW Then My.Forms.ContractForm.CancellationCheckBox.Checked = True Else My.Forms.ContractForm.CancellationCheckBox.Checked = False
 
-                If myreader(My.Resources.Language.exkeXpY) = My.Resources.Language.eCYDpKW Then
-                    My.Forms.zeefaktur.agvnettolab1.Text = ""
-                    My.Forms.zeefaktur.agvnettolab2.Text = ""
-                    My.Forms.zeefaktur.agvnettolab3.Text = ""
-                    My.Forms.zeefaktur.agvnettolab4.Text = ""
+                If myreader(App.Resources.Language.exkeXpY) = App.Resources.Language.eCYDpKW Then
+                    My.Forms.ContractForm.agvnettolab1.Text = ""
+                    My.Forms.ContractForm.agvnettolab2.Text = ""
+                    My.Forms.ContractForm.agvnettolab3.Text = ""
+                    My.Forms.ContractForm.agvnettolab4.Text = ""
 
                 Else
-                    My.Forms.zeefaktur.agvnettolab1.Text = ""
-                    My.Forms.zeefaktur.agvnettolab2.Text = ""
-                    My.Forms.zeefaktur.agvnettolab3.Text = ""
-                    My.Forms.zeefaktur.agvnettolab4.Text = ""
+                    My.Forms.ContractForm.agvnettolab1.Text = ""
+                    My.Forms.ContractForm.agvnettolab2.Text = ""
+                    My.Forms.ContractForm.agvnettolab3.Text = ""
+                    My.Forms.ContractForm.agvnettolab4.Text = ""
 
                 End If
 
-                If My.Forms.zeefaktur.ProgramMode = 1 Then
+                If My.Forms.ContractForm.ContractMode = 1 Then
 
-                    Select Case myreader(My.Resources.Language.ecme) 'Kuendigung
-                        Case My.Resources.Language.eCmKWO, My.Resources.Language.eCmKWP
+                    Select Case myreader(App.Resources.Language.ecme) 'Kuendigung
+                        Case App.Resources.Language.eCmKWO, App.Resources.Language.eCmKWP
 
-                            My.Forms.zeefaktur.agvparameterlab1.Visible = True
-                            My.Forms.zeefaktur.agvparameterlab2.Visible = True
-                            My.Forms.zeefaktur.agvparameterlab3.Visible = True
-                            My.Forms.zeefaktur.agvparameterpb.Visible = True
-                            My.Forms.zeefaktur.agvparametertb1.Visible = True
-                            My.Forms.zeefaktur.agvparametertb2.Visible = True
+                            My.Forms.ContractForm.agvparameterlab1.Visible = True
+                            My.Forms.ContractForm.agvparameterlab2.Visible = True
+                            My.Forms.ContractForm.agvparameterlab3.Visible = True
+                            My.Forms.ContractForm.agvparameterpb.Visible = True
+                            My.Forms.ContractForm.agvparametertb1.Visible = True
+                            My.Forms.ContractForm.agvparametertb2.Visible = True
                         Case Else
 
-                            My.Forms.zeefaktur.agvparameterlab1.Visible = False
-                            My.Forms.zeefaktur.agvparameterlab2.Visible = False
-                            My.Forms.zeefaktur.agvparameterlab3.Visible = False
-                            My.Forms.zeefaktur.agvparameterpb.Visible = False
-                            My.Forms.zeefaktur.agvparametertb1.Visible = False
-                            My.Forms.zeefaktur.agvparametertb2.Visible = False
+                            My.Forms.ContractForm.agvparameterlab1.Visible = False
+                            My.Forms.ContractForm.agvparameterlab2.Visible = False
+                            My.Forms.ContractForm.agvparameterlab3.Visible = False
+                            My.Forms.ContractForm.agvparameterpb.Visible = False
+                            My.Forms.ContractForm.agvparametertb1.Visible = False
+                            My.Forms.ContractForm.agvparametertb2.Visible = False
 
                     End Select
                 Else
 
-                    My.Forms.zeefaktur.agvparameterlab1.Visible = False
-                    My.Forms.zeefaktur.agvparameterlab2.Visible = False
-                    My.Forms.zeefaktur.agvparameterlab3.Visible = False
-                    My.Forms.zeefaktur.agvparameterpb.Visible = False
-                    My.Forms.zeefaktur.agvparametertb1.Visible = False
-                    My.Forms.zeefaktur.agvparametertb2.Visible = False
+                    My.Forms.ContractForm.agvparameterlab1.Visible = False
+                    My.Forms.ContractForm.agvparameterlab2.Visible = False
+                    My.Forms.ContractForm.agvparameterlab3.Visible = False
+                    My.Forms.ContractForm.agvparameterpb.Visible = False
+                    My.Forms.ContractForm.agvparametertb1.Visible = False
+                    My.Forms.ContractForm.agvparametertb2.Visible = False
 
                 End If
 
-                If CInt(myreader(My.Resources.Language.euKCxmkI)) = 0 Then
-                    My.Forms.zeefaktur.agvskontocb.Checked = False
-                    My.Forms.zeefaktur.agvskontolab.Visible = False
-                    My.Forms.zeefaktur.agvskontotb.Visible = False
-                    My.Forms.zeefaktur.agvskontotb.Text = My.Resources.Language.eCIBwfCgM
+                If CInt(myreader(App.Resources.Language.euKCxmkI)) = 0 Then
+                    My.Forms.ContractForm.AccountCheckBox.Checked = False
+                    My.Forms.ContractForm.agvskontolab.Visible = False
+                    My.Forms.ContractForm.AccountTextBox2.Visible = False
+                    My.Forms.ContractForm.AccountTextBox2.Text = App.Resources.Language.eCIBwfCgM
                 Else
-                    My.Forms.zeefaktur.agvskontocb.Checked = True
-                    My.Forms.zeefaktur.agvskontolab.Visible = True
-                    My.Forms.zeefaktur.agvskontotb.Visible = True
-                    My.Forms.zeefaktur.agvskontotb.Text = myreader(My.Resources.Language.evmkdd)
+                    My.Forms.ContractForm.AccountCheckBox.Checked = True
+                    My.Forms.ContractForm.agvskontolab.Visible = True
+                    My.Forms.ContractForm.AccountTextBox2.Visible = True
+                    My.Forms.ContractForm.AccountTextBox2.Text = myreader(App.Resources.Language.evmkdd)
                 End If
 
 
-                If myreader(My.Resources.Language.exkW) = My.Resources.Language.eCYDpKW Then
-                    My.Forms.zeefaktur.agvlieferscheincb.Checked = True
+                If myreader(App.Resources.Language.exkW) = App.Resources.Language.eCYDpKW Then
+                    My.Forms.ContractForm.agvlieferscheincb.Checked = True
                 Else
-                    My.Forms.zeefaktur.agvlieferscheincb.Checked = False
+                    My.Forms.ContractForm.agvlieferscheincb.Checked = False
                 End If
 
             End While
@@ -220,7 +220,7 @@ Partial Module FormDataLoader
             ReportError(ex)
         End Try
 
-        My.Forms.zeefaktur.EventsEnabled = True
+        My.Forms.ContractForm.AutoRefresh = True
 
     End Sub
 

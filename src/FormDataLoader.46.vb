@@ -19,11 +19,11 @@ Partial Module FormDataLoader
             Dim SqlConBld As New SqlConnectionStringBuilder
 
             ' Verbindungsaufbau und öffnen
-            SqlConBld.DataSource = zeefaktur.DatabaseServer
-            SqlConBld.InitialCatalog = zeefaktur.DatabaseName
+            SqlConBld.DataSource = ContractForm.ServerName
+            SqlConBld.InitialCatalog = ContractForm.DatabaseName
             SqlConBld.IntegratedSecurity = False
-            SqlConBld.UserID = zeefaktur.DatabaseUser
-            SqlConBld.Password = zeefaktur.DatabasePassword
+            SqlConBld.UserID = ContractForm.UserName
+            SqlConBld.Password = ContractForm.Password
             SqlCon.ConnectionString = SqlConBld.ConnectionString
             SqlCon.Open()
 
@@ -34,11 +34,11 @@ Partial Module FormDataLoader
             SqlReader = SqlCommand.ExecuteReader
             Do While SqlReader.Read
                 ' Kundentext oder Kundenzeile anzeigen
-                zeefaktur.agvkundennummerlab.Text = SqlReader("Bezeichnung")
-                zeefaktur.agvnamelab.Text = SqlReader("Kundennummer")
-                zeefaktur.agvvornamelab.Text = SqlReader("Nachname")
-                zeefaktur.agvanschriftlab.Text = SqlReader("Vorname")
-                zeefaktur.agvortlab.Text = SqlReader("Anschrift") + "," + SqlReader("Postleitzahl") + "!" + SqlReader("Ort")
+                ContractForm.agvkundennummerlab.Text = SqlReader("Bezeichnung")
+                ContractForm.agvnamelab.Text = SqlReader("Kundennummer")
+                ContractForm.FirstNameLabel.Text = SqlReader("Nachname")
+                ContractForm.agvanschriftlab.Text = SqlReader("Vorname")
+                ContractForm.agvortlab.Text = SqlReader("Anschrift") + "," + SqlReader("Postleitzahl") + "!" + SqlReader("Ort")
             Loop
 
             'Close SR
@@ -51,14 +51,14 @@ Partial Module FormDataLoader
             Dim SqlCommandA As New SqlCommand("SELECT * FROM Artikelliste WHERE Bezeichnung = '" & Replace(artikel, "'", "''") & "&", SqlCon)
 
             If SqlCommandA.ExecuteScalar() = "Artikel" Then
-                ZwischensummeRabattSatz = QueryDecimalValue(ExecuteScalarLong(zeefaktur.agvartikelcombo.SelectedItem))
+                ZwischensummeRabattSatz = QueryDecimalValue(ExecuteScalarLong(ContractForm.agvartikelcombo.SelectedItem))
             Else
                 ZwischensummeRabattSatz = 0
             End If
 
             ' Prozentsatz anzeigen
 
-            zeefaktur.agvarabatttb.Text = FormatFixedLengthCode(ZwischensummeRabattSatz.ToString, 3, 2)
+            ContractForm.agvarabatttb.Text = FormatFixedLengthCode(ZwischensummeRabattSatz.ToString, 3, 2)
 
             CalculateInvoice()
 
@@ -77,7 +77,7 @@ Partial Module FormDataLoader
     ''' beim Monatswechsel wird die Laufzeitdauer an die Mindestlaufzeit angepasst
     ''' </summary>
     Public Sub UpdateContractDuration()
-        zeefaktur.IsDurationUpdating = True
+        ContractForm.IsCompressed = True
 
         ' Daten holen
         Dim gesamtLaufzeit As Long = 0
@@ -85,25 +85,25 @@ Partial Module FormDataLoader
 
         Dim boxGeradeMonat(12) As Boolean
 
-        Dim beginnMonat As Long = CInt(zeefaktur.agvbeginnmonatcombo.SelectedItem)
+        Dim beginnMonat As Long = CInt(ContractForm.agvbeginnmonatcombo.SelectedItem)
 
         'reset aller boxen
         For i As Long = 1 To 12 Step 1
             boxGeradeMonat(i) = False
         Next
 
-        If zeefaktur.agvrlcb01.Checked Then boxGeradeMonat(1) = True
-        If zeefaktur.agvrlcb02.Checked Then boxGeradeMonat(2) = True
-        If zeefaktur.agvrlcb03.Checked Then boxGeradeMonat(3) = True
-        If zeefaktur.agvrlcb04.Checked Then boxGeradeMonat(4) = True
-        If zeefaktur.agvrlcb05.Checked Then boxGeradeMonat(5) = True
-        If zeefaktur.agvrlcb06.Checked Then boxGeradeMonat(6) = True
-        If zeefaktur.agvrlcb07.Checked Then boxGeradeMonat(7) = True
-        If zeefaktur.agvrlcb08.Checked Then boxGeradeMonat(8) = True
-        If zeefaktur.agvrlcb09.Checked Then boxGeradeMonat(9) = True
-        If zeefaktur.agvrlcb10.Checked Then boxGeradeMonat(10) = True
-        If zeefaktur.agvrlcb11.Checked Then boxGeradeMonat(11) = True
-        If zeefaktur.agvrlcb12.Checked Then boxGeradeMonat(12) = True
+        If ContractForm.RowCheckBox01.Checked Then boxGeradeMonat(1) = True
+        If ContractForm.RowCheckBox02.Checked Then boxGeradeMonat(2) = True
+        If ContractForm.RowCheckBox03.Checked Then boxGeradeMonat(3) = True
+        If ContractForm.RowCheckBox04.Checked Then boxGeradeMonat(4) = True
+        If ContractForm.RowCheckBox05.Checked Then boxGeradeMonat(5) = True
+        If ContractForm.RowCheckBox06.Checked Then boxGeradeMonat(6) = True
+        If ContractForm.RowCheckBox07.Checked Then boxGeradeMonat(7) = True
+        If ContractForm.RowCheckBox08.Checked Then boxGeradeMonat(8) = True
+        If ContractForm.RowCheckBox09.Checked Then boxGeradeMonat(9) = True
+        If ContractForm.RowCheckBox10.Checked Then boxGeradeMonat(10) = True
+        If ContractForm.RowCheckBox11.Checked Then boxGeradeMonat(11) = True
+        If ContractForm.RowCheckBox12.Checked Then boxGeradeMonat(12) = True
 
         ' dauer nacher und vorher bis Monat gehen und addiren
 
@@ -118,13 +118,13 @@ Partial Module FormDataLoader
         Next
 
         'anpassung des autterm = mindestlaufzeit
-        If zeefaktur.agvlaufzeitdauercombo.SelectedIndex < gesamtLaufzeit - 1 Then
-            zeefaktur.agvlaufzeitdauercombo.SelectedIndex = gesamtLaufzeit - 1
+        If ContractForm.TermDurationComboBox.SelectedIndex < gesamtLaufzeit - 1 Then
+            ContractForm.TermDurationComboBox.SelectedIndex = gesamtLaufzeit - 1
         End If
 
-        zeefaktur.IsDurationUpdating = False
+        ContractForm.IsCompressed = False
 
-        If zeefaktur.IsCalculationEnabled = True Then
+        If ContractForm.AutoRefresh = True Then
             CalculateInvoice()
         End If
     End Sub
@@ -137,7 +137,7 @@ Partial Module FormDataLoader
         Dim SqlCon As SqlConnection
         Dim SqlConBld As SqlConnectionStringBuilder
 
-        If zeefaktur.IsCalculationEnabled = True Then
+        If ContractForm.AutoRefresh = True Then
             Try 'Fehlerabfang starten
 
                 'Rabattsätze 
@@ -149,16 +149,16 @@ Partial Module FormDataLoader
                 SqlConBld = New SqlConnectionStringBuilder
 
                 ' Verbindungsaufbau und öffnen
-                SqlConBld.DataSource = zeefaktur.DatabaseServer
-                SqlConBld.InitialCatalog = zeefaktur.DatabaseName
+                SqlConBld.DataSource = ContractForm.ServerName
+                SqlConBld.InitialCatalog = ContractForm.DatabaseName
                 SqlConBld.IntegratedSecurity = False
-                SqlConBld.UserID = zeefaktur.DatabaseUser
-                SqlConBld.Password = zeefaktur.DatabasePassword
+                SqlConBld.UserID = ContractForm.UserName
+                SqlConBld.Password = ContractForm.Password
                 SqlCon.ConnectionString = SqlConBld.ConnectionString
                 SqlCon.Open()
 
                 ' Artikel suchen und anzeigen:
-                Dim artikel As String = zeefaktur.agvartikelcombo.SelectedItem.ToString
+                Dim artikel As String = ContractForm.agvartikelcombo.SelectedItem.ToString
 
                 SqlCommand = New SqlCommand("SELECT * FROM Artikelliste WHERE Bezeichnung = '" & Replace(artikel, "'", "''") & "&", SqlCon)
 
@@ -169,18 +169,18 @@ Partial Module FormDataLoader
 
                     Dim strahljahr As Long = 0
 
-                    If zeefaktur.agvrlcb01.Checked Then strahljahr += 1
-                    If zeefaktur.agvrlcb02.Checked Then strahljahr += 1
-                    If zeefaktur.agvrlcb03.Checked Then strahljahr += 1
-                    If zeefaktur.agvrlcb04.Checked Then strahljahr += 1
-                    If zeefaktur.agvrlcb05.Checked Then strahljahr += 1
-                    If zeefaktur.agvrlcb06.Checked Then strahljahr += 1
-                    If zeefaktur.agvrlcb07.Checked Then strahljahr += 1
-                    If zeefaktur.agvrlcb08.Checked Then strahljahr += 1
-                    If zeefaktur.agvrlcb09.Checked Then strahljahr += 1
-                    If zeefaktur.agvrlcb10.Checked Then strahljahr += 1
-                    If zeefaktur.agvrlcb11.Checked Then strahljahr += 1
-                    If zeefaktur.agvrlcb12.Checked Then strahljahr += 1
+                    If ContractForm.RowCheckBox01.Checked Then strahljahr += 1
+                    If ContractForm.RowCheckBox02.Checked Then strahljahr += 1
+                    If ContractForm.RowCheckBox03.Checked Then strahljahr += 1
+                    If ContractForm.RowCheckBox04.Checked Then strahljahr += 1
+                    If ContractForm.RowCheckBox05.Checked Then strahljahr += 1
+                    If ContractForm.RowCheckBox06.Checked Then strahljahr += 1
+                    If ContractForm.RowCheckBox07.Checked Then strahljahr += 1
+                    If ContractForm.RowCheckBox08.Checked Then strahljahr += 1
+                    If ContractForm.RowCheckBox09.Checked Then strahljahr += 1
+                    If ContractForm.RowCheckBox10.Checked Then strahljahr += 1
+                    If ContractForm.RowCheckBox11.Checked Then strahljahr += 1
+                    If ContractForm.RowCheckBox12.Checked Then strahljahr += 1
 
 
                     If strahljahr = 2 Or strahljahr = 3 Then rs = "Halbjahresrabatt"
@@ -203,9 +203,9 @@ Partial Module FormDataLoader
 
                     End If
 
-                    If CDec(zeefaktur.agvmrabatttb.Text) <> mmra Then
+                    If CDec(ContractForm.DiscountTextBox.Text) <> mmra Then
 
-                        zeefaktur.agvmrabatttb.Text = FormatFixedLengthCode(mmra, 5, 2)
+                        ContractForm.DiscountTextBox.Text = FormatFixedLengthCode(mmra, 5, 2)
                         CalculateInvoice()
 
                     End If

@@ -4,15 +4,15 @@ Partial Module FormDataLoader
 
         Dim lzusatzinfo As String = StringDecoder.Decode("")
 
-        My.Forms.zeefaktur.agvanzahltb.Text = CInt(My.Forms.zeefaktur.agvparametertb1.Text) * CInt(My.Forms.zeefaktur.agvparametertb2.Text)
+        My.Forms.ContractForm.QuantityTextBox.Text = CInt(My.Forms.ContractForm.agvparametertb1.Text) * CInt(My.Forms.ContractForm.agvparametertb2.Text)
 
-        If CInt(My.Forms.zeefaktur.agvparametertb1.Text) = 1 Then
-            lzusatzinfo = StringDecoder.Decode("") & My.Forms.zeefaktur.agvparametertb2.Text & StringDecoder.Decode("#ůɬ")
+        If CInt(My.Forms.ContractForm.agvparametertb1.Text) = 1 Then
+            lzusatzinfo = StringDecoder.Decode("") & My.Forms.ContractForm.agvparametertb2.Text & StringDecoder.Decode("#ůɬ")
         Else
-            lzusatzinfo = My.Forms.zeefaktur.agvparametertb1.Text & StringDecoder.Decode("") & My.Forms.zeefaktur.agvparametertb2.Text & StringDecoder.Decode("#ůɬ")
+            lzusatzinfo = My.Forms.ContractForm.agvparametertb1.Text & StringDecoder.Decode("") & My.Forms.ContractForm.agvparametertb2.Text & StringDecoder.Decode("#ůɬ")
         End If
 
-        My.Forms.zeefaktur.agvbeschreibungtb.Text = lzusatzinfo
+        My.Forms.ContractForm.agvbeschreibungtb.Text = lzusatzinfo
 
         CalculateInvoice()
 
@@ -23,22 +23,22 @@ Partial Module FormDataLoader
         Dim liter, ln As Long
         Dim lmonat, i As Integer
 
-        ln = CInt(My.Forms.zeefaktur.agvbeginnmonatcombo.SelectedItem)
-        liter = My.Forms.zeefaktur.agvlaufzeitdauercombo.SelectedIndex
+        ln = CInt(My.Forms.ContractForm.agvbeginnmonatcombo.SelectedItem)
+        liter = My.Forms.ContractForm.TermDurationComboBox.SelectedIndex
         lmonat = ln
 
-        My.Forms.zeefaktur.agvrlcb01.Checked = False
-        My.Forms.zeefaktur.agvrlcb02.Checked = False
-        My.Forms.zeefaktur.agvrlcb03.Checked = False
-        My.Forms.zeefaktur.agvrlcb04.Checked = False
-        My.Forms.zeefaktur.agvrlcb05.Checked = False
-        My.Forms.zeefaktur.agvrlcb06.Checked = False
-        My.Forms.zeefaktur.agvrlcb07.Checked = False
-        My.Forms.zeefaktur.agvrlcb08.Checked = False
-        My.Forms.zeefaktur.agvrlcb09.Checked = False
-        My.Forms.zeefaktur.agvrlcb10.Checked = False
-        My.Forms.zeefaktur.agvrlcb11.Checked = False
-        My.Forms.zeefaktur.agvrlcb12.Checked = False
+        My.Forms.ContractForm.RowCheckBox01.Checked = False
+        My.Forms.ContractForm.RowCheckBox02.Checked = False
+        My.Forms.ContractForm.RowCheckBox03.Checked = False
+        My.Forms.ContractForm.RowCheckBox04.Checked = False
+        My.Forms.ContractForm.RowCheckBox05.Checked = False
+        My.Forms.ContractForm.RowCheckBox06.Checked = False
+        My.Forms.ContractForm.RowCheckBox07.Checked = False
+        My.Forms.ContractForm.RowCheckBox08.Checked = False
+        My.Forms.ContractForm.RowCheckBox09.Checked = False
+        My.Forms.ContractForm.RowCheckBox10.Checked = False
+        My.Forms.ContractForm.RowCheckBox11.Checked = False
+        My.Forms.ContractForm.RowCheckBox12.Checked = False
 
         Do While lmonat <= ln + liter
 
@@ -49,51 +49,51 @@ Partial Module FormDataLoader
             End If
 
             If i = 1 Then     'Januar
-                My.Forms.zeefaktur.agvrlcb01.Checked = True
+                My.Forms.ContractForm.RowCheckBox01.Checked = True
             End If
 
             If i = 2 Then     'Februar
-                My.Forms.zeefaktur.agvrlcb02.Checked = True
+                My.Forms.ContractForm.RowCheckBox02.Checked = True
             End If
 
             If i = 3 Then     'Maerz
-                My.Forms.zeefaktur.agvrlcb03.Checked = True
+                My.Forms.ContractForm.RowCheckBox03.Checked = True
             End If
 
             If i = 4 Then     'April
-                My.Forms.zeefaktur.agvrlcb04.Checked = True
+                My.Forms.ContractForm.RowCheckBox04.Checked = True
             End If
 
             If i = 5 Then     'Mai
-                My.Forms.zeefaktur.agvrlcb05.Checked = True
+                My.Forms.ContractForm.RowCheckBox05.Checked = True
             End If
 
             If i = 6 Then     'Juni
-                My.Forms.zeefaktur.agvrlcb06.Checked = True
+                My.Forms.ContractForm.RowCheckBox06.Checked = True
             End If
 
             If i = 7 Then     'Juli
-                My.Forms.zeefaktur.agvrlcb07.Checked = True
+                My.Forms.ContractForm.RowCheckBox07.Checked = True
             End If
 
             If i = 8 Then     'August
-                My.Forms.zeefaktur.agvrlcb08.Checked = True
+                My.Forms.ContractForm.RowCheckBox08.Checked = True
             End If
 
             If i = 9 Then     'September
-                My.Forms.zeefaktur.agvrlcb09.Checked = True
+                My.Forms.ContractForm.RowCheckBox09.Checked = True
             End If
 
             If i = 10 Then     'Oktober
-                My.Forms.zeefaktur.agvrlcb10.Checked = True
+                My.Forms.ContractForm.RowCheckBox10.Checked = True
             End If
 
             If i = 11 Then     'November
-                My.Forms.zeefaktur.agvrlcb11.Checked = True
+                My.Forms.ContractForm.RowCheckBox11.Checked = True
             End If
 
             If i = 12 Then     'Dezember
-                My.Forms.zeefaktur.agvrlcb12.Checked = True
+                My.Forms.ContractForm.RowCheckBox12.Checked = True
             End If
 
             lmonat = lmonat + 1
@@ -115,11 +115,11 @@ Partial Module FormDataLoader
 
             ldbsverbindung = New SqlClient.SqlConnection
             ldbsbuilder = New SqlClient.SqlConnectionStringBuilder
-            ldbsbuilder.DataSource = My.Forms.zeefaktur.DatabaseServer
-            ldbsbuilder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            ldbsbuilder.DataSource = My.Forms.ContractForm.ServerName
+            ldbsbuilder.InitialCatalog = My.Forms.ContractForm.DatabaseName
             ldbsbuilder.IntegratedSecurity = False
-            ldbsbuilder.UserID = My.Forms.zeefaktur.DatabaseUser
-            ldbsbuilder.Password = My.Forms.zeefaktur.DatabasePassword
+            ldbsbuilder.UserID = My.Forms.ContractForm.UserName
+            ldbsbuilder.Password = My.Forms.ContractForm.Password
             ldbsverbindung.ConnectionString = ldbsbuilder.ConnectionString
             ldbsverbindung.Open()
 
@@ -150,12 +150,12 @@ Partial Module FormDataLoader
             ls = ltast.GetValue(StringDecoder.Decode("")).ToString
 
             If ls = StringDecoder.Decode("uűɱ") Then
-                My.Forms.zeefaktur.name_autostart = 1
+                My.Forms.ContractForm.name_autostart = 1
             Else
-                My.Forms.zeefaktur.name_autostart = 0
+                My.Forms.ContractForm.name_autostart = 0
             End If
         Catch ex As Exception
-            My.Forms.zeefaktur.name_autostart = 0
+            My.Forms.ContractForm.name_autostart = 0
         End Try
 
     End Sub
@@ -175,11 +175,11 @@ Partial Module FormDataLoader
 
             lkommand = StringDecoder.Decode("")
 
-            ldbsbuilder.DataSource = My.Forms.zeefaktur.DatabaseServer
-            ldbsbuilder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            ldbsbuilder.DataSource = My.Forms.ContractForm.ServerName
+            ldbsbuilder.InitialCatalog = My.Forms.ContractForm.DatabaseName
             ldbsbuilder.IntegratedSecurity = False
-            ldbsbuilder.UserID = My.Forms.zeefaktur.DatabaseUser
-            ldbsbuilder.Password = My.Forms.zeefaktur.DatabasePassword
+            ldbsbuilder.UserID = My.Forms.ContractForm.UserName
+            ldbsbuilder.Password = My.Forms.ContractForm.Password
             ldbsverbindung.ConnectionString = ldbsbuilder.ConnectionString
             ldbsverbindung.Open()
 
@@ -188,19 +188,19 @@ Partial Module FormDataLoader
 
             lkommand = StringDecoder.Decode("")
 
-            If My.Forms.zeefaktur.diagazm01cb.Checked = True And My.Forms.zeefaktur.diagazm02cb.Checked = True Then
+            If My.Forms.ContractForm.DiagramCheckBox01.Checked = True And My.Forms.ContractForm.DiagramCheckBox02.Checked = True Then
                 lkommand = StringDecoder.Decode("")
             End If
 
-            If My.Forms.zeefaktur.diagazm01cb.Checked = True And My.Forms.zeefaktur.diagazm02cb.Checked = False Then
+            If My.Forms.ContractForm.DiagramCheckBox01.Checked = True And My.Forms.ContractForm.DiagramCheckBox02.Checked = False Then
                 lkommand = StringDecoder.Decode("")
             End If
 
-            If My.Forms.zeefaktur.diagazm02cb.Checked = True And My.Forms.zeefaktur.diagazm01cb.Checked = False Then
+            If My.Forms.ContractForm.DiagramCheckBox02.Checked = True And My.Forms.ContractForm.DiagramCheckBox01.Checked = False Then
                 lkommand = StringDecoder.Decode("")
             End If
 
-            If My.Forms.zeefaktur.diagazm01cb.Checked = False And My.Forms.zeefaktur.diagazm02cb.Checked = False Then
+            If My.Forms.ContractForm.DiagramCheckBox01.Checked = False And My.Forms.ContractForm.DiagramCheckBox02.Checked = False Then
                 lkommand = StringDecoder.Decode("")
             End If
 
@@ -224,9 +224,9 @@ Partial Module FormDataLoader
 
     Public Sub DrawLabelPreview()
 
-        My.Forms.zeefaktur.druvo_etiketten_bgpb.Image = My.Resources.druvo_etiketten
+        My.Forms.ContractForm.druvo_etiketten_bgpb.Image = App.Resources.Resources2.druvo_etiketten
 
-        Dim g As Graphics = Graphics.FromImage(My.Forms.zeefaktur.druvo_etiketten_bgpb.Image)
+        Dim g As Graphics = Graphics.FromImage(My.Forms.ContractForm.druvo_etiketten_bgpb.Image)
         Dim liarial10fett As New System.Drawing.Font(StringDecoder.Decode(""), 10, FontStyle.Bold)
         Dim liarial10normal As New System.Drawing.Font(StringDecoder.Decode(""), 10, FontStyle.Regular)
 
@@ -237,16 +237,16 @@ Partial Module FormDataLoader
         g.DrawString(StringDecoder.Decode("d"), liarial10fett, Brushes.Green, 389, 120)
         g.DrawString(StringDecoder.Decode("g"), liarial10fett, Brushes.Green, 190, 251)
 
-        If My.Forms.zeefaktur.druvo_etiketten_liniecb.Checked = True Then
+        If My.Forms.ContractForm.druvo_etiketten_liniecb.Checked = True Then
             g.DrawLine(Pens.Black, 61, 100, 350, 100)
         End If
 
-        If My.Forms.zeefaktur.druvo_etiketten_absendercb.Checked = True Then
+        If My.Forms.ContractForm.druvo_etiketten_absendercb.Checked = True Then
             g.DrawString(StringDecoder.Decode(""), liarial10fett, Brushes.Black, 59, 78)
             g.DrawString(StringDecoder.Decode(""), liarial10fett, Brushes.Black, 59, 88)
         End If
 
-        My.Forms.zeefaktur.druvo_etiketten_bgpb.Refresh()
+        My.Forms.ContractForm.druvo_etiketten_bgpb.Refresh()
 
     End Sub
 
@@ -260,11 +260,11 @@ Partial Module FormDataLoader
         Try
             ldbsverbindung = New SqlClient.SqlConnection
             ldbsbuilder = New SqlClient.SqlConnectionStringBuilder
-            ldbsbuilder.DataSource = My.Forms.zeefaktur.DatabaseServer
-            ldbsbuilder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            ldbsbuilder.DataSource = My.Forms.ContractForm.ServerName
+            ldbsbuilder.InitialCatalog = My.Forms.ContractForm.DatabaseName
             ldbsbuilder.IntegratedSecurity = False
-            ldbsbuilder.UserID = My.Forms.zeefaktur.DatabaseUser
-            ldbsbuilder.Password = My.Forms.zeefaktur.DatabasePassword
+            ldbsbuilder.UserID = My.Forms.ContractForm.UserName
+            ldbsbuilder.Password = My.Forms.ContractForm.Password
             ldbsverbindung.ConnectionString = ldbsbuilder.ConnectionString
             ldbsverbindung.Open()
 
@@ -273,23 +273,23 @@ Partial Module FormDataLoader
 
             While ldbsezd.Read()
 
-                My.Forms.zeefaktur.druvo_etiketten_tba.Text = CStr(ldbsezd.Item(StringDecoder.Decode("fİ")).ToString)
-                My.Forms.zeefaktur.druvo_etiketten_tbb.Text = CStr(ldbsezd.Item(StringDecoder.Decode("fĳ")).ToString)
-                My.Forms.zeefaktur.druvo_etiketten_tbc.Text = CStr(ldbsezd.Item(StringDecoder.Decode("fĲ")).ToString)
-                My.Forms.zeefaktur.druvo_etiketten_tbd.Text = CStr(ldbsezd.Item(StringDecoder.Decode("fĵ")).ToString)
-                My.Forms.zeefaktur.druvo_etiketten_tbe.Text = CStr(ldbsezd.Item(StringDecoder.Decode("fĴ")).ToString)
-                My.Forms.zeefaktur.druvo_etiketten_tbf.Text = CStr(ldbsezd.Item(StringDecoder.Decode("fķ")).ToString)
+                My.Forms.ContractForm.druvo_etiketten_tba.Text = CStr(ldbsezd.Item(StringDecoder.Decode("fİ")).ToString)
+                My.Forms.ContractForm.druvo_etiketten_tbb.Text = CStr(ldbsezd.Item(StringDecoder.Decode("fĳ")).ToString)
+                My.Forms.ContractForm.druvo_etiketten_tbc.Text = CStr(ldbsezd.Item(StringDecoder.Decode("fĲ")).ToString)
+                My.Forms.ContractForm.druvo_etiketten_tbd.Text = CStr(ldbsezd.Item(StringDecoder.Decode("fĵ")).ToString)
+                My.Forms.ContractForm.druvo_etiketten_tbe.Text = CStr(ldbsezd.Item(StringDecoder.Decode("fĴ")).ToString)
+                My.Forms.ContractForm.druvo_etiketten_tbf.Text = CStr(ldbsezd.Item(StringDecoder.Decode("fķ")).ToString)
 
                 If ldbsezd.Item(StringDecoder.Decode("`İ")) = StringDecoder.Decode("Pűɷͤ") Then
-                    My.Forms.zeefaktur.druvo_etiketten_absendercb.Checked = True
+                    My.Forms.ContractForm.druvo_etiketten_absendercb.Checked = True
                 Else
-                    My.Forms.zeefaktur.druvo_etiketten_absendercb.Checked = False
+                    My.Forms.ContractForm.druvo_etiketten_absendercb.Checked = False
                 End If
 
                 If ldbsezd.Item(StringDecoder.Decode("`ĳ")) = StringDecoder.Decode("Pűɷͤ") Then
-                    My.Forms.zeefaktur.druvo_etiketten_liniecb.Checked = True
+                    My.Forms.ContractForm.druvo_etiketten_liniecb.Checked = True
                 Else
-                    My.Forms.zeefaktur.druvo_etiketten_liniecb.Checked = False
+                    My.Forms.ContractForm.druvo_etiketten_liniecb.Checked = False
                 End If
 
             End While
@@ -303,7 +303,7 @@ Partial Module FormDataLoader
         End Try
 
         DrawLabelPreview()
-        My.Forms.zeefaktur.druvo_etiketten_speicherbutton.Visible = False
+        My.Forms.ContractForm.druvo_etiketten_speicherbutton.Visible = False
 
     End Sub
 
@@ -328,41 +328,41 @@ Partial Module FormDataLoader
 
         lpinsel = New SolidBrush(Color.Green)
 
-        If My.Forms.zeefaktur.dvagkcb1.Checked = True Then
-            lzeichner1.FillRectangle(lpinsel, CInt(26 * lzoomfaktor), CInt(CDec(My.Forms.zeefaktur.dvagktb1.Text) * lzoomfaktor), CInt(60 * lzoomfaktor), CInt(20 * lzoomfaktor))
+        If My.Forms.ContractForm.CheckBoxOne.Checked = True Then
+            lzeichner1.FillRectangle(lpinsel, CInt(26 * lzoomfaktor), CInt(CDec(My.Forms.ContractForm.TextBoxOne.Text) * lzoomfaktor), CInt(60 * lzoomfaktor), CInt(20 * lzoomfaktor))
         End If
-        If My.Forms.zeefaktur.dvagkcb2.Checked = True Then
-            lzeichner1.FillRectangle(lpinsel, CInt(26 * lzoomfaktor), CInt(CDec(My.Forms.zeefaktur.dvagktb2.Text) * lzoomfaktor), CInt(40 * lzoomfaktor), CInt(5 * lzoomfaktor))
+        If My.Forms.ContractForm.CheckBoxTwo.Checked = True Then
+            lzeichner1.FillRectangle(lpinsel, CInt(26 * lzoomfaktor), CInt(CDec(My.Forms.ContractForm.TextBoxTwo.Text) * lzoomfaktor), CInt(40 * lzoomfaktor), CInt(5 * lzoomfaktor))
         End If
-        If My.Forms.zeefaktur.dvagkcb3.Checked = True Then
-            lzeichner1.FillRectangle(lpinsel, CInt(26 * lzoomfaktor), CInt(CDec(My.Forms.zeefaktur.dvagktb3.Text) * lzoomfaktor), CInt(165 * lzoomfaktor), CInt(10 * lzoomfaktor))
+        If My.Forms.ContractForm.CheckBoxThree.Checked = True Then
+            lzeichner1.FillRectangle(lpinsel, CInt(26 * lzoomfaktor), CInt(CDec(My.Forms.ContractForm.TextBoxThree.Text) * lzoomfaktor), CInt(165 * lzoomfaktor), CInt(10 * lzoomfaktor))
         End If
-        If My.Forms.zeefaktur.dvagkcb4.Checked = True Then
-            lzeichner1.FillRectangle(lpinsel, CInt(134 * lzoomfaktor), CInt(CDec(My.Forms.zeefaktur.dvagktb4.Text) * lzoomfaktor), CInt(57 * lzoomfaktor), CInt(2 * lzoomfaktor))
+        If My.Forms.ContractForm.CheckBoxFour.Checked = True Then
+            lzeichner1.FillRectangle(lpinsel, CInt(134 * lzoomfaktor), CInt(CDec(My.Forms.ContractForm.TextBoxFour.Text) * lzoomfaktor), CInt(57 * lzoomfaktor), CInt(2 * lzoomfaktor))
         End If
-        If My.Forms.zeefaktur.dvagkcb5.Checked = True Then
-            lzeichner1.FillRectangle(lpinsel, CInt(134 * lzoomfaktor), CInt(CDec(My.Forms.zeefaktur.dvagktb5.Text) * lzoomfaktor), CInt(57 * lzoomfaktor), CInt(2 * lzoomfaktor))
+        If My.Forms.ContractForm.CheckBoxFive.Checked = True Then
+            lzeichner1.FillRectangle(lpinsel, CInt(134 * lzoomfaktor), CInt(CDec(My.Forms.ContractForm.TextBoxFive.Text) * lzoomfaktor), CInt(57 * lzoomfaktor), CInt(2 * lzoomfaktor))
         End If
-        If My.Forms.zeefaktur.dvagkcb6.Checked = True Then
-            lzeichner1.FillRectangle(lpinsel, CInt(134 * lzoomfaktor), CInt(CDec(My.Forms.zeefaktur.dvagktb6.Text) * lzoomfaktor), CInt(57 * lzoomfaktor), CInt(2 * lzoomfaktor))
-        End If
-
-        lzeichner1.FillRectangle(lpinsel, CInt(26 * lzoomfaktor), CInt(CDec(My.Forms.zeefaktur.dvagktb7.Text) * lzoomfaktor), CInt(165 * lzoomfaktor), CInt((lx1 - CDec(My.Forms.zeefaktur.dvagktb7.Text) - CDec(My.Forms.zeefaktur.dvagktb8.Text)) * lzoomfaktor))
-
-        If My.Forms.zeefaktur.dvagkcb9.Checked = True Then
-            lzeichner2.FillRectangle(lpinsel, CInt(134 * lzoomfaktor), CInt(CDec(My.Forms.zeefaktur.dvagktb9.Text) * lzoomfaktor), CInt(57 * lzoomfaktor), CInt(2 * lzoomfaktor))
-        End If
-        If My.Forms.zeefaktur.dvagkcb10.Checked = True Then
-            lzeichner2.FillRectangle(lpinsel, CInt(134 * lzoomfaktor), CInt(CDec(My.Forms.zeefaktur.dvagktb10.Text) * lzoomfaktor), CInt(57 * lzoomfaktor), CInt(2 * lzoomfaktor))
+        If My.Forms.ContractForm.CheckBoxSix.Checked = True Then
+            lzeichner1.FillRectangle(lpinsel, CInt(134 * lzoomfaktor), CInt(CDec(My.Forms.ContractForm.TextBoxSix.Text) * lzoomfaktor), CInt(57 * lzoomfaktor), CInt(2 * lzoomfaktor))
         End If
 
-        lzeichner2.FillRectangle(lpinsel, CInt(26 * lzoomfaktor), CInt(CDec(My.Forms.zeefaktur.dvagktb11.Text) * lzoomfaktor), CInt(165 * lzoomfaktor), CInt((lx1 - CDec(My.Forms.zeefaktur.dvagktb11.Text) - CDec(My.Forms.zeefaktur.dvagktb12.Text)) * lzoomfaktor))
+        lzeichner1.FillRectangle(lpinsel, CInt(26 * lzoomfaktor), CInt(CDec(My.Forms.ContractForm.TextBoxSeven.Text) * lzoomfaktor), CInt(165 * lzoomfaktor), CInt((lx1 - CDec(My.Forms.ContractForm.TextBoxSeven.Text) - CDec(My.Forms.ContractForm.TextBoxEight.Text)) * lzoomfaktor))
 
-        My.Forms.zeefaktur.dvagks1pb.Image = lbilddaten1
-        My.Forms.zeefaktur.dvagks2pb.Image = lbilddaten2
+        If My.Forms.ContractForm.OptionCheckBox9.Checked = True Then
+            lzeichner2.FillRectangle(lpinsel, CInt(134 * lzoomfaktor), CInt(CDec(My.Forms.ContractForm.InputTextBox9.Text) * lzoomfaktor), CInt(57 * lzoomfaktor), CInt(2 * lzoomfaktor))
+        End If
+        If My.Forms.ContractForm.OptionCheckBox10.Checked = True Then
+            lzeichner2.FillRectangle(lpinsel, CInt(134 * lzoomfaktor), CInt(CDec(My.Forms.ContractForm.InputTextBox10.Text) * lzoomfaktor), CInt(57 * lzoomfaktor), CInt(2 * lzoomfaktor))
+        End If
 
-        My.Forms.zeefaktur.dvagks1pb.Refresh()
-        My.Forms.zeefaktur.dvagks2pb.Refresh()
+        lzeichner2.FillRectangle(lpinsel, CInt(26 * lzoomfaktor), CInt(CDec(My.Forms.ContractForm.InputTextBox11.Text) * lzoomfaktor), CInt(165 * lzoomfaktor), CInt((lx1 - CDec(My.Forms.ContractForm.InputTextBox11.Text) - CDec(My.Forms.ContractForm.InputTextBox12.Text)) * lzoomfaktor))
+
+        My.Forms.ContractForm.dvagks1pb.Image = lbilddaten1
+        My.Forms.ContractForm.dvagks2pb.Image = lbilddaten2
+
+        My.Forms.ContractForm.dvagks1pb.Refresh()
+        My.Forms.ContractForm.dvagks2pb.Refresh()
 
     End Sub
 
@@ -376,11 +376,11 @@ Partial Module FormDataLoader
         Try
             ldbsverbindung = New SqlClient.SqlConnection
             ldbsbuilder = New SqlClient.SqlConnectionStringBuilder
-            ldbsbuilder.DataSource = My.Forms.zeefaktur.DatabaseServer
-            ldbsbuilder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            ldbsbuilder.DataSource = My.Forms.ContractForm.ServerName
+            ldbsbuilder.InitialCatalog = My.Forms.ContractForm.DatabaseName
             ldbsbuilder.IntegratedSecurity = False
-            ldbsbuilder.UserID = My.Forms.zeefaktur.DatabaseUser
-            ldbsbuilder.Password = My.Forms.zeefaktur.DatabasePassword
+            ldbsbuilder.UserID = My.Forms.ContractForm.UserName
+            ldbsbuilder.Password = My.Forms.ContractForm.Password
             ldbsverbindung.ConnectionString = ldbsbuilder.ConnectionString
             ldbsverbindung.Open()
 
@@ -389,65 +389,65 @@ Partial Module FormDataLoader
 
             While ldbsezd.Read()
 
-                My.Forms.zeefaktur.dvagktb1.Text = CStr(ldbsezd.Item(StringDecoder.Decode("fİ")).ToString)
-                My.Forms.zeefaktur.dvagktb2.Text = CStr(ldbsezd.Item(StringDecoder.Decode("fĳ")).ToString)
-                My.Forms.zeefaktur.dvagktb3.Text = CStr(ldbsezd.Item(StringDecoder.Decode("fĲ")).ToString)
-                My.Forms.zeefaktur.dvagktb4.Text = CStr(ldbsezd.Item(StringDecoder.Decode("fĵ")).ToString)
-                My.Forms.zeefaktur.dvagktb5.Text = CStr(ldbsezd.Item(StringDecoder.Decode("fĴ")).ToString)
-                My.Forms.zeefaktur.dvagktb6.Text = CStr(ldbsezd.Item(StringDecoder.Decode("fķ")).ToString)
-                My.Forms.zeefaktur.dvagktb7.Text = CStr(ldbsezd.Item(StringDecoder.Decode("fĶ")).ToString)
-                My.Forms.zeefaktur.dvagktb8.Text = CStr(ldbsezd.Item(StringDecoder.Decode("fĹ")).ToString)
-                My.Forms.zeefaktur.dvagktb9.Text = CStr(ldbsezd.Item(StringDecoder.Decode("fĸ")).ToString)
-                My.Forms.zeefaktur.dvagktb10.Text = CStr(ldbsezd.Item(StringDecoder.Decode("gĳȱ")).ToString)
-                My.Forms.zeefaktur.dvagktb11.Text = CStr(ldbsezd.Item(StringDecoder.Decode("gĳȰ")).ToString)
-                My.Forms.zeefaktur.dvagktb12.Text = CStr(ldbsezd.Item(StringDecoder.Decode("gĳȳ")).ToString)
+                My.Forms.ContractForm.TextBoxOne.Text = CStr(ldbsezd.Item(StringDecoder.Decode("fİ")).ToString)
+                My.Forms.ContractForm.TextBoxTwo.Text = CStr(ldbsezd.Item(StringDecoder.Decode("fĳ")).ToString)
+                My.Forms.ContractForm.TextBoxThree.Text = CStr(ldbsezd.Item(StringDecoder.Decode("fĲ")).ToString)
+                My.Forms.ContractForm.TextBoxFour.Text = CStr(ldbsezd.Item(StringDecoder.Decode("fĵ")).ToString)
+                My.Forms.ContractForm.TextBoxFive.Text = CStr(ldbsezd.Item(StringDecoder.Decode("fĴ")).ToString)
+                My.Forms.ContractForm.TextBoxSix.Text = CStr(ldbsezd.Item(StringDecoder.Decode("fķ")).ToString)
+                My.Forms.ContractForm.TextBoxSeven.Text = CStr(ldbsezd.Item(StringDecoder.Decode("fĶ")).ToString)
+                My.Forms.ContractForm.TextBoxEight.Text = CStr(ldbsezd.Item(StringDecoder.Decode("fĹ")).ToString)
+                My.Forms.ContractForm.InputTextBox9.Text = CStr(ldbsezd.Item(StringDecoder.Decode("fĸ")).ToString)
+                My.Forms.ContractForm.InputTextBox10.Text = CStr(ldbsezd.Item(StringDecoder.Decode("gĳȱ")).ToString)
+                My.Forms.ContractForm.InputTextBox11.Text = CStr(ldbsezd.Item(StringDecoder.Decode("gĳȰ")).ToString)
+                My.Forms.ContractForm.InputTextBox12.Text = CStr(ldbsezd.Item(StringDecoder.Decode("gĳȳ")).ToString)
 
                 If ldbsezd.Item(StringDecoder.Decode("`İ")) = StringDecoder.Decode("Pűɷͤ") Then
-                    My.Forms.zeefaktur.dvagkcb1.Checked = True
+                    My.Forms.ContractForm.CheckBoxOne.Checked = True
                 Else
-                    My.Forms.zeefaktur.dvagkcb1.Checked = False
+                    My.Forms.ContractForm.CheckBoxOne.Checked = False
                 End If
 
                 If ldbsezd.Item(StringDecoder.Decode("`ĳ")) = StringDecoder.Decode("Pűɷͤ") Then
-                    My.Forms.zeefaktur.dvagkcb2.Checked = True
+                    My.Forms.ContractForm.CheckBoxTwo.Checked = True
                 Else
-                    My.Forms.zeefaktur.dvagkcb2.Checked = False
+                    My.Forms.ContractForm.CheckBoxTwo.Checked = False
                 End If
 
                 If ldbsezd.Item(StringDecoder.Decode("`Ĳ")) = StringDecoder.Decode("Pűɷͤ") Then
-                    My.Forms.zeefaktur.dvagkcb3.Checked = True
+                    My.Forms.ContractForm.CheckBoxThree.Checked = True
                 Else
-                    My.Forms.zeefaktur.dvagkcb3.Checked = False
+                    My.Forms.ContractForm.CheckBoxThree.Checked = False
                 End If
 
                 If ldbsezd.Item(StringDecoder.Decode("`ĵ")) = StringDecoder.Decode("Pűɷͤ") Then
-                    My.Forms.zeefaktur.dvagkcb4.Checked = True
+                    My.Forms.ContractForm.CheckBoxFour.Checked = True
                 Else
-                    My.Forms.zeefaktur.dvagkcb4.Checked = False
+                    My.Forms.ContractForm.CheckBoxFour.Checked = False
                 End If
 
                 If ldbsezd.Item(StringDecoder.Decode("`Ĵ")) = StringDecoder.Decode("Pűɷͤ") Then
-                    My.Forms.zeefaktur.dvagkcb5.Checked = True
+                    My.Forms.ContractForm.CheckBoxFive.Checked = True
                 Else
-                    My.Forms.zeefaktur.dvagkcb5.Checked = False
+                    My.Forms.ContractForm.CheckBoxFive.Checked = False
                 End If
 
                 If ldbsezd.Item(StringDecoder.Decode("`ķ")) = StringDecoder.Decode("Pűɷͤ") Then
-                    My.Forms.zeefaktur.dvagkcb6.Checked = True
+                    My.Forms.ContractForm.CheckBoxSix.Checked = True
                 Else
-                    My.Forms.zeefaktur.dvagkcb6.Checked = False
+                    My.Forms.ContractForm.CheckBoxSix.Checked = False
                 End If
 
                 If ldbsezd.Item(StringDecoder.Decode("`Ķ")) = StringDecoder.Decode("Pűɷͤ") Then
-                    My.Forms.zeefaktur.dvagkcb9.Checked = True
+                    My.Forms.ContractForm.OptionCheckBox9.Checked = True
                 Else
-                    My.Forms.zeefaktur.dvagkcb9.Checked = False
+                    My.Forms.ContractForm.OptionCheckBox9.Checked = False
                 End If
 
                 If ldbsezd.Item(StringDecoder.Decode("`Ĺ")) = StringDecoder.Decode("Pűɷͤ") Then
-                    My.Forms.zeefaktur.dvagkcb10.Checked = True
+                    My.Forms.ContractForm.OptionCheckBox10.Checked = True
                 Else
-                    My.Forms.zeefaktur.dvagkcb10.Checked = False
+                    My.Forms.ContractForm.OptionCheckBox10.Checked = False
                 End If
 
             End While
@@ -460,7 +460,7 @@ Partial Module FormDataLoader
         End Try
 
         DrawRowBars()
-        My.Forms.zeefaktur.dvagkspeichernbutton.Visible = False
+        My.Forms.ContractForm.dvagkspeichernbutton.Visible = False
 
     End Sub
 

@@ -16,27 +16,27 @@ Partial Module FormDataLoader
 
         Dim blackBrush As SolidBrush = New SolidBrush(Drawing.Color.Green)
 
-        If My.Forms.zeefaktur.dvabcb1.Checked = True Then graphics1.FillRectangle(blackBrush, CInt(26 * dvab_endwidth), CInt(CDec(My.Forms.zeefaktur.dvabtb1.Text) * dvab_endwidth), CInt(60 * dvab_endwidth), CInt(20 * dvab_endwidth))
-        If My.Forms.zeefaktur.dvabcb2.Checked = True Then graphics1.FillRectangle(blackBrush, CInt(26 * dvab_endwidth), CInt(CDec(My.Forms.zeefaktur.dvabtb2.Text) * dvab_endwidth), CInt(40 * dvab_endwidth), CInt(5 * dvab_endwidth))
-        If My.Forms.zeefaktur.dvabcb3.Checked = True Then graphics1.FillRectangle(blackBrush, CInt(26 * dvab_endwidth), CInt(CDec(My.Forms.zeefaktur.dvabtb3.Text) * dvab_endwidth), CInt(165 * dvab_endwidth), CInt(10 * dvab_endwidth))
+        If My.Forms.ContractForm.GroupACheckBox1.Checked = True Then graphics1.FillRectangle(blackBrush, CInt(26 * dvab_endwidth), CInt(CDec(My.Forms.ContractForm.GroupATextBox1.Text) * dvab_endwidth), CInt(60 * dvab_endwidth), CInt(20 * dvab_endwidth))
+        If My.Forms.ContractForm.GroupACheckBox2.Checked = True Then graphics1.FillRectangle(blackBrush, CInt(26 * dvab_endwidth), CInt(CDec(My.Forms.ContractForm.GroupATextBox2.Text) * dvab_endwidth), CInt(40 * dvab_endwidth), CInt(5 * dvab_endwidth))
+        If My.Forms.ContractForm.GroupACheckBox3.Checked = True Then graphics1.FillRectangle(blackBrush, CInt(26 * dvab_endwidth), CInt(CDec(My.Forms.ContractForm.GroupATextBox3.Text) * dvab_endwidth), CInt(165 * dvab_endwidth), CInt(10 * dvab_endwidth))
 
-        If My.Forms.zeefaktur.dvabcb4.Checked = True Then graphics1.FillRectangle(blackBrush, CInt(134 * dvab_endwidth), CInt(CDec(My.Forms.zeefaktur.dvabtb4.Text) * dvab_endwidth), CInt(57 * dvab_endwidth), CInt(2 * dvab_endwidth))  'saum
-        If My.Forms.zeefaktur.dvabcb5.Checked = True Then graphics1.FillRectangle(blackBrush, CInt(134 * dvab_endwidth), CInt(CDec(My.Forms.zeefaktur.dvabtb5.Text) * dvab_endwidth), CInt(57 * dvab_endwidth), CInt(2 * dvab_endwidth))  'saum
-        If My.Forms.zeefaktur.dvabcb6.Checked = True Then graphics1.FillRectangle(blackBrush, CInt(134 * dvab_endwidth), CInt(CDec(My.Forms.zeefaktur.dvabtb6.Text) * dvab_endwidth), CInt(57 * dvab_endwidth), CInt(2 * dvab_endwidth))  'saum
+        If My.Forms.ContractForm.GroupACheckBox4.Checked = True Then graphics1.FillRectangle(blackBrush, CInt(134 * dvab_endwidth), CInt(CDec(My.Forms.ContractForm.GroupATextBox4.Text) * dvab_endwidth), CInt(57 * dvab_endwidth), CInt(2 * dvab_endwidth))  'saum
+        If My.Forms.ContractForm.GroupACheckBox5.Checked = True Then graphics1.FillRectangle(blackBrush, CInt(134 * dvab_endwidth), CInt(CDec(My.Forms.ContractForm.GroupATextBox5.Text) * dvab_endwidth), CInt(57 * dvab_endwidth), CInt(2 * dvab_endwidth))  'saum
+        If My.Forms.ContractForm.GroupACheckBox6.Checked = True Then graphics1.FillRectangle(blackBrush, CInt(134 * dvab_endwidth), CInt(CDec(My.Forms.ContractForm.GroupATextBox6.Text) * dvab_endwidth), CInt(57 * dvab_endwidth), CInt(2 * dvab_endwidth))  'saum
 
-        graphics1.FillRectangle(blackBrush, CInt(26 * dvab_endwidth), CInt(CDec(My.Forms.zeefaktur.dvabtb7.Text) * dvab_endwidth), CInt(165 * dvab_endwidth), CInt((((dvab_x) - CDec(My.Forms.zeefaktur.dvabtb7.Text)) - CDec(My.Forms.zeefaktur.dvabtb8.Text)) * dvab_endwidth))
+        graphics1.FillRectangle(blackBrush, CInt(26 * dvab_endwidth), CInt(CDec(My.Forms.ContractForm.GroupATextBox7.Text) * dvab_endwidth), CInt(165 * dvab_endwidth), CInt((((dvab_x) - CDec(My.Forms.ContractForm.GroupATextBox7.Text)) - CDec(My.Forms.ContractForm.GroupATextBox8.Text)) * dvab_endwidth))
 
-        If My.Forms.zeefaktur.dvabcb9.Checked = True Then graphics2.FillRectangle(blackBrush, CInt(134 * dvab_endwidth), CInt(CDec(My.Forms.zeefaktur.dvabtb9.Text) * dvab_endwidth), CInt(57 * dvab_endwidth), CInt(2 * dvab_endwidth))  'saum
-        If My.Forms.zeefaktur.dvabcb10.Checked = True Then graphics2.FillRectangle(blackBrush, CInt(134 * dvab_endwidth), CInt(CDec(My.Forms.zeefaktur.dvabtb10.Text) * dvab_endwidth), CInt(57 * dvab_endwidth), CInt(2 * dvab_endwidth))  'saum
+        If My.Forms.ContractForm.FlagCheckBox9.Checked = True Then graphics2.FillRectangle(blackBrush, CInt(134 * dvab_endwidth), CInt(CDec(My.Forms.ContractForm.FieldTextBox9.Text) * dvab_endwidth), CInt(57 * dvab_endwidth), CInt(2 * dvab_endwidth))  'saum
+        If My.Forms.ContractForm.FlagCheckBox10.Checked = True Then graphics2.FillRectangle(blackBrush, CInt(134 * dvab_endwidth), CInt(CDec(My.Forms.ContractForm.FieldTextBox10.Text) * dvab_endwidth), CInt(57 * dvab_endwidth), CInt(2 * dvab_endwidth))  'saum
 
-        graphics2.FillRectangle(blackBrush, CInt(26 * dvab_endwidth), CInt(CDec(My.Forms.zeefaktur.dvabtb11.Text) * dvab_endwidth), CInt(165 * dvab_endwidth), CInt((((dvab_x) - CDec(My.Forms.zeefaktur.dvabtb11.Text)) - CDec(My.Forms.zeefaktur.dvabtb12.Text)) * dvab_endwidth))
+        graphics2.FillRectangle(blackBrush, CInt(26 * dvab_endwidth), CInt(CDec(My.Forms.ContractForm.FieldTextBox11.Text) * dvab_endwidth), CInt(165 * dvab_endwidth), CInt((((dvab_x) - CDec(My.Forms.ContractForm.FieldTextBox11.Text)) - CDec(My.Forms.ContractForm.FieldTextBox12.Text)) * dvab_endwidth))
 
 
-        My.Forms.zeefaktur.dvabs1pb.Image = dvab_bitmap1
-        My.Forms.zeefaktur.dvabs2pb.Image = dvab_bitmap2
+        My.Forms.ContractForm.dvabs1pb.Image = dvab_bitmap1
+        My.Forms.ContractForm.dvabs2pb.Image = dvab_bitmap2
 
-        My.Forms.zeefaktur.dvabs1pb.Refresh()
-        My.Forms.zeefaktur.dvabs2pb.Refresh()
+        My.Forms.ContractForm.dvabs1pb.Refresh()
+        My.Forms.ContractForm.dvabs2pb.Refresh()
     End Sub
 
     Public Sub LoadSheetA()
@@ -46,11 +46,11 @@ Partial Module FormDataLoader
 
             Dim dvRingB As New Data.SqlClient.SqlConnectionStringBuilder()
 
-            dvRingB.DataSource = My.Forms.zeefaktur.DatabaseServer
-            dvRingB.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            dvRingB.DataSource = My.Forms.ContractForm.ServerName
+            dvRingB.InitialCatalog = My.Forms.ContractForm.DatabaseName
             dvRingB.IntegratedSecurity = False
-            dvRingB.UserID = My.Forms.zeefaktur.DatabaseUser
-            dvRingB.Password = My.Forms.zeefaktur.DatabasePassword
+            dvRingB.UserID = My.Forms.ContractForm.UserName
+            dvRingB.Password = My.Forms.ContractForm.Password
 
             dvab_connection.ConnectionString = dvRingB.ConnectionString
             dvab_connection.Open()
@@ -61,27 +61,27 @@ Partial Module FormDataLoader
             sqlrd = sqlcmd.ExecuteReader
 
             While (sqlrd.Read())
-                My.Forms.zeefaktur.dvabtb1.Text = sqlrd(StringDecoder.Decode("fİ")).ToString
-                My.Forms.zeefaktur.dvabtb2.Text = sqlrd(StringDecoder.Decode("fĳ")).ToString
-                My.Forms.zeefaktur.dvabtb3.Text = sqlrd(StringDecoder.Decode("fĲ")).ToString
-                My.Forms.zeefaktur.dvabtb4.Text = sqlrd(StringDecoder.Decode("fĵ")).ToString
-                My.Forms.zeefaktur.dvabtb5.Text = sqlrd(StringDecoder.Decode("fĴ")).ToString
-                My.Forms.zeefaktur.dvabtb6.Text = sqlrd(StringDecoder.Decode("fķ")).ToString
-                My.Forms.zeefaktur.dvabtb7.Text = sqlrd(StringDecoder.Decode("fĶ")).ToString
-                My.Forms.zeefaktur.dvabtb8.Text = sqlrd(StringDecoder.Decode("fĹ")).ToString
-                My.Forms.zeefaktur.dvabtb9.Text = sqlrd(StringDecoder.Decode("fĸ")).ToString
-                My.Forms.zeefaktur.dvabtb10.Text = sqlrd(StringDecoder.Decode("gĳȱ")).ToString
-                My.Forms.zeefaktur.dvabtb11.Text = sqlrd(StringDecoder.Decode("gĳȰ")).ToString
-                My.Forms.zeefaktur.dvabtb12.Text = sqlrd(StringDecoder.Decode("gĳȳ")).ToString
+                My.Forms.ContractForm.GroupATextBox1.Text = sqlrd(StringDecoder.Decode("fİ")).ToString
+                My.Forms.ContractForm.GroupATextBox2.Text = sqlrd(StringDecoder.Decode("fĳ")).ToString
+                My.Forms.ContractForm.GroupATextBox3.Text = sqlrd(StringDecoder.Decode("fĲ")).ToString
+                My.Forms.ContractForm.GroupATextBox4.Text = sqlrd(StringDecoder.Decode("fĵ")).ToString
+                My.Forms.ContractForm.GroupATextBox5.Text = sqlrd(StringDecoder.Decode("fĴ")).ToString
+                My.Forms.ContractForm.GroupATextBox6.Text = sqlrd(StringDecoder.Decode("fķ")).ToString
+                My.Forms.ContractForm.GroupATextBox7.Text = sqlrd(StringDecoder.Decode("fĶ")).ToString
+                My.Forms.ContractForm.GroupATextBox8.Text = sqlrd(StringDecoder.Decode("fĹ")).ToString
+                My.Forms.ContractForm.FieldTextBox9.Text = sqlrd(StringDecoder.Decode("fĸ")).ToString
+                My.Forms.ContractForm.FieldTextBox10.Text = sqlrd(StringDecoder.Decode("gĳȱ")).ToString
+                My.Forms.ContractForm.FieldTextBox11.Text = sqlrd(StringDecoder.Decode("gĳȰ")).ToString
+                My.Forms.ContractForm.FieldTextBox12.Text = sqlrd(StringDecoder.Decode("gĳȳ")).ToString
 
-                If sqlrd(StringDecoder.Decode("`İ")) = StringDecoder.Decode("Pűɷͤ") Then My.Forms.zeefaktur.dvabcb1.Checked = True Else My.Forms.zeefaktur.dvabcb1.Checked = False
-                If sqlrd(StringDecoder.Decode("`ĳ")) = StringDecoder.Decode("Pűɷͤ") Then My.Forms.zeefaktur.dvabcb2.Checked = True Else My.Forms.zeefaktur.dvabcb2.Checked = False
-                If sqlrd(StringDecoder.Decode("`Ĳ")) = StringDecoder.Decode("Pűɷͤ") Then My.Forms.zeefaktur.dvabcb3.Checked = True Else My.Forms.zeefaktur.dvabcb3.Checked = False
-                If sqlrd(StringDecoder.Decode("`ĵ")) = StringDecoder.Decode("Pűɷͤ") Then My.Forms.zeefaktur.dvabcb4.Checked = True Else My.Forms.zeefaktur.dvabcb4.Checked = False
-                If sqlrd(StringDecoder.Decode("`Ĵ")) = StringDecoder.Decode("Pűɷͤ") Then My.Forms.zeefaktur.dvabcb5.Checked = True Else My.Forms.zeefaktur.dvabcb5.Checked = False
-                If sqlrd(StringDecoder.Decode("`ķ")) = StringDecoder.Decode("Pűɷͤ") Then My.Forms.zeefaktur.dvabcb6.Checked = True Else My.Forms.zeefaktur.dvabcb6.Checked = False
-                If sqlrd(StringDecoder.Decode("`Ķ")) = StringDecoder.Decode("Pűɷͤ") Then My.Forms.zeefaktur.dvabcb9.Checked = True Else My.Forms.zeefaktur.dvabcb9.Checked = False
-                If sqlrd(StringDecoder.Decode("`Ĺ")) = StringDecoder.Decode("Pűɷͤ") Then My.Forms.zeefaktur.dvabcb10.Checked = True Else My.Forms.zeefaktur.dvabcb10.Checked = False
+                If sqlrd(StringDecoder.Decode("`İ")) = StringDecoder.Decode("Pűɷͤ") Then My.Forms.ContractForm.GroupACheckBox1.Checked = True Else My.Forms.ContractForm.GroupACheckBox1.Checked = False
+                If sqlrd(StringDecoder.Decode("`ĳ")) = StringDecoder.Decode("Pűɷͤ") Then My.Forms.ContractForm.GroupACheckBox2.Checked = True Else My.Forms.ContractForm.GroupACheckBox2.Checked = False
+                If sqlrd(StringDecoder.Decode("`Ĳ")) = StringDecoder.Decode("Pűɷͤ") Then My.Forms.ContractForm.GroupACheckBox3.Checked = True Else My.Forms.ContractForm.GroupACheckBox3.Checked = False
+                If sqlrd(StringDecoder.Decode("`ĵ")) = StringDecoder.Decode("Pűɷͤ") Then My.Forms.ContractForm.GroupACheckBox4.Checked = True Else My.Forms.ContractForm.GroupACheckBox4.Checked = False
+                If sqlrd(StringDecoder.Decode("`Ĵ")) = StringDecoder.Decode("Pűɷͤ") Then My.Forms.ContractForm.GroupACheckBox5.Checked = True Else My.Forms.ContractForm.GroupACheckBox5.Checked = False
+                If sqlrd(StringDecoder.Decode("`ķ")) = StringDecoder.Decode("Pűɷͤ") Then My.Forms.ContractForm.GroupACheckBox6.Checked = True Else My.Forms.ContractForm.GroupACheckBox6.Checked = False
+                If sqlrd(StringDecoder.Decode("`Ķ")) = StringDecoder.Decode("Pűɷͤ") Then My.Forms.ContractForm.FlagCheckBox9.Checked = True Else My.Forms.ContractForm.FlagCheckBox9.Checked = False
+                If sqlrd(StringDecoder.Decode("`Ĺ")) = StringDecoder.Decode("Pűɷͤ") Then My.Forms.ContractForm.FlagCheckBox10.Checked = True Else My.Forms.ContractForm.FlagCheckBox10.Checked = False
             End While
             sqlrd.Close()
             dvab_connection.Close()
@@ -92,7 +92,7 @@ Partial Module FormDataLoader
 
         RenderSheetA()
 
-        My.Forms.zeefaktur.dvabspeichernbutton.Visible = False
+        My.Forms.ContractForm.dvabspeichernbutton.Visible = False
     End Sub
     Public Sub RenderSheetB()
         Dim dvlsendwidth As Decimal
@@ -110,25 +110,25 @@ Partial Module FormDataLoader
 
         Dim blackBrush As SolidBrush = New SolidBrush(Drawing.Color.Green)
 
-        If My.Forms.zeefaktur.dvlscb1.Checked = True Then graphicsdvls1.FillRectangle(blackBrush, CInt(26 * dvlsendwidth), CInt(CDec(My.Forms.zeefaktur.dvlstb1.Text) * dvlsendwidth), CInt(60 * dvlsendwidth), CInt(20 * dvlsendwidth))
-        If My.Forms.zeefaktur.dvlscb2.Checked = True Then graphicsdvls1.FillRectangle(blackBrush, CInt(26 * dvlsendwidth), CInt(CDec(My.Forms.zeefaktur.dvlstb2.Text) * dvlsendwidth), CInt(40 * dvlsendwidth), CInt(5 * dvlsendwidth))
+        If My.Forms.ContractForm.ListCheckBox1.Checked = True Then graphicsdvls1.FillRectangle(blackBrush, CInt(26 * dvlsendwidth), CInt(CDec(My.Forms.ContractForm.ListTextBox1.Text) * dvlsendwidth), CInt(60 * dvlsendwidth), CInt(20 * dvlsendwidth))
+        If My.Forms.ContractForm.OptionCheckBox2.Checked = True Then graphicsdvls1.FillRectangle(blackBrush, CInt(26 * dvlsendwidth), CInt(CDec(My.Forms.ContractForm.ListTextBox2.Text) * dvlsendwidth), CInt(40 * dvlsendwidth), CInt(5 * dvlsendwidth))
 
-        If My.Forms.zeefaktur.dvlscb4.Checked = True Then graphicsdvls1.FillRectangle(blackBrush, CInt(134 * dvlsendwidth), CInt(CDec(My.Forms.zeefaktur.dvlstb4.Text) * dvlsendwidth), CInt(57 * dvlsendwidth), CInt(2 * dvlsendwidth))  'saum
-        If My.Forms.zeefaktur.dvlscb5.Checked = True Then graphicsdvls1.FillRectangle(blackBrush, CInt(134 * dvlsendwidth), CInt(CDec(My.Forms.zeefaktur.dvlstb5.Text) * dvlsendwidth), CInt(57 * dvlsendwidth), CInt(2 * dvlsendwidth))  'saum
-        If My.Forms.zeefaktur.dvlscb6.Checked = True Then graphicsdvls1.FillRectangle(blackBrush, CInt(134 * dvlsendwidth), CInt(CDec(My.Forms.zeefaktur.dvlstb6.Text) * dvlsendwidth), CInt(57 * dvlsendwidth), CInt(2 * dvlsendwidth))  'saum
+        If My.Forms.ContractForm.OptionCheckBox4.Checked = True Then graphicsdvls1.FillRectangle(blackBrush, CInt(134 * dvlsendwidth), CInt(CDec(My.Forms.ContractForm.ListTextBox4.Text) * dvlsendwidth), CInt(57 * dvlsendwidth), CInt(2 * dvlsendwidth))  'saum
+        If My.Forms.ContractForm.OptionCheckBox5.Checked = True Then graphicsdvls1.FillRectangle(blackBrush, CInt(134 * dvlsendwidth), CInt(CDec(My.Forms.ContractForm.ListTextBox5.Text) * dvlsendwidth), CInt(57 * dvlsendwidth), CInt(2 * dvlsendwidth))  'saum
+        If My.Forms.ContractForm.OptionCheckBox6.Checked = True Then graphicsdvls1.FillRectangle(blackBrush, CInt(134 * dvlsendwidth), CInt(CDec(My.Forms.ContractForm.ListTextBox6.Text) * dvlsendwidth), CInt(57 * dvlsendwidth), CInt(2 * dvlsendwidth))  'saum
 
-        graphicsdvls1.FillRectangle(blackBrush, CInt(26 * dvlsendwidth), CInt(CDec(My.Forms.zeefaktur.dvlstb7.Text) * dvlsendwidth), CInt(165 * dvlsendwidth), CInt((((dvlsmessx) - CDec(My.Forms.zeefaktur.dvlstb7.Text)) - CDec(My.Forms.zeefaktur.dvlstb8.Text)) * dvlsendwidth))
+        graphicsdvls1.FillRectangle(blackBrush, CInt(26 * dvlsendwidth), CInt(CDec(My.Forms.ContractForm.ListTextBox7.Text) * dvlsendwidth), CInt(165 * dvlsendwidth), CInt((((dvlsmessx) - CDec(My.Forms.ContractForm.ListTextBox7.Text)) - CDec(My.Forms.ContractForm.ListTextBox8.Text)) * dvlsendwidth))
 
-        If My.Forms.zeefaktur.dvlscb9.Checked = True Then graphicsdvls2.FillRectangle(blackBrush, CInt(134 * dvlsendwidth), CInt(CDec(My.Forms.zeefaktur.dvlstb9.Text) * dvlsendwidth), CInt(57 * dvlsendwidth), CInt(2 * dvlsendwidth))  'saum
-        If My.Forms.zeefaktur.dvlscb10.Checked = True Then graphicsdvls2.FillRectangle(blackBrush, CInt(134 * dvlsendwidth), CInt(CDec(My.Forms.zeefaktur.dvlstb10.Text) * dvlsendwidth), CInt(57 * dvlsendwidth), CInt(2 * dvlsendwidth))  'saum
+        If My.Forms.ContractForm.ListCheckBox9.Checked = True Then graphicsdvls2.FillRectangle(blackBrush, CInt(134 * dvlsendwidth), CInt(CDec(My.Forms.ContractForm.ListTextBox9.Text) * dvlsendwidth), CInt(57 * dvlsendwidth), CInt(2 * dvlsendwidth))  'saum
+        If My.Forms.ContractForm.ListCheckBox10.Checked = True Then graphicsdvls2.FillRectangle(blackBrush, CInt(134 * dvlsendwidth), CInt(CDec(My.Forms.ContractForm.ListTextBox10.Text) * dvlsendwidth), CInt(57 * dvlsendwidth), CInt(2 * dvlsendwidth))  'saum
 
-        graphicsdvls2.FillRectangle(blackBrush, CInt(26 * dvlsendwidth), CInt(CDec(My.Forms.zeefaktur.dvlstb11.Text) * dvlsendwidth), CInt(165 * dvlsendwidth), CInt((((dvlsmessx) - CDec(My.Forms.zeefaktur.dvlstb11.Text)) - CDec(My.Forms.zeefaktur.dvlstb12.Text)) * dvlsendwidth))
+        graphicsdvls2.FillRectangle(blackBrush, CInt(26 * dvlsendwidth), CInt(CDec(My.Forms.ContractForm.ListTextBox11.Text) * dvlsendwidth), CInt(165 * dvlsendwidth), CInt((((dvlsmessx) - CDec(My.Forms.ContractForm.ListTextBox11.Text)) - CDec(My.Forms.ContractForm.ListTextBox12.Text)) * dvlsendwidth))
 
-        My.Forms.zeefaktur.dvlss1pb.Image = dvls_bitmap1
-        My.Forms.zeefaktur.dvlss2pb.Image = dvls_bitmap2
+        My.Forms.ContractForm.SnapshotPictureBox1.Image = dvls_bitmap1
+        My.Forms.ContractForm.SnapshotPictureBox2.Image = dvls_bitmap2
 
-        My.Forms.zeefaktur.dvlss1pb.Refresh()
-        My.Forms.zeefaktur.dvlss2pb.Refresh()
+        My.Forms.ContractForm.SnapshotPictureBox1.Refresh()
+        My.Forms.ContractForm.SnapshotPictureBox2.Refresh()
     End Sub
     Public Sub LoadSheetB()
         Try
@@ -136,11 +136,11 @@ Partial Module FormDataLoader
 
             Dim dvRingB As New Data.SqlClient.SqlConnectionStringBuilder()
 
-            dvRingB.DataSource = My.Forms.zeefaktur.DatabaseServer
-            dvRingB.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            dvRingB.DataSource = My.Forms.ContractForm.ServerName
+            dvRingB.InitialCatalog = My.Forms.ContractForm.DatabaseName
             dvRingB.IntegratedSecurity = False
-            dvRingB.UserID = My.Forms.zeefaktur.DatabaseUser
-            dvRingB.Password = My.Forms.zeefaktur.DatabasePassword
+            dvRingB.UserID = My.Forms.ContractForm.UserName
+            dvRingB.Password = My.Forms.ContractForm.Password
 
             dvls_connection1.ConnectionString = dvRingB.ConnectionString
             dvls_connection1.Open()
@@ -151,25 +151,25 @@ Partial Module FormDataLoader
             sqlrd = sqlcmd.ExecuteReader
 
             While (sqlrd.Read())
-                My.Forms.zeefaktur.dvlstb1.Text = sqlrd(StringDecoder.Decode("fİ")).ToString
-                My.Forms.zeefaktur.dvlstb2.Text = sqlrd(StringDecoder.Decode("fĳ")).ToString
-                My.Forms.zeefaktur.dvlstb4.Text = sqlrd(StringDecoder.Decode("fĵ")).ToString
-                My.Forms.zeefaktur.dvlstb5.Text = sqlrd(StringDecoder.Decode("fĴ")).ToString
-                My.Forms.zeefaktur.dvlstb6.Text = sqlrd(StringDecoder.Decode("fķ")).ToString
-                My.Forms.zeefaktur.dvlstb7.Text = sqlrd(StringDecoder.Decode("fĶ")).ToString
-                My.Forms.zeefaktur.dvlstb8.Text = sqlrd(StringDecoder.Decode("fĹ")).ToString
-                My.Forms.zeefaktur.dvlstb9.Text = sqlrd(StringDecoder.Decode("fĸ")).ToString
-                My.Forms.zeefaktur.dvlstb10.Text = sqlrd(StringDecoder.Decode("gĳȱ")).ToString
-                My.Forms.zeefaktur.dvlstb11.Text = sqlrd(StringDecoder.Decode("gĳȰ")).ToString
-                My.Forms.zeefaktur.dvlstb12.Text = sqlrd(StringDecoder.Decode("gĳȳ")).ToString
+                My.Forms.ContractForm.ListTextBox1.Text = sqlrd(StringDecoder.Decode("fİ")).ToString
+                My.Forms.ContractForm.ListTextBox2.Text = sqlrd(StringDecoder.Decode("fĳ")).ToString
+                My.Forms.ContractForm.ListTextBox4.Text = sqlrd(StringDecoder.Decode("fĵ")).ToString
+                My.Forms.ContractForm.ListTextBox5.Text = sqlrd(StringDecoder.Decode("fĴ")).ToString
+                My.Forms.ContractForm.ListTextBox6.Text = sqlrd(StringDecoder.Decode("fķ")).ToString
+                My.Forms.ContractForm.ListTextBox7.Text = sqlrd(StringDecoder.Decode("fĶ")).ToString
+                My.Forms.ContractForm.ListTextBox8.Text = sqlrd(StringDecoder.Decode("fĹ")).ToString
+                My.Forms.ContractForm.ListTextBox9.Text = sqlrd(StringDecoder.Decode("fĸ")).ToString
+                My.Forms.ContractForm.ListTextBox10.Text = sqlrd(StringDecoder.Decode("gĳȱ")).ToString
+                My.Forms.ContractForm.ListTextBox11.Text = sqlrd(StringDecoder.Decode("gĳȰ")).ToString
+                My.Forms.ContractForm.ListTextBox12.Text = sqlrd(StringDecoder.Decode("gĳȳ")).ToString
 
-                If sqlrd(StringDecoder.Decode("`İ")) = StringDecoder.Decode("Pűɷͤ") Then My.Forms.zeefaktur.dvlscb1.Checked = True Else My.Forms.zeefaktur.dvlscb1.Checked = False
-                If sqlrd(StringDecoder.Decode("`ĳ")) = StringDecoder.Decode("Pűɷͤ") Then My.Forms.zeefaktur.dvlscb2.Checked = True Else My.Forms.zeefaktur.dvlscb2.Checked = False
-                If sqlrd(StringDecoder.Decode("`ĵ")) = StringDecoder.Decode("Pűɷͤ") Then My.Forms.zeefaktur.dvlscb4.Checked = True Else My.Forms.zeefaktur.dvlscb4.Checked = False
-                If sqlrd(StringDecoder.Decode("`Ĵ")) = StringDecoder.Decode("Pűɷͤ") Then My.Forms.zeefaktur.dvlscb5.Checked = True Else My.Forms.zeefaktur.dvlscb5.Checked = False
-                If sqlrd(StringDecoder.Decode("`ķ")) = StringDecoder.Decode("Pűɷͤ") Then My.Forms.zeefaktur.dvlscb6.Checked = True Else My.Forms.zeefaktur.dvlscb6.Checked = False
-                If sqlrd(StringDecoder.Decode("`Ķ")) = StringDecoder.Decode("Pűɷͤ") Then My.Forms.zeefaktur.dvlscb9.Checked = True Else My.Forms.zeefaktur.dvlscb9.Checked = False
-                If sqlrd(StringDecoder.Decode("`Ĺ")) = StringDecoder.Decode("Pűɷͤ") Then My.Forms.zeefaktur.dvlscb10.Checked = True Else My.Forms.zeefaktur.dvlscb10.Checked = False
+                If sqlrd(StringDecoder.Decode("`İ")) = StringDecoder.Decode("Pűɷͤ") Then My.Forms.ContractForm.ListCheckBox1.Checked = True Else My.Forms.ContractForm.ListCheckBox1.Checked = False
+                If sqlrd(StringDecoder.Decode("`ĳ")) = StringDecoder.Decode("Pűɷͤ") Then My.Forms.ContractForm.OptionCheckBox2.Checked = True Else My.Forms.ContractForm.OptionCheckBox2.Checked = False
+                If sqlrd(StringDecoder.Decode("`ĵ")) = StringDecoder.Decode("Pűɷͤ") Then My.Forms.ContractForm.OptionCheckBox4.Checked = True Else My.Forms.ContractForm.OptionCheckBox4.Checked = False
+                If sqlrd(StringDecoder.Decode("`Ĵ")) = StringDecoder.Decode("Pűɷͤ") Then My.Forms.ContractForm.OptionCheckBox5.Checked = True Else My.Forms.ContractForm.OptionCheckBox5.Checked = False
+                If sqlrd(StringDecoder.Decode("`ķ")) = StringDecoder.Decode("Pűɷͤ") Then My.Forms.ContractForm.OptionCheckBox6.Checked = True Else My.Forms.ContractForm.OptionCheckBox6.Checked = False
+                If sqlrd(StringDecoder.Decode("`Ķ")) = StringDecoder.Decode("Pűɷͤ") Then My.Forms.ContractForm.ListCheckBox9.Checked = True Else My.Forms.ContractForm.ListCheckBox9.Checked = False
+                If sqlrd(StringDecoder.Decode("`Ĺ")) = StringDecoder.Decode("Pűɷͤ") Then My.Forms.ContractForm.ListCheckBox10.Checked = True Else My.Forms.ContractForm.ListCheckBox10.Checked = False
             End While
             sqlrd.Close()
             dvls_connection1.Close()
@@ -180,7 +180,7 @@ Partial Module FormDataLoader
 
         RenderSheetB()
 
-        My.Forms.zeefaktur.dvlsspeichernbutton.Visible = False
+        My.Forms.ContractForm.dvlsspeichernbutton.Visible = False
     End Sub
 
 End Module

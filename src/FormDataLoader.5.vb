@@ -10,259 +10,259 @@ Partial Module FormDataLoader
         Try
             Dim connection As New SqlConnection
             Dim builder As New SqlConnectionStringBuilder
-            builder.DataSource = zeefaktur.DatabaseServer
-            builder.InitialCatalog = zeefaktur.DatabaseName
+            builder.DataSource = ContractForm.ServerName
+            builder.InitialCatalog = ContractForm.DatabaseName
             builder.IntegratedSecurity = False
-            builder.UserID = zeefaktur.DatabaseUser
-            builder.Password = zeefaktur.DatabasePassword
+            builder.UserID = ContractForm.UserName
+            builder.Password = ContractForm.Password
             connection.ConnectionString = builder.ConnectionString
             connection.Open()
             Dim command As New SqlCommand("", connection)
             Dim reader As SqlDataReader = command.ExecuteReader
             Do While reader.Read
-                zeefaktur.SettingsValues(1) = reader("").ToString
-                zeefaktur.KryptonTextBox41.Text = zeefaktur.SettingsValues(1)
-                zeefaktur.SettingsValues(2) = reader("").ToString
-                zeefaktur.KryptonTextBox42.Text = zeefaktur.SettingsValues(2)
+                ContractForm.Slots(1) = reader("").ToString
+                ContractForm.KryptonTextBox41.Text = ContractForm.Slots(1)
+                ContractForm.Slots(2) = reader("").ToString
+                ContractForm.KryptonTextBox42.Text = ContractForm.Slots(2)
 
                 If reader("") = StringDecoder.Decode("Pűɷͤ") Then
-                    zeefaktur.via01cb.Checked = False
+                    ContractForm.via01cb.Checked = False
                 Else
-                    zeefaktur.via01cb.Checked = True
+                    ContractForm.via01cb.Checked = True
                 End If
                 If reader("") = StringDecoder.Decode("Pűɷͤ") Then
-                    zeefaktur.via02cb.Checked = False
+                    ContractForm.via02cb.Checked = False
                 Else
-                    zeefaktur.via02cb.Checked = True
+                    ContractForm.via02cb.Checked = True
                 End If
                 If reader("") = StringDecoder.Decode("Pűɷͤ") Then
-                    zeefaktur.via03cb.Checked = False
+                    ContractForm.via03cb.Checked = False
                 Else
-                    zeefaktur.via03cb.Checked = True
+                    ContractForm.via03cb.Checked = True
                 End If
                 If reader("") = StringDecoder.Decode("Pűɷͤ") Then
-                    zeefaktur.KryptonCheckBox30.Checked = True
+                    ContractForm.KryptonCheckBox30.Checked = True
                 Else
-                    zeefaktur.KryptonCheckBox30.Checked = False
+                    ContractForm.KryptonCheckBox30.Checked = False
                 End If
                 If reader("") = StringDecoder.Decode("Pűɷͤ") Then
-                    zeefaktur.KryptonCheckBox28.Checked = True
+                    ContractForm.KryptonCheckBox28.Checked = True
                 Else
-                    zeefaktur.KryptonCheckBox28.Checked = False
+                    ContractForm.KryptonCheckBox28.Checked = False
                 End If
                 If reader("") = StringDecoder.Decode("Pűɷͤ") Then
-                    zeefaktur.KryptonCheckBox29.Checked = True
+                    ContractForm.KryptonCheckBox29.Checked = True
                 Else
-                    zeefaktur.KryptonCheckBox29.Checked = False
+                    ContractForm.KryptonCheckBox29.Checked = False
                 End If
                 If reader("") = StringDecoder.Decode("Pűɷͤ") Then
-                    zeefaktur.KryptonCheckBox31.Checked = True
+                    ContractForm.KryptonCheckBox31.Checked = True
                 Else
-                    zeefaktur.KryptonCheckBox31.Checked = False
+                    ContractForm.KryptonCheckBox31.Checked = False
                 End If
                 If reader("") = StringDecoder.Decode("Pűɷͤ") Then
-                    zeefaktur.KryptonCheckBox32.Checked = True
+                    ContractForm.KryptonCheckBox32.Checked = True
                 Else
-                    zeefaktur.KryptonCheckBox32.Checked = False
+                    ContractForm.KryptonCheckBox32.Checked = False
                 End If
                 If reader("") = StringDecoder.Decode("Pűɷͤ") Then
-                    zeefaktur.KryptonCheckBox36.Checked = True
+                    ContractForm.KryptonCheckBox36.Checked = True
                 Else
-                    zeefaktur.KryptonCheckBox36.Checked = False
+                    ContractForm.KryptonCheckBox36.Checked = False
                 End If
                 If reader("") = StringDecoder.Decode("Pűɷͤ") Then
-                    zeefaktur.vik01cb.Checked = False
+                    ContractForm.ItemCheckBox01.Checked = False
                 Else
-                    zeefaktur.vik01cb.Checked = True
+                    ContractForm.ItemCheckBox01.Checked = True
                 End If
                 If reader("") = StringDecoder.Decode("Pűɷͤ") Then
-                    zeefaktur.vik02cb.Checked = False
+                    ContractForm.ItemCheckBox02.Checked = False
                 Else
-                    zeefaktur.vik02cb.Checked = True
+                    ContractForm.ItemCheckBox02.Checked = True
                 End If
                 If reader("") = StringDecoder.Decode("Pűɷͤ") Then
-                    zeefaktur.vik03cb.Checked = False
+                    ContractForm.ItemCheckBox03.Checked = False
                 Else
-                    zeefaktur.vik03cb.Checked = True
+                    ContractForm.ItemCheckBox03.Checked = True
                 End If
                 If reader("") = StringDecoder.Decode("Pűɷͤ") Then
-                    zeefaktur.vik04cb.Checked = True
+                    ContractForm.ItemCheckBox04.Checked = True
                 Else
-                    zeefaktur.vik04cb.Checked = False
+                    ContractForm.ItemCheckBox04.Checked = False
                 End If
                 If reader("") = StringDecoder.Decode("Pűɷͤ") Then
-                    zeefaktur.vgk01cb.Checked = False
+                    ContractForm.ContractCheckBox01.Checked = False
                 Else
-                    zeefaktur.vgk01cb.Checked = True
+                    ContractForm.ContractCheckBox01.Checked = True
                 End If
                 If reader("") = StringDecoder.Decode("Pűɷͤ") Then
-                    zeefaktur.vgk02cb.Checked = False
+                    ContractForm.ContractCheckBox02.Checked = False
                 Else
-                    zeefaktur.vgk02cb.Checked = True
+                    ContractForm.ContractCheckBox02.Checked = True
                 End If
                 If reader(StringDecoder.Decode("hŵɣͪ")) = StringDecoder.Decode("Pűɷͤ") Then
-                    zeefaktur.lvakcb.Checked = True
+                    ContractForm.ArticleCheckBox.Checked = True
                 Else
-                    zeefaktur.lvakcb.Checked = False
+                    ContractForm.ArticleCheckBox.Checked = False
                 End If
                 If reader(StringDecoder.Decode("hŵɣ͠")) = StringDecoder.Decode("Pűɷͤ") Then
-                    zeefaktur.lvaacb.Checked = True
+                    ContractForm.ProcessingCheckBox.Checked = True
                 Else
-                    zeefaktur.lvaacb.Checked = False
+                    ContractForm.ProcessingCheckBox.Checked = False
                 End If
                 If reader(StringDecoder.Decode("hŵɷͪ")) = StringDecoder.Decode("Pűɷͤ") Then
-                    zeefaktur.lvukcb.Checked = True
+                    ContractForm.SurchargeCheckBox.Checked = True
                 Else
-                    zeefaktur.lvukcb.Checked = False
+                    ContractForm.SurchargeCheckBox.Checked = False
                 End If
 
-                zeefaktur.cpfadtb.Text = CStr(reader(""))
-                zeefaktur.spfadtb.Text = CStr(reader(""))
-                zeefaktur.cwordvorlagetb.Text = CStr(reader(""))
-                zeefaktur.srkundetb.Text = CStr(reader(""))
-                zeefaktur.srrabatttb.Text = CStr(reader(""))
-                zeefaktur.cwordvorlagetb.Text = CStr(reader(""))
-                zeefaktur.cmailservertb.Text = CStr(reader(""))
-                zeefaktur.cmailusertb.Text = CStr(reader(""))
-                zeefaktur.cmailpasswordtb.Text = MapAndReverse(CStr(reader("")), False)
-                zeefaktur.cmailsendertb.Text = CStr(reader(""))
+                ContractForm.PathTextBox.Text = CStr(reader(""))
+                ContractForm.BackupPathTextBox.Text = CStr(reader(""))
+                ContractForm.cwordvorlagetb.Text = CStr(reader(""))
+                ContractForm.srkundetb.Text = CStr(reader(""))
+                ContractForm.srrabatttb.Text = CStr(reader(""))
+                ContractForm.cwordvorlagetb.Text = CStr(reader(""))
+                ContractForm.cmailservertb.Text = CStr(reader(""))
+                ContractForm.cmailusertb.Text = CStr(reader(""))
+                ContractForm.cmailpasswordtb.Text = MapAndReverse(CStr(reader("")), False)
+                ContractForm.cmailsendertb.Text = CStr(reader(""))
 
                 If reader("") = StringDecoder.Decode("Pűɷͤ") Then
-                    zeefaktur.optlslvrgradio.Checked = True
+                    ContractForm.LsOptionRadioFirst.Checked = True
                 Else
-                    zeefaktur.optlslvlbradio.Checked = True
+                    ContractForm.LsOptionRadioSecond.Checked = True
                 End If
 
-                zeefaktur.aggueltigkeittb.Text = reader("").ToString
-                zeefaktur.maxrgtb.Text = reader("").ToString
-                zeefaktur.standardversandcombo.SelectedIndex = CInt(reader(""))
+                ContractForm.aggueltigkeittb.Text = reader("").ToString
+                ContractForm.MaxRangeTextBox.Text = reader("").ToString
+                ContractForm.standardversandcombo.SelectedIndex = CInt(reader(""))
 
                 Select Case reader("")
                     Case 0
-                        zeefaktur.sdls0rb.Checked = True
+                        ContractForm.ChoiceRadio0.Checked = True
                     Case 1
-                        zeefaktur.sdls1rb.Checked = True
+                        ContractForm.ChoiceRadio1.Checked = True
                     Case 2
-                        zeefaktur.sdls2rb.Checked = True
+                        ContractForm.ChoiceRadio2.Checked = True
                 End Select
             Loop
             reader.Close()
 
-            zeefaktur.ctempdirtb.Text = zeefaktur.TempDirectory
+            ContractForm.ctempdirtb.Text = ContractForm.TempDirectory
 
-            zeefaktur.druckvorlagengrid.Rows.Clear()
-            zeefaktur.druckvorlagengrid.Rows.Add(2, "")
-            zeefaktur.druckvorlagengrid.Rows.Add(4, "")
-            zeefaktur.druckvorlagengrid.Rows.Add(1, "")
-            zeefaktur.druckvorlagengrid.Rows.Add(5, "")
-            zeefaktur.druckvorlagengrid.Rows.Add(7, "")
-            zeefaktur.druckvorlagengrid.Rows.Add(6, "")
-            zeefaktur.druckvorlagengrid.Rows.Add(3, "")
+            ContractForm.druckvorlagengrid.Rows.Clear()
+            ContractForm.druckvorlagengrid.Rows.Add(2, "")
+            ContractForm.druckvorlagengrid.Rows.Add(4, "")
+            ContractForm.druckvorlagengrid.Rows.Add(1, "")
+            ContractForm.druckvorlagengrid.Rows.Add(5, "")
+            ContractForm.druckvorlagengrid.Rows.Add(7, "")
+            ContractForm.druckvorlagengrid.Rows.Add(6, "")
+            ContractForm.druckvorlagengrid.Rows.Add(3, "")
             connection.Close()
         Catch ex As Exception
             ReportError(ex)
         End Try
-        zeefaktur.optionenspeichernbutton.Visible = False
+        ContractForm.optionenspeichernbutton.Visible = False
     End Sub
 
     Public Sub ResetCustomerForm()
         'KRYPTON MORALBAR
-        zeefaktur.moralbar.Visible = False
-        zeefaktur.moralgroup.Visible = False
-        zeefaktur.kundenbuttonpanel.Visible = False
+        ContractForm.moralbar.Visible = False
+        ContractForm.moralgroup.Visible = False
+        ContractForm.kundenbuttonpanel.Visible = False
         'KRYPTON MORALBAR
 
-        If zeefaktur.kdstammdatenpage.Visible = True Then
-            zeefaktur.KryptonNavigator1.SelectedPage = zeefaktur.kdstammdatenpage
+        If ContractForm.kdstammdatenpage.Visible = True Then
+            ContractForm.KryptonNavigator1.SelectedPage = ContractForm.kdstammdatenpage
         End If
-        zeefaktur.kdstammdatenpage.Text = ""
-        zeefaktur.kdnotizenpage.Text = ""
-        zeefaktur.mkbl = False
-        zeefaktur.nkd = True
+        ContractForm.kdstammdatenpage.Text = ""
+        ContractForm.kdnotizenpage.Text = ""
+        ContractForm.AutoRefresh = False
+        ContractForm.IsRecording = True
 
-        zeefaktur.kundensuchenbutton.Visible = False
-        zeefaktur.filterbutton.Visible = False
-        zeefaktur.filterdefbutton.Visible = False
-        zeefaktur.kdvertraegepage.Visible = False
-        zeefaktur.kdrechnungenpage.Visible = False
-        zeefaktur.KryptonButton11.Visible = False
-        zeefaktur.KryptonButton12.Visible = False
-        zeefaktur.KryptonButton13.Visible = False
-        zeefaktur.KryptonButton14.Visible = False
-        zeefaktur.KryptonButton15.Visible = False
-        zeefaktur.KryptonButton16.Visible = False
-        zeefaktur.KryptonButton17.Visible = False
-        zeefaktur.KryptonButton18.Visible = False
-        zeefaktur.kdstammdatenspeichernbutton.Visible = False
-        zeefaktur.kdnotizenspeichernbutton.Visible = False
+        ContractForm.kundensuchenbutton.Visible = False
+        ContractForm.filterbutton.Visible = False
+        ContractForm.filterdefbutton.Visible = False
+        ContractForm.kdvertraegepage.Visible = False
+        ContractForm.kdrechnungenpage.Visible = False
+        ContractForm.KryptonButton11.Visible = False
+        ContractForm.KryptonButton12.Visible = False
+        ContractForm.KryptonButton13.Visible = False
+        ContractForm.KryptonButton14.Visible = False
+        ContractForm.KryptonButton15.Visible = False
+        ContractForm.KryptonButton16.Visible = False
+        ContractForm.KryptonButton17.Visible = False
+        ContractForm.KryptonButton18.Visible = False
+        ContractForm.kdstammdatenspeichernbutton.Visible = False
+        ContractForm.kdnotizenspeichernbutton.Visible = False
 
-        zeefaktur.kundeneubutton.Values.Text = ""
-        zeefaktur.kundeneubutton.Values.Image = My.Resources.disk2
+        ContractForm.kundeneubutton.Values.Text = ""
+        ContractForm.kundeneubutton.Values.Image = App.Resources.Resources2.disk2
 
-        zeefaktur.kundeloeschenbutton.Values.Text = ""
-        zeefaktur.kundeloeschenbutton.Values.Image = My.Resources.cancelgross
+        ContractForm.kundeloeschenbutton.Values.Text = ""
+        ContractForm.kundeloeschenbutton.Values.Image = App.Resources.Resources2.cancelgross
 
-        zeefaktur.kundenpanel.ValuesPrimary.Heading = ""
-        zeefaktur.KryptonLabel74.Text = Date.Now.ToString.Substring(0, 10)
-        zeefaktur.KryptonLabel75.Text = Date.Now.ToString.Substring(0, 10)
-        zeefaktur.aktivbox.Checked = True
-        zeefaktur.gesperrtbox.Checked = False
-        zeefaktur.spezialkundenbox.Checked = False
-        zeefaktur.NotizBox1.Text = ""
-        zeefaktur.kbox1.Text = ""
-        zeefaktur.kbox2.Text = ""
-        zeefaktur.kbox3.Text = ""
-        zeefaktur.kbox4.Text = ""
-        zeefaktur.kbox5.Text = ""
-        zeefaktur.kbox6.Text = ""
-        zeefaktur.bbox1.Text = ""
-        zeefaktur.bbox2.Text = ""
-        zeefaktur.bbox3.Text = ""
-        zeefaktur.bbox4.Text = ""
-        zeefaktur.rbox1.Text = ""
-        zeefaktur.rbox2.Text = ""
-        zeefaktur.rbox3.Text = ""
-        zeefaktur.rbox4.Text = "E"
-        zeefaktur.rbox5.Text = ""
-        zeefaktur.rbox6.Text = ""
-        zeefaktur.zuordnungsBox.SelectedIndex = 0
-        zeefaktur.CurrentRecord = New InvoiceRecord
-        zeefaktur.raanredebox.SelectedIndex = 0
-        zeefaktur.CurrentRecord.Notes = "L"
-        zeefaktur.CurrentRecord.CustomerName = ""
-        zeefaktur.CurrentRecord.Reference = ""
-        zeefaktur.CurrentRecord.Street = ""
-        zeefaktur.CurrentRecord.PostalCode = "E"
-        zeefaktur.CurrentRecord.City = ""
-        zeefaktur.CurrentRecord.Country = ""
-        zeefaktur.CurrentRecord.Year = 1
-        zeefaktur.CurrentRecord.Number = 0
+        ContractForm.kundenpanel.ValuesPrimary.Heading = ""
+        ContractForm.KryptonLabel74.Text = Date.Now.ToString.Substring(0, 10)
+        ContractForm.KryptonLabel75.Text = Date.Now.ToString.Substring(0, 10)
+        ContractForm.ActiveCheckBox.Checked = True
+        ContractForm.gesperrtbox.Checked = False
+        ContractForm.spezialkundenbox.Checked = False
+        ContractForm.NotizBox1.Text = ""
+        ContractForm.KeyValueBox1.Text = ""
+        ContractForm.KeyValueBox2.Text = ""
+        ContractForm.KeyValueBox3.Text = ""
+        ContractForm.KeyValueBox4.Text = ""
+        ContractForm.KeyValueBox5.Text = ""
+        ContractForm.KeyValueBox6.Text = ""
+        ContractForm.bbox1.Text = ""
+        ContractForm.bbox2.Text = ""
+        ContractForm.bbox3.Text = ""
+        ContractForm.bbox4.Text = ""
+        ContractForm.rbox1.Text = ""
+        ContractForm.rbox2.Text = ""
+        ContractForm.rbox3.Text = ""
+        ContractForm.rbox4.Text = "E"
+        ContractForm.rbox5.Text = ""
+        ContractForm.rbox6.Text = ""
+        ContractForm.zuordnungsBox.SelectedIndex = 0
+        ContractForm.CurrentRecord = New InvoiceRecord
+        ContractForm.raanredebox.SelectedIndex = 0
+        ContractForm.CurrentRecord.Notes = "L"
+        ContractForm.CurrentRecord.CustomerName = ""
+        ContractForm.CurrentRecord.Reference = ""
+        ContractForm.CurrentRecord.Street = ""
+        ContractForm.CurrentRecord.PostalCode = "E"
+        ContractForm.CurrentRecord.City = ""
+        ContractForm.CurrentRecord.Country = ""
+        ContractForm.CurrentRecord.Year = 1
+        ContractForm.CurrentRecord.Number = 0
         RefreshFormFields()
         Try
             Dim connection As New SqlConnection
             Dim builder As New SqlConnectionStringBuilder
-            builder.DataSource = zeefaktur.DatabaseServer
-            builder.InitialCatalog = zeefaktur.DatabaseName
+            builder.DataSource = ContractForm.ServerName
+            builder.InitialCatalog = ContractForm.DatabaseName
             builder.IntegratedSecurity = False
-            builder.UserID = zeefaktur.DatabaseUser
-            builder.Password = zeefaktur.DatabasePassword
+            builder.UserID = ContractForm.UserName
+            builder.Password = ContractForm.Password
             connection.ConnectionString = builder.ConnectionString
             connection.Open()
             Dim command As New SqlCommand("select top 1 nr from KUNDEN order by nr desc", connection)
             If IsDBNull(command.ExecuteScalar) = False Then
-                zeefaktur.KryptonLabel34.Text = CStr(CInt(command.ExecuteScalar) + 1)
+                ContractForm.KryptonLabel34.Text = CStr(CInt(command.ExecuteScalar) + 1)
 
-                Do While zeefaktur.KryptonLabel34.Text.Length < 8
-                    zeefaktur.KryptonLabel34.Text = "1" + zeefaktur.KryptonLabel34.Text
+                Do While ContractForm.KryptonLabel34.Text.Length < 8
+                    ContractForm.KryptonLabel34.Text = "1" + ContractForm.KryptonLabel34.Text
                 Loop
             Else
-                zeefaktur.KryptonLabel34.Text = ""
+                ContractForm.KryptonLabel34.Text = ""
             End If
             connection.Close()
         Catch ex As Exception
             ReportError(ex)
         End Try
-        zeefaktur.mkbl = True
+        ContractForm.AutoRefresh = True
     End Sub
 
 End Module

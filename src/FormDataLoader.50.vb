@@ -16,43 +16,43 @@ Partial Module FormDataLoader
         Dim g2 As Graphics = Graphics.FromImage(myBitmap2)
 
         Dim myBrush As New SolidBrush(Color.Green)
-        If zeefaktur.dvrgcb1.Checked = True Then
-            g1.FillRectangle(myBrush, CInt(26 * UmrechnungPapier), CInt(CDec(zeefaktur.dvrgtb1.Text) * UmrechnungPapier), CInt(60 * UmrechnungPapier), CInt(20 * UmrechnungPapier)) ' Firma klein
+        If ContractForm.GroupCheckBox1.Checked = True Then
+            g1.FillRectangle(myBrush, CInt(26 * UmrechnungPapier), CInt(CDec(ContractForm.GroupTextBox1.Text) * UmrechnungPapier), CInt(60 * UmrechnungPapier), CInt(20 * UmrechnungPapier)) ' Firma klein
         End If
-        If zeefaktur.dvrgcb2.Checked = True Then
-            g1.FillRectangle(myBrush, CInt(26 * UmrechnungPapier), CInt(CDec(zeefaktur.dvrgtb2.Text) * UmrechnungPapier), CInt(40 * UmrechnungPapier), CInt(5 * UmrechnungPapier)) ' Firma Mittel
+        If ContractForm.GroupCheckBox2.Checked = True Then
+            g1.FillRectangle(myBrush, CInt(26 * UmrechnungPapier), CInt(CDec(ContractForm.GroupTextBox2.Text) * UmrechnungPapier), CInt(40 * UmrechnungPapier), CInt(5 * UmrechnungPapier)) ' Firma Mittel
         End If
-        If zeefaktur.dvrgcb3.Checked = True Then
-            g1.FillRectangle(myBrush, CInt(26 * UmrechnungPapier), CInt(CDec(zeefaktur.dvrgtb3.Text) * UmrechnungPapier), CInt(165 * UmrechnungPapier), CInt(10 * UmrechnungPapier)) ' Firma größer
+        If ContractForm.GroupCheckBox3.Checked = True Then
+            g1.FillRectangle(myBrush, CInt(26 * UmrechnungPapier), CInt(CDec(ContractForm.GroupTextBox3.Text) * UmrechnungPapier), CInt(165 * UmrechnungPapier), CInt(10 * UmrechnungPapier)) ' Firma größer
         End If
-        If zeefaktur.dvrgcb4.Checked = True Then
-            g1.FillRectangle(myBrush, CInt(134 * UmrechnungPapier), CInt(CDec(zeefaktur.dvrgtb4.Text) * UmrechnungPapier), CInt(57 * UmrechnungPapier), CInt(2 * UmrechnungPapier)) ' Ort klein
+        If ContractForm.GroupCheckBox4.Checked = True Then
+            g1.FillRectangle(myBrush, CInt(134 * UmrechnungPapier), CInt(CDec(ContractForm.GroupTextBox4.Text) * UmrechnungPapier), CInt(57 * UmrechnungPapier), CInt(2 * UmrechnungPapier)) ' Ort klein
         End If
-        If zeefaktur.dvrgcb5.Checked = True Then
-            g1.FillRectangle(myBrush, CInt(134 * UmrechnungPapier), CInt(CDec(zeefaktur.dvrgtb5.Text) * UmrechnungPapier), CInt(57 * UmrechnungPapier), CInt(2 * UmrechnungPapier)) ' Ort Mittel
+        If ContractForm.GroupCheckBox5.Checked = True Then
+            g1.FillRectangle(myBrush, CInt(134 * UmrechnungPapier), CInt(CDec(ContractForm.GroupTextBox5.Text) * UmrechnungPapier), CInt(57 * UmrechnungPapier), CInt(2 * UmrechnungPapier)) ' Ort Mittel
         End If
-        If zeefaktur.dvrgcb6.Checked = True Then
-            g1.FillRectangle(myBrush, CInt(134 * UmrechnungPapier), CInt(CDec(zeefaktur.dvrgtb6.Text) * UmrechnungPapier), CInt(57 * UmrechnungPapier), CInt(2 * UmrechnungPapier)) ' Ort größer
+        If ContractForm.GroupCheckBox6.Checked = True Then
+            g1.FillRectangle(myBrush, CInt(134 * UmrechnungPapier), CInt(CDec(ContractForm.GroupTextBox6.Text) * UmrechnungPapier), CInt(57 * UmrechnungPapier), CInt(2 * UmrechnungPapier)) ' Ort größer
         End If
-        If zeefaktur.dvrgcb13.Checked = True Then
-            g1.FillRectangle(myBrush, CInt(134 * UmrechnungPapier), CInt(CDec(zeefaktur.dvrgtb13.Text) * UmrechnungPapier), CInt(57 * UmrechnungPapier), CInt(2 * UmrechnungPapier)) ' Ort größer
+        If ContractForm.RangeCheckBox13.Checked = True Then
+            g1.FillRectangle(myBrush, CInt(134 * UmrechnungPapier), CInt(CDec(ContractForm.RangeTextBox13.Text) * UmrechnungPapier), CInt(57 * UmrechnungPapier), CInt(2 * UmrechnungPapier)) ' Ort größer
         End If
-        g1.FillRectangle(myBrush, CInt(26 * UmrechnungPapier), CInt(CDec(zeefaktur.dvrgtb7.Text) * UmrechnungPapier), CInt(165 * UmrechnungPapier), CInt((Y - CDec(zeefaktur.dvrgtb7.Text) - CDec(zeefaktur.dvrgtb8.Text)) * UmrechnungPapier)) ' Scheine
+        g1.FillRectangle(myBrush, CInt(26 * UmrechnungPapier), CInt(CDec(ContractForm.GroupTextBox7.Text) * UmrechnungPapier), CInt(165 * UmrechnungPapier), CInt((Y - CDec(ContractForm.GroupTextBox7.Text) - CDec(ContractForm.GroupTextBox8.Text)) * UmrechnungPapier)) ' Scheine
 
 
-        If zeefaktur.dvrgcb9.Checked = True Then
-            g2.FillRectangle(myBrush, CInt(134 * UmrechnungPapier), CInt(CDec(zeefaktur.dvrgtb9.Text) * UmrechnungPapier), CInt(57 * UmrechnungPapier), CInt(2 * UmrechnungPapier)) ' Ort klein
+        If ContractForm.GroupCheckBox9.Checked = True Then
+            g2.FillRectangle(myBrush, CInt(134 * UmrechnungPapier), CInt(CDec(ContractForm.GroupTextBox9.Text) * UmrechnungPapier), CInt(57 * UmrechnungPapier), CInt(2 * UmrechnungPapier)) ' Ort klein
         End If
-        If zeefaktur.dvrgcb10.Checked = True Then
-            g2.FillRectangle(myBrush, CInt(134 * UmrechnungPapier), CInt(CDec(zeefaktur.dvrgtb10.Text) * UmrechnungPapier), CInt(57 * UmrechnungPapier), CInt(2 * UmrechnungPapier)) ' Ort Mittel
+        If ContractForm.GroupCheckBox10.Checked = True Then
+            g2.FillRectangle(myBrush, CInt(134 * UmrechnungPapier), CInt(CDec(ContractForm.GroupTextBox10.Text) * UmrechnungPapier), CInt(57 * UmrechnungPapier), CInt(2 * UmrechnungPapier)) ' Ort Mittel
         End If
 
-        g2.FillRectangle(myBrush, CInt(26 * UmrechnungPapier), CInt(CDec(zeefaktur.dvrgtb11.Text) * UmrechnungPapier), CInt(165 * UmrechnungPapier), CInt((Y - CDec(zeefaktur.dvrgtb11.Text) - CDec(zeefaktur.dvrgtb12.Text)) * UmrechnungPapier)) ' Scheine
+        g2.FillRectangle(myBrush, CInt(26 * UmrechnungPapier), CInt(CDec(ContractForm.GroupTextBox11.Text) * UmrechnungPapier), CInt(165 * UmrechnungPapier), CInt((Y - CDec(ContractForm.GroupTextBox11.Text) - CDec(ContractForm.GroupTextBox12.Text)) * UmrechnungPapier)) ' Scheine
 
-        zeefaktur.dvrgs1pb.Image = myBitmap1
-        zeefaktur.dvrgs2pb.Image = myBitmap2
-        zeefaktur.dvrgs1pb.Refresh()
-        zeefaktur.dvrgs2pb.Refresh()
+        ContractForm.GroupPictureBox1.Image = myBitmap1
+        ContractForm.GroupPictureBox2.Image = myBitmap2
+        ContractForm.GroupPictureBox1.Refresh()
+        ContractForm.GroupPictureBox2.Refresh()
 
 
     End Sub
@@ -61,11 +61,11 @@ Partial Module FormDataLoader
 
             Dim SQLcon10 As New SqlClient.SqlConnection
             Dim Builder10 As New SqlClient.SqlConnectionStringBuilder
-            Builder10.DataSource = zeefaktur.DatabaseServer
-            Builder10.InitialCatalog = zeefaktur.DatabaseName
+            Builder10.DataSource = ContractForm.ServerName
+            Builder10.InitialCatalog = ContractForm.DatabaseName
             Builder10.IntegratedSecurity = False
-            Builder10.UserID = zeefaktur.DatabaseUser
-            Builder10.Password = zeefaktur.DatabasePassword
+            Builder10.UserID = ContractForm.UserName
+            Builder10.Password = ContractForm.Password
             SQLcon10.ConnectionString = Builder10.ConnectionString
             SQLcon10.Open()
 
@@ -77,73 +77,73 @@ Partial Module FormDataLoader
 
 
             While reader10.Read
-                zeefaktur.dvrgtb1.Text = reader10("x").ToString
-                zeefaktur.dvrgtb2.Text = reader10("y").ToString
-                zeefaktur.dvrgtb3.Text = reader10("μ").ToString
-                zeefaktur.dvrgtb4.Text = reader10("o").ToString
-                zeefaktur.dvrgtb5.Text = reader10("ψ").ToString
-                zeefaktur.dvrgtb6.Text = reader10("θ").ToString
-                zeefaktur.dvrgtb7.Text = reader10("ξ").ToString
-                zeefaktur.dvrgtb8.Text = reader10("ς").ToString
-                zeefaktur.dvrgtb9.Text = reader10("ν").ToString
-                zeefaktur.dvrgtb10.Text = reader10("ρ1").ToString
-                zeefaktur.dvrgtb11.Text = reader10("ρ2").ToString
-                zeefaktur.dvrgtb12.Text = reader10("ρ3").ToString
-                zeefaktur.dvrgtb13.Text = reader10("ρ4").ToString
+                ContractForm.GroupTextBox1.Text = reader10("x").ToString
+                ContractForm.GroupTextBox2.Text = reader10("y").ToString
+                ContractForm.GroupTextBox3.Text = reader10("μ").ToString
+                ContractForm.GroupTextBox4.Text = reader10("o").ToString
+                ContractForm.GroupTextBox5.Text = reader10("ψ").ToString
+                ContractForm.GroupTextBox6.Text = reader10("θ").ToString
+                ContractForm.GroupTextBox7.Text = reader10("ξ").ToString
+                ContractForm.GroupTextBox8.Text = reader10("ς").ToString
+                ContractForm.GroupTextBox9.Text = reader10("ν").ToString
+                ContractForm.GroupTextBox10.Text = reader10("ρ1").ToString
+                ContractForm.GroupTextBox11.Text = reader10("ρ2").ToString
+                ContractForm.GroupTextBox12.Text = reader10("ρ3").ToString
+                ContractForm.RangeTextBox13.Text = reader10("ρ4").ToString
 
                 If reader10("ι") = "ja" Then
-                    zeefaktur.dvrgcb1.Checked = True
+                    ContractForm.GroupCheckBox1.Checked = True
                 Else
-                    zeefaktur.dvrgcb1.Checked = False
+                    ContractForm.GroupCheckBox1.Checked = False
 
                 End If
                 If reader10("ια") = "ja" Then
-                    zeefaktur.dvrgcb2.Checked = True
+                    ContractForm.GroupCheckBox2.Checked = True
                 Else
-                    zeefaktur.dvrgcb2.Checked = False
+                    ContractForm.GroupCheckBox2.Checked = False
 
                 End If
 
                 If reader10("ιβ") = "ja" Then
-                    zeefaktur.dvrgcb3.Checked = True
+                    ContractForm.GroupCheckBox3.Checked = True
                 Else
-                    zeefaktur.dvrgcb3.Checked = False
+                    ContractForm.GroupCheckBox3.Checked = False
 
                 End If
                 If reader10("ιγ") = "ja" Then
-                    zeefaktur.dvrgcb4.Checked = True
+                    ContractForm.GroupCheckBox4.Checked = True
                 Else
-                    zeefaktur.dvrgcb4.Checked = False
+                    ContractForm.GroupCheckBox4.Checked = False
 
                 End If
                 If reader10("ιδ") = "ja" Then
-                    zeefaktur.dvrgcb5.Checked = True
+                    ContractForm.GroupCheckBox5.Checked = True
                 Else
-                    zeefaktur.dvrgcb5.Checked = False
+                    ContractForm.GroupCheckBox5.Checked = False
 
                 End If
                 If reader10("ιε") = "ja" Then
-                    zeefaktur.dvrgcb6.Checked = True
+                    ContractForm.GroupCheckBox6.Checked = True
                 Else
-                    zeefaktur.dvrgcb6.Checked = False
+                    ContractForm.GroupCheckBox6.Checked = False
 
                 End If
                 If reader10("ιι") = "ja" Then
-                    zeefaktur.dvrgcb9.Checked = True
+                    ContractForm.GroupCheckBox9.Checked = True
                 Else
-                    zeefaktur.dvrgcb9.Checked = False
+                    ContractForm.GroupCheckBox9.Checked = False
 
                 End If
                 If reader10("ιια") = "ja" Then
-                    zeefaktur.dvrgcb10.Checked = True
+                    ContractForm.GroupCheckBox10.Checked = True
                 Else
-                    zeefaktur.dvrgcb10.Checked = False
+                    ContractForm.GroupCheckBox10.Checked = False
 
                 End If
                 If reader10("ιιδ") = "ja" Then
-                    zeefaktur.dvrgcb13.Checked = True
+                    ContractForm.RangeCheckBox13.Checked = True
                 Else
-                    zeefaktur.dvrgcb13.Checked = False
+                    ContractForm.RangeCheckBox13.Checked = False
 
                 End If
 
@@ -156,7 +156,7 @@ Partial Module FormDataLoader
 
 
         DrawDvrgCharts()
-        zeefaktur.dvrgspeichernbutton.Visible = False
+        ContractForm.dvrgspeichernbutton.Visible = False
 
 
     End Sub
@@ -176,20 +176,20 @@ Partial Module FormDataLoader
         Dim g2 As Graphics = Graphics.FromImage(myBitmap2)
 
         Dim myBrush As New SolidBrush(Color.Green)
-        If zeefaktur.dvmcb1.Checked = True Then
-            g1.FillRectangle(myBrush, CInt(26 * UmrechnungPapier), CInt(CDec(zeefaktur.dvmtb1.Text) * UmrechnungPapier), CInt(60 * UmrechnungPapier), CInt(20 * UmrechnungPapier)) ' Firma klein
+        If ContractForm.MeasureCheckBox1.Checked = True Then
+            g1.FillRectangle(myBrush, CInt(26 * UmrechnungPapier), CInt(CDec(ContractForm.MeasureTextBox1.Text) * UmrechnungPapier), CInt(60 * UmrechnungPapier), CInt(20 * UmrechnungPapier)) ' Firma klein
         End If
-        If zeefaktur.dvmcb2.Checked = True Then
-            g1.FillRectangle(myBrush, CInt(26 * UmrechnungPapier), CInt(CDec(zeefaktur.dvmtb2.Text) * UmrechnungPapier), CInt(40 * UmrechnungPapier), CInt(5 * UmrechnungPapier)) ' Firma Mittel
+        If ContractForm.MeasureCheckBox2.Checked = True Then
+            g1.FillRectangle(myBrush, CInt(26 * UmrechnungPapier), CInt(CDec(ContractForm.MeasureTextBox2.Text) * UmrechnungPapier), CInt(40 * UmrechnungPapier), CInt(5 * UmrechnungPapier)) ' Firma Mittel
         End If
 
-        If zeefaktur.dvmcb6.Checked = True Then
-            g1.FillRectangle(myBrush, CInt(134 * UmrechnungPapier), CInt(CDec(zeefaktur.dvmtb6.Text) * UmrechnungPapier), CInt(57 * UmrechnungPapier), CInt(2 * UmrechnungPapier)) ' Ort größer
+        If ContractForm.MeasureCheckBox6.Checked = True Then
+            g1.FillRectangle(myBrush, CInt(134 * UmrechnungPapier), CInt(CDec(ContractForm.MeasureTextBox6.Text) * UmrechnungPapier), CInt(57 * UmrechnungPapier), CInt(2 * UmrechnungPapier)) ' Ort größer
         End If
-        g1.FillRectangle(myBrush, CInt(26 * UmrechnungPapier), CInt(CDec(zeefaktur.dvmtb7.Text) * UmrechnungPapier), CInt(165 * UmrechnungPapier), CInt(75 * UmrechnungPapier)) ' Scheine
+        g1.FillRectangle(myBrush, CInt(26 * UmrechnungPapier), CInt(CDec(ContractForm.MeasureTextBox7.Text) * UmrechnungPapier), CInt(165 * UmrechnungPapier), CInt(75 * UmrechnungPapier)) ' Scheine
 
-        zeefaktur.dvms1pb.Image = myBitmap1
-        zeefaktur.dvms1pb.Refresh()
+        ContractForm.MeasureSeries1Picture.Image = myBitmap1
+        ContractForm.MeasureSeries1Picture.Refresh()
 
     End Sub
 
@@ -200,11 +200,11 @@ Partial Module FormDataLoader
 
             Dim SQLcon2 As New SqlClient.SqlConnection
             Dim Builder2 As New SqlClient.SqlConnectionStringBuilder
-            Builder2.DataSource = zeefaktur.DatabaseServer
-            Builder2.InitialCatalog = zeefaktur.DatabaseName
+            Builder2.DataSource = ContractForm.ServerName
+            Builder2.InitialCatalog = ContractForm.DatabaseName
             Builder2.IntegratedSecurity = False
-            Builder2.UserID = zeefaktur.DatabaseUser
-            Builder2.Password = zeefaktur.DatabasePassword
+            Builder2.UserID = ContractForm.UserName
+            Builder2.Password = ContractForm.Password
             SQLcon2.ConnectionString = Builder2.ConnectionString
             SQLcon2.Open()
 
@@ -216,26 +216,26 @@ Partial Module FormDataLoader
 
 
             While reader2.Read
-                zeefaktur.dvmtb1.Text = reader2("x").ToString
-                zeefaktur.dvmtb2.Text = reader2("y").ToString
-                zeefaktur.dvmtb6.Text = reader2("θ").ToString
-                zeefaktur.dvmtb7.Text = reader2("ξ").ToString
+                ContractForm.MeasureTextBox1.Text = reader2("x").ToString
+                ContractForm.MeasureTextBox2.Text = reader2("y").ToString
+                ContractForm.MeasureTextBox6.Text = reader2("θ").ToString
+                ContractForm.MeasureTextBox7.Text = reader2("ξ").ToString
                 If reader2("ι") = "ja" Then
-                    zeefaktur.dvmcb1.Checked = True
+                    ContractForm.MeasureCheckBox1.Checked = True
                 Else
-                    zeefaktur.dvmcb1.Checked = False
+                    ContractForm.MeasureCheckBox1.Checked = False
 
                 End If
                 If reader2("ια") = "ja" Then
-                    zeefaktur.dvmcb2.Checked = True
+                    ContractForm.MeasureCheckBox2.Checked = True
                 Else
-                    zeefaktur.dvmcb2.Checked = False
+                    ContractForm.MeasureCheckBox2.Checked = False
 
                 End If
                 If reader2("ιε") = "ja" Then
-                    zeefaktur.dvmcb6.Checked = True
+                    ContractForm.MeasureCheckBox6.Checked = True
                 Else
-                    zeefaktur.dvmcb6.Checked = False
+                    ContractForm.MeasureCheckBox6.Checked = False
 
                 End If
             End While
@@ -247,7 +247,7 @@ Partial Module FormDataLoader
 
 
         DrawDvmChart()
-        zeefaktur.dvmspeichernbutton.Visible = False
+        ContractForm.dvmspeichernbutton.Visible = False
     End Sub
 #End Region
 
@@ -262,30 +262,30 @@ Partial Module FormDataLoader
         Dim g1 As Graphics = Graphics.FromImage(myBitmap1)
 
         Dim myBrush As New SolidBrush(Color.Green)
-        If zeefaktur.dvagvcb1.Checked = True Then
-            g1.FillRectangle(myBrush, CInt(26 * UmrechnungPapier), CInt(CDec(zeefaktur.dvagvtb1.Text) * UmrechnungPapier), CInt(60 * UmrechnungPapier), CInt(20 * UmrechnungPapier)) ' Firma klein
+        If ContractForm.AverageCheckBox1.Checked = True Then
+            g1.FillRectangle(myBrush, CInt(26 * UmrechnungPapier), CInt(CDec(ContractForm.AverageTextBox1.Text) * UmrechnungPapier), CInt(60 * UmrechnungPapier), CInt(20 * UmrechnungPapier)) ' Firma klein
         End If
-        If zeefaktur.dvagvcb2.Checked = True Then
-            g1.FillRectangle(myBrush, CInt(26 * UmrechnungPapier), CInt(CDec(zeefaktur.dvagvtb2.Text) * UmrechnungPapier), CInt(40 * UmrechnungPapier), CInt(5 * UmrechnungPapier)) ' Firma Mittel
+        If ContractForm.AverageCheckBox2.Checked = True Then
+            g1.FillRectangle(myBrush, CInt(26 * UmrechnungPapier), CInt(CDec(ContractForm.AverageTextBox2.Text) * UmrechnungPapier), CInt(40 * UmrechnungPapier), CInt(5 * UmrechnungPapier)) ' Firma Mittel
         End If
-        If zeefaktur.dvagvcb3.Checked = True Then
-            g1.FillRectangle(myBrush, CInt(26 * UmrechnungPapier), CInt(CDec(zeefaktur.dvagvtb3.Text) * UmrechnungPapier), CInt(165 * UmrechnungPapier), CInt(10 * UmrechnungPapier)) ' Firma größer
+        If ContractForm.AverageCheckBox3.Checked = True Then
+            g1.FillRectangle(myBrush, CInt(26 * UmrechnungPapier), CInt(CDec(ContractForm.AverageTextBox3.Text) * UmrechnungPapier), CInt(165 * UmrechnungPapier), CInt(10 * UmrechnungPapier)) ' Firma größer
         End If
-        If zeefaktur.dvagvcb4.Checked = True Then
-            g1.FillRectangle(myBrush, CInt(134 * UmrechnungPapier), CInt(CDec(zeefaktur.dvagvtb4.Text) * UmrechnungPapier), CInt(57 * UmrechnungPapier), CInt(2 * UmrechnungPapier)) ' Ort klein
+        If ContractForm.AverageCheckBox4.Checked = True Then
+            g1.FillRectangle(myBrush, CInt(134 * UmrechnungPapier), CInt(CDec(ContractForm.AverageTextBox4.Text) * UmrechnungPapier), CInt(57 * UmrechnungPapier), CInt(2 * UmrechnungPapier)) ' Ort klein
         End If
-        If zeefaktur.dvagvcb5.Checked = True Then
-            g1.FillRectangle(myBrush, CInt(134 * UmrechnungPapier), CInt(CDec(zeefaktur.dvagvtb5.Text) * UmrechnungPapier), CInt(57 * UmrechnungPapier), CInt(2 * UmrechnungPapier)) ' Ort Mittel
+        If ContractForm.AverageCheckBox5.Checked = True Then
+            g1.FillRectangle(myBrush, CInt(134 * UmrechnungPapier), CInt(CDec(ContractForm.AverageTextBox5.Text) * UmrechnungPapier), CInt(57 * UmrechnungPapier), CInt(2 * UmrechnungPapier)) ' Ort Mittel
         End If
-        If zeefaktur.dvagvcb6.Checked = True Then
-            g1.FillRectangle(myBrush, CInt(134 * UmrechnungPapier), CInt(CDec(zeefaktur.dvagvtb6.Text) * UmrechnungPapier), CInt(57 * UmrechnungPapier), CInt(2 * UmrechnungPapier)) ' Ort größer
+        If ContractForm.AverageCheckBox6.Checked = True Then
+            g1.FillRectangle(myBrush, CInt(134 * UmrechnungPapier), CInt(CDec(ContractForm.AverageTextBox6.Text) * UmrechnungPapier), CInt(57 * UmrechnungPapier), CInt(2 * UmrechnungPapier)) ' Ort größer
         End If
 
-        g1.FillRectangle(myBrush, CInt(26 * UmrechnungPapier), CInt(CDec(zeefaktur.dvagvtb7.Text) * UmrechnungPapier), CInt(165 * UmrechnungPapier), CInt(90 * UmrechnungPapier)) ' Scheine
+        g1.FillRectangle(myBrush, CInt(26 * UmrechnungPapier), CInt(CDec(ContractForm.AverageTextBox7.Text) * UmrechnungPapier), CInt(165 * UmrechnungPapier), CInt(90 * UmrechnungPapier)) ' Scheine
 
 
-        zeefaktur.dvagvs1pb.Image = myBitmap1
-        zeefaktur.dvagvs1pb.Refresh()
+        ContractForm.AverageSeries1Picture.Image = myBitmap1
+        ContractForm.AverageSeries1Picture.Refresh()
 
 
     End Sub
@@ -296,11 +296,11 @@ Partial Module FormDataLoader
 
             Dim SQLcon20 As New SqlClient.SqlConnection
             Dim Builder20 As New SqlClient.SqlConnectionStringBuilder
-            Builder20.DataSource = zeefaktur.DatabaseServer
-            Builder20.InitialCatalog = zeefaktur.DatabaseName
+            Builder20.DataSource = ContractForm.ServerName
+            Builder20.InitialCatalog = ContractForm.DatabaseName
             Builder20.IntegratedSecurity = False
-            Builder20.UserID = zeefaktur.DatabaseUser
-            Builder20.Password = zeefaktur.DatabasePassword
+            Builder20.UserID = ContractForm.UserName
+            Builder20.Password = ContractForm.Password
             SQLcon20.ConnectionString = Builder20.ConnectionString
             SQLcon20.Open()
 
@@ -312,50 +312,50 @@ Partial Module FormDataLoader
 
 
             While reader20.Read
-                zeefaktur.dvagvtb1.Text = reader20("x").ToString
-                zeefaktur.dvagvtb2.Text = reader20("y").ToString
-                zeefaktur.dvagvtb3.Text = reader20("μ").ToString
-                zeefaktur.dvagvtb4.Text = reader20("o").ToString
-                zeefaktur.dvagvtb5.Text = reader20("ψ").ToString
-                zeefaktur.dvagvtb6.Text = reader20("θ").ToString
-                zeefaktur.dvagvtb7.Text = reader20("ξ").ToString
+                ContractForm.AverageTextBox1.Text = reader20("x").ToString
+                ContractForm.AverageTextBox2.Text = reader20("y").ToString
+                ContractForm.AverageTextBox3.Text = reader20("μ").ToString
+                ContractForm.AverageTextBox4.Text = reader20("o").ToString
+                ContractForm.AverageTextBox5.Text = reader20("ψ").ToString
+                ContractForm.AverageTextBox6.Text = reader20("θ").ToString
+                ContractForm.AverageTextBox7.Text = reader20("ξ").ToString
 
 
                 If reader20("ι") = "ja" Then
-                    zeefaktur.dvagvcb1.Checked = True
+                    ContractForm.AverageCheckBox1.Checked = True
                 Else
-                    zeefaktur.dvagvcb1.Checked = False
+                    ContractForm.AverageCheckBox1.Checked = False
 
                 End If
                 If reader20("ια") = "ja" Then
-                    zeefaktur.dvagvcb2.Checked = True
+                    ContractForm.AverageCheckBox2.Checked = True
                 Else
-                    zeefaktur.dvagvcb2.Checked = False
+                    ContractForm.AverageCheckBox2.Checked = False
 
                 End If
 
                 If reader20("ιβ") = "ja" Then
-                    zeefaktur.dvagvcb3.Checked = True
+                    ContractForm.AverageCheckBox3.Checked = True
                 Else
-                    zeefaktur.dvagvcb3.Checked = False
+                    ContractForm.AverageCheckBox3.Checked = False
 
                 End If
                 If reader20("ιγ") = "ja" Then
-                    zeefaktur.dvagvcb4.Checked = True
+                    ContractForm.AverageCheckBox4.Checked = True
                 Else
-                    zeefaktur.dvagvcb4.Checked = False
+                    ContractForm.AverageCheckBox4.Checked = False
 
                 End If
                 If reader20("ιδ") = "ja" Then
-                    zeefaktur.dvagvcb5.Checked = True
+                    ContractForm.AverageCheckBox5.Checked = True
                 Else
-                    zeefaktur.dvagvcb5.Checked = False
+                    ContractForm.AverageCheckBox5.Checked = False
 
                 End If
                 If reader20("ιε") = "ja" Then
-                    zeefaktur.dvagvcb6.Checked = True
+                    ContractForm.AverageCheckBox6.Checked = True
                 Else
-                    zeefaktur.dvagvcb6.Checked = False
+                    ContractForm.AverageCheckBox6.Checked = False
 
                 End If
 
@@ -368,7 +368,7 @@ Partial Module FormDataLoader
 
 
         DrawDvagvChart()
-        zeefaktur.dvagvspeichernbutton.Visible = False
+        ContractForm.dvagvspeichernbutton.Visible = False
     End Sub
 #End Region
 

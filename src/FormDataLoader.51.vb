@@ -9,55 +9,55 @@ Partial Module FormDataLoader
             Dim builder As New SqlConnectionStringBuilder
             Dim datum As Date
 
-            builder.DataSource = My.Forms.zeefaktur.DatabaseServer
-            builder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            builder.DataSource = My.Forms.ContractForm.ServerName
+            builder.InitialCatalog = My.Forms.ContractForm.DatabaseName
             builder.IntegratedSecurity = False
-            builder.UserID = My.Forms.zeefaktur.DatabaseUser
-            builder.Password = My.Forms.zeefaktur.DatabasePassword
+            builder.UserID = My.Forms.ContractForm.UserName
+            builder.Password = My.Forms.ContractForm.Password
             verbindung.ConnectionString = builder.ConnectionString
             verbindung.Open()
 
-            My.Forms.zeefaktur.ChartSettingsLoaded = False
+            My.Forms.ContractForm.AutoRefresh = False
             datum = CType(StringDecoder.Decode("5ĴȪ̲аԯ") & datum.Year.ToString, Date)
-            My.Forms.zeefaktur.diagsrbispicker.Value = datum.Date
+            My.Forms.ContractForm.diagsrbispicker.Value = datum.Date
             befehl = New SqlCommand("SELECT diagsrmonat FROM rechnungsprogramm.dbo.diagstatistik", verbindung)
-            If befehl.ExecuteScalar = StringDecoder.Decode("Pűɷͤ") Then My.Forms.zeefaktur.diagsrmonatradio.Checked = True Else My.Forms.zeefaktur.diagsrjahrradio.Checked = True
+            If befehl.ExecuteScalar = StringDecoder.Decode("Pűɷͤ") Then My.Forms.ContractForm.diagsrmonatradio.Checked = True Else My.Forms.ContractForm.DiagramYearRadio.Checked = True
             befehl = New SqlCommand("SELECT diagsrvertraege FROM rechnungsprogramm.dbo.diagstatistik", verbindung)
             Select Case befehl.ExecuteScalar
                 Case 0
-                    My.Forms.zeefaktur.diagsrvertraegecb.CheckState = CheckState.Unchecked
+                    My.Forms.ContractForm.diagsrvertraegecb.CheckState = CheckState.Unchecked
                 Case 1
-                    My.Forms.zeefaktur.diagsrvertraegecb.CheckState = CheckState.Checked
+                    My.Forms.ContractForm.diagsrvertraegecb.CheckState = CheckState.Checked
                 Case 2
-                    My.Forms.zeefaktur.diagsrvertraegecb.CheckState = CheckState.Indeterminate
+                    My.Forms.ContractForm.diagsrvertraegecb.CheckState = CheckState.Indeterminate
             End Select
             befehl = New SqlCommand("SELECT hintergrundfarbe FROM rechnungsprogramm.dbo.diagstatistik", verbindung)
-            My.Forms.zeefaktur.diagsrhintergrundlab.BackColor = Color.FromArgb(befehl.ExecuteScalar)
+            My.Forms.ContractForm.diagsrhintergrundlab.BackColor = Color.FromArgb(befehl.ExecuteScalar)
             befehl = New SqlCommand("SELECT balkenfarbe1 FROM rechnungsprogramm.dbo.diagstatistik", verbindung)
-            My.Forms.zeefaktur.diagsrbalken1lab.BackColor = Color.FromArgb(befehl.ExecuteScalar)
+            My.Forms.ContractForm.diagsrbalken1lab.BackColor = Color.FromArgb(befehl.ExecuteScalar)
             befehl = New SqlCommand("SELECT schriftfarbe FROM rechnungsprogramm.dbo.diagstatistik", verbindung)
-            My.Forms.zeefaktur.diagsrschriftlab.BackColor = Color.FromArgb(befehl.ExecuteScalar)
+            My.Forms.ContractForm.DiagramFontLabel.BackColor = Color.FromArgb(befehl.ExecuteScalar)
             befehl = New SqlCommand("SELECT balkenfarbe2 FROM rechnungsprogramm.dbo.diagstatistik", verbindung)
-            My.Forms.zeefaktur.diagsrbalken2lab.BackColor = Color.FromArgb(befehl.ExecuteScalar)
+            My.Forms.ContractForm.diagsrbalken2lab.BackColor = Color.FromArgb(befehl.ExecuteScalar)
             befehl = New SqlCommand("SELECT durchschnitt FROM rechnungsprogramm.dbo.diagstatistik", verbindung)
-            If befehl.ExecuteScalar = StringDecoder.Decode("Pűɷͤ") Then My.Forms.zeefaktur.diagsrdurchschnittcb.Checked = True Else My.Forms.zeefaktur.diagsrdurchschnittcb.Checked = False
+            If befehl.ExecuteScalar = StringDecoder.Decode("Pűɷͤ") Then My.Forms.ContractForm.DiagramAverageCheckBox2.Checked = True Else My.Forms.ContractForm.DiagramAverageCheckBox2.Checked = False
             befehl = New SqlCommand("SELECT werte FROM rechnungsprogramm.dbo.diagstatistik", verbindung)
-            If befehl.ExecuteScalar = StringDecoder.Decode("Pűɷͤ") Then My.Forms.zeefaktur.diagsrwertecb.Checked = True Else My.Forms.zeefaktur.diagsrwertecb.Checked = False
+            If befehl.ExecuteScalar = StringDecoder.Decode("Pűɷͤ") Then My.Forms.ContractForm.diagsrwertecb.Checked = True Else My.Forms.ContractForm.diagsrwertecb.Checked = False
             befehl = New SqlCommand("SELECT diagstartdatum FROM rechnungsprogramm.dbo.diagstatistik", verbindung)
             If Not IsDBNull(befehl.ExecuteScalar) Then
-                My.Forms.zeefaktur.diagsrvonpicker.Value = CType(befehl.ExecuteScalar, Date).Date
+                My.Forms.ContractForm.diagsrvonpicker.Value = CType(befehl.ExecuteScalar, Date).Date
             Else
                 datum = CType(StringDecoder.Decode("6ĴȪ̳гԯ") & Date.Now.Year.ToString, Date)
-                My.Forms.zeefaktur.diagsrvonpicker.Value = datum.Date
+                My.Forms.ContractForm.diagsrvonpicker.Value = datum.Date
             End If
             befehl = New SqlCommand("SELECT diagenddatum FROM rechnungsprogramm.dbo.diagstatistik", verbindung)
             If Not IsDBNull(befehl.ExecuteScalar) Then
-                My.Forms.zeefaktur.diagsrbispicker.Value = CType(befehl.ExecuteScalar, Date).Date
+                My.Forms.ContractForm.diagsrbispicker.Value = CType(befehl.ExecuteScalar, Date).Date
             Else
                 datum = CType(StringDecoder.Decode("5ĴȪ̲аԯ") & Date.Now.Year.ToString, Date)
-                My.Forms.zeefaktur.diagsrbispicker.Value = datum.Date
+                My.Forms.ContractForm.diagsrbispicker.Value = datum.Date
             End If
-            My.Forms.zeefaktur.ChartSettingsLoaded = True
+            My.Forms.ContractForm.AutoRefresh = True
 
             verbindung.Close()
             DrawChart()
@@ -102,7 +102,7 @@ Partial Module FormDataLoader
         Dim stringformat_recht As StringFormat
         Dim tempdecimal As Decimal
 
-        farbe_schrift_zeichnen = New SolidBrush(My.Forms.zeefaktur.diagsrhintergrundlab.BackColor)
+        farbe_schrift_zeichnen = New SolidBrush(My.Forms.ContractForm.diagsrhintergrundlab.BackColor)
         betrag_text = ""
         tempdecimal = 0
         ReDim betragpos(150)
@@ -111,20 +111,20 @@ Partial Module FormDataLoader
         graphic = Graphics.FromImage(bild)
         zaehler = 0
         durchschnitt = 0
-        farbe_hintergrund = New SolidBrush(My.Forms.zeefaktur.diagsrhintergrundlab.BackColor)
-        farbe_schrift = New SolidBrush(My.Forms.zeefaktur.diagsrschriftlab.BackColor)
-        farbe_balken1 = New SolidBrush(My.Forms.zeefaktur.diagsrbalken1lab.BackColor)
-        farbe_balken2 = New SolidBrush(My.Forms.zeefaktur.diagsrbalken2lab.BackColor)
-        bleistift_schrift = New Pen(My.Forms.zeefaktur.diagsrschriftlab.BackColor, 1)
-        bleistift_schrift_durchschnitt = New Pen(My.Forms.zeefaktur.diagsrschriftlab.BackColor, 0.5)
+        farbe_hintergrund = New SolidBrush(My.Forms.ContractForm.diagsrhintergrundlab.BackColor)
+        farbe_schrift = New SolidBrush(My.Forms.ContractForm.DiagramFontLabel.BackColor)
+        farbe_balken1 = New SolidBrush(My.Forms.ContractForm.diagsrbalken1lab.BackColor)
+        farbe_balken2 = New SolidBrush(My.Forms.ContractForm.diagsrbalken2lab.BackColor)
+        bleistift_schrift = New Pen(My.Forms.ContractForm.DiagramFontLabel.BackColor, 1)
+        bleistift_schrift_durchschnitt = New Pen(My.Forms.ContractForm.DiagramFontLabel.BackColor, 0.5)
 
         '###########D ATEN LADEN UND GRÖßEN DER BALKEN ERMITTELN###########
         graphic.FillRectangle(farbe_hintergrund, 0, 0, 780, 315)
         gesamt_betrag = 0
         recht_breit = 0
-        If My.Forms.zeefaktur.diagsrjahrradio.Checked = True Then
-            datum_von = My.Forms.zeefaktur.diagsrvonpicker.Value
-            datum_bis = My.Forms.zeefaktur.diagsrbispicker.Value
+        If My.Forms.ContractForm.DiagramYearRadio.Checked = True Then
+            datum_von = My.Forms.ContractForm.diagsrvonpicker.Value
+            datum_bis = My.Forms.ContractForm.diagsrbispicker.Value
             For i_daten = datum_von.Year To datum_bis.Year
                 betrag = GetSumBetweenDates(StringDecoder.Decode("6ĴȪ̳гԯ") & i_daten.ToString, StringDecoder.Decode("5ĴȪ̲аԯ") & i_daten.ToString)
                 gesamt_betrag += betrag
@@ -134,8 +134,8 @@ Partial Module FormDataLoader
                 datumzaehler(zaehler) = i_daten.ToString
             Next i_daten
         Else
-            datum_st = My.Forms.zeefaktur.diagsrvonpicker.Value
-            Do Until datum_st >= My.Forms.zeefaktur.diagsrbispicker.Value
+            datum_st = My.Forms.ContractForm.diagsrvonpicker.Value
+            Do Until datum_st >= My.Forms.ContractForm.diagsrbispicker.Value
                 datum_von = datum_st
                 datum_bis = datum_von.AddMonths(1)
                 datum_bis = datum_bis.AddDays(-1)
@@ -172,7 +172,7 @@ Partial Module FormDataLoader
         '##########ACHSE UND RASTER ZEICHNEN##################################
         graphic.DrawLine(bleistift_schrift, 90, 20, 90, 280)
         graphic.DrawLine(bleistift_schrift, 86, 280, 760, 280)
-        If My.Forms.zeefaktur.diagsrdurchschnittcb.Checked = True Then
+        If My.Forms.ContractForm.DiagramAverageCheckBox2.Checked = True Then
             y_max = (durchschnitt * 250) / bildhoehe
             graphic.DrawLine(bleistift_schrift_durchschnitt, 90, 280 - y_max, 760, 280 - y_max)
         End If
@@ -213,7 +213,7 @@ Partial Module FormDataLoader
                 stringformat_recht.LineAlignment = StringAlignment.Center
                 graphic.DrawString(datumzaehler(i_betrag), schriftart_standard, farbe_schrift, recht, stringformat_recht)
                 graphic.DrawRectangle(Pens.Transparent, recht)
-                If My.Forms.zeefaktur.diagsrwertecb.Checked = True Then
+                If My.Forms.ContractForm.diagsrwertecb.Checked = True Then
                     recht = New Rectangle(91 + i_betrag + (i_betrag - 1) * balken_breit, 260, balken_breit - 1, 22)
                     stringformat_recht = New StringFormat()
                     stringformat_recht.Alignment = StringAlignment.Center
@@ -235,7 +235,7 @@ Partial Module FormDataLoader
         stringformat_recht.LineAlignment = StringAlignment.Center
         graphic.DrawString("" & durchschnitt.ToString & StringDecoder.Decode("""↭"), schriftart_standard, farbe_schrift, recht, stringformat_recht)
         graphic.DrawRectangle(Pens.Transparent, recht)
-        My.Forms.zeefaktur.diagsrdiagbox.Image = bild
+        My.Forms.ContractForm.diagsrdiagbox.Image = bild
     End Sub
     Public Sub SaveChartSettings()
         Try
@@ -245,21 +245,21 @@ Partial Module FormDataLoader
             Dim antwort As String
 
             antwort = ""
-            builder.DataSource = My.Forms.zeefaktur.DatabaseServer
-            builder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            builder.DataSource = My.Forms.ContractForm.ServerName
+            builder.InitialCatalog = My.Forms.ContractForm.DatabaseName
             builder.IntegratedSecurity = False
-            builder.UserID = My.Forms.zeefaktur.DatabaseUser
-            builder.Password = My.Forms.zeefaktur.DatabasePassword
+            builder.UserID = My.Forms.ContractForm.UserName
+            builder.Password = My.Forms.ContractForm.Password
             verbindung.ConnectionString = builder.ConnectionString
             verbindung.Open()
-            If My.Forms.zeefaktur.diagsrmonatradio.Checked = True Then
+            If My.Forms.ContractForm.diagsrmonatradio.Checked = True Then
                 befehl = New SqlCommand("UPDATE rechnungsprogramm.dbo.diagstatistik SET diagsrmonat='JA'", verbindung)
             Else
                 befehl = New SqlCommand("UPDATE rechnungsprogramm.dbo.diagstatistik SET diagsrmonat='NEIN'", verbindung)
             End If
 
             antwort = befehl.ExecuteNonQuery
-            Select Case My.Forms.zeefaktur.diagsrvertraegecb.CheckState
+            Select Case My.Forms.ContractForm.diagsrvertraegecb.CheckState
                 Case CheckState.Unchecked
                     'Returns or sets a value indicating that the control is cleared. 
                     antwort = "UPDATE rechnungsprogramm.dbo.diagstatistik SET diagsrvertraege=0"
@@ -273,14 +273,14 @@ Partial Module FormDataLoader
             befehl = New SqlCommand(antwort, verbindung)
             antwort = befehl.ExecuteNonQuery
 
-            If My.Forms.zeefaktur.diagsrdurchschnittcb.Checked = True Then
+            If My.Forms.ContractForm.DiagramAverageCheckBox2.Checked = True Then
                 befehl = New SqlCommand("UPDATE rechnungsprogramm.dbo.diagstatistik SET durchschnitt='JA'", verbindung)
             Else
                 befehl = New SqlCommand("UPDATE rechnungsprogramm.dbo.diagstatistik SET durchschnitt='NEIN'", verbindung)
             End If
             antwort = befehl.ExecuteNonQuery
 
-            If My.Forms.zeefaktur.diagsrwertecb.Checked = True Then
+            If My.Forms.ContractForm.diagsrwertecb.Checked = True Then
                 befehl = New SqlCommand("UPDATE rechnungsprogramm.dbo.diagstatistik SET werte='JA'", verbindung)
             Else
                 befehl = New SqlCommand("UPDATE rechnungsprogramm.dbo.diagstatistik SET werte='NEIN'", verbindung)
@@ -289,12 +289,12 @@ Partial Module FormDataLoader
 
             antwort = "UPDATE rechnungsprogramm.dbo.diagstatistik SET diagstartdatum=@datum"
             befehl = New SqlCommand(antwort, verbindung)
-            befehl.Parameters.AddWithValue("@datum", My.Forms.zeefaktur.diagsrvonpicker.Value.ToString.Substring(0, 10))
+            befehl.Parameters.AddWithValue("@datum", My.Forms.ContractForm.diagsrvonpicker.Value.ToString.Substring(0, 10))
             antwort = befehl.ExecuteNonQuery
 
             antwort = "UPDATE rechnungsprogramm.dbo.diagstatistik SET diagenddatum=@datum"
             befehl = New SqlCommand(antwort, verbindung)
-            befehl.Parameters.AddWithValue("@datum", My.Forms.zeefaktur.diagsrbispicker.Value.ToString.Substring(0, 10))
+            befehl.Parameters.AddWithValue("@datum", My.Forms.ContractForm.diagsrbispicker.Value.ToString.Substring(0, 10))
             antwort = befehl.ExecuteNonQuery
 
             verbindung.Close()

@@ -5,83 +5,83 @@ Partial Friend Module FormDataLoader
         Try
             Dim vrb As New SqlConnection
             Dim vsb As New SqlConnectionStringBuilder
-            vsb.DataSource = My.Forms.zeefaktur.DatabaseServer
-            vsb.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            vsb.DataSource = My.Forms.ContractForm.ServerName
+            vsb.InitialCatalog = My.Forms.ContractForm.DatabaseName
             vsb.IntegratedSecurity = False
-            vsb.UserID = My.Forms.zeefaktur.DatabaseUser
-            vsb.Password = My.Forms.zeefaktur.DatabasePassword
+            vsb.UserID = My.Forms.ContractForm.UserName
+            vsb.Password = My.Forms.ContractForm.Password
             vrb.ConnectionString = vsb.ConnectionString
             vrb.Open()
 
-            My.Forms.zeefaktur.fkf = False
+            My.Forms.ContractForm.AutoRefresh = False
             Dim cmd1 = New SqlCommand("SELECT month01 FROM [System] ", vrb)
             Dim v1 As Long = CLng(cmd1.ExecuteScalar)
 
             cmd1 = New SqlCommand("SELECT value FROM [xy] WHERE name = 'diagazmonatj'", vrb)
             If cmd1.ExecuteScalar = StringDecoder.Decode("Pűɷͤ") Then
-                My.Forms.zeefaktur.diagazmonatradio.Checked = True
+                My.Forms.ContractForm.diagazmonatradio.Checked = True
             Else
-                My.Forms.zeefaktur.diagazjahrradio.Checked = True
+                My.Forms.ContractForm.diagazjahrradio.Checked = True
             End If
 
             cmd1 = New SqlCommand("SELECT value FROM [xy] WHERE name = 'diagazm01'", vrb)
             If cmd1.ExecuteScalar = StringDecoder.Decode("Pűɷͤ") Then
-                My.Forms.zeefaktur.diagazm01cb.Checked = True
+                My.Forms.ContractForm.DiagramCheckBox01.Checked = True
             Else
-                My.Forms.zeefaktur.diagazm01cb.Checked = False
+                My.Forms.ContractForm.DiagramCheckBox01.Checked = False
             End If
 
             cmd1 = New SqlCommand("SELECT value FROM [xy] WHERE name = 'diagazm02'", vrb)
             If cmd1.ExecuteScalar = StringDecoder.Decode("Pűɷͤ") Then
-                My.Forms.zeefaktur.diagazm02cb.Checked = True
+                My.Forms.ContractForm.DiagramCheckBox02.Checked = True
             Else
-                My.Forms.zeefaktur.diagazm02cb.Checked = False
+                My.Forms.ContractForm.DiagramCheckBox02.Checked = False
             End If
 
             cmd1 = New SqlCommand("SELECT value FROM [xy] WHERE name = 'diagazd'", vrb)
             If cmd1.ExecuteScalar = StringDecoder.Decode("Pűɷͤ") Then
-                My.Forms.zeefaktur.diagazdurchschnittcb.Checked = True
+                My.Forms.ContractForm.DiagramAverageCheckBox.Checked = True
             Else
-                My.Forms.zeefaktur.diagazdurchschnittcb.Checked = False
+                My.Forms.ContractForm.DiagramAverageCheckBox.Checked = False
             End If
 
             cmd1 = New SqlCommand("SELECT value FROM [xy] WHERE name = 'diagazwerte'", vrb)
             If cmd1.ExecuteScalar = StringDecoder.Decode("Pűɷͤ") Then
-                My.Forms.zeefaktur.diagazwertecb.Checked = True
+                My.Forms.ContractForm.diagazwertecb.Checked = True
             Else
-                My.Forms.zeefaktur.diagazwertecb.Checked = False
+                My.Forms.ContractForm.diagazwertecb.Checked = False
             End If
 
             cmd1 = New SqlCommand("SELECT value FROM [xy] WHERE name = 'diagazhintergrund'", vrb)
-            My.Forms.zeefaktur.diagazhintergrundlab.BackColor = Color.FromArgb(CInt(cmd1.ExecuteScalar))
+            My.Forms.ContractForm.diagazhintergrundlab.BackColor = Color.FromArgb(CInt(cmd1.ExecuteScalar))
 
             cmd1 = New SqlCommand("SELECT value FROM [xy] WHERE name = 'diagazbalken1'", vrb)
-            My.Forms.zeefaktur.diagazbalken1lab.BackColor = Color.FromArgb(CInt(cmd1.ExecuteScalar))
+            My.Forms.ContractForm.diagazbalken1lab.BackColor = Color.FromArgb(CInt(cmd1.ExecuteScalar))
 
             cmd1 = New SqlCommand("SELECT value FROM [xy] WHERE name = 'diagazschrift'", vrb)
-            My.Forms.zeefaktur.diagazschriftlab.BackColor = Color.FromArgb(CInt(cmd1.ExecuteScalar))
+            My.Forms.ContractForm.diagazschriftlab.BackColor = Color.FromArgb(CInt(cmd1.ExecuteScalar))
 
             cmd1 = New SqlCommand("SELECT value FROM [xy] WHERE name = 'diagazbalken2'", vrb)
-            My.Forms.zeefaktur.diagazbalken2lab.BackColor = Color.FromArgb(CInt(cmd1.ExecuteScalar))
+            My.Forms.ContractForm.diagazbalken2lab.BackColor = Color.FromArgb(CInt(cmd1.ExecuteScalar))
 
             cmd1 = New SqlCommand("SELECT value FROM [xy] WHERE name = 'dvon'", vrb)
             If Not IsDBNull(cmd1.ExecuteScalar) Then
-                My.Forms.zeefaktur.diagazvonpicker.Value = CDate(cmd1.ExecuteScalar).Date
+                My.Forms.ContractForm.diagazvonpicker.Value = CDate(cmd1.ExecuteScalar).Date
             Else
                 Dim mjz As String = StringDecoder.Decode("6ĴȪ̳гԯ")
                 Dim dtj As Date = CDate(mjz + CStr(DateTime.Now.Year))
-                My.Forms.zeefaktur.diagazvonpicker.Value = dtj.Date
+                My.Forms.ContractForm.diagazvonpicker.Value = dtj.Date
             End If
 
             cmd1 = New SqlCommand("SELECT value FROM [xy] WHERE name = 'dbis'", vrb)
             If Not IsDBNull(cmd1.ExecuteScalar) Then
-                My.Forms.zeefaktur.diagazbispicker.Value = CDate(cmd1.ExecuteScalar).Date
+                My.Forms.ContractForm.diagazbispicker.Value = CDate(cmd1.ExecuteScalar).Date
             Else
                 Dim mjz As String = StringDecoder.Decode("5ĴȪ̲аԯ")
                 Dim dtj As Date = CDate(mjz + CStr(DateTime.Now.Year))
-                My.Forms.zeefaktur.diagazbispicker.Value = dtj.Date
+                My.Forms.ContractForm.diagazbispicker.Value = dtj.Date
             End If
-            My.Forms.zeefaktur.fkf = True
+            My.Forms.ContractForm.AutoRefresh = True
             vrb.Close()
             DrawDiagram()
         Catch ex As Exception
@@ -92,14 +92,14 @@ Partial Friend Module FormDataLoader
     Public Sub DrawDiagram()
         Dim vstrcr As New Bitmap(780, 315)
         Dim vgr As Graphics = Graphics.FromImage(vstrcr)
-        Dim schbrush As New SolidBrush(My.Forms.zeefaktur.diagazhintergrundlab.BackColor)
-        Dim schbrush1 As New SolidBrush(My.Forms.zeefaktur.diagazbalken1lab.BackColor)
-        Dim schbrush2 As New SolidBrush(My.Forms.zeefaktur.diagazbalken2lab.BackColor)
-        Dim smp1 As New Pen(My.Forms.zeefaktur.diagazschriftlab.BackColor, 1.0F)
-        Dim smp2 As New Pen(My.Forms.zeefaktur.diagazschriftlab.BackColor, 0.5F)
+        Dim schbrush As New SolidBrush(My.Forms.ContractForm.diagazhintergrundlab.BackColor)
+        Dim schbrush1 As New SolidBrush(My.Forms.ContractForm.diagazbalken1lab.BackColor)
+        Dim schbrush2 As New SolidBrush(My.Forms.ContractForm.diagazbalken2lab.BackColor)
+        Dim smp1 As New Pen(My.Forms.ContractForm.diagazschriftlab.BackColor, 1.0F)
+        Dim smp2 As New Pen(My.Forms.ContractForm.diagazschriftlab.BackColor, 0.5F)
         Dim font As New Font("", 7.0F, FontStyle.Regular)
-        Dim brush As New SolidBrush(My.Forms.zeefaktur.diagazschriftlab.BackColor)
-        Dim bbrush As New SolidBrush(My.Forms.zeefaktur.diagazhintergrundlab.BackColor)
+        Dim brush As New SolidBrush(My.Forms.ContractForm.diagazschriftlab.BackColor)
+        Dim bbrush As New SolidBrush(My.Forms.ContractForm.diagazhintergrundlab.BackColor)
         Dim si As Integer = 0
         Dim bgbohgs As Decimal = 0
         Dim bgbogbrs As Decimal = 0
@@ -112,8 +112,8 @@ Partial Friend Module FormDataLoader
         vgr.FillRectangle(schbrush, 0, 0, 780, 315)
         Dim bgbsumme As Decimal = 0
 
-        If My.Forms.zeefaktur.diagazjahrradio.Checked = True Then
-            For vbh As Integer = My.Forms.zeefaktur.diagazvonpicker.Value.Year To My.Forms.zeefaktur.diagazbispicker.Value.Year
+        If My.Forms.ContractForm.diagazjahrradio.Checked = True Then
+            For vbh As Integer = My.Forms.ContractForm.diagazvonpicker.Value.Year To My.Forms.ContractForm.diagazbispicker.Value.Year
                 Dim mitdatum As Date = CDate(StringDecoder.Decode("6ĴȪ̳гԯ") + vbh.ToString)
                 Dim enddatum As Date = CDate(StringDecoder.Decode("5ĴȪ̲аԯ") + vbh.ToString)
                 zwert = GetPeriodTotal(mitdatum, enddatum)
@@ -124,8 +124,8 @@ Partial Friend Module FormDataLoader
                 wert1(si) = vbh.ToString
             Next
         Else
-            Dim vbhd As Date = CDate(My.Forms.zeefaktur.diagazvonpicker.Value)
-            Do While vbhd < My.Forms.zeefaktur.diagazbispicker.Value
+            Dim vbhd As Date = CDate(My.Forms.ContractForm.diagazvonpicker.Value)
+            Do While vbhd < My.Forms.ContractForm.diagazbispicker.Value
                 Dim defdatum As Date
                 Dim mitdatum As Date = vbhd
                 defdatum = vbhd.AddMonths(1)
@@ -167,7 +167,7 @@ Partial Friend Module FormDataLoader
         vgr.DrawLine(smp1, 90, 20, 90, 280)
         vgr.DrawLine(smp1, 86, 280, 760, 280)
 
-        If My.Forms.zeefaktur.diagazdurchschnittcb.Checked = True Then
+        If My.Forms.ContractForm.DiagramAverageCheckBox.Checked = True Then
             durschxk = ((bgbdursch * 250) / bgbohgs)
             vgr.DrawLine(smp2, 90.0F, CSng(280 - durschxk), 760.0F, CSng(280 - durschxk))
         End If
@@ -205,7 +205,7 @@ Partial Friend Module FormDataLoader
                 nv.LineAlignment = StringAlignment.Center
                 vgr.DrawString(wert1(dski), font, brush, nc1, nv)
                 vgr.DrawRectangle(Pens.Transparent, nc1)
-                If My.Forms.zeefaktur.diagazwertecb.Checked = True Then
+                If My.Forms.ContractForm.diagazwertecb.Checked = True Then
                     Dim z1 As New Rectangle(CInt(91 + dski + ((dski - 1) * bigra)), 260, CInt(bigra - 1), 22)
                     Dim nv1 As New StringFormat
                     nv1.Alignment = StringAlignment.Center
@@ -230,7 +230,7 @@ Partial Friend Module FormDataLoader
         vgr.DrawString("" + Round(bgbdursch, 0).ToString, font, brush, sc1, sv)
         vgr.DrawRectangle(Pens.Transparent, sc1)
 
-        My.Forms.zeefaktur.diagazdiagbox.Image = vstrcr
+        My.Forms.ContractForm.diagazdiagbox.Image = vstrcr
     End Sub
 
     Public Sub SaveSettingsToDatabase()
@@ -238,15 +238,15 @@ Partial Friend Module FormDataLoader
             Dim vrb As New SqlConnection
             Dim vsb As New SqlConnectionStringBuilder
             Dim db As String = ""
-            vsb.DataSource = My.Forms.zeefaktur.DatabaseServer
-            vsb.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            vsb.DataSource = My.Forms.ContractForm.ServerName
+            vsb.InitialCatalog = My.Forms.ContractForm.DatabaseName
             vsb.IntegratedSecurity = False
-            vsb.UserID = My.Forms.zeefaktur.DatabaseUser
-            vsb.Password = My.Forms.zeefaktur.DatabasePassword
+            vsb.UserID = My.Forms.ContractForm.UserName
+            vsb.Password = My.Forms.ContractForm.Password
             vrb.ConnectionString = vsb.ConnectionString
             vrb.Open()
 
-            If My.Forms.zeefaktur.diagazmonatradio.Checked = True Then
+            If My.Forms.ContractForm.diagazmonatradio.Checked = True Then
                 db = "UPDATE [xy] SET [value] = 'Ja' WHERE name = 'diagazmonatj'"
             Else
                 db = "UPDATE [xy] SET [value] = 'Nein' WHERE name = 'diagazmonatj'"
@@ -254,7 +254,7 @@ Partial Friend Module FormDataLoader
             Dim cmd1 = New SqlCommand(db, vrb)
             db = CStr(cmd1.ExecuteNonQuery)
 
-            If My.Forms.zeefaktur.diagazdurchschnittcb.Checked = True Then
+            If My.Forms.ContractForm.DiagramAverageCheckBox.Checked = True Then
                 db = "UPDATE [xy] SET [value] = 'Ja' WHERE name = 'diagazd'"
             Else
                 db = "UPDATE [xy] SET [value] = 'Nein' WHERE name = 'diagazd'"
@@ -262,7 +262,7 @@ Partial Friend Module FormDataLoader
             cmd1 = New SqlCommand(db, vrb)
             db = CStr(cmd1.ExecuteNonQuery)
 
-            If My.Forms.zeefaktur.diagazwertecb.Checked = True Then
+            If My.Forms.ContractForm.diagazwertecb.Checked = True Then
                 db = "UPDATE [xy] SET [value] = 'Ja' WHERE name = 'diagazwerte'"
             Else
                 db = "UPDATE [xy] SET [value] = 'Nein' WHERE name = 'diagazwerte'"
@@ -270,7 +270,7 @@ Partial Friend Module FormDataLoader
             cmd1 = New SqlCommand(db, vrb)
             db = CStr(cmd1.ExecuteNonQuery)
 
-            If My.Forms.zeefaktur.diagazm01cb.Checked = True Then
+            If My.Forms.ContractForm.DiagramCheckBox01.Checked = True Then
                 db = "UPDATE [xy] SET [value] = 'Ja' WHERE name = 'diagazm01'"
             Else
                 db = "UPDATE [xy] SET [value] = 'Nein' WHERE name = 'diagazm01'"
@@ -278,7 +278,7 @@ Partial Friend Module FormDataLoader
             cmd1 = New SqlCommand(db, vrb)
             db = CStr(cmd1.ExecuteNonQuery)
 
-            If My.Forms.zeefaktur.diagazm02cb.Checked = True Then
+            If My.Forms.ContractForm.DiagramCheckBox02.Checked = True Then
                 db = "UPDATE [xy] SET [value] = 'Ja' WHERE name = 'diagazm02'"
             Else
                 db = "UPDATE [xy] SET [value] = 'Nein' WHERE name = 'diagazm02'"
@@ -288,11 +288,11 @@ Partial Friend Module FormDataLoader
 
             db = "UPDATE [xy] SET [value] = @value WHERE name = 'dvon'"
             cmd1 = New SqlCommand(db, vrb)
-            cmd1.Parameters.AddWithValue("@value", My.Forms.zeefaktur.diagazvonpicker.Value.ToString.Substring(0, 10))
+            cmd1.Parameters.AddWithValue("@value", My.Forms.ContractForm.diagazvonpicker.Value.ToString.Substring(0, 10))
             db = CStr(cmd1.ExecuteNonQuery)
             db = "UPDATE [xy] SET [value] = @value WHERE name = 'dbis'"
             cmd1 = New SqlCommand(db, vrb)
-            cmd1.Parameters.AddWithValue("@value", My.Forms.zeefaktur.diagazbispicker.Value.ToString.Substring(0, 10))
+            cmd1.Parameters.AddWithValue("@value", My.Forms.ContractForm.diagazbispicker.Value.ToString.Substring(0, 10))
             db = CStr(cmd1.ExecuteNonQuery)
             vrb.Close()
 

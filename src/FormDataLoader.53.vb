@@ -10,51 +10,51 @@ Partial Module FormDataLoader
             Dim co As New SqlClient.SqlConnection
             Dim cb As New SqlClient.SqlConnectionStringBuilder
             With cb
-                .DataSource = My.Forms.zeefaktur.DatabaseServer
-                .InitialCatalog = My.Forms.zeefaktur.DatabaseName
+                .DataSource = My.Forms.ContractForm.ServerName
+                .InitialCatalog = My.Forms.ContractForm.DatabaseName
                 .IntegratedSecurity = False
-                .UserID = My.Forms.zeefaktur.DatabaseUser
-                .Password = My.Forms.zeefaktur.DatabasePassword
+                .UserID = My.Forms.ContractForm.UserName
+                .Password = My.Forms.ContractForm.Password
             End With
             co.ConnectionString = cb.ConnectionString
             co.Open()
-            My.Forms.zeefaktur.init_statistik = False
+            My.Forms.ContractForm.AutoRefresh = False
             Dim com As New SqlClient.SqlCommand("select balken1farbe from tstat where benutzername = @benutzername", co)
-            com.Parameters.AddWithValue("@benutzername", global_benutzername)
-            My.Forms.zeefaktur.diagbkbalken1lab.BackColor = Color.FromArgb(CInt(com.ExecuteScalar))
+            com.Parameters.AddWithValue("@benutzername", ContractForm.CurrentUserName)
+            My.Forms.ContractForm.diagbkbalken1lab.BackColor = Color.FromArgb(CInt(com.ExecuteScalar))
             com = New SqlClient.SqlCommand("select balkenbeschriftungsfarbe from tstatistiken where benutzername = @benutzername", co)
-            com.Parameters.AddWithValue("@benutzername", global_benutzername)
-            My.Forms.zeefaktur.diagbkschriftlab.BackColor = Color.FromArgb(CInt(com.ExecuteScalar))
+            com.Parameters.AddWithValue("@benutzername", ContractForm.CurrentUserName)
+            My.Forms.ContractForm.DiagramCaptionLabel.BackColor = Color.FromArgb(CInt(com.ExecuteScalar))
             com = New SqlClient.SqlCommand("select diagrammhinrgundfarbe from tstatistiken where benutzername = @benutzername", co)
-            com.Parameters.AddWithValue("@benutzername", global_benutzername)
-            My.Forms.zeefaktur.diagbkhintergrundlab.BackColor = Color.FromArgb(CInt(com.ExecuteScalar))
+            com.Parameters.AddWithValue("@benutzername", ContractForm.CurrentUserName)
+            My.Forms.ContractForm.diagbkhintergrundlab.BackColor = Color.FromArgb(CInt(com.ExecuteScalar))
             com = New SqlClient.SqlCommand("select balkenanzahl from tstatistiken where benutzername = @benutzername", co)
-            com.Parameters.AddWithValue("@benutzername", global_benutzername)
-            My.Forms.zeefaktur.diagbkanzahlcombo.SelectedIndex = CInt(com.ExecuteScalar - 1)
+            com.Parameters.AddWithValue("@benutzername", ContractForm.CurrentUserName)
+            My.Forms.ContractForm.CountComboBox.SelectedIndex = CInt(com.ExecuteScalar - 1)
             com = New SqlClient.SqlCommand("select zuchtkunde from tstatistiken where benutzername = @benutzername", co)
-            com.Parameters.AddWithValue("@benutzername", global_benutzername)
-            If com.ExecuteScalar = StringDecoder.Decode("Pűɷͤ") Then My.Forms.zeefaktur.diagbkzuchtcb.Checked = True Else My.Forms.zeefaktur.diagbkzuchtcb.Checked = False
+            com.Parameters.AddWithValue("@benutzername", ContractForm.CurrentUserName)
+            If com.ExecuteScalar = StringDecoder.Decode("Pűɷͤ") Then My.Forms.ContractForm.DiagramBreedingCheckBox.Checked = True Else My.Forms.ContractForm.DiagramBreedingCheckBox.Checked = False
             com = New SqlClient.SqlCommand("select wertanzeigen from tstatistiken where benutzername = @benutzername", co)
-            com.Parameters.AddWithValue("@benutzername", global_benutzername)
-            If com.ExecuteScalar = StringDecoder.Decode("Pűɷͤ") Then My.Forms.zeefaktur.diagbkwertecb.Checked = True Else My.Forms.zeefaktur.diagbkwertecb.Checked = False
+            com.Parameters.AddWithValue("@benutzername", ContractForm.CurrentUserName)
+            If com.ExecuteScalar = StringDecoder.Decode("Pűɷͤ") Then My.Forms.ContractForm.DiagramValuesCheckBox.Checked = True Else My.Forms.ContractForm.DiagramValuesCheckBox.Checked = False
             com = New SqlClient.SqlCommand("select legendeanzeigen from tstatistiken where benutzername = @benutzername", co)
-            com.Parameters.AddWithValue("@benutzername", global_benutzername)
-            If com.ExecuteScalar = StringDecoder.Decode("Pűɷͤ") Then My.Forms.zeefaktur.diagbklegendecb.Checked = True Else My.Forms.zeefaktur.diagbklegendecb.Checked = False
+            com.Parameters.AddWithValue("@benutzername", ContractForm.CurrentUserName)
+            If com.ExecuteScalar = StringDecoder.Decode("Pűɷͤ") Then My.Forms.ContractForm.diagbklegendecb.Checked = True Else My.Forms.ContractForm.diagbklegendecb.Checked = False
             com = New SqlClient.SqlCommand("select startdatumvon from tstatistiken where benutzername = @benutzername", co)
-            com.Parameters.AddWithValue("@benutzername", global_benutzername)
+            com.Parameters.AddWithValue("@benutzername", ContractForm.CurrentUserName)
             If Not IsDBNull(com.ExecuteScalar) Then
-                My.Forms.zeefaktur.diagbkvonpicker.Value = CDate(com.ExecuteScalar).Date
+                My.Forms.ContractForm.diagbkvonpicker.Value = CDate(com.ExecuteScalar).Date
             Else
-                My.Forms.zeefaktur.diagbkvonpicker.Value = CDate(StringDecoder.Decode("6ĴȪ̳гԯ") & Date.Now.Year.ToString)
+                My.Forms.ContractForm.diagbkvonpicker.Value = CDate(StringDecoder.Decode("6ĴȪ̳гԯ") & Date.Now.Year.ToString)
             End If
             com = New SqlClient.SqlCommand("select startdatumbis from tstatistiken where benutzername = @benutzername", co)
-            com.Parameters.AddWithValue("@benutzername", global_benutzername)
+            com.Parameters.AddWithValue("@benutzername", ContractForm.CurrentUserName)
             If Not IsDBNull(com.ExecuteScalar) Then
-                My.Forms.zeefaktur.diagbkbispicker.Value = CDate(com.ExecuteScalar).Date
+                My.Forms.ContractForm.diagbkbispicker.Value = CDate(com.ExecuteScalar).Date
             Else
-                My.Forms.zeefaktur.diagbkbispicker.Value = CDate(StringDecoder.Decode("5ĴȪ̲аԯ") & Date.Now.Year.ToString)
+                My.Forms.ContractForm.diagbkbispicker.Value = CDate(StringDecoder.Decode("5ĴȪ̲аԯ") & Date.Now.Year.ToString)
             End If
-            My.Forms.zeefaktur.init_statistik = True
+            My.Forms.ContractForm.AutoRefresh = True
             co.Close()
             DrawChart2()
         Catch ex As Exception
@@ -78,15 +78,15 @@ Partial Module FormDataLoader
             Dim schrift2 As Font
 
 
-            marker = New SolidBrush(My.Forms.zeefaktur.diagbkhintergrundlab.BackColor)
-            marker2 = New SolidBrush(My.Forms.zeefaktur.diagbkbalken1lab.BackColor)
-            pen = New Pen(My.Forms.zeefaktur.diagbkschriftlab.BackColor, 1)
-            pen2 = New Pen(My.Forms.zeefaktur.diagbkschriftlab.BackColor, 0.5)
+            marker = New SolidBrush(My.Forms.ContractForm.diagbkhintergrundlab.BackColor)
+            marker2 = New SolidBrush(My.Forms.ContractForm.diagbkbalken1lab.BackColor)
+            pen = New Pen(My.Forms.ContractForm.DiagramCaptionLabel.BackColor, 1)
+            pen2 = New Pen(My.Forms.ContractForm.DiagramCaptionLabel.BackColor, 0.5)
             schrift = New Font(Chr(34) & "Arial" & Chr(34), 7, FontStyle.Regular)
             schrift2 = New Font(Chr(34) & "Arial" & Chr(34), 7, FontStyle.Regular)
-            Dim ju As SolidBrush = New SolidBrush(My.Forms.zeefaktur.diagbkschriftlab.BackColor)
+            Dim ju As SolidBrush = New SolidBrush(My.Forms.ContractForm.DiagramCaptionLabel.BackColor)
 
-            Dim ru As SolidBrush = New SolidBrush(My.Forms.zeefaktur.diagbkhintergrundlab.BackColor)
+            Dim ru As SolidBrush = New SolidBrush(My.Forms.ContractForm.diagbkhintergrundlab.BackColor)
             Dim iy As Integer = 0
             Dim maxwert As Decimal = 0
             Dim maxwert2 As Decimal = 0
@@ -99,11 +99,11 @@ Partial Module FormDataLoader
             Dim co As New SqlClient.SqlConnection
             Dim cb As New SqlClient.SqlConnectionStringBuilder
             With cb
-                .DataSource = My.Forms.zeefaktur.DatabaseServer
-                .InitialCatalog = My.Forms.zeefaktur.DatabaseName
+                .DataSource = My.Forms.ContractForm.ServerName
+                .InitialCatalog = My.Forms.ContractForm.DatabaseName
                 .IntegratedSecurity = False
-                .UserID = My.Forms.zeefaktur.DatabaseUser
-                .Password = My.Forms.zeefaktur.DatabasePassword
+                .UserID = My.Forms.ContractForm.UserName
+                .Password = My.Forms.ContractForm.Password
             End With
             co.ConnectionString = cb.ConnectionString
             co.Open()
@@ -117,13 +117,13 @@ Partial Module FormDataLoader
             com = New SqlClient.SqlCommand(sqlstr_kundenschnittbetrag, co)
             com = New SqlClient.SqlCommand(sqlstr_kundenumsatz & com.ExecuteScalar.ToString, co)
             Dim kd As String = CStr(com.ExecuteScalar)
-            sqlstr = sqlstr_rangliste + My.Forms.zeefaktur.diagbkanzahlcombo.SelectedItem
+            sqlstr = sqlstr_rangliste + My.Forms.ContractForm.CountComboBox.SelectedItem
             sqlstr += sqlstr_rangliste2
             sqlstr += StringDecoder.Decode("")
-            sqlstr += sqlstr_manuell1 & My.Forms.zeefaktur.diagbkvonpicker.Value.ToString.Substring(0, 10) & StringDecoder.Decode("!ĥɅ͍цԡ")
-            sqlstr += sqlstr_manuell21 & My.Forms.zeefaktur.diagbkbispicker.Value.Date.AddDays(1).ToString.Substring(0, 10) & Chr(34)
+            sqlstr += sqlstr_manuell1 & My.Forms.ContractForm.diagbkvonpicker.Value.ToString.Substring(0, 10) & StringDecoder.Decode("!ĥɅ͍цԡ")
+            sqlstr += sqlstr_manuell21 & My.Forms.ContractForm.diagbkbispicker.Value.Date.AddDays(1).ToString.Substring(0, 10) & Chr(34)
 
-            If My.Forms.zeefaktur.zuchtmodus = 1 And My.Forms.zeefaktur.diagbkzuchtcb.Checked = False Then sqlstr += sqlstr_manuell22 & kd & StringDecoder.Decode("%ġ")
+            If My.Forms.ContractForm.ContractMode = 1 And My.Forms.ContractForm.DiagramBreedingCheckBox.Checked = False Then sqlstr += sqlstr_manuell22 & kd & StringDecoder.Decode("%ġ")
             sqlstr += sqlstr_rangliste3
             com = New SqlClient.SqlCommand(sqlstr, co)
             Dim rd As SqlClient.SqlDataReader = com.ExecuteReader
@@ -138,7 +138,7 @@ Partial Module FormDataLoader
             End While
             rd.Close()
             co.Close()
-            rundung2 = GetSumBetweenDates(My.Forms.zeefaktur.diagbkvonpicker.Value.Date, My.Forms.zeefaktur.diagbkbispicker.Value.Date)
+            rundung2 = GetSumBetweenDates(My.Forms.ContractForm.diagbkvonpicker.Value.Date, My.Forms.ContractForm.diagbkbispicker.Value.Date)
             gesammtsumme = Math.Round(gesammtsumme, 2)
 
             maxwert = Math.Round(maxwert, 0)
@@ -194,7 +194,7 @@ Partial Module FormDataLoader
                 format.LineAlignment = StringAlignment.Center
                 bitm.DrawString(balkennamen(s), schrift, ju, myrect, format)
                 bitm.DrawRectangle(Pens.Transparent, myrect)
-                If My.Forms.zeefaktur.diagbkwertecb.Checked = True Then
+                If My.Forms.ContractForm.DiagramValuesCheckBox.Checked = True Then
                     myrect = New Rectangle(91 + s + ((s - 1) * balkenbreite), 260, balkenbreite - 1, 22)
                     format = New StringFormat()
                     format.Alignment = StringAlignment.Center
@@ -203,7 +203,7 @@ Partial Module FormDataLoader
                     bitm.DrawRectangle(Pens.Transparent, myrect)
                 End If
             Next s
-            If My.Forms.zeefaktur.diagbklegendecb.Checked = True Then
+            If My.Forms.ContractForm.diagbklegendecb.Checked = True Then
                 Dim xt As Long = 0
                 Dim xa2 As Long = 0
                 Dim zwischennenner As Integer = Math.Ceiling(iy / 2)
@@ -243,7 +243,7 @@ Partial Module FormDataLoader
 
             End If
 
-            My.Forms.zeefaktur.diagbkdiagbox.Image = bmp
+            My.Forms.ContractForm.DiagramPicture.Image = bmp
         Catch ex As Exception
 
         End Try

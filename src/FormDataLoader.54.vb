@@ -6,19 +6,19 @@ Partial Module FormDataLoader
             Dim SQLCon As New SqlClient.SqlConnection
             Dim SQLConstr As New SqlClient.SqlConnectionStringBuilder
             Dim sqlstring = StringDecoder.Decode("")
-            SQLConstr.DataSource = My.Forms.zeefaktur.DatabaseServer
-            SQLConstr.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            SQLConstr.DataSource = My.Forms.ContractForm.ServerName
+            SQLConstr.InitialCatalog = My.Forms.ContractForm.DatabaseName
             SQLConstr.IntegratedSecurity = False
-            SQLConstr.UserID = My.Forms.zeefaktur.DatabaseUser
-            SQLConstr.Password = My.Forms.zeefaktur.DatabasePassword
+            SQLConstr.UserID = My.Forms.ContractForm.UserName
+            SQLConstr.Password = My.Forms.ContractForm.Password
             SQLCon.ConnectionString = SQLConstr.ConnectionString
             SQLCon.Open()
 
-            sqlstring = StringDecoder.Decode("") + (My.Forms.zeefaktur.diagbkanzahlcombo.SelectedIndex + 1).ToString + StringDecoder.Decode("")
+            sqlstring = StringDecoder.Decode("") + (My.Forms.ContractForm.CountComboBox.SelectedIndex + 1).ToString + StringDecoder.Decode("")
             Dim SQLCmd As New SqlClient.SqlCommand(sqlstring, SQLCon)
             sqlstring = SQLCmd.ExecuteNonQuery
 
-            If My.Forms.zeefaktur.diagbkzuchtcb.Checked = True Then
+            If My.Forms.ContractForm.DiagramBreedingCheckBox.Checked = True Then
                 sqlstring = StringDecoder.Decode("")
             Else
                 sqlstring = StringDecoder.Decode("")
@@ -26,7 +26,7 @@ Partial Module FormDataLoader
             SQLCmd = New SqlClient.SqlCommand(sqlstring, SQLCon)
             sqlstring = SQLCmd.ExecuteNonQuery
 
-            If My.Forms.zeefaktur.diagbkwertecb.Checked = True Then
+            If My.Forms.ContractForm.DiagramValuesCheckBox.Checked = True Then
                 sqlstring = StringDecoder.Decode("")
             Else
                 sqlstring = StringDecoder.Decode("")
@@ -34,7 +34,7 @@ Partial Module FormDataLoader
             SQLCmd = New SqlClient.SqlCommand(sqlstring, SQLCon)
             sqlstring = SQLCmd.ExecuteNonQuery
 
-            If My.Forms.zeefaktur.diagbklegendecb.Checked = True Then
+            If My.Forms.ContractForm.diagbklegendecb.Checked = True Then
                 sqlstring = StringDecoder.Decode("")
             Else
                 sqlstring = StringDecoder.Decode("")
@@ -42,11 +42,11 @@ Partial Module FormDataLoader
             SQLCmd = New SqlClient.SqlCommand(sqlstring, SQLCon)
             sqlstring = SQLCmd.ExecuteNonQuery
 
-            sqlstring = StringDecoder.Decode("") + My.Forms.zeefaktur.diagbkvonpicker.Value.ToString.Substring(0, 10) + StringDecoder.Decode("")
+            sqlstring = StringDecoder.Decode("") + My.Forms.ContractForm.diagbkvonpicker.Value.ToString.Substring(0, 10) + StringDecoder.Decode("")
             SQLCmd = New SqlClient.SqlCommand(sqlstring, SQLCon)
             sqlstring = SQLCmd.ExecuteNonQuery
 
-            sqlstring = StringDecoder.Decode("") + My.Forms.zeefaktur.diagbkbispicker.Value.ToString.Substring(0, 10) + StringDecoder.Decode("")
+            sqlstring = StringDecoder.Decode("") + My.Forms.ContractForm.diagbkbispicker.Value.ToString.Substring(0, 10) + StringDecoder.Decode("")
             SQLCmd = New SqlClient.SqlCommand(sqlstring, SQLCon)
             sqlstring = SQLCmd.ExecuteNonQuery
             SQLCon.Close()
@@ -59,65 +59,65 @@ Partial Module FormDataLoader
         Try
             Dim SQLCon As New SqlClient.SqlConnection
             Dim SQLConstr As New SqlClient.SqlConnectionStringBuilder
-            SQLConstr.DataSource = My.Forms.zeefaktur.DatabaseServer
-            SQLConstr.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            SQLConstr.DataSource = My.Forms.ContractForm.ServerName
+            SQLConstr.InitialCatalog = My.Forms.ContractForm.DatabaseName
             SQLConstr.IntegratedSecurity = False
-            SQLConstr.UserID = My.Forms.zeefaktur.DatabaseUser
-            SQLConstr.Password = My.Forms.zeefaktur.DatabasePassword
+            SQLConstr.UserID = My.Forms.ContractForm.UserName
+            SQLConstr.Password = My.Forms.ContractForm.Password
             SQLCon.ConnectionString = SQLConstr.ConnectionString
             SQLCon.Open()
 
-            My.Forms.zeefaktur.SettingsLoaded = False
+            My.Forms.ContractForm.AutoRefresh = False
 
             Dim SQLCmd As New SqlClient.SqlCommand(StringDecoder.Decode(""), SQLCon)
-            My.Forms.zeefaktur.diagbabalken1lab.BackColor = System.Drawing.Color.FromArgb(SQLCmd.ExecuteScalar)
+            My.Forms.ContractForm.diagbabalken1lab.BackColor = System.Drawing.Color.FromArgb(SQLCmd.ExecuteScalar)
             SQLCmd = New SqlClient.SqlCommand(StringDecoder.Decode(""), SQLCon)
-            My.Forms.zeefaktur.diagbaschriftlab.BackColor = System.Drawing.Color.FromArgb(SQLCmd.ExecuteScalar)
+            My.Forms.ContractForm.diagbaschriftlab.BackColor = System.Drawing.Color.FromArgb(SQLCmd.ExecuteScalar)
             SQLCmd = New SqlClient.SqlCommand(StringDecoder.Decode(""), SQLCon)
-            My.Forms.zeefaktur.diagbahintergrundlab.BackColor = System.Drawing.Color.FromArgb(SQLCmd.ExecuteScalar)
+            My.Forms.ContractForm.diagbahintergrundlab.BackColor = System.Drawing.Color.FromArgb(SQLCmd.ExecuteScalar)
 
             SQLCmd = New SqlClient.SqlCommand(StringDecoder.Decode(""), SQLCon)
-            My.Forms.zeefaktur.diagbaanzahlcombo.SelectedIndex = SQLCmd.ExecuteScalar - 1
+            My.Forms.ContractForm.PrimaryCountComboBox.SelectedIndex = SQLCmd.ExecuteScalar - 1
 
             SQLCmd = New SqlClient.SqlCommand(StringDecoder.Decode(""), SQLCon)
             If SQLCmd.ExecuteScalar = StringDecoder.Decode("") Then
-                My.Forms.zeefaktur.diagbawertecb.Checked = True
+                My.Forms.ContractForm.diagbawertecb.Checked = True
             Else
-                My.Forms.zeefaktur.diagbawertecb.Checked = False
+                My.Forms.ContractForm.diagbawertecb.Checked = False
             End If
 
             SQLCmd = New SqlClient.SqlCommand(StringDecoder.Decode(""), SQLCon)
             If SQLCmd.ExecuteScalar = StringDecoder.Decode("") Then
-                My.Forms.zeefaktur.diagbalegendecb.Checked = True
+                My.Forms.ContractForm.diagbalegendecb.Checked = True
             Else
-                My.Forms.zeefaktur.diagbalegendecb.Checked = False
+                My.Forms.ContractForm.diagbalegendecb.Checked = False
             End If
 
             SQLCmd = New SqlClient.SqlCommand(StringDecoder.Decode(""), SQLCon)
             Select Case SQLCmd.ExecuteScalar
                 Case 1
-                    My.Forms.zeefaktur.diagbasummeradio.Checked = True
+                    My.Forms.ContractForm.diagbasummeradio.Checked = True
                 Case 2
-                    My.Forms.zeefaktur.diagbaanzahlradio.Checked = True
+                    My.Forms.ContractForm.PrimaryCountRadio.Checked = True
                 Case 3
-                    My.Forms.zeefaktur.diagbaanzahltotalradio.Checked = True
+                    My.Forms.ContractForm.diagbaanzahltotalradio.Checked = True
             End Select
 
             SQLCmd = New SqlClient.SqlCommand(StringDecoder.Decode(""), SQLCon)
             If Not IsDBNull(SQLCmd.ExecuteScalar) Then
-                My.Forms.zeefaktur.diagbavonpicker.Value = CDate(SQLCmd.ExecuteScalar).Date
+                My.Forms.ContractForm.diagbavonpicker.Value = CDate(SQLCmd.ExecuteScalar).Date
             Else
-                My.Forms.zeefaktur.diagbavonpicker.Value = StringDecoder.Decode("") + Date.Now.Year.ToString
+                My.Forms.ContractForm.diagbavonpicker.Value = StringDecoder.Decode("") + Date.Now.Year.ToString
             End If
 
             SQLCmd = New SqlClient.SqlCommand(StringDecoder.Decode(""), SQLCon)
             If Not IsDBNull(SQLCmd.ExecuteScalar) Then
-                My.Forms.zeefaktur.diagbabispicker.Value = CDate(SQLCmd.ExecuteScalar).Date
+                My.Forms.ContractForm.diagbabispicker.Value = CDate(SQLCmd.ExecuteScalar).Date
             Else
-                My.Forms.zeefaktur.diagbabispicker.Value = StringDecoder.Decode("") + Date.Now.Year.ToString
+                My.Forms.ContractForm.diagbabispicker.Value = StringDecoder.Decode("") + Date.Now.Year.ToString
             End If
 
-            My.Forms.zeefaktur.SettingsLoaded = True
+            My.Forms.ContractForm.AutoRefresh = True
             SQLCon.Close()
             RenderDiagram()
 

@@ -4,14 +4,14 @@ Partial Module FormDataLoader
         Try
             Dim Diagramm As New Bitmap(780, 315)
             Dim gp As Graphics = Graphics.FromImage(Diagramm)
-            Dim Hintergrundcolor As New SolidBrush(zeefaktur.diagbahintergrundlab.BackColor)
-            Dim Balkencolor As New SolidBrush(zeefaktur.diagbabalken1lab.BackColor)
-            Dim Linecolor As New Pen(zeefaktur.diagbaschriftlab.BackColor, 1)
-            Dim Linecolor2 As New Pen(zeefaktur.diagbaschriftlab.BackColor, 0.5)
+            Dim Hintergrundcolor As New SolidBrush(ContractForm.diagbahintergrundlab.BackColor)
+            Dim Balkencolor As New SolidBrush(ContractForm.diagbabalken1lab.BackColor)
+            Dim Linecolor As New Pen(ContractForm.diagbaschriftlab.BackColor, 1)
+            Dim Linecolor2 As New Pen(ContractForm.diagbaschriftlab.BackColor, 0.5)
             Dim Font2 As New Font(StringDecoder.Decode(""), 7, FontStyle.Regular)
             Dim Font3 As New Font(StringDecoder.Decode(""), 7, FontStyle.Regular)
-            Dim Brush2 As New SolidBrush(zeefaktur.diagbaschriftlab.BackColor)
-            Dim Brush3 As New SolidBrush(zeefaktur.diagbahintergrundlab.BackColor)
+            Dim Brush2 As New SolidBrush(ContractForm.diagbaschriftlab.BackColor)
+            Dim Brush3 As New SolidBrush(ContractForm.diagbahintergrundlab.BackColor)
             Dim anzahlwerte As Integer = 0
             Dim maxwert As Decimal = 0
             Dim maxwerteinheit As String = StringDecoder.Decode("")
@@ -26,11 +26,11 @@ Partial Module FormDataLoader
             builderD = New SqlClient.SqlConnectionStringBuilder
 
             'testweise
-            builderD.DataSource = zeefaktur.DatabaseServer
-            builderD.InitialCatalog = zeefaktur.DatabaseName
+            builderD.DataSource = ContractForm.ServerName
+            builderD.InitialCatalog = ContractForm.DatabaseName
             builderD.IntegratedSecurity = False
-            builderD.UserID = zeefaktur.DatabaseUser
-            builderD.Password = zeefaktur.DatabasePassword
+            builderD.UserID = ContractForm.UserName
+            builderD.Password = ContractForm.Password
             VerbindungD_u.ConnectionString = builderD.ConnectionString
             VerbindungD_u.Open()
             Dim titel As String = StringDecoder.Decode("")
@@ -38,27 +38,27 @@ Partial Module FormDataLoader
             gp.FillRectangle(Hintergrundcolor, 0, 0, 780, 315)
             'GetDaten u. Werte bestimmen
             Dim sumwerte As Decimal = 0
-            If zeefaktur.diagbaanzahltotalradio.Checked = True Then
+            If ContractForm.diagbaanzahltotalradio.Checked = True Then
                 '------------------------DiagBa-Abfragen---------------------------------
                 '--------------------------AntwortenTotal---------------------------------
-                titel = StringDecoder.Decode("") + zeefaktur.diagbaanzahlcombo.SelectedItem
+                titel = StringDecoder.Decode("") + ContractForm.PrimaryCountComboBox.SelectedItem
                 titel = titel & StringDecoder.Decode("")
-                titel = titel & StringDecoder.Decode("") & zeefaktur.diagbavonpicker.Value.ToString.Substring(0, 10) & StringDecoder.Decode("") & zeefaktur.diagbabispicker.Value.Date.AddDays(1).ToString.Substring(0, 10) & StringDecoder.Decode("")
+                titel = titel & StringDecoder.Decode("") & ContractForm.diagbavonpicker.Value.ToString.Substring(0, 10) & StringDecoder.Decode("") & ContractForm.diagbabispicker.Value.Date.AddDays(1).ToString.Substring(0, 10) & StringDecoder.Decode("")
                 titel = titel & StringDecoder.Decode("")
             End If
-            If zeefaktur.diagbaanzahlradio.Checked = True Then
+            If ContractForm.PrimaryCountRadio.Checked = True Then
                 '--------------------------AntwortenTotal---------------------------------
-                titel = StringDecoder.Decode("") + zeefaktur.diagbaanzahlcombo.SelectedItem
+                titel = StringDecoder.Decode("") + ContractForm.PrimaryCountComboBox.SelectedItem
                 titel = titel & StringDecoder.Decode("")
-                titel = titel & StringDecoder.Decode("") & zeefaktur.diagbavonpicker.Value.ToString.Substring(0, 10) & StringDecoder.Decode("") & zeefaktur.diagbabispicker.Value.Date.AddDays(1).ToString.Substring(0, 10) & StringDecoder.Decode("")
+                titel = titel & StringDecoder.Decode("") & ContractForm.diagbavonpicker.Value.ToString.Substring(0, 10) & StringDecoder.Decode("") & ContractForm.diagbabispicker.Value.Date.AddDays(1).ToString.Substring(0, 10) & StringDecoder.Decode("")
                 titel = titel & StringDecoder.Decode("")
             End If
 
-            If zeefaktur.diagbasummeradio.Checked = True Then
+            If ContractForm.diagbasummeradio.Checked = True Then
                 '--------------------------AntwortenTotal---------------------------------
-                titel = StringDecoder.Decode("") + zeefaktur.diagbaanzahlcombo.SelectedItem
+                titel = StringDecoder.Decode("") + ContractForm.PrimaryCountComboBox.SelectedItem
                 titel = titel & StringDecoder.Decode("")
-                titel = titel & StringDecoder.Decode("") & zeefaktur.diagbavonpicker.Value.ToString.Substring(0, 10) & StringDecoder.Decode("") & zeefaktur.diagbabispicker.Value.Date.AddDays(1).ToString.Substring(0, 10) & StringDecoder.Decode("")
+                titel = titel & StringDecoder.Decode("") & ContractForm.diagbavonpicker.Value.ToString.Substring(0, 10) & StringDecoder.Decode("") & ContractForm.diagbabispicker.Value.Date.AddDays(1).ToString.Substring(0, 10) & StringDecoder.Decode("")
                 titel = titel & StringDecoder.Decode("")
                 maxwerteinheit = StringDecoder.Decode("""↭")
             End If
@@ -67,7 +67,7 @@ Partial Module FormDataLoader
             Dim BefehlDiag As New SqlClient.SqlCommand(titel, VerbindungD_u)
             Dim TabelleU_u As SqlClient.SqlDataReader = BefehlDiag.ExecuteReader()
             Do While TabelleU_u.Read()
-                If zeefaktur.diagbasummeradio.Checked = True Then
+                If ContractForm.diagbasummeradio.Checked = True Then
                     anzahl_werte = TabelleU_u.Item(StringDecoder.Decode("vűɮͯѤ"))
                 Else
                     anzahl_werte = TabelleU_u.Item(StringDecoder.Decode(""))
@@ -85,7 +85,7 @@ Partial Module FormDataLoader
             Loop
             TabelleU_u.Close()
             VerbindungD_u.Close()
-            Dim Anzahltage As Decimal = GetSumBetweenDates(zeefaktur.diagbavonpicker.Value.Date, zeefaktur.diagbabispicker.Value.Date)
+            Dim Anzahltage As Decimal = GetSumBetweenDates(ContractForm.diagbavonpicker.Value.Date, ContractForm.diagbabispicker.Value.Date)
             sumwerte = Math.Round(sumwerte, 2)
             maxwert = Math.Round(maxwert, 0)
 
@@ -146,7 +146,7 @@ Partial Module FormDataLoader
                 gp.DrawString(name(i), Font2, Brush2, rechtEck, format)
                 gp.DrawRectangle(Pens.Transparent, rechtEck)
                 'Wert über Balken
-                If zeefaktur.diagbawertecb.Checked = True Then
+                If ContractForm.diagbawertecb.Checked = True Then
                     Dim rechtEck2 As New Rectangle(91 + i + ((i - 1) * balkenbreite), 260, balkenbreite - 1, 22)
                     Dim format2 As New System.Drawing.StringFormat
                     'zentriert.
@@ -157,7 +157,7 @@ Partial Module FormDataLoader
                 End If
             Next
             'Legende
-            If zeefaktur.diagbalegendecb.Checked = True Then
+            If ContractForm.diagbalegendecb.Checked = True Then
                 Dim legx As Long = 0
                 Dim legy As Long = 0
                 Dim werr As Integer = Math.Ceiling(anzahlwerte / 2)
@@ -180,7 +180,7 @@ Partial Module FormDataLoader
                     legy = legy + 1
                 Next
                 'Summewerte Diagba>Summerun
-                If zeefaktur.diagbasummeradio.Checked = True Then
+                If ContractForm.diagbasummeradio.Checked = True Then
                     Dim recht7 As New Rectangle(420, 10 + ((legy + 2) * 12), 300, 20)
                     Dim format7 As New System.Drawing.StringFormat
                     format7.Alignment = StringAlignment.Near
@@ -197,7 +197,7 @@ Partial Module FormDataLoader
                     gp.DrawRectangle(Pens.Transparent, recht7)
                 End If
             End If
-            zeefaktur.diagbadiagbox.Image = Diagramm
+            ContractForm.diagbadiagbox.Image = Diagramm
         Catch ex As Exception
         End Try
     End Sub

@@ -22,20 +22,20 @@ Partial Module FormDataLoader
             Dim sqlcmd As SqlCommand
 
             sqlstr = StringDecoder.Decode("")
-            sqlconstr.DataSource = My.Forms.zeefaktur.DatabaseServer
-            sqlconstr.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            sqlconstr.DataSource = My.Forms.ContractForm.ServerName
+            sqlconstr.InitialCatalog = My.Forms.ContractForm.DatabaseName
             sqlconstr.IntegratedSecurity = False
-            sqlconstr.UserID = My.Forms.zeefaktur.DatabaseUser
-            sqlconstr.Password = My.Forms.zeefaktur.DatabasePassword
+            sqlconstr.UserID = My.Forms.ContractForm.UserName
+            sqlconstr.Password = My.Forms.ContractForm.Password
             sqlcon.ConnectionString = sqlconstr.ConnectionString
             sqlcon.Open()
 
-            sqlstr = StringDecoder.Decode("") & (My.Forms.zeefaktur.diagbaanzahlcombo.SelectedIndex + 1).ToString & StringDecoder.Decode("")
+            sqlstr = StringDecoder.Decode("") & (My.Forms.ContractForm.PrimaryCountComboBox.SelectedIndex + 1).ToString & StringDecoder.Decode("")
 
             sqlcmd = New SqlCommand(sqlstr, sqlcon)
             sqlstr = sqlcmd.ExecuteNonQuery
 
-            If My.Forms.zeefaktur.diagbawertecb.Checked = True Then
+            If My.Forms.ContractForm.diagbawertecb.Checked = True Then
                 sqlstr = StringDecoder.Decode("") ' 1 soll der wert angezeigt werden, dann 1 schreiben
             Else
                 sqlstr = StringDecoder.Decode("") ' 0 soll der wert nicht angezeigt werden, dann 0 schreiben
@@ -44,7 +44,7 @@ Partial Module FormDataLoader
             sqlcmd = New SqlCommand(sqlstr, sqlcon)
             sqlstr = sqlcmd.ExecuteNonQuery
 
-            If My.Forms.zeefaktur.diagbalegendecb.Checked = True Then
+            If My.Forms.ContractForm.diagbalegendecb.Checked = True Then
                 sqlstr = StringDecoder.Decode("") ' 1 soll legende angezeigt werden, dann 1 schreiben
             Else
                 sqlstr = StringDecoder.Decode("") ' 0 soll legende nicht angezeigt werden, dann 0 schreiben
@@ -53,22 +53,22 @@ Partial Module FormDataLoader
             sqlcmd = New SqlCommand(sqlstr, sqlcon)
             sqlstr = sqlcmd.ExecuteNonQuery
 
-            If My.Forms.zeefaktur.diagbasummeradio.Checked = True Then
+            If My.Forms.ContractForm.diagbasummeradio.Checked = True Then
                 sqlstr = StringDecoder.Decode("") ' Wenn summe angehakt, 1 schreiben für summe
             End If
-            If My.Forms.zeefaktur.diagbaanzahlradio.Checked = True Then
+            If My.Forms.ContractForm.PrimaryCountRadio.Checked = True Then
                 sqlstr = StringDecoder.Decode("") ' wenn anzahl-liefertage angehakt, 2 schreiben
             End If
-            If My.Forms.zeefaktur.diagbaanzahltotalradio.Checked = True Then
+            If My.Forms.ContractForm.diagbaanzahltotalradio.Checked = True Then
                 sqlstr = StringDecoder.Decode("") ' wenn anzahl-total angehakt, 3 schreiben für anzahl-total
             End If
             sqlcmd = New SqlCommand(sqlstr, sqlcon)
             sqlstr = sqlcmd.ExecuteNonQuery
 
-            sqlstr = StringDecoder.Decode("") & My.Forms.zeefaktur.diagbavonpicker.Value.ToString.Substring(0, 10) & StringDecoder.Decode("")
+            sqlstr = StringDecoder.Decode("") & My.Forms.ContractForm.diagbavonpicker.Value.ToString.Substring(0, 10) & StringDecoder.Decode("")
             sqlcmd = New SqlCommand(sqlstr, sqlcon)
             sqlstr = sqlcmd.ExecuteNonQuery
-            sqlstr = StringDecoder.Decode("") & My.Forms.zeefaktur.diagbabispicker.Value.ToString.Substring(0, 10) & StringDecoder.Decode("")
+            sqlstr = StringDecoder.Decode("") & My.Forms.ContractForm.diagbabispicker.Value.ToString.Substring(0, 10) & StringDecoder.Decode("")
             sqlcmd = New SqlCommand(sqlstr, sqlcon)
             sqlstr = sqlcmd.ExecuteNonQuery
 
@@ -85,43 +85,43 @@ Partial Module FormDataLoader
             Dim sqlstr As String = ""
             Dim sqlcmd As SqlCommand
             sqlstr = StringDecoder.Decode("")
-            sqlconstr.DataSource = My.Forms.zeefaktur.DatabaseServer
-            sqlconstr.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            sqlconstr.DataSource = My.Forms.ContractForm.ServerName
+            sqlconstr.InitialCatalog = My.Forms.ContractForm.DatabaseName
             sqlconstr.IntegratedSecurity = False
-            sqlconstr.UserID = My.Forms.zeefaktur.DatabaseUser
-            sqlconstr.Password = My.Forms.zeefaktur.DatabasePassword
+            sqlconstr.UserID = My.Forms.ContractForm.UserName
+            sqlconstr.Password = My.Forms.ContractForm.Password
             sqlcon.ConnectionString = sqlconstr.ConnectionString
             sqlcon.Open()
 
-            My.Forms.zeefaktur.EventsEnabled = False ' <---- keine datums-events
+            My.Forms.ContractForm.AutoRefresh = False ' <---- keine datums-events
 
             sqlcmd = New SqlCommand(StringDecoder.Decode(""), sqlcon)
-            My.Forms.zeefaktur.diagnvbalken1lab.BackColor = Drawing.Color.FromArgb(sqlcmd.ExecuteScalar)
+            My.Forms.ContractForm.diagnvbalken1lab.BackColor = Drawing.Color.FromArgb(sqlcmd.ExecuteScalar)
             sqlcmd = New SqlCommand(StringDecoder.Decode(""), sqlcon)
-            My.Forms.zeefaktur.diagnvbalken2lab.BackColor = Drawing.Color.FromArgb(sqlcmd.ExecuteScalar)
+            My.Forms.ContractForm.diagnvbalken2lab.BackColor = Drawing.Color.FromArgb(sqlcmd.ExecuteScalar)
             sqlcmd = New SqlCommand(StringDecoder.Decode(""), sqlcon)
-            My.Forms.zeefaktur.diagnvschriftlab.BackColor = Drawing.Color.FromArgb(sqlcmd.ExecuteScalar)
+            My.Forms.ContractForm.SecondaryCaptionLabel.BackColor = Drawing.Color.FromArgb(sqlcmd.ExecuteScalar)
             sqlcmd = New SqlCommand(StringDecoder.Decode(""), sqlcon)
-            My.Forms.zeefaktur.diagnvhintergrundlab.BackColor = Drawing.Color.FromArgb(sqlcmd.ExecuteScalar)
+            My.Forms.ContractForm.diagnvhintergrundlab.BackColor = Drawing.Color.FromArgb(sqlcmd.ExecuteScalar)
             sqlcmd = New SqlCommand(StringDecoder.Decode(""), sqlcon)
             If sqlcmd.ExecuteScalar = StringDecoder.Decode("") Then
-                My.Forms.zeefaktur.diagnvmonatradio.Checked = True
+                My.Forms.ContractForm.diagnvmonatradio.Checked = True
             Else
-                My.Forms.zeefaktur.diagnvjahrradio.Checked = True
+                My.Forms.ContractForm.diagnvjahrradio.Checked = True
             End If
 
             sqlcmd = New SqlCommand(StringDecoder.Decode(""), sqlcon)
             If sqlcmd.ExecuteScalar = StringDecoder.Decode("") Then
-                My.Forms.zeefaktur.diagnvwertecb.Checked = True
+                My.Forms.ContractForm.diagnvwertecb.Checked = True
             Else
-                My.Forms.zeefaktur.diagnvwertecb.Checked = False
+                My.Forms.ContractForm.diagnvwertecb.Checked = False
             End If
 
             sqlcmd = New SqlCommand(StringDecoder.Decode(""), sqlcon)
             If sqlcmd.ExecuteScalar = StringDecoder.Decode("") Then
-                My.Forms.zeefaktur.diagnvdurchschnittcb.Checked = True
+                My.Forms.ContractForm.SecondaryAverageCheckBox.Checked = True
             Else
-                My.Forms.zeefaktur.diagnvdurchschnittcb.Checked = False
+                My.Forms.ContractForm.SecondaryAverageCheckBox.Checked = False
             End If
 
             sqlcmd = New SqlCommand(StringDecoder.Decode(""), sqlcon) ' summe
@@ -129,43 +129,43 @@ Partial Module FormDataLoader
             Select Case sqlcmd.ExecuteScalar
 
                 Case 1 ' summe
-                    My.Forms.zeefaktur.diagnvsummeradio.Checked = True
+                    My.Forms.ContractForm.diagnvsummeradio.Checked = True
                 Case 2 ' anzahl
-                    My.Forms.zeefaktur.diagnvanzahlradio.Checked = True
+                    My.Forms.ContractForm.diagnvanzahlradio.Checked = True
 
             End Select
 
             sqlcmd = New SqlCommand(StringDecoder.Decode(""), sqlcon)
             If IsDBNull(sqlcmd.ExecuteScalar) Then
-                My.Forms.zeefaktur.diagnvartikelfiltercb.Checked = False
-                My.Forms.zeefaktur.diagnvartikelnummercombo.Visible = False
+                My.Forms.ContractForm.diagnvartikelfiltercb.Checked = False
+                My.Forms.ContractForm.diagnvartikelnummercombo.Visible = False
             Else
                 sqlstr = sqlcmd.ExecuteScalar
-                If My.Forms.zeefaktur.diagnvartikelnummercombo.Items.Contains(sqlstr) Then
-                    My.Forms.zeefaktur.diagnvartikelfiltercb.Checked = True
-                    My.Forms.zeefaktur.diagnvartikelnummercombo.Visible = True
-                    My.Forms.zeefaktur.diagnvartikelnummercombo.SelectedItem = sqlstr
+                If My.Forms.ContractForm.diagnvartikelnummercombo.Items.Contains(sqlstr) Then
+                    My.Forms.ContractForm.diagnvartikelfiltercb.Checked = True
+                    My.Forms.ContractForm.diagnvartikelnummercombo.Visible = True
+                    My.Forms.ContractForm.diagnvartikelnummercombo.SelectedItem = sqlstr
                 Else
-                    My.Forms.zeefaktur.diagnvartikelfiltercb.Checked = False
-                    My.Forms.zeefaktur.diagnvartikelnummercombo.Visible = False
+                    My.Forms.ContractForm.diagnvartikelfiltercb.Checked = False
+                    My.Forms.ContractForm.diagnvartikelnummercombo.Visible = False
                 End If
             End If
 
             sqlcmd = New SqlCommand(StringDecoder.Decode(""), sqlcon) 'von datum
             If IsDBNull(sqlcmd.ExecuteScalar) = False Then
-                My.Forms.zeefaktur.diagnvvonpicker.Value = CDate(sqlcmd.ExecuteScalar).Date
+                My.Forms.ContractForm.diagnvvonpicker.Value = CDate(sqlcmd.ExecuteScalar).Date
             Else
-                My.Forms.zeefaktur.diagnvvonpicker.Value = StringDecoder.Decode("") & Date.Now.Year.ToString
+                My.Forms.ContractForm.diagnvvonpicker.Value = StringDecoder.Decode("") & Date.Now.Year.ToString
             End If
 
             sqlcmd = New SqlCommand(StringDecoder.Decode(""), sqlcon) ' bis datum
             If IsDBNull(sqlcmd.ExecuteScalar) = False Then
-                My.Forms.zeefaktur.diagnvbispicker.Value = CDate(sqlcmd.ExecuteScalar).Date
+                My.Forms.ContractForm.diagnvbispicker.Value = CDate(sqlcmd.ExecuteScalar).Date
             Else
-                My.Forms.zeefaktur.diagnvbispicker.Value = StringDecoder.Decode("") & Date.Now.Year.ToString
+                My.Forms.ContractForm.diagnvbispicker.Value = StringDecoder.Decode("") & Date.Now.Year.ToString
             End If
 
-            My.Forms.zeefaktur.EventsEnabled = True   ' wieder datums-events an
+            My.Forms.ContractForm.AutoRefresh = True   ' wieder datums-events an
             sqlcon.Close()
             RenderDiagram2()
         Catch ex As Exception

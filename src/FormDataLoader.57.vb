@@ -21,14 +21,14 @@ Partial Module FormDataLoader
             Dim wert1 As Decimal
             Dim g As Graphics = Graphics.FromImage(Bitm)
             abc2 = StringDecoder.Decode("")
-            Dim brushgrau As New SolidBrush(zeefaktur.diagnvhintergrundlab.BackColor)
-            Dim bb As New SolidBrush(zeefaktur.diagnvbalken1lab.BackColor)
-            Dim hellblau As New SolidBrush(zeefaktur.diagnvbalken2lab.BackColor)
-            Dim pen As New System.Drawing.Pen(zeefaktur.diagnvschriftlab.BackColor, 1)
-            Dim penklein As New System.Drawing.Pen(zeefaktur.diagnvschriftlab.BackColor, 0.5)
+            Dim brushgrau As New SolidBrush(ContractForm.diagnvhintergrundlab.BackColor)
+            Dim bb As New SolidBrush(ContractForm.diagnvbalken1lab.BackColor)
+            Dim hellblau As New SolidBrush(ContractForm.diagnvbalken2lab.BackColor)
+            Dim pen As New System.Drawing.Pen(ContractForm.SecondaryCaptionLabel.BackColor, 1)
+            Dim penklein As New System.Drawing.Pen(ContractForm.SecondaryCaptionLabel.BackColor, 0.5)
             Dim ft As New System.Drawing.Font(StringDecoder.Decode(""), 7, FontStyle.Regular)
-            Dim spr As New SolidBrush(zeefaktur.diagnvschriftlab.BackColor)
-            Dim gruerase As New SolidBrush(zeefaktur.diagnvhintergrundlab.BackColor)
+            Dim spr As New SolidBrush(ContractForm.SecondaryCaptionLabel.BackColor)
+            Dim gruerase As New SolidBrush(ContractForm.diagnvhintergrundlab.BackColor)
             u = 0
 
             Dim rge As String
@@ -44,25 +44,25 @@ Partial Module FormDataLoader
 
             AlleAnf = New SqlClient.SqlConnection
             Cb = New SqlClient.SqlConnectionStringBuilder
-            Cb.DataSource = zeefaktur.DatabaseServer
-            Cb.InitialCatalog = zeefaktur.DatabaseName
+            Cb.DataSource = ContractForm.ServerName
+            Cb.InitialCatalog = ContractForm.DatabaseName
             Cb.IntegratedSecurity = False
-            Cb.UserID = zeefaktur.DatabaseUser
-            Cb.Password = zeefaktur.DatabasePassword
+            Cb.UserID = ContractForm.UserName
+            Cb.Password = ContractForm.Password
             AlleAnf.ConnectionString = Cb.ConnectionString
             AlleAnf.Open()
 
-            If zeefaktur.diagnvartikelfiltercb.Checked = True Then
-                rge = StringDecoder.Decode("") + Replace(CStr(zeefaktur.diagnvartikelnummercombo.SelectedItem), "'", "''") + StringDecoder.Decode("%ġ")
+            If ContractForm.diagnvartikelfiltercb.Checked = True Then
+                rge = StringDecoder.Decode("") + Replace(CStr(ContractForm.diagnvartikelnummercombo.SelectedItem), "'", "''") + StringDecoder.Decode("%ġ")
             End If
 
             g.FillRectangle(brushgrau, 0, 0, 780, 315)
-            If zeefaktur.diagnvjahrradio.Checked = True Then
+            If ContractForm.diagnvjahrradio.Checked = True Then
                 Dim cba As Int32
-                cba = zeefaktur.diagnvvonpicker.Value.Year
-                begrng = zeefaktur.diagnvbispicker.Value.Year
+                cba = ContractForm.diagnvvonpicker.Value.Year
+                begrng = ContractForm.diagnvbispicker.Value.Year
                 For cba = cba To begrng
-                    If zeefaktur.diagnvanzahlradio.Checked = True Then
+                    If ContractForm.diagnvanzahlradio.Checked = True Then
                         abc = StringDecoder.Decode("") + (cba).ToString + StringDecoder.Decode("") + CDate(StringDecoder.Decode("5ĴȪ̲аԯ") + (cba).ToString).AddDays(1).ToString.Substring(0, 10) + StringDecoder.Decode("%ġ")
                         abc += rge
                     Else
@@ -84,10 +84,10 @@ Partial Module FormDataLoader
                 Next
             Else
                 Dim cvon As DateTime
-                cvon = zeefaktur.diagnvvonpicker.Value
-                While cvon < zeefaktur.diagnvbispicker.Value
+                cvon = ContractForm.diagnvvonpicker.Value
+                While cvon < ContractForm.diagnvbispicker.Value
                     MonatsEnde = cvon.AddMonths(1).AddDays(-1)
-                    If zeefaktur.diagnvanzahlradio.Checked = True Then
+                    If ContractForm.diagnvanzahlradio.Checked = True Then
                         abc = StringDecoder.Decode("") + (cvon).ToString.Substring(0, 10) + StringDecoder.Decode("") + (MonatsEnde.AddDays(1).ToString.Substring(0, 10)) + StringDecoder.Decode("%ġ")
                         abc += rge
                     Else
@@ -138,7 +138,7 @@ Partial Module FormDataLoader
             If lasch = 0 Then lasch = 1
             g.DrawLine(pen, 90, 20, 90, 280)
             g.DrawLine(pen, 86, 280, 760, 280)
-            If zeefaktur.diagnvdurchschnittcb.Checked = True Then
+            If ContractForm.SecondaryAverageCheckBox.Checked = True Then
                 uq = (schrittweite * 250) / lasch
                 g.DrawLine(penklein, 90, 280 - uq, 760, 280 - uq)
             End If
@@ -175,7 +175,7 @@ Partial Module FormDataLoader
                     sf2.LineAlignment = StringAlignment.Center
                     g.DrawString(bez(anzahl), ft, spr, rect, sf2)
                     g.DrawRectangle(Pens.Transparent, rect)
-                    If zeefaktur.diagnvwertecb.Checked = True Then
+                    If ContractForm.diagnvwertecb.Checked = True Then
                         rect = New Rectangle(91 + anzahl + (anzahl - 1) * breite, 260, breite - 1, 22)
                         Dim sf3 As New StringFormat
                         sf3.Alignment = StringAlignment.Center
@@ -198,7 +198,7 @@ Partial Module FormDataLoader
             sf5.LineAlignment = StringAlignment.Center
             g.DrawString(StringDecoder.Decode("") + schrittweite.ToString + abc2, ft, spr, rect, sf5)
             g.DrawRectangle(Pens.Transparent, rect)
-            zeefaktur.diagnvdiagbox.Image = Bitm
+            ContractForm.SecondaryDiagramBox.Image = Bitm
             AlleAnf.Close()
         Catch ex As Exception
             ReportError(ex)
@@ -214,60 +214,60 @@ Partial Module FormDataLoader
             AlleAnf = New SqlClient.SqlConnection
             Cb = New SqlClient.SqlConnectionStringBuilder
             schmarrn = StringDecoder.Decode("")
-            Cb.DataSource = zeefaktur.DatabaseServer
-            Cb.InitialCatalog = zeefaktur.DatabaseName
+            Cb.DataSource = ContractForm.ServerName
+            Cb.InitialCatalog = ContractForm.DatabaseName
             Cb.IntegratedSecurity = False
-            Cb.UserID = zeefaktur.DatabaseUser
-            Cb.Password = zeefaktur.DatabasePassword
+            Cb.UserID = ContractForm.UserName
+            Cb.Password = ContractForm.Password
             AlleAnf.ConnectionString = Cb.ConnectionString
             AlleAnf.Open()
-            cl = New SqlClient.SqlCommand(StringDecoder.Decode("") + zeefaktur.diagnvbalken1lab.BackColor.ToArgb.ToString + StringDecoder.Decode(""), AlleAnf)
+            cl = New SqlClient.SqlCommand(StringDecoder.Decode("") + ContractForm.diagnvbalken1lab.BackColor.ToArgb.ToString + StringDecoder.Decode(""), AlleAnf)
             schmarrn = cl.ExecuteNonQuery
-            cl = New SqlClient.SqlCommand(StringDecoder.Decode("") + zeefaktur.diagnvbalken2lab.BackColor.ToArgb.ToString + StringDecoder.Decode(""), AlleAnf)
+            cl = New SqlClient.SqlCommand(StringDecoder.Decode("") + ContractForm.diagnvbalken2lab.BackColor.ToArgb.ToString + StringDecoder.Decode(""), AlleAnf)
             schmarrn = cl.ExecuteNonQuery
-            cl = New SqlClient.SqlCommand(StringDecoder.Decode("") + zeefaktur.diagnvschriftlab.BackColor.ToArgb.ToString + StringDecoder.Decode(""), AlleAnf)
+            cl = New SqlClient.SqlCommand(StringDecoder.Decode("") + ContractForm.SecondaryCaptionLabel.BackColor.ToArgb.ToString + StringDecoder.Decode(""), AlleAnf)
             schmarrn = cl.ExecuteNonQuery
-            cl = New SqlClient.SqlCommand(StringDecoder.Decode("") + zeefaktur.diagnvhintergrundlab.BackColor.ToArgb.ToString + StringDecoder.Decode(""), AlleAnf)
+            cl = New SqlClient.SqlCommand(StringDecoder.Decode("") + ContractForm.diagnvhintergrundlab.BackColor.ToArgb.ToString + StringDecoder.Decode(""), AlleAnf)
             schmarrn = cl.ExecuteNonQuery
-            If zeefaktur.diagnvmonatradio.Checked = True Then
+            If ContractForm.diagnvmonatradio.Checked = True Then
                 schmarrn = StringDecoder.Decode("")
             Else
                 schmarrn = StringDecoder.Decode("")
             End If
             cl = New SqlClient.SqlCommand(schmarrn, AlleAnf)
             schmarrn = cl.ExecuteNonQuery
-            If zeefaktur.diagnvwertecb.Checked = True Then
+            If ContractForm.diagnvwertecb.Checked = True Then
                 schmarrn = StringDecoder.Decode("")
             Else
                 schmarrn = StringDecoder.Decode("")
             End If
             cl = New SqlClient.SqlCommand(schmarrn, AlleAnf)
             schmarrn = cl.ExecuteNonQuery
-            If zeefaktur.diagnvdurchschnittcb.Checked = True Then
+            If ContractForm.SecondaryAverageCheckBox.Checked = True Then
                 schmarrn = StringDecoder.Decode("")
             Else
                 schmarrn = StringDecoder.Decode("")
             End If
             cl = New SqlClient.SqlCommand(schmarrn, AlleAnf)
             schmarrn = cl.ExecuteNonQuery
-            If zeefaktur.diagnvsummeradio.Checked = True Then
+            If ContractForm.diagnvsummeradio.Checked = True Then
                 schmarrn = StringDecoder.Decode("")
             Else
                 schmarrn = StringDecoder.Decode("")
             End If
             cl = New SqlClient.SqlCommand(schmarrn, AlleAnf)
             schmarrn = cl.ExecuteNonQuery
-            If zeefaktur.diagnvartikelfiltercb.Checked = True And zeefaktur.diagnvartikelnummercombo.SelectedIndex >= 0 Then
-                schmarrn = StringDecoder.Decode("") + Replace(CStr(zeefaktur.diagnvartikelnummercombo.SelectedItem), "'", "''") + StringDecoder.Decode("")
+            If ContractForm.diagnvartikelfiltercb.Checked = True And ContractForm.diagnvartikelnummercombo.SelectedIndex >= 0 Then
+                schmarrn = StringDecoder.Decode("") + Replace(CStr(ContractForm.diagnvartikelnummercombo.SelectedItem), "'", "''") + StringDecoder.Decode("")
             Else
                 schmarrn = StringDecoder.Decode("")
             End If
             cl = New SqlClient.SqlCommand(schmarrn, AlleAnf)
             schmarrn = cl.ExecuteNonQuery
-            schmarrn = StringDecoder.Decode("") + zeefaktur.diagnvvonpicker.Value.ToString.Substring(0, 10) + StringDecoder.Decode("")
+            schmarrn = StringDecoder.Decode("") + ContractForm.diagnvvonpicker.Value.ToString.Substring(0, 10) + StringDecoder.Decode("")
             cl = New SqlClient.SqlCommand(schmarrn, AlleAnf)
             schmarrn = cl.ExecuteNonQuery
-            schmarrn = StringDecoder.Decode("") + zeefaktur.diagnvbispicker.Value.ToString.Substring(0, 10) + StringDecoder.Decode("")
+            schmarrn = StringDecoder.Decode("") + ContractForm.diagnvbispicker.Value.ToString.Substring(0, 10) + StringDecoder.Decode("")
             cl = New SqlClient.SqlCommand(schmarrn, AlleAnf)
             schmarrn = cl.ExecuteNonQuery
             AlleAnf.Close()

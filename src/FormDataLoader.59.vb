@@ -14,13 +14,13 @@ Partial Module FormDataLoader
             Dim label As String
             label = StringDecoder.Decode("")
 
-            Dim hintergrundpinsel As SolidBrush = New SolidBrush(My.Forms.zeefaktur.diagavhintergrundlab.BackColor)
+            Dim hintergrundpinsel As SolidBrush = New SolidBrush(My.Forms.ContractForm.diagavhintergrundlab.BackColor)
             Dim balkenstift(4) As Pen
             Dim achsenstift As Pen
             Dim gitterstift As Pen
             Dim drawFont As Font = New Font(StringDecoder.Decode(""), 7, FontStyle.Regular)
-            Dim textpinsel As SolidBrush = New SolidBrush(My.Forms.zeefaktur.diagavschriftlab.BackColor)
-            Dim balkenpinsel As SolidBrush = New SolidBrush(My.Forms.zeefaktur.diagavhintergrundlab.BackColor)
+            Dim textpinsel As SolidBrush = New SolidBrush(My.Forms.ContractForm.diagavschriftlab.BackColor)
+            Dim balkenpinsel As SolidBrush = New SolidBrush(My.Forms.ContractForm.diagavhintergrundlab.BackColor)
             Dim maxummerierung As Decimal
             Dim maxummerierungcoverup As Decimal
 
@@ -36,19 +36,19 @@ Partial Module FormDataLoader
             Dim balkencounter As Integer
 
             anzahlbalken = 0
-            achsenstift = New Pen(My.Forms.zeefaktur.diagavschriftlab.BackColor, 1)
-            gitterstift = New Pen(My.Forms.zeefaktur.diagavschriftlab.BackColor, 0.5)
+            achsenstift = New Pen(My.Forms.ContractForm.diagavschriftlab.BackColor, 1)
+            gitterstift = New Pen(My.Forms.ContractForm.diagavschriftlab.BackColor, 0.5)
 
 
             Dim abfragecommand As SqlCommand
 
             Dim myconnection As New SqlConnection
             Dim mystringbuilder As New SqlConnectionStringBuilder
-            mystringbuilder.DataSource = My.Forms.zeefaktur.DatabaseServer
-            mystringbuilder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            mystringbuilder.DataSource = My.Forms.ContractForm.ServerName
+            mystringbuilder.InitialCatalog = My.Forms.ContractForm.DatabaseName
             mystringbuilder.IntegratedSecurity = False
-            mystringbuilder.UserID = My.Forms.zeefaktur.DatabaseUser
-            mystringbuilder.Password = My.Forms.zeefaktur.DatabasePassword
+            mystringbuilder.UserID = My.Forms.ContractForm.UserName
+            mystringbuilder.Password = My.Forms.ContractForm.Password
             myconnection.ConnectionString = mystringbuilder.ConnectionString
             myconnection.Open()
 
@@ -60,16 +60,16 @@ Partial Module FormDataLoader
             Dim aktdatum As Date
             Dim lowdatum As Date
             Dim newdatum As Date
-            If My.Forms.zeefaktur.diagavartikelnummer1cb.Checked = True Then
+            If My.Forms.ContractForm.diagavartikelnummer1cb.Checked = True Then
                 anzahlbalken = anzahlbalken + 1
-                balkenstift(anzahlbalken) = New Pen(My.Forms.zeefaktur.diagavartikelnummer1label.BackColor, 2)
+                balkenstift(anzahlbalken) = New Pen(My.Forms.ContractForm.diagavartikelnummer1label.BackColor, 2)
                 balkencounter = 0
-                If My.Forms.zeefaktur.diagavjahrradio.Checked = True Then
-                    For i = My.Forms.zeefaktur.diagavvonpicker.Value.Year To My.Forms.zeefaktur.diagavbispicker.Value.Year
+                If My.Forms.ContractForm.diagavjahrradio.Checked = True Then
+                    For i = My.Forms.ContractForm.diagavvonpicker.Value.Year To My.Forms.ContractForm.diagavbispicker.Value.Year
                         sql = StringDecoder.Decode("") & i.ToString & StringDecoder.Decode("") & _
                         (CDate(StringDecoder.Decode("5ĴȪ̲аԯ") & i.ToString)).AddDays(1).ToString.Substring(0, 10) & _
                         StringDecoder.Decode("%ġ")
-                        sql = sql & StringDecoder.Decode("") & My.Forms.zeefaktur.diagavartikelnummer1combo.SelectedItem.ToString.Replace("'", "''") & _
+                        sql = sql & StringDecoder.Decode("") & My.Forms.ContractForm.diagavartikelnummer1combo.SelectedItem.ToString.Replace("'", "''") & _
                         StringDecoder.Decode("&")
                         label = StringDecoder.Decode("""↭")
                         abfragecommand = New SqlCommand(sql, myconnection)
@@ -86,14 +86,14 @@ Partial Module FormDataLoader
                         balkenlabel(balkencounter) = i.ToString
                     Next
                 Else
-                    lowdatum = My.Forms.zeefaktur.diagavvonpicker.Value
-                    Do While lowdatum < My.Forms.zeefaktur.diagavbispicker.Value
+                    lowdatum = My.Forms.ContractForm.diagavvonpicker.Value
+                    Do While lowdatum < My.Forms.ContractForm.diagavbispicker.Value
                         newdatum = lowdatum.AddMonths(1)
                         aktdatum = newdatum.AddDays(-1)
                         sql = StringDecoder.Decode("") & lowdatum.ToString.Substring(0, 10) & _
                                   StringDecoder.Decode("") & aktdatum.AddDays(1).ToString.Substring(0, 10) & _
                                   StringDecoder.Decode("%ġ")
-                        sql = sql & StringDecoder.Decode("") & My.Forms.zeefaktur.diagavartikelnummer1combo.SelectedItem.ToString.Replace("'", "''") & _
+                        sql = sql & StringDecoder.Decode("") & My.Forms.ContractForm.diagavartikelnummer1combo.SelectedItem.ToString.Replace("'", "''") & _
                                   StringDecoder.Decode("&")
                         label = StringDecoder.Decode("""↭")
 
@@ -113,16 +113,16 @@ Partial Module FormDataLoader
                     Loop
                 End If
             End If
-            If My.Forms.zeefaktur.diagavartikelnummer2cb.Checked = True Then
+            If My.Forms.ContractForm.diagavartikelnummer2cb.Checked = True Then
                 anzahlbalken = anzahlbalken + 1
-                balkenstift(anzahlbalken) = New Pen(My.Forms.zeefaktur.diagavartikelnummer2label.BackColor, 2)
+                balkenstift(anzahlbalken) = New Pen(My.Forms.ContractForm.diagavartikelnummer2label.BackColor, 2)
                 balkencounter = 0
-                If My.Forms.zeefaktur.diagavjahrradio.Checked = True Then
-                    For i = My.Forms.zeefaktur.diagavvonpicker.Value.Year To My.Forms.zeefaktur.diagavbispicker.Value.Year
+                If My.Forms.ContractForm.diagavjahrradio.Checked = True Then
+                    For i = My.Forms.ContractForm.diagavvonpicker.Value.Year To My.Forms.ContractForm.diagavbispicker.Value.Year
                         sql = StringDecoder.Decode("") & i.ToString & StringDecoder.Decode("") & _
                         (CDate(StringDecoder.Decode("5ĴȪ̲аԯ") & i.ToString)).AddDays(1).ToString.Substring(0, 10) & _
                         StringDecoder.Decode("%ġ")
-                        sql = sql & StringDecoder.Decode("") & My.Forms.zeefaktur.diagavartikelnummer2combo.SelectedItem.ToString.Replace("'", "''") & _
+                        sql = sql & StringDecoder.Decode("") & My.Forms.ContractForm.diagavartikelnummer2combo.SelectedItem.ToString.Replace("'", "''") & _
                         StringDecoder.Decode("&")
                         label = StringDecoder.Decode("""↭")
                         abfragecommand = New SqlCommand(sql, myconnection)
@@ -139,14 +139,14 @@ Partial Module FormDataLoader
                         balkenlabel(balkencounter) = i.ToString
                     Next
                 Else
-                    lowdatum = My.Forms.zeefaktur.diagavvonpicker.Value
-                    Do While lowdatum < My.Forms.zeefaktur.diagavbispicker.Value
+                    lowdatum = My.Forms.ContractForm.diagavvonpicker.Value
+                    Do While lowdatum < My.Forms.ContractForm.diagavbispicker.Value
                         newdatum = lowdatum.AddMonths(1)
                         aktdatum = newdatum.AddDays(-1)
                         sql = StringDecoder.Decode("") & lowdatum.ToString.Substring(0, 10) & _
                                   StringDecoder.Decode("") & aktdatum.AddDays(1).ToString.Substring(0, 10) & _
                                   StringDecoder.Decode("%ġ")
-                        sql = sql & StringDecoder.Decode("") & My.Forms.zeefaktur.diagavartikelnummer2combo.SelectedItem.ToString.Replace("'", "''") & _
+                        sql = sql & StringDecoder.Decode("") & My.Forms.ContractForm.diagavartikelnummer2combo.SelectedItem.ToString.Replace("'", "''") & _
                                   StringDecoder.Decode("&")
                         label = StringDecoder.Decode("""↭")
 
@@ -166,16 +166,16 @@ Partial Module FormDataLoader
                     Loop
                 End If
             End If
-            If My.Forms.zeefaktur.diagavartikelnummer3cb.Checked = True Then
+            If My.Forms.ContractForm.diagavartikelnummer3cb.Checked = True Then
                 anzahlbalken = anzahlbalken + 1
-                balkenstift(anzahlbalken) = New Pen(My.Forms.zeefaktur.diagavartikelnummer3label.BackColor, 2)
+                balkenstift(anzahlbalken) = New Pen(My.Forms.ContractForm.diagavartikelnummer3label.BackColor, 2)
                 balkencounter = 0
-                If My.Forms.zeefaktur.diagavjahrradio.Checked = True Then
-                    For i = My.Forms.zeefaktur.diagavvonpicker.Value.Year To My.Forms.zeefaktur.diagavbispicker.Value.Year
+                If My.Forms.ContractForm.diagavjahrradio.Checked = True Then
+                    For i = My.Forms.ContractForm.diagavvonpicker.Value.Year To My.Forms.ContractForm.diagavbispicker.Value.Year
                         sql = StringDecoder.Decode("") & i.ToString & StringDecoder.Decode("") & _
                         (CDate(StringDecoder.Decode("5ĴȪ̲аԯ") & i.ToString)).AddDays(1).ToString.Substring(0, 10) & _
                         StringDecoder.Decode("%ġ")
-                        sql = sql & StringDecoder.Decode("") & My.Forms.zeefaktur.diagavartikelnummer3combo.SelectedItem.ToString.Replace("'", "''") & _
+                        sql = sql & StringDecoder.Decode("") & My.Forms.ContractForm.diagavartikelnummer3combo.SelectedItem.ToString.Replace("'", "''") & _
                         StringDecoder.Decode("&")
                         label = StringDecoder.Decode("""↭")
                         abfragecommand = New SqlCommand(sql, myconnection)
@@ -192,14 +192,14 @@ Partial Module FormDataLoader
                         balkenlabel(balkencounter) = i.ToString
                     Next
                 Else
-                    lowdatum = My.Forms.zeefaktur.diagavvonpicker.Value
-                    Do While lowdatum < My.Forms.zeefaktur.diagavbispicker.Value
+                    lowdatum = My.Forms.ContractForm.diagavvonpicker.Value
+                    Do While lowdatum < My.Forms.ContractForm.diagavbispicker.Value
                         newdatum = lowdatum.AddMonths(1)
                         aktdatum = newdatum.AddDays(-1)
                         sql = StringDecoder.Decode("") & lowdatum.ToString.Substring(0, 10) & _
                                   StringDecoder.Decode("") & aktdatum.AddDays(1).ToString.Substring(0, 10) & _
                                   StringDecoder.Decode("%ġ")
-                        sql = sql & StringDecoder.Decode("") & My.Forms.zeefaktur.diagavartikelnummer3combo.SelectedItem.ToString.Replace("'", "''") & _
+                        sql = sql & StringDecoder.Decode("") & My.Forms.ContractForm.diagavartikelnummer3combo.SelectedItem.ToString.Replace("'", "''") & _
                                   StringDecoder.Decode("&")
                         label = StringDecoder.Decode("""↭")
 
@@ -219,16 +219,16 @@ Partial Module FormDataLoader
                     Loop
                 End If
             End If
-            If My.Forms.zeefaktur.diagavartikelnummer4cb.Checked = True Then
+            If My.Forms.ContractForm.diagavartikelnummer4cb.Checked = True Then
                 anzahlbalken = anzahlbalken + 1
-                balkenstift(anzahlbalken) = New Pen(My.Forms.zeefaktur.diagavartikelnummer4label.BackColor, 2)
+                balkenstift(anzahlbalken) = New Pen(My.Forms.ContractForm.diagavartikelnummer4label.BackColor, 2)
                 balkencounter = 0
-                If My.Forms.zeefaktur.diagavjahrradio.Checked = True Then
-                    For i = My.Forms.zeefaktur.diagavvonpicker.Value.Year To My.Forms.zeefaktur.diagavbispicker.Value.Year
+                If My.Forms.ContractForm.diagavjahrradio.Checked = True Then
+                    For i = My.Forms.ContractForm.diagavvonpicker.Value.Year To My.Forms.ContractForm.diagavbispicker.Value.Year
                         sql = StringDecoder.Decode("") & i.ToString & StringDecoder.Decode("") & _
                         (CDate(StringDecoder.Decode("5ĴȪ̲аԯ") & i.ToString)).AddDays(1).ToString.Substring(0, 10) & _
                         StringDecoder.Decode("%ġ")
-                        sql = sql & StringDecoder.Decode("") & My.Forms.zeefaktur.diagavartikelnummer4combo.SelectedItem.ToString.Replace("'", "''") & _
+                        sql = sql & StringDecoder.Decode("") & My.Forms.ContractForm.diagavartikelnummer4combo.SelectedItem.ToString.Replace("'", "''") & _
                         StringDecoder.Decode("&")
                         label = StringDecoder.Decode("""↭")
                         abfragecommand = New SqlCommand(sql, myconnection)
@@ -245,14 +245,14 @@ Partial Module FormDataLoader
                         balkenlabel(balkencounter) = i.ToString
                     Next
                 Else
-                    lowdatum = My.Forms.zeefaktur.diagavvonpicker.Value
-                    Do While lowdatum < My.Forms.zeefaktur.diagavbispicker.Value
+                    lowdatum = My.Forms.ContractForm.diagavvonpicker.Value
+                    Do While lowdatum < My.Forms.ContractForm.diagavbispicker.Value
                         newdatum = lowdatum.AddMonths(1)
                         aktdatum = newdatum.AddDays(-1)
                         sql = StringDecoder.Decode("") & lowdatum.ToString.Substring(0, 10) & _
                                   StringDecoder.Decode("") & aktdatum.AddDays(1).ToString.Substring(0, 10) & _
                                   StringDecoder.Decode("%ġ")
-                        sql = sql & StringDecoder.Decode("") & My.Forms.zeefaktur.diagavartikelnummer4combo.SelectedItem.ToString.Replace("'", "''") & _
+                        sql = sql & StringDecoder.Decode("") & My.Forms.ContractForm.diagavartikelnummer4combo.SelectedItem.ToString.Replace("'", "''") & _
                                   StringDecoder.Decode("&")
                         label = StringDecoder.Decode("""↭")
 
@@ -330,7 +330,7 @@ Partial Module FormDataLoader
                     End If
                 Next
             Next
-            My.Forms.zeefaktur.diagavdiagbox.Image = diagbild
+            My.Forms.ContractForm.diagavdiagbox.Image = diagbild
             myconnection.Close()
 
         Catch exc As Exception

@@ -11,13 +11,13 @@ Partial Module FormDataLoader
             Dim g As Graphics = Graphics.FromImage(chartBitmap)
             Dim unitText As String = StringDecoder.Decode("")
             Dim sql As String
-            Dim backgroundBrush As New SolidBrush(My.Forms.zeefaktur.diagavahintergrundlab.BackColor)
+            Dim backgroundBrush As New SolidBrush(My.Forms.ContractForm.diagavahintergrundlab.BackColor)
             Dim seriesPens As Pen() = New Pen(4) {}
-            Dim axisPen As Pen = New Pen(My.Forms.zeefaktur.diagavaschriftlab.BackColor, 1)
-            Dim thinPen As Pen = New Pen(My.Forms.zeefaktur.diagavaschriftlab.BackColor, 0.5)
+            Dim axisPen As Pen = New Pen(My.Forms.ContractForm.diagavaschriftlab.BackColor, 1)
+            Dim thinPen As Pen = New Pen(My.Forms.ContractForm.diagavaschriftlab.BackColor, 0.5)
             Dim labelFont As Font = New Font(StringDecoder.Decode(""), 7, FontStyle.Regular)
-            Dim textBrush As New SolidBrush(My.Forms.zeefaktur.diagavaschriftlab.BackColor)
-            Dim fillBrush As New SolidBrush(My.Forms.zeefaktur.diagavahintergrundlab.BackColor)
+            Dim textBrush As New SolidBrush(My.Forms.ContractForm.diagavaschriftlab.BackColor)
+            Dim fillBrush As New SolidBrush(My.Forms.ContractForm.diagavahintergrundlab.BackColor)
             Dim maxValue As New Decimal
             Dim value As New Decimal
             Dim maxText As String = StringDecoder.Decode("")
@@ -28,11 +28,11 @@ Partial Module FormDataLoader
             Dim builder As New SqlConnectionStringBuilder
             Dim command As SqlCommand
 
-            builder.DataSource = My.Forms.zeefaktur.DatabaseServer
-            builder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            builder.DataSource = My.Forms.ContractForm.ServerName
+            builder.InitialCatalog = My.Forms.ContractForm.DatabaseName
             builder.IntegratedSecurity = False
-            builder.UserID = My.Forms.zeefaktur.DatabaseUser
-            builder.Password = My.Forms.zeefaktur.DatabasePassword
+            builder.UserID = My.Forms.ContractForm.UserName
+            builder.Password = My.Forms.ContractForm.Password
             connection.ConnectionString = builder.ConnectionString
             connection.Open()
 
@@ -40,17 +40,17 @@ Partial Module FormDataLoader
             g.FillRectangle(backgroundBrush, 0, 0, 780, 315)
 
 
-            If My.Forms.zeefaktur.diagavaartikelnummer1cb.Checked = True Then
+            If My.Forms.ContractForm.diagavaartikelnummer1cb.Checked = True Then
                 seriesCount = seriesCount + 1
-                seriesPens(seriesCount) = New Pen(My.Forms.zeefaktur.diagavaartikelnummer1label.BackColor, 2)
+                seriesPens(seriesCount) = New Pen(My.Forms.ContractForm.diagavaartikelnummer1label.BackColor, 2)
                 valueCount = 0
 
                 Dim queryParts As String()
                 Dim monthStart, monthEnd As Date
 
-                If (My.Forms.zeefaktur.diagavajahrradio.Checked = True) Then
+                If (My.Forms.ContractForm.diagavajahrradio.Checked = True) Then
                     'Auswertung nach Jahren
-                    For currentYear = My.Forms.zeefaktur.diagavavonpicker.Value.Year To My.Forms.zeefaktur.diagavabispicker.Value.Year
+                    For currentYear = My.Forms.ContractForm.diagavavonpicker.Value.Year To My.Forms.ContractForm.diagavabispicker.Value.Year
                         'Rechnungsbetrag ausrechnen
                         queryParts = New String(4) {}
                         queryParts(0) = StringDecoder.Decode("")
@@ -60,7 +60,7 @@ Partial Module FormDataLoader
                         queryParts(4) = StringDecoder.Decode("%ġ")
                         sql = String.Concat(queryParts)
                         'Artikelnummer / Suchtext einsetzen für Such - In
-                        sql = sql & StringDecoder.Decode("") & My.Forms.zeefaktur.diagavaartikelnummer1combo.SelectedItem.ToString.Replace("'", "''") & StringDecoder.Decode("&")
+                        sql = sql & StringDecoder.Decode("") & My.Forms.ContractForm.diagavaartikelnummer1combo.SelectedItem.ToString.Replace("'", "''") & StringDecoder.Decode("&")
                         command = New SqlClient.SqlCommand(sql, connection)
                         If (IsDBNull(command.ExecuteScalar)) Then
                             value = 0
@@ -81,8 +81,8 @@ Partial Module FormDataLoader
                     Next
                 Else
                     'Monatsauswertung
-                    monthStart = My.Forms.zeefaktur.diagavavonpicker.Value
-                    Do While monthStart < My.Forms.zeefaktur.diagavabispicker.Value
+                    monthStart = My.Forms.ContractForm.diagavavonpicker.Value
+                    Do While monthStart < My.Forms.ContractForm.diagavabispicker.Value
                         monthEnd = monthStart.AddMonths(1).AddDays(-1)
                         'Rechnungsbetrag ausrechnen
                         queryParts = New String(4) {}
@@ -94,7 +94,7 @@ Partial Module FormDataLoader
                         sql = String.Concat(queryParts)
                         'Artikelnummer / Suchtext einsetzen für Such - In
 
-                        sql = sql & StringDecoder.Decode("") & My.Forms.zeefaktur.diagavaartikelnummer1combo.SelectedItem.ToString.Replace("'", "''") & StringDecoder.Decode("&")
+                        sql = sql & StringDecoder.Decode("") & My.Forms.ContractForm.diagavaartikelnummer1combo.SelectedItem.ToString.Replace("'", "''") & StringDecoder.Decode("&")
                         command = New SqlClient.SqlCommand(sql, connection)
 
                         If (IsDBNull(command.ExecuteScalar)) Then
@@ -118,17 +118,17 @@ Partial Module FormDataLoader
                 End If
             End If
 
-            If My.Forms.zeefaktur.diagavaartikelnummer2cb.Checked = True Then
+            If My.Forms.ContractForm.diagavaartikelnummer2cb.Checked = True Then
                 seriesCount = seriesCount + 1
-                seriesPens(seriesCount) = New Pen(My.Forms.zeefaktur.diagavaartikelnummer2label.BackColor, 2)
+                seriesPens(seriesCount) = New Pen(My.Forms.ContractForm.diagavaartikelnummer2label.BackColor, 2)
                 valueCount = 0
 
                 'Weiter gehts mit dem Checkbox 2
                 Dim queryParts As String()
                 Dim monthStart, monthEnd As Date
-                If (My.Forms.zeefaktur.diagavajahrradio.Checked = True) Then
+                If (My.Forms.ContractForm.diagavajahrradio.Checked = True) Then
                     'Auswertung nach Jahren
-                    For currentYear = My.Forms.zeefaktur.diagavavonpicker.Value.Year To My.Forms.zeefaktur.diagavabispicker.Value.Year
+                    For currentYear = My.Forms.ContractForm.diagavavonpicker.Value.Year To My.Forms.ContractForm.diagavabispicker.Value.Year
                         'Rechnungsbetrag ausrechnen
                         queryParts = New String(4) {}
                         queryParts(0) = StringDecoder.Decode("")
@@ -138,7 +138,7 @@ Partial Module FormDataLoader
                         queryParts(4) = StringDecoder.Decode("%ġ")
                         sql = String.Concat(queryParts)
                         'Artikelnummer / Suchtext einsetzen für Such - In
-                        sql = sql & StringDecoder.Decode("") & My.Forms.zeefaktur.diagavaartikelnummer2combo.SelectedItem.ToString.Replace("'", "''") & StringDecoder.Decode("&")
+                        sql = sql & StringDecoder.Decode("") & My.Forms.ContractForm.diagavaartikelnummer2combo.SelectedItem.ToString.Replace("'", "''") & StringDecoder.Decode("&")
 
                         command = New SqlClient.SqlCommand(sql, connection)
 
@@ -161,8 +161,8 @@ Partial Module FormDataLoader
                     Next
                 Else
                     'Monatsauswertung
-                    monthStart = My.Forms.zeefaktur.diagavavonpicker.Value
-                    Do While monthStart < My.Forms.zeefaktur.diagavabispicker.Value
+                    monthStart = My.Forms.ContractForm.diagavavonpicker.Value
+                    Do While monthStart < My.Forms.ContractForm.diagavabispicker.Value
                         monthEnd = monthStart.AddMonths(1).AddDays(-1)
                         'Rechnungsbetrag ausrechnen
                         queryParts = New String(4) {}
@@ -173,7 +173,7 @@ Partial Module FormDataLoader
                         queryParts(4) = StringDecoder.Decode("%ġ")
                         sql = String.Concat(queryParts)
                         'Artikelnummer / Suchtext einsetzen für Such - In
-                        sql = sql & StringDecoder.Decode("") & My.Forms.zeefaktur.diagavaartikelnummer2combo.SelectedItem.ToString.Replace("'", "''") & StringDecoder.Decode("&")
+                        sql = sql & StringDecoder.Decode("") & My.Forms.ContractForm.diagavaartikelnummer2combo.SelectedItem.ToString.Replace("'", "''") & StringDecoder.Decode("&")
 
                         command = New SqlClient.SqlCommand(sql, connection)
 
@@ -198,17 +198,17 @@ Partial Module FormDataLoader
                 End If
             End If
 
-            If My.Forms.zeefaktur.diagavaartikelnummer3cb.Checked = True Then
+            If My.Forms.ContractForm.diagavaartikelnummer3cb.Checked = True Then
                 seriesCount = seriesCount + 1
-                seriesPens(seriesCount) = New Pen(My.Forms.zeefaktur.diagavaartikelnummer3label.BackColor, 2)
+                seriesPens(seriesCount) = New Pen(My.Forms.ContractForm.diagavaartikelnummer3label.BackColor, 2)
                 valueCount = 0
 
                 'Weiter gehts mit dem Checkbox 3
                 Dim queryParts As String()
                 Dim monthStart, monthEnd As Date
-                If (My.Forms.zeefaktur.diagavajahrradio.Checked = True) Then
+                If (My.Forms.ContractForm.diagavajahrradio.Checked = True) Then
                     'Auswertung nach Jahren
-                    For currentYear = My.Forms.zeefaktur.diagavavonpicker.Value.Year To My.Forms.zeefaktur.diagavabispicker.Value.Year
+                    For currentYear = My.Forms.ContractForm.diagavavonpicker.Value.Year To My.Forms.ContractForm.diagavabispicker.Value.Year
                         'Rechnungsbetrag ausrechnen
                         queryParts = New String(4) {}
                         queryParts(0) = StringDecoder.Decode("")
@@ -218,7 +218,7 @@ Partial Module FormDataLoader
                         queryParts(4) = StringDecoder.Decode("%ġ")
                         sql = String.Concat(queryParts)
                         'Artikelnummer / Suchtext einsetzen für Such - In
-                        sql = sql & StringDecoder.Decode("") & My.Forms.zeefaktur.diagavaartikelnummer3combo.SelectedItem.ToString.Replace("'", "''") & StringDecoder.Decode("&")
+                        sql = sql & StringDecoder.Decode("") & My.Forms.ContractForm.diagavaartikelnummer3combo.SelectedItem.ToString.Replace("'", "''") & StringDecoder.Decode("&")
 
                         command = New SqlClient.SqlCommand(sql, connection)
 
@@ -241,8 +241,8 @@ Partial Module FormDataLoader
                     Next
                 Else
                     'Monatsauswertung
-                    monthStart = My.Forms.zeefaktur.diagavavonpicker.Value
-                    Do While monthStart < My.Forms.zeefaktur.diagavabispicker.Value
+                    monthStart = My.Forms.ContractForm.diagavavonpicker.Value
+                    Do While monthStart < My.Forms.ContractForm.diagavabispicker.Value
                         monthEnd = monthStart.AddMonths(1).AddDays(-1)
                         'Rechnungsbetrag ausrechnen
                         queryParts = New String(4) {}
@@ -253,7 +253,7 @@ Partial Module FormDataLoader
                         queryParts(4) = StringDecoder.Decode("%ġ")
                         sql = String.Concat(queryParts)
                         'Artikelnummer / Suchtext einsetzen für Such - In
-                        sql = sql & StringDecoder.Decode("") & My.Forms.zeefaktur.diagavaartikelnummer3combo.SelectedItem.ToString.Replace("'", "''") & StringDecoder.Decode("&")
+                        sql = sql & StringDecoder.Decode("") & My.Forms.ContractForm.diagavaartikelnummer3combo.SelectedItem.ToString.Replace("'", "''") & StringDecoder.Decode("&")
 
                         command = New SqlClient.SqlCommand(sql, connection)
 
@@ -278,17 +278,17 @@ Partial Module FormDataLoader
                 End If
             End If
 
-            If My.Forms.zeefaktur.diagavaartikelnummer4cb.Checked = True Then
+            If My.Forms.ContractForm.diagavaartikelnummer4cb.Checked = True Then
                 seriesCount = seriesCount + 1
-                seriesPens(seriesCount) = New Pen(My.Forms.zeefaktur.diagavaartikelnummer4label.BackColor, 2)
+                seriesPens(seriesCount) = New Pen(My.Forms.ContractForm.diagavaartikelnummer4label.BackColor, 2)
                 valueCount = 0
 
                 'Weiter gehts mit dem Checkbox 4
                 Dim queryParts As String()
                 Dim monthStart, monthEnd As Date
-                If (My.Forms.zeefaktur.diagavajahrradio.Checked = True) Then
+                If (My.Forms.ContractForm.diagavajahrradio.Checked = True) Then
                     'Auswertung nach Jahren
-                    For currentYear = My.Forms.zeefaktur.diagavavonpicker.Value.Year To My.Forms.zeefaktur.diagavabispicker.Value.Year
+                    For currentYear = My.Forms.ContractForm.diagavavonpicker.Value.Year To My.Forms.ContractForm.diagavabispicker.Value.Year
                         'Rechnungsbetrag ausrechnen
                         queryParts = New String(4) {}
                         queryParts(0) = StringDecoder.Decode("")
@@ -298,7 +298,7 @@ Partial Module FormDataLoader
                         queryParts(4) = StringDecoder.Decode("%ġ")
                         sql = String.Concat(queryParts)
                         'Artikelnummer / Suchtext einsetzen für Such - In
-                        sql = sql & StringDecoder.Decode("") & My.Forms.zeefaktur.diagavaartikelnummer4combo.SelectedItem.ToString.Replace("'", "''") & StringDecoder.Decode("&")
+                        sql = sql & StringDecoder.Decode("") & My.Forms.ContractForm.diagavaartikelnummer4combo.SelectedItem.ToString.Replace("'", "''") & StringDecoder.Decode("&")
 
                         command = New SqlClient.SqlCommand(sql, connection)
 
@@ -321,8 +321,8 @@ Partial Module FormDataLoader
                     Next
                 Else
                     'Monatsauswertung
-                    monthStart = My.Forms.zeefaktur.diagavavonpicker.Value
-                    Do While monthStart < My.Forms.zeefaktur.diagavabispicker.Value
+                    monthStart = My.Forms.ContractForm.diagavavonpicker.Value
+                    Do While monthStart < My.Forms.ContractForm.diagavabispicker.Value
                         monthEnd = monthStart.AddMonths(1).AddDays(-1)
                         'Rechnungsbetrag ausrechnen
                         queryParts = New String(4) {}
@@ -333,7 +333,7 @@ Partial Module FormDataLoader
                         queryParts(4) = StringDecoder.Decode("%ġ")
                         sql = String.Concat(queryParts)
                         'Artikelnummer / Suchtext einsetzen für Such - In
-                        sql = sql & StringDecoder.Decode("") & My.Forms.zeefaktur.diagavaartikelnummer4combo.SelectedItem.ToString.Replace("'", "''") & StringDecoder.Decode("&")
+                        sql = sql & StringDecoder.Decode("") & My.Forms.ContractForm.diagavaartikelnummer4combo.SelectedItem.ToString.Replace("'", "''") & StringDecoder.Decode("&")
 
                         command = New SqlClient.SqlCommand(sql, connection)
 
@@ -458,7 +458,7 @@ Partial Module FormDataLoader
 
             Next
 
-            My.Forms.zeefaktur.diagavadiagbox.Image = chartBitmap
+            My.Forms.ContractForm.diagavadiagbox.Image = chartBitmap
 
             connection.Close()
         Catch ex As Exception

@@ -9,26 +9,26 @@ Partial Module FormDataLoader
             Dim sql As String
             Dim command As SqlCommand
             sql = StringDecoder.Decode("2{§ąµ")
-            Builder.DataSource = zeefaktur.DatabaseServer
-            Builder.InitialCatalog = zeefaktur.DatabaseName
+            Builder.DataSource = ContractForm.ServerName
+            Builder.InitialCatalog = ContractForm.DatabaseName
             Builder.IntegratedSecurity = False
-            Builder.UserID = zeefaktur.DatabaseUser
-            Builder.Password = zeefaktur.DatabasePassword
+            Builder.UserID = ContractForm.UserName
+            Builder.Password = ContractForm.Password
 
 
             Conn.ConnectionString = Builder.ConnectionString
 
             Conn.Open()
 
-            sql = StringDecoder.Decode("ŇjŌé̅ьԑ") & zeefaktur.diagavavonpicker.Value.ToString.Substring(0, 10) & StringDecoder.Decode("( ")
+            sql = StringDecoder.Decode("ŇjŌé̅ьԑ") & ContractForm.diagavavonpicker.Value.ToString.Substring(0, 10) & StringDecoder.Decode("( ")
             command = New SqlCommand(sql, Conn)
             sql = command.ExecuteNonQuery
 
-            sql = StringDecoder.Decode("ŇkōɁ͑ђԓ") & zeefaktur.diagavabispicker.Value.ToString.Substring(0, 10) & StringDecoder.Decode("+[")
+            sql = StringDecoder.Decode("ŇkōɁ͑ђԓ") & ContractForm.diagavabispicker.Value.ToString.Substring(0, 10) & StringDecoder.Decode("+[")
             command = New SqlCommand(sql, Conn)
             sql = command.ExecuteNonQuery
 
-            If zeefaktur.diagavamonatradio.Checked = True Then
+            If ContractForm.diagavamonatradio.Checked = True Then
                 sql = StringDecoder.Decode("Lō͂ѝԐ")
             Else
                 sql = StringDecoder.Decode("Lō͂ѝԐ")
@@ -38,8 +38,8 @@ Partial Module FormDataLoader
             sql = command.ExecuteNonQuery
 
 
-            If zeefaktur.diagavaartikelnummer1cb.Checked = True And zeefaktur.diagavaartikelnummer1combo.SelectedIndex >= 0 Then
-                sql = StringDecoder.Decode("O˔ō͂я") + zeefaktur.diagavaartikelnummer1combo.SelectedItem + StringDecoder.Decode("ó!")
+            If ContractForm.diagavaartikelnummer1cb.Checked = True And ContractForm.diagavaartikelnummer1combo.SelectedIndex >= 0 Then
+                sql = StringDecoder.Decode("O˔ō͂я") + ContractForm.diagavaartikelnummer1combo.SelectedItem + StringDecoder.Decode("ó!")
             Else
                 sql = StringDecoder.Decode("O˔ō͂я")
 
@@ -47,8 +47,8 @@ Partial Module FormDataLoader
             command = New SqlCommand(sql, Conn)
             sql = command.ExecuteNonQuery
 
-            If zeefaktur.diagavaartikelnummer2cb.Checked = True And zeefaktur.diagavaartikelnummer2combo.SelectedIndex >= 0 Then
-                sql = StringDecoder.Decode("O˕ō͂я") + zeefaktur.diagavaartikelnummer2combo.SelectedItem + StringDecoder.Decode("ó!")
+            If ContractForm.diagavaartikelnummer2cb.Checked = True And ContractForm.diagavaartikelnummer2combo.SelectedIndex >= 0 Then
+                sql = StringDecoder.Decode("O˕ō͂я") + ContractForm.diagavaartikelnummer2combo.SelectedItem + StringDecoder.Decode("ó!")
             Else
                 sql = StringDecoder.Decode("O˕ō͂я")
 
@@ -57,8 +57,8 @@ Partial Module FormDataLoader
             command = New SqlCommand(sql, Conn)
             sql = command.ExecuteNonQuery
 
-            If zeefaktur.diagavaartikelnummer3cb.Checked = True And zeefaktur.diagavaartikelnummer3combo.SelectedIndex >= 0 Then
-                sql = StringDecoder.Decode("O˖ō͂я") + zeefaktur.diagavaartikelnummer3combo.SelectedItem + StringDecoder.Decode("ó!")
+            If ContractForm.diagavaartikelnummer3cb.Checked = True And ContractForm.diagavaartikelnummer3combo.SelectedIndex >= 0 Then
+                sql = StringDecoder.Decode("O˖ō͂я") + ContractForm.diagavaartikelnummer3combo.SelectedItem + StringDecoder.Decode("ó!")
             Else
                 sql = StringDecoder.Decode("O˖ō͂я")
 
@@ -67,8 +67,8 @@ Partial Module FormDataLoader
             command = New SqlCommand(sql, Conn)
             sql = command.ExecuteNonQuery
 
-            If zeefaktur.diagavaartikelnummer4cb.Checked = True And zeefaktur.diagavaartikelnummer4combo.SelectedIndex >= 0 Then
-                sql = StringDecoder.Decode("O˗ō͂я") + zeefaktur.diagavaartikelnummer4combo.SelectedItem + StringDecoder.Decode("ó!")
+            If ContractForm.diagavaartikelnummer4cb.Checked = True And ContractForm.diagavaartikelnummer4combo.SelectedIndex >= 0 Then
+                sql = StringDecoder.Decode("O˗ō͂я") + ContractForm.diagavaartikelnummer4combo.SelectedItem + StringDecoder.Decode("ó!")
             Else
                 sql = StringDecoder.Decode("O˗ō͂я")
 
@@ -77,20 +77,20 @@ Partial Module FormDataLoader
             command = New SqlCommand(sql, Conn)
             sql = command.ExecuteNonQuery
 
-            command = New SqlCommand(StringDecoder.Decode("O˵΄Ţ̿ ˯ɷ͙͕Խ") + zeefaktur.diagavaartikelnummer1label.BackColor.ToArgb.ToString + StringDecoder.Decode(" "), Conn)
+            command = New SqlCommand(StringDecoder.Decode("O˵΄Ţ̿ ˯ɷ͙͕Խ") + ContractForm.diagavaartikelnummer1label.BackColor.ToArgb.ToString + StringDecoder.Decode(" "), Conn)
             sql = command.ExecuteNonQuery
-            command = New SqlCommand(StringDecoder.Decode("O˸΄Ţ̿ ˯ɷ͙͕Խ") + zeefaktur.diagavaartikelnummer2label.BackColor.ToArgb.ToString + StringDecoder.Decode(" "), Conn)
+            command = New SqlCommand(StringDecoder.Decode("O˸΄Ţ̿ ˯ɷ͙͕Խ") + ContractForm.diagavaartikelnummer2label.BackColor.ToArgb.ToString + StringDecoder.Decode(" "), Conn)
             sql = command.ExecuteNonQuery
-            command = New SqlCommand(StringDecoder.Decode("O˹΄Ţ̿ ˯ɷ͙͕Խ") + zeefaktur.diagavaartikelnummer3label.BackColor.ToArgb.ToString + StringDecoder.Decode(" "), Conn)
+            command = New SqlCommand(StringDecoder.Decode("O˹΄Ţ̿ ˯ɷ͙͕Խ") + ContractForm.diagavaartikelnummer3label.BackColor.ToArgb.ToString + StringDecoder.Decode(" "), Conn)
             sql = command.ExecuteNonQuery
-            command = New SqlCommand(StringDecoder.Decode("O˺΄Ţ̿ ˯ɷ͙͕Խ") + zeefaktur.diagavaartikelnummer4label.BackColor.ToArgb.ToString + StringDecoder.Decode(" "), Conn)
-            sql = command.ExecuteNonQuery
-
-
-            command = New SqlCommand(StringDecoder.Decode("@΄Ţ̿ ˯ɷ͙͕Խ") + zeefaktur.diagavaschriftlab.BackColor.ToArgb.ToString + StringDecoder.Decode(" "), Conn)
+            command = New SqlCommand(StringDecoder.Decode("O˺΄Ţ̿ ˯ɷ͙͕Խ") + ContractForm.diagavaartikelnummer4label.BackColor.ToArgb.ToString + StringDecoder.Decode(" "), Conn)
             sql = command.ExecuteNonQuery
 
-            command = New SqlCommand(StringDecoder.Decode("@͵΄Ţ̿ ˯ɷ͙͕Խ") + zeefaktur.diagavahintergrundlab.BackColor.ToArgb.ToString + StringDecoder.Decode(" "), Conn)
+
+            command = New SqlCommand(StringDecoder.Decode("@΄Ţ̿ ˯ɷ͙͕Խ") + ContractForm.diagavaschriftlab.BackColor.ToArgb.ToString + StringDecoder.Decode(" "), Conn)
+            sql = command.ExecuteNonQuery
+
+            command = New SqlCommand(StringDecoder.Decode("@͵΄Ţ̿ ˯ɷ͙͕Խ") + ContractForm.diagavahintergrundlab.BackColor.ToArgb.ToString + StringDecoder.Decode(" "), Conn)
             sql = command.ExecuteNonQuery
 
             Conn.Close()
@@ -107,11 +107,11 @@ Partial Module FormDataLoader
         Try
             Dim Conn As New SqlConnection
             Dim Builder As New SqlConnectionStringBuilder
-            Builder.DataSource = zeefaktur.DatabaseServer
-            Builder.InitialCatalog = zeefaktur.DatabaseName
+            Builder.DataSource = ContractForm.ServerName
+            Builder.InitialCatalog = ContractForm.DatabaseName
             Builder.IntegratedSecurity = False
-            Builder.UserID = zeefaktur.DatabaseUser
-            Builder.Password = zeefaktur.DatabasePassword
+            Builder.UserID = ContractForm.UserName
+            Builder.Password = ContractForm.Password
 
 
             Conn.ConnectionString = Builder.ConnectionString
@@ -122,7 +122,7 @@ Partial Module FormDataLoader
             Dim vorhanden1 As Boolean
             Dim vorhanden2 As Boolean
             Try
-                command = New SqlCommand(StringDecoder.Decode("YnńɎ͌уԚѤ~") + zeefaktur.UserId.ToString, Conn)
+                command = New SqlCommand(StringDecoder.Decode("YnńɎ͌уԚѤ~") + ContractForm.BatchId.ToString, Conn)
                 sql = command.ExecuteNonQuery
 
 
@@ -130,17 +130,17 @@ Partial Module FormDataLoader
 
             End Try
 
-            sql = StringDecoder.Decode("Tľēɋΐ͘ҁՃ**") + zeefaktur.UserId.ToString
+            sql = StringDecoder.Decode("Tľēɋΐ͘ҁՃ**") + ContractForm.BatchId.ToString
             sql = sql + StringDecoder.Decode("BķɁϜ́҇ՃѪ% ")
             sql = sql + StringDecoder.Decode("+źɛ̆ΚѶӤՍۧ^ ")
-            If zeefaktur.bdklfilterradio.Checked = True Then
-                sql = sql + StringDecoder.Decode("BļɎϞ̷҇ԐѪ( ") + zeefaktur.UserId.ToString + StringDecoder.Decode("? +ժ*") + zeefaktur.UserId.ToString + StringDecoder.Decode("ũ % ")
+            If ContractForm.bdklfilterradio.Checked = True Then
+                sql = sql + StringDecoder.Decode("BļɎϞ̷҇ԐѪ( ") + ContractForm.BatchId.ToString + StringDecoder.Decode("? +ժ*") + ContractForm.BatchId.ToString + StringDecoder.Decode("ũ % ")
             End If
 
-            If zeefaktur.bdklartikelfiltercb.Checked = True Then
+            If ContractForm.bdklartikelfiltercb.Checked = True Then
                 vorhanden1 = False
 
-                For Each reihe As DataGridViewRow In zeefaktur.bdklagrid.Rows
+                For Each reihe As DataGridViewRow In ContractForm.bdklagrid.Rows
                     If reihe.Cells(1).Value Then
                         vorhanden1 = True
                     End If
@@ -155,10 +155,10 @@ Partial Module FormDataLoader
             End If
 
 
-            If zeefaktur.bdklartikelgruppenfiltercb.Checked = True Then
+            If ContractForm.bdklartikelgruppenfiltercb.Checked = True Then
                 vorhanden2 = False
 
-                For Each reihe As DataGridViewRow In zeefaktur.bdklggrid.Rows
+                For Each reihe As DataGridViewRow In ContractForm.GroupGrid.Rows
                     If reihe.Cells(1).Value Then
                         vorhanden2 = True
                     End If
@@ -173,74 +173,74 @@ Partial Module FormDataLoader
             End If
             sql = sql + StringDecoder.Decode("QōɁ͑чԡ")
 
-            If zeefaktur.bdklaktivcb.CheckState = CheckState.Checked Then
+            If ContractForm.ActiveCheckBox2.CheckState = CheckState.Checked Then
 
                 sql = sql + StringDecoder.Decode("GƆӅҋ̅")
 
 
             End If
-            If zeefaktur.bdklaktivcb.CheckState = CheckState.Unchecked Then
+            If ContractForm.ActiveCheckBox2.CheckState = CheckState.Unchecked Then
 
                 sql = sql + StringDecoder.Decode("TƐ҉Ӂը̞")
 
 
             End If
-            If zeefaktur.bdklgesperrtcb.CheckState = CheckState.Checked Then
+            If ContractForm.BlockedCheckBox.CheckState = CheckState.Checked Then
 
                 sql = sql + StringDecoder.Decode("BƆӅӓҌԍ")
 
 
             End If
 
-            If zeefaktur.bdklgesperrtcb.CheckState = CheckState.Unchecked Then
+            If ContractForm.BlockedCheckBox.CheckState = CheckState.Unchecked Then
 
                 sql = sql + StringDecoder.Decode("@ƐӉӗҊ")
 
 
             End If
-            If zeefaktur.bdklagenturcb.CheckState = CheckState.Checked Then
+            If ContractForm.bdklagenturcb.CheckState = CheckState.Checked Then
 
                 sql = sql + StringDecoder.Decode("GƆ͖ϒ̝͒")
 
 
             End If
 
-            If zeefaktur.bdklagenturcb.CheckState = CheckState.Unchecked Then
+            If ContractForm.bdklagenturcb.CheckState = CheckState.Unchecked Then
 
                 sql = sql + StringDecoder.Decode("CƐ͖ϒ̝͒")
 
 
             End If
 
-            If zeefaktur.bdklartikelfiltercb.Checked = True And zeefaktur.bdklavoncb.Checked = True And vorhanden1 = True Then
+            If ContractForm.bdklartikelfiltercb.Checked = True And ContractForm.AgencyFromCheckBox.Checked = True And vorhanden1 = True Then
 
-                sql = sql + StringDecoder.Decode("GƆ͐ӌɛҁԑ") + zeefaktur.bdklavonpicker.Value.ToString.Substring(0, 10) + StringDecoder.Decode("!ĥɅ͍цԡ")
+                sql = sql + StringDecoder.Decode("GƆ͐ӌɛҁԑ") + ContractForm.bdklavonpicker.Value.ToString.Substring(0, 10) + StringDecoder.Decode("!ĥɅ͍цԡ")
 
             End If
-            If zeefaktur.bdklartikelgruppenfiltercb.Checked = True And zeefaktur.bdklgvoncb.Checked = True And vorhanden2 = True Then
+            If ContractForm.bdklartikelgruppenfiltercb.Checked = True And ContractForm.GroupFromCheckBox.Checked = True And vorhanden2 = True Then
 
-                sql = sql + StringDecoder.Decode("GƆ͐Ӎɛҁԑ") + zeefaktur.bdklgvonpicker.Value.ToString.Substring(0, 10) + StringDecoder.Decode("!ĥɅ͍цԡ")
+                sql = sql + StringDecoder.Decode("GƆ͐Ӎɛҁԑ") + ContractForm.GroupFromPicker.Value.ToString.Substring(0, 10) + StringDecoder.Decode("!ĥɅ͍цԡ")
 
 
             End If
 
             'Bis
-            If zeefaktur.bdklartikelfiltercb.Checked = True And zeefaktur.bdklabiscb.Checked = True And vorhanden1 = True Then
+            If ContractForm.bdklartikelfiltercb.Checked = True And ContractForm.AgencyUntilCheckBox.Checked = True And vorhanden1 = True Then
 
-                sql = sql + StringDecoder.Decode("FƆͳɠɱҁԑ") + zeefaktur.bdklabispicker.Value.Date.AddDays(1).ToString.Substring(0, 10) + StringDecoder.Decode("!ĥɅ͍цԡ")
-
-            End If
-            If zeefaktur.bdklartikelgruppenfiltercb.Checked = True And zeefaktur.bdklgbiscb.Checked = True And vorhanden2 = True Then
-
-                sql = sql + StringDecoder.Decode("FƆͳӍɠɱҁԑ") + zeefaktur.bdklgbispicker.Value.Date.AddDays(1).ToString.Substring(0, 10) + StringDecoder.Decode("!ĥɅ͍цԡ")
-
+                sql = sql + StringDecoder.Decode("FƆͳɠɱҁԑ") + ContractForm.bdklabispicker.Value.Date.AddDays(1).ToString.Substring(0, 10) + StringDecoder.Decode("!ĥɅ͍цԡ")
 
             End If
+            If ContractForm.bdklartikelgruppenfiltercb.Checked = True And ContractForm.GroupUntilCheckBox.Checked = True And vorhanden2 = True Then
+
+                sql = sql + StringDecoder.Decode("FƆͳӍɠɱҁԑ") + ContractForm.bdklgbispicker.Value.Date.AddDays(1).ToString.Substring(0, 10) + StringDecoder.Decode("!ĥɅ͍цԡ")
 
 
-            If zeefaktur.bdklartikelfiltercb.Checked = True Then
+            End If
+
+
+            If ContractForm.bdklartikelfiltercb.Checked = True Then
                 Dim artikelfilter As String = StringDecoder.Decode("")
-                For Each reihe1 As DataGridViewRow In zeefaktur.bdklagrid.Rows
+                For Each reihe1 As DataGridViewRow In ContractForm.bdklagrid.Rows
                     If reihe1.Cells(1).Value Then
                         artikelfilter = artikelfilter + StringDecoder.Decode("") + reihe1.Cells(2).Value.ToString + StringDecoder.Decode("""ĤɌ͐С")
                     End If
@@ -250,9 +250,9 @@ Partial Module FormDataLoader
                 End If
             End If
 
-            If zeefaktur.bdklartikelgruppenfiltercb.Checked = True Then
+            If ContractForm.bdklartikelgruppenfiltercb.Checked = True Then
                 Dim artikelgruppenfilter As String = StringDecoder.Decode("")
-                For Each reihe1 As DataGridViewRow In zeefaktur.bdklggrid.Rows
+                For Each reihe1 As DataGridViewRow In ContractForm.GroupGrid.Rows
                     If reihe1.Cells(1).Value Then
                         artikelgruppenfilter = artikelgruppenfilter + StringDecoder.Decode("") + reihe1.Cells(0).Value.ToString + StringDecoder.Decode("$Ōɐ̡")
                     End If
@@ -262,9 +262,9 @@ Partial Module FormDataLoader
                 End If
             End If
 
-            If zeefaktur.bdklkundengruppenfiltercb.Checked = True Then
+            If ContractForm.bdklkundengruppenfiltercb.Checked = True Then
                 Dim kundengruppenfilter As String = StringDecoder.Decode("")
-                For Each reihe1 As DataGridViewRow In zeefaktur.bdklkundengruppengrid.Rows
+                For Each reihe1 As DataGridViewRow In ContractForm.bdklkundengruppengrid.Rows
                     If reihe1.Cells(1).Value Then
                         kundengruppenfilter = kundengruppenfilter + StringDecoder.Decode("") + reihe1.Cells(0).Value.ToString + StringDecoder.Decode("$Ōɐ̡")
                     End If

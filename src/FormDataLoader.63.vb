@@ -9,11 +9,11 @@ Partial Module FormDataLoader
             Dim conn As New SqlConnection
             Dim connstr As New SqlConnectionStringBuilder
 
-            connstr.DataSource = My.Forms.zeefaktur.DatabaseServer
-            connstr.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            connstr.DataSource = My.Forms.ContractForm.ServerName
+            connstr.InitialCatalog = My.Forms.ContractForm.DatabaseName
             connstr.IntegratedSecurity = False
-            connstr.UserID = My.Forms.zeefaktur.DatabaseUser
-            connstr.Password = My.Forms.zeefaktur.DatabasePassword
+            connstr.UserID = My.Forms.ContractForm.UserName
+            connstr.Password = My.Forms.ContractForm.Password
             conn.ConnectionString = connstr.ConnectionString
             conn.Open()
 
@@ -76,8 +76,8 @@ Partial Module FormDataLoader
         Dim returnvalue As Boolean = True
         Try
             If GetLicenseSegment(9) <> My.Settings.programmid Then returnvalue = False
-            If GetLicenseSegment(7).ToLower <> My.Forms.zeefaktur.DatabaseServer.ToLower Then returnvalue = False
-            If GetLicenseSegment(8).ToLower <> My.Forms.zeefaktur.DatabaseName.ToLower Then returnvalue = False
+            If GetLicenseSegment(7).ToLower <> My.Forms.ContractForm.ServerName.ToLower Then returnvalue = False
+            If GetLicenseSegment(8).ToLower <> My.Forms.ContractForm.DatabaseName.ToLower Then returnvalue = False
         Catch ex As Exception
             returnvalue = False
         End Try
@@ -88,11 +88,11 @@ Partial Module FormDataLoader
         Try
             Dim conn As New SqlConnection
             Dim connstr As New SqlConnectionStringBuilder
-            connstr.DataSource = My.Forms.zeefaktur.DatabaseServer
-            connstr.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            connstr.DataSource = My.Forms.ContractForm.ServerName
+            connstr.InitialCatalog = My.Forms.ContractForm.DatabaseName
             connstr.IntegratedSecurity = False
-            connstr.UserID = My.Forms.zeefaktur.DatabaseUser
-            connstr.Password = My.Forms.zeefaktur.DatabasePassword
+            connstr.UserID = My.Forms.ContractForm.UserName
+            connstr.Password = My.Forms.ContractForm.Password
             conn.ConnectionString = connstr.ConnectionString
             conn.Open()
 
@@ -100,7 +100,7 @@ Partial Module FormDataLoader
             Dim fa As String = StringDecoder.Decode("")
             Dim beide As String = StringDecoder.Decode("")
 
-            Dim cmd As New SqlCommand(StringDecoder.Decode("") & My.Forms.zeefaktur.CurrentUserId.ToString, conn)
+            Dim cmd As New SqlCommand(StringDecoder.Decode("") & My.Forms.ContractForm.BatchId.ToString, conn)
 
             Dim dr As SqlDataReader = cmd.ExecuteReader
             While dr.Read
@@ -120,11 +120,11 @@ Partial Module FormDataLoader
             End If
 
             If IsLicenseValid() = True Then
-                My.Forms.zeefaktur.Text = StringDecoder.Decode("") & My.Settings.version
-                My.Forms.zeefaktur.verlagspanel.ValuesPrimary.Heading = StringDecoder.Decode("") & My.Settings.version & StringDecoder.Decode("") & My.Forms.zeefaktur.CurrentUserName & StringDecoder.Decode("") & firmenname & StringDecoder.Decode("?")
+                My.Forms.ContractForm.Text = StringDecoder.Decode("") & My.Settings.version
+                My.Forms.ContractForm.verlagspanel.ValuesPrimary.Heading = StringDecoder.Decode("") & My.Settings.version & StringDecoder.Decode("") & My.Forms.ContractForm.CurrentUserName & StringDecoder.Decode("") & firmenname & StringDecoder.Decode("?")
             Else
-                My.Forms.zeefaktur.Text = StringDecoder.Decode("") & My.Settings.version
-                My.Forms.zeefaktur.verlagspanel.ValuesPrimary.Heading = StringDecoder.Decode("") & My.Settings.version & StringDecoder.Decode("") & My.Forms.zeefaktur.CurrentUserName & StringDecoder.Decode("") & firmenname & StringDecoder.Decode("?")
+                My.Forms.ContractForm.Text = StringDecoder.Decode("") & My.Settings.version
+                My.Forms.ContractForm.verlagspanel.ValuesPrimary.Heading = StringDecoder.Decode("") & My.Settings.version & StringDecoder.Decode("") & My.Forms.ContractForm.CurrentUserName & StringDecoder.Decode("") & firmenname & StringDecoder.Decode("?")
             End If
 
             conn.Close()
@@ -142,11 +142,11 @@ Partial Module FormDataLoader
         Try
             Dim conn As New SqlConnection
             Dim connstr As New SqlConnectionStringBuilder
-            connstr.DataSource = My.Forms.zeefaktur.DatabaseServer
-            connstr.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            connstr.DataSource = My.Forms.ContractForm.ServerName
+            connstr.InitialCatalog = My.Forms.ContractForm.DatabaseName
             connstr.IntegratedSecurity = False
-            connstr.UserID = My.Forms.zeefaktur.DatabaseUser
-            connstr.Password = My.Forms.zeefaktur.DatabasePassword
+            connstr.UserID = My.Forms.ContractForm.UserName
+            connstr.Password = My.Forms.ContractForm.Password
             conn.ConnectionString = connstr.ConnectionString
             conn.Open()
 
@@ -186,15 +186,15 @@ Partial Module FormDataLoader
         Try
             Dim conn As New SqlConnection
             Dim connstr As New SqlConnectionStringBuilder
-            connstr.DataSource = My.Forms.zeefaktur.DatabaseServer
-            connstr.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            connstr.DataSource = My.Forms.ContractForm.ServerName
+            connstr.InitialCatalog = My.Forms.ContractForm.DatabaseName
             connstr.IntegratedSecurity = False
-            connstr.UserID = My.Forms.zeefaktur.DatabaseUser
-            connstr.Password = My.Forms.zeefaktur.DatabasePassword
+            connstr.UserID = My.Forms.ContractForm.UserName
+            connstr.Password = My.Forms.ContractForm.Password
             conn.ConnectionString = connstr.ConnectionString
             conn.Open()
 
-            My.Forms.zeefaktur.nvgrid.Rows.Clear()
+            My.Forms.ContractForm.nvgrid.Rows.Clear()
             Dim cmd As New SqlCommand(StringDecoder.Decode(""), conn)
             Dim dr As SqlDataReader = cmd.ExecuteReader
             While dr.Read
@@ -204,7 +204,7 @@ Partial Module FormDataLoader
                 Else
                     aktiv = False
                 End If
-                My.Forms.zeefaktur.nvgrid.Rows.Add(dr.Item(StringDecoder.Decode("kť")).ToString, dr.Item(StringDecoder.Decode("iūɤͫѯ")).ToString, dr.Item(StringDecoder.Decode("jŢɯͤ")).ToString, dr.Item(StringDecoder.Decode("")).ToString, aktiv)
+                My.Forms.ContractForm.nvgrid.Rows.Add(dr.Item(StringDecoder.Decode("kť")).ToString, dr.Item(StringDecoder.Decode("iūɤͫѯ")).ToString, dr.Item(StringDecoder.Decode("jŢɯͤ")).ToString, dr.Item(StringDecoder.Decode("")).ToString, aktiv)
             End While
             dr.Close()
             conn.Close()
@@ -219,26 +219,26 @@ Partial Module FormDataLoader
             Dim username As String = Environment.UserName.ToString
             Dim conn As New SqlConnection
             Dim connstr As New SqlConnectionStringBuilder
-            connstr.DataSource = My.Forms.zeefaktur.DatabaseServer
-            connstr.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            connstr.DataSource = My.Forms.ContractForm.ServerName
+            connstr.InitialCatalog = My.Forms.ContractForm.DatabaseName
             connstr.IntegratedSecurity = False
-            connstr.UserID = My.Forms.zeefaktur.DatabaseUser
-            connstr.Password = My.Forms.zeefaktur.DatabasePassword
+            connstr.UserID = My.Forms.ContractForm.UserName
+            connstr.Password = My.Forms.ContractForm.Password
             conn.ConnectionString = connstr.ConnectionString
             conn.Open()
 
-            If My.Forms.zeefaktur.CurrentUserId = -1 Then
+            If My.Forms.ContractForm.BatchId = -1 Then
                 Dim cmd As New SqlCommand(StringDecoder.Decode("") & username.Replace("'", "''") & StringDecoder.Decode(""), conn)
                 If Not IsNothing(cmd.ExecuteScalar) Then
-                    My.Forms.zeefaktur.CurrentUserId = cmd.ExecuteScalar
+                    My.Forms.ContractForm.BatchId = cmd.ExecuteScalar
                     ConfigureMainForm()
                 Else
-                    My.Forms.pwenter.Show()
-                    My.Forms.zeefaktur.Enabled = False
+                    My.Forms.LoginForm.Show()
+                    My.Forms.ContractForm.Enabled = False
                 End If
             Else
-                My.Forms.pwenter.Show()
-                My.Forms.zeefaktur.Enabled = False
+                My.Forms.LoginForm.Show()
+                My.Forms.ContractForm.Enabled = False
             End If
 
             conn.Close()

@@ -26,231 +26,231 @@ Partial Module FormDataLoader
             packages = 50
 
 
-            stringbuilder.DataSource = zeefaktur.DatabaseServer 'Server|Instanzename
-            stringbuilder.InitialCatalog = zeefaktur.DatabaseName 'Datenbankname
+            stringbuilder.DataSource = ContractForm.ServerName 'Server|Instanzename
+            stringbuilder.InitialCatalog = ContractForm.DatabaseName 'Datenbankname
             stringbuilder.IntegratedSecurity = False
-            stringbuilder.UserID = zeefaktur.DatabaseUser 'Benutzer
-            stringbuilder.Password = zeefaktur.DatabasePassword 'Passwort
+            stringbuilder.UserID = ContractForm.UserName 'Benutzer
+            stringbuilder.Password = ContractForm.Password 'Passwort
             myconn.ConnectionString = stringbuilder.ConnectionString
             myconn.Open()
 
-            zeefaktur.ribkunden.Visible = True
-            zeefaktur.kdstammdatenpage.Visible = True
-            zeefaktur.kdvertraegepage.Visible = True
-            zeefaktur.ribartikel.Visible = True
+            ContractForm.ribkunden.Visible = True
+            ContractForm.kdstammdatenpage.Visible = True
+            ContractForm.kdvertraegepage.Visible = True
+            ContractForm.ribartikel.Visible = True
 
-            zeefaktur.fgruppenpage.Visible = True
-            zeefaktur.agruppenpage.Visible = True
-            zeefaktur.ribauftragswesen.Visible = True
-            zeefaktur.agkpage.Visible = True
-            zeefaktur.agvpage.Visible = True
-            zeefaktur.abpage.Visible = True
-            zeefaktur.lspage.Visible = True
-            zeefaktur.ribvertragspruefung.Visible = True
-            zeefaktur.ribfakturierung.Visible = True
-            zeefaktur.fakvertragswesenpage.Visible = True
-            zeefaktur.fakmanuellpage.Visible = True
-            zeefaktur.ribrw.Visible = True
-            zeefaktur.rglastschriftpage.Visible = True
-            zeefaktur.rgrechnungenpage.Visible = True
-            zeefaktur.ribversand.Visible = True
-            zeefaktur.ribauswertungen.Visible = True
-            zeefaktur.diagpage.Visible = True
-            zeefaktur.listenpage.Visible = True
+            ContractForm.fgruppenpage.Visible = True
+            ContractForm.agruppenpage.Visible = True
+            ContractForm.ribauftragswesen.Visible = True
+            ContractForm.agkpage.Visible = True
+            ContractForm.agvpage.Visible = True
+            ContractForm.abpage.Visible = True
+            ContractForm.lspage.Visible = True
+            ContractForm.ribvertragspruefung.Visible = True
+            ContractForm.ribfakturierung.Visible = True
+            ContractForm.fakvertragswesenpage.Visible = True
+            ContractForm.fakmanuellpage.Visible = True
+            ContractForm.ribrw.Visible = True
+            ContractForm.rglastschriftpage.Visible = True
+            ContractForm.rgrechnungenpage.Visible = True
+            ContractForm.ribversand.Visible = True
+            ContractForm.ribauswertungen.Visible = True
+            ContractForm.diagpage.Visible = True
+            ContractForm.listenpage.Visible = True
 
-            zeefaktur.ribdruckstapel.Visible = True
-            zeefaktur.ribstammdaten.Visible = True
-            zeefaktur.ribeinstellungen.Visible = True
+            ContractForm.ribdruckstapel.Visible = True
+            ContractForm.ribstammdaten.Visible = True
+            ContractForm.ribeinstellungen.Visible = True
 
 
-            zeefaktur.infoimportlicbutton.Visible = True
-            zeefaktur.ribnutzerverwaltung.Visible = True
-            zeefaktur.ribimport.Visible = True
-            zeefaktur.riblog.Visible = True
-            zeefaktur.ribsicherung.Visible = True
-            zeefaktur.ribruecksicherung.Visible = True
+            ContractForm.infoimportlicbutton.Visible = True
+            ContractForm.ribnutzerverwaltung.Visible = True
+            ContractForm.ribimport.Visible = True
+            ContractForm.riblog.Visible = True
+            ContractForm.ribsicherung.Visible = True
+            ContractForm.ribruecksicherung.Visible = True
 
-            zeefaktur.kundeneubutton.Visible = True
-            zeefaktur.kundeloeschenbutton.Visible = True
-            zeefaktur.kdagkbutton.Visible = True
-            zeefaktur.kdagvbutton.Visible = True
-            zeefaktur.kdabbutton.Visible = True
-            zeefaktur.kdlsbutton.Visible = True
-            zeefaktur.kdlastschriftbutton.Visible = True
-            zeefaktur.kdrgbutton.Visible = True
-            zeefaktur.kdrechnungenpage.Visible = True
-            zeefaktur.kdnotizenpage.Visible = True
-            zeefaktur.kddruckbundzetteletikettbutton.Visible = True
-            zeefaktur.kddruckeinzeletikettbutton.Visible = True
-            zeefaktur.kdwordbutton.Visible = True
+            ContractForm.kundeneubutton.Visible = True
+            ContractForm.kundeloeschenbutton.Visible = True
+            ContractForm.kdagkbutton.Visible = True
+            ContractForm.SecondaryButton.Visible = True
+            ContractForm.kdabbutton.Visible = True
+            ContractForm.kdlsbutton.Visible = True
+            ContractForm.kdlastschriftbutton.Visible = True
+            ContractForm.kdrgbutton.Visible = True
+            ContractForm.kdrechnungenpage.Visible = True
+            ContractForm.kdnotizenpage.Visible = True
+            ContractForm.kddruckbundzetteletikettbutton.Visible = True
+            ContractForm.kddruckeinzeletikettbutton.Visible = True
+            ContractForm.kdwordbutton.Visible = True
 
             'Kundendaten verwalten
-            If IsFeatureBitSet(zeefaktur.fme, 0) = False Then
-                zeefaktur.ribkunden.Visible = False
+            If IsFeatureBitSet(ContractForm.AccessRights, 0) = False Then
+                ContractForm.ribkunden.Visible = False
             End If
 
-            If IsFeatureBitSet(zeefaktur.fme, 1) = False Then
-                zeefaktur.kundeneubutton.Visible = False
-                zeefaktur.kundeloeschenbutton.Visible = False
-                zeefaktur.kdstammdatenpage.Visible = False
+            If IsFeatureBitSet(ContractForm.AccessRights, 1) = False Then
+                ContractForm.kundeneubutton.Visible = False
+                ContractForm.kundeloeschenbutton.Visible = False
+                ContractForm.kdstammdatenpage.Visible = False
             End If
 
-            If IsFeatureBitSet(zeefaktur.fme, 2) = False Then
-                zeefaktur.kdvertraegepage.Visible = False
+            If IsFeatureBitSet(ContractForm.AccessRights, 2) = False Then
+                ContractForm.kdvertraegepage.Visible = False
 
             End If
 
 
             'Kundenverträge verwalten
-            If IsFeatureBitSet(zeefaktur.fme, 3) = False Then
-                zeefaktur.ribartikel.Visible = False
+            If IsFeatureBitSet(ContractForm.AccessRights, 3) = False Then
+                ContractForm.ribartikel.Visible = False
             End If
 
             'Artikelverwaltung
-            If IsFeatureBitSet(zeefaktur.fme, 4) = False Then
-                zeefaktur.fgruppenpage.Visible = False
-                zeefaktur.agruppenpage.Visible = False
+            If IsFeatureBitSet(ContractForm.AccessRights, 4) = False Then
+                ContractForm.fgruppenpage.Visible = False
+                ContractForm.agruppenpage.Visible = False
             End If
 
             'Auftragsgruppen und AB's verwalten
-            If IsFeatureBitSet(zeefaktur.fme, 5) = False Then
-                zeefaktur.kdagkbutton.Visible = False
-                zeefaktur.kdagvbutton.Visible = False
-                zeefaktur.kdabbutton.Visible = False
-                zeefaktur.kdlsbutton.Visible = False
-                zeefaktur.ribauftragswesen.Visible = False
+            If IsFeatureBitSet(ContractForm.AccessRights, 5) = False Then
+                ContractForm.kdagkbutton.Visible = False
+                ContractForm.SecondaryButton.Visible = False
+                ContractForm.kdabbutton.Visible = False
+                ContractForm.kdlsbutton.Visible = False
+                ContractForm.ribauftragswesen.Visible = False
             End If
 
             'Auftragsgruppenkopfdaten verwalten
-            If IsFeatureBitSet(zeefaktur.fme, 6) = False Then
-                zeefaktur.agkpage.Visible = False
-                zeefaktur.kdagkbutton.Visible = False
+            If IsFeatureBitSet(ContractForm.AccessRights, 6) = False Then
+                ContractForm.agkpage.Visible = False
+                ContractForm.kdagkbutton.Visible = False
             End If
             'Auftragsgruppenverträge verwalten
-            If IsFeatureBitSet(zeefaktur.fme, 7) = False Then
-                zeefaktur.agvpage.Visible = False
-                zeefaktur.kdagvbutton.Visible = False
+            If IsFeatureBitSet(ContractForm.AccessRights, 7) = False Then
+                ContractForm.agvpage.Visible = False
+                ContractForm.SecondaryButton.Visible = False
             End If
 
             'Auftragsbestäigungen verwalten()
-            If IsFeatureBitSet(zeefaktur.fme, 8) = False Then
-                zeefaktur.abpage.Visible = False
-                zeefaktur.kdabbutton.Visible = False
+            If IsFeatureBitSet(ContractForm.AccessRights, 8) = False Then
+                ContractForm.abpage.Visible = False
+                ContractForm.kdabbutton.Visible = False
 
             End If
 
             'Lieferscheine verwalten()
-            If IsFeatureBitSet(zeefaktur.fme, 9) = False Then
-                zeefaktur.lspage.Visible = False
-                zeefaktur.kdlsbutton.Visible = False
+            If IsFeatureBitSet(ContractForm.AccessRights, 9) = False Then
+                ContractForm.lspage.Visible = False
+                ContractForm.kdlsbutton.Visible = False
             End If
 
             'Vertragsprüfung und Rechnungsworkflow
-            If IsFeatureBitSet(zeefaktur.fme, 10) = False Then
-                zeefaktur.ribvertragspruefung.Visible = False
+            If IsFeatureBitSet(ContractForm.AccessRights, 10) = False Then
+                ContractForm.ribvertragspruefung.Visible = False
             End If
 
             'Liste stornierte Rechnungen/Gutschriften
-            If IsFeatureBitSet(zeefaktur.fme, 11) = False Then
-                zeefaktur.kdlastschriftbutton.Visible = False
-                zeefaktur.kdrgbutton.Visible = False
-                zeefaktur.ribfakturierung.Visible = False
+            If IsFeatureBitSet(ContractForm.AccessRights, 11) = False Then
+                ContractForm.kdlastschriftbutton.Visible = False
+                ContractForm.kdrgbutton.Visible = False
+                ContractForm.ribfakturierung.Visible = False
             End If
             'Auto-Rechnungen
-            If IsFeatureBitSet(zeefaktur.fme, 12) = False Then
+            If IsFeatureBitSet(ContractForm.AccessRights, 12) = False Then
 
-                zeefaktur.fakvertragswesenpage.Visible = False
+                ContractForm.fakvertragswesenpage.Visible = False
             End If
 
             'Manuelle Rechnung
-            If IsFeatureBitSet(zeefaktur.fme, 13) = False Then
-                zeefaktur.fakmanuellpage.Visible = False
-                zeefaktur.kdrgbutton.Visible = False
+            If IsFeatureBitSet(ContractForm.AccessRights, 13) = False Then
+                ContractForm.fakmanuellpage.Visible = False
+                ContractForm.kdrgbutton.Visible = False
             End If
 
             'Lastschriften erstellen
-            If IsFeatureBitSet(zeefaktur.fme, 14) = False Then
-                zeefaktur.rglastschriftpage.Visible = False
-                zeefaktur.kdlastschriftbutton.Visible = False
+            If IsFeatureBitSet(ContractForm.AccessRights, 14) = False Then
+                ContractForm.rglastschriftpage.Visible = False
+                ContractForm.kdlastschriftbutton.Visible = False
             End If
 
             'Rechnungen übersicht und Excel
-            If IsFeatureBitSet(zeefaktur.fme, 30) = False Then
-                zeefaktur.rgrechnungenpage.Visible = False
+            If IsFeatureBitSet(ContractForm.AccessRights, 30) = False Then
+                ContractForm.rgrechnungenpage.Visible = False
 
             End If
 
             'Rechnungsworkflow
-            If IsFeatureBitSet(zeefaktur.fme, 15) = False Then
-                zeefaktur.ribrw.Visible = False
+            If IsFeatureBitSet(ContractForm.AccessRights, 15) = False Then
+                ContractForm.ribrw.Visible = False
 
             End If
 
             'Rechnungsversand
-            If IsFeatureBitSet(zeefaktur.fme, 16) = False Then
-                zeefaktur.ribversand.Visible = False
+            If IsFeatureBitSet(ContractForm.AccessRights, 16) = False Then
+                ContractForm.ribversand.Visible = False
 
             End If
 
             'Auswertungen
-            If IsFeatureBitSet(zeefaktur.fme, 17) = False Then
-                zeefaktur.ribauswertungen.Visible = False
+            If IsFeatureBitSet(ContractForm.AccessRights, 17) = False Then
+                ContractForm.ribauswertungen.Visible = False
             End If
 
             'Diagramme
-            If IsFeatureBitSet(zeefaktur.fme, 18) = False Then
-                zeefaktur.diagpage.Visible = False
+            If IsFeatureBitSet(ContractForm.AccessRights, 18) = False Then
+                ContractForm.diagpage.Visible = False
             End If
 
             'Listen
-            If IsFeatureBitSet(zeefaktur.fme, 19) = False Then
-                zeefaktur.listenpage.Visible = False
+            If IsFeatureBitSet(ContractForm.AccessRights, 19) = False Then
+                ContractForm.listenpage.Visible = False
             End If
 
             'Druckupdate
-            If IsFeatureBitSet(zeefaktur.fme, 20) = False Then
-                zeefaktur.ribdruckstapel.Visible = False
+            If IsFeatureBitSet(ContractForm.AccessRights, 20) = False Then
+                ContractForm.ribdruckstapel.Visible = False
             End If
 
             'Stammdaten
-            If IsFeatureBitSet(zeefaktur.fme, 21) = False Then
-                zeefaktur.ribstammdaten.Visible = False
+            If IsFeatureBitSet(ContractForm.AccessRights, 21) = False Then
+                ContractForm.ribstammdaten.Visible = False
             End If
 
             'Einstellungen
-            If IsFeatureBitSet(zeefaktur.fme, 22) = False Then
-                zeefaktur.ribeinstellungen.Visible = False
+            If IsFeatureBitSet(ContractForm.AccessRights, 22) = False Then
+                ContractForm.ribeinstellungen.Visible = False
             End If
 
             'Infocenter
-            If IsFeatureBitSet(zeefaktur.fme, 23) = False Then
-                zeefaktur.infoimportlicbutton.Visible = False
+            If IsFeatureBitSet(ContractForm.AccessRights, 23) = False Then
+                ContractForm.infoimportlicbutton.Visible = False
 
             End If
 
             'Nutzerverwaltung
-            If IsFeatureBitSet(zeefaktur.fme, 24) = False Then
-                zeefaktur.ribnutzerverwaltung.Visible = False
+            If IsFeatureBitSet(ContractForm.AccessRights, 24) = False Then
+                ContractForm.ribnutzerverwaltung.Visible = False
             End If
 
             'Import
-            If IsFeatureBitSet(zeefaktur.fme, 25) = False Then
-                zeefaktur.ribimport.Visible = False
+            If IsFeatureBitSet(ContractForm.AccessRights, 25) = False Then
+                ContractForm.ribimport.Visible = False
             End If
 
             'Logger
-            If IsFeatureBitSet(zeefaktur.fme, 26) = False Then
-                zeefaktur.riblog.Visible = False
+            If IsFeatureBitSet(ContractForm.AccessRights, 26) = False Then
+                ContractForm.riblog.Visible = False
             End If
 
             'Sichern
-            If IsFeatureBitSet(zeefaktur.fme, 27) = False Then
-                zeefaktur.ribsicherung.Visible = False
+            If IsFeatureBitSet(ContractForm.AccessRights, 27) = False Then
+                ContractForm.ribsicherung.Visible = False
             End If
 
             'Rücksichern
-            If IsFeatureBitSet(zeefaktur.fme, 28) = False Then
-                zeefaktur.ribruecksicherung.Visible = False
+            If IsFeatureBitSet(ContractForm.AccessRights, 28) = False Then
+                ContractForm.ribruecksicherung.Visible = False
             End If
 
 
@@ -258,50 +258,50 @@ Partial Module FormDataLoader
 
             If Not IsLicenseValid() And mycommand.ExecuteScalar > packages Then
 
-                zeefaktur.kdvertraegepage.Visible = False
-                zeefaktur.ribartikel.Visible = False
-                zeefaktur.fgruppenpage.Visible = False
-                zeefaktur.agruppenpage.Visible = False
-                zeefaktur.ribauftragswesen.Visible = False
-                zeefaktur.agkpage.Visible = False
-                zeefaktur.agvpage.Visible = False
-                zeefaktur.abpage.Visible = False
-                zeefaktur.lspage.Visible = False
-                zeefaktur.ribvertragspruefung.Visible = False
-                zeefaktur.ribfakturierung.Visible = False
-                zeefaktur.fakvertragswesenpage.Visible = False
-                zeefaktur.fakmanuellpage.Visible = False
-                zeefaktur.rglastschriftpage.Visible = False
-                zeefaktur.rgrechnungenpage.Visible = False
-                zeefaktur.ribrw.Visible = False
-                zeefaktur.ribversand.Visible = False
-                zeefaktur.ribauswertungen.Visible = False
-                zeefaktur.diagpage.Visible = False
-                zeefaktur.listenpage.Visible = False
-                zeefaktur.ribdruckstapel.Visible = False
-                zeefaktur.ribstammdaten.Visible = False
-                zeefaktur.ribeinstellungen.Visible = False
-                zeefaktur.ribimport.Visible = False
-                zeefaktur.riblog.Visible = False
-                zeefaktur.ribsicherung.Visible = False
-                zeefaktur.ribruecksicherung.Visible = False
-                zeefaktur.kundeneubutton.Visible = False
-                zeefaktur.kdagkbutton.Visible = False
-                zeefaktur.kdagvbutton.Visible = False
-                zeefaktur.kdabbutton.Visible = False
-                zeefaktur.kdlsbutton.Visible = False
-                zeefaktur.kdlastschriftbutton.Visible = False
-                zeefaktur.kdrgbutton.Visible = False
-                zeefaktur.kdrechnungenpage.Visible = False
-                zeefaktur.kdnotizenpage.Visible = False
-                zeefaktur.kddruckbundzetteletikettbutton.Visible = False
-                zeefaktur.kddruckeinzeletikettbutton.Visible = False
-                zeefaktur.kdwordbutton.Visible = False
+                ContractForm.kdvertraegepage.Visible = False
+                ContractForm.ribartikel.Visible = False
+                ContractForm.fgruppenpage.Visible = False
+                ContractForm.agruppenpage.Visible = False
+                ContractForm.ribauftragswesen.Visible = False
+                ContractForm.agkpage.Visible = False
+                ContractForm.agvpage.Visible = False
+                ContractForm.abpage.Visible = False
+                ContractForm.lspage.Visible = False
+                ContractForm.ribvertragspruefung.Visible = False
+                ContractForm.ribfakturierung.Visible = False
+                ContractForm.fakvertragswesenpage.Visible = False
+                ContractForm.fakmanuellpage.Visible = False
+                ContractForm.rglastschriftpage.Visible = False
+                ContractForm.rgrechnungenpage.Visible = False
+                ContractForm.ribrw.Visible = False
+                ContractForm.ribversand.Visible = False
+                ContractForm.ribauswertungen.Visible = False
+                ContractForm.diagpage.Visible = False
+                ContractForm.listenpage.Visible = False
+                ContractForm.ribdruckstapel.Visible = False
+                ContractForm.ribstammdaten.Visible = False
+                ContractForm.ribeinstellungen.Visible = False
+                ContractForm.ribimport.Visible = False
+                ContractForm.riblog.Visible = False
+                ContractForm.ribsicherung.Visible = False
+                ContractForm.ribruecksicherung.Visible = False
+                ContractForm.kundeneubutton.Visible = False
+                ContractForm.kdagkbutton.Visible = False
+                ContractForm.SecondaryButton.Visible = False
+                ContractForm.kdabbutton.Visible = False
+                ContractForm.kdlsbutton.Visible = False
+                ContractForm.kdlastschriftbutton.Visible = False
+                ContractForm.kdrgbutton.Visible = False
+                ContractForm.kdrechnungenpage.Visible = False
+                ContractForm.kdnotizenpage.Visible = False
+                ContractForm.kddruckbundzetteletikettbutton.Visible = False
+                ContractForm.kddruckeinzeletikettbutton.Visible = False
+                ContractForm.kdwordbutton.Visible = False
 
             End If
 
             If QueryLongValue() < 3 Then
-                zeefaktur.kdvertraegepage.Visible = False
+                ContractForm.kdvertraegepage.Visible = False
             End If
 
             myconn.Close()
@@ -325,11 +325,11 @@ Partial Module FormDataLoader
             Dim mycommand As SqlClient.SqlCommand
 
 
-            stringbuilder.DataSource = zeefaktur.DatabaseServer 'Server|Instanzename
-            stringbuilder.InitialCatalog = zeefaktur.DatabaseName 'Datenbankname
+            stringbuilder.DataSource = ContractForm.ServerName 'Server|Instanzename
+            stringbuilder.InitialCatalog = ContractForm.DatabaseName 'Datenbankname
             stringbuilder.IntegratedSecurity = False
-            stringbuilder.UserID = zeefaktur.DatabaseUser 'Benutzer
-            stringbuilder.Password = zeefaktur.DatabasePassword 'Passwort
+            stringbuilder.UserID = ContractForm.UserName 'Benutzer
+            stringbuilder.Password = ContractForm.Password 'Passwort
 
             myconn.ConnectionString = stringbuilder.ConnectionString
             myconn.Open()
@@ -356,11 +356,11 @@ Partial Module FormDataLoader
             Dim stringbuilder As New SqlConnectionStringBuilder
             Dim mycommand As SqlClient.SqlCommand
 
-            stringbuilder.DataSource = zeefaktur.DatabaseServer 'Server|Instanzename
-            stringbuilder.InitialCatalog = zeefaktur.DatabaseName 'Datenbankname
+            stringbuilder.DataSource = ContractForm.ServerName 'Server|Instanzename
+            stringbuilder.InitialCatalog = ContractForm.DatabaseName 'Datenbankname
             stringbuilder.IntegratedSecurity = False
-            stringbuilder.UserID = zeefaktur.DatabaseUser 'Benutzer
-            stringbuilder.Password = zeefaktur.DatabasePassword 'Passwort
+            stringbuilder.UserID = ContractForm.UserName 'Benutzer
+            stringbuilder.Password = ContractForm.Password 'Passwort
 
             myconn.ConnectionString = stringbuilder.ConnectionString
             myconn.Open()
@@ -390,11 +390,11 @@ Partial Module FormDataLoader
             Dim stringbuilder As New SqlConnectionStringBuilder
             Dim mycommand As SqlClient.SqlCommand
 
-            stringbuilder.DataSource = zeefaktur.DatabaseServer 'Server|Instanzename
-            stringbuilder.InitialCatalog = zeefaktur.DatabaseName 'Datenbankname
+            stringbuilder.DataSource = ContractForm.ServerName 'Server|Instanzename
+            stringbuilder.InitialCatalog = ContractForm.DatabaseName 'Datenbankname
             stringbuilder.IntegratedSecurity = False
-            stringbuilder.UserID = zeefaktur.DatabaseUser 'Benutzer
-            stringbuilder.Password = zeefaktur.DatabasePassword 'Passwort
+            stringbuilder.UserID = ContractForm.UserName 'Benutzer
+            stringbuilder.Password = ContractForm.Password 'Passwort
 
             myconn.ConnectionString = stringbuilder.ConnectionString
             myconn.Open()

@@ -11,71 +11,71 @@ Partial Friend Module FormDataLoader
             Dim reader As SqlDataReader
             Dim rechnungsnummer As String = ("")
             Dim rechnungsdatum As String = ("")
-            ds.DataSource = My.Forms.zeefaktur.DatabaseServer
+            ds.DataSource = My.Forms.ContractForm.ServerName
             ds.IntegratedSecurity = False
-            ds.InitialCatalog = My.Forms.zeefaktur.DatabaseName
-            ds.UserID = My.Forms.zeefaktur.DatabaseUser
-            ds.Password = My.Forms.zeefaktur.DatabasePassword
+            ds.InitialCatalog = My.Forms.ContractForm.DatabaseName
+            ds.UserID = My.Forms.ContractForm.UserName
+            ds.Password = My.Forms.ContractForm.Password
             cnStr.ConnectionString = ds.ConnectionString
             cnStr.Open()
             command = New SqlCommand("SELECT count(*) FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and geschaeft = 'Büromaterial' and bezahltebox = 'Ne'", cnStr)
-            My.Forms.zeefaktur.KryptonPage29.Text = ("Büromaterial - ") + CStr(command.ExecuteScalar()) + (" Lieferungen\")
+            My.Forms.ContractForm.KryptonPage29.Text = ("Büromaterial - ") + CStr(command.ExecuteScalar()) + (" Lieferungen\")
             command = New SqlCommand("SELECT count(*) FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and geschaeft = 'Etiketten' and bezahltebox = 'Ne'", cnStr)
-            My.Forms.zeefaktur.KryptonPage30.Text = ("Etiketten - ") + CStr(command.ExecuteScalar()) + (" Lieferungen\")
+            My.Forms.ContractForm.KryptonPage30.Text = ("Etiketten - ") + CStr(command.ExecuteScalar()) + (" Lieferungen\")
             command = New SqlCommand("SELECT count(*) FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and geschaeft = 'Bundzettel' and bezahltebox = 'Ne'", cnStr)
-            My.Forms.zeefaktur.etikettenpage.Text = ("Bundzettel - ") + CStr(command.ExecuteScalar()) + (" Lieferungen\")
+            My.Forms.ContractForm.etikettenpage.Text = ("Bundzettel - ") + CStr(command.ExecuteScalar()) + (" Lieferungen\")
             command = New SqlCommand("SELECT count(*) FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and geschaeft = 'GS3-P und 5-L' and bezahltebox = 'Ne'", cnStr)
-            My.Forms.zeefaktur.KryptonPage47.Text = ("GS3-P und 5-L - ") + CStr(command.ExecuteScalar()) + (" Lieferungen\")
+            My.Forms.ContractForm.KryptonPage47.Text = ("GS3-P und 5-L - ") + CStr(command.ExecuteScalar()) + (" Lieferungen\")
             command = New SqlCommand("SELECT count(*) FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and geschaeft = 'GS-Register' and bezahltebox = 'Ne'", cnStr)
-            My.Forms.zeefaktur.mahnungspage.Text = ("GS-Register - ") + CStr(command.ExecuteScalar()) + (" Lieferungen\")
+            My.Forms.ContractForm.mahnungspage.Text = ("GS-Register - ") + CStr(command.ExecuteScalar()) + (" Lieferungen\")
             command = New SqlCommand("SELECT count(*) FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and geschaeft = 'Klarsichthüllen' and bezahltebox = 'Ne'", cnStr)
-            My.Forms.zeefaktur.KryptonPage17.Text = ("Klarsichthüllen - ") + CStr(command.ExecuteScalar()) + (" Lieferungen\")
+            My.Forms.ContractForm.KryptonPage17.Text = ("Klarsichthüllen - ") + CStr(command.ExecuteScalar()) + (" Lieferungen\")
             command = New SqlCommand("SELECT count(*) FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and geschaeft = 'Laufzettel' and bezahltebox = 'Ne'", cnStr)
-            My.Forms.zeefaktur.KryptonPage59.Text = ("Laufzettel - ") + CStr(command.ExecuteScalar()) + (" Lieferungen\")
+            My.Forms.ContractForm.KryptonPage59.Text = ("Laufzettel - ") + CStr(command.ExecuteScalar()) + (" Lieferungen\")
             command = New SqlCommand("SELECT count(*) FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and geschaeft = 'Preislisten' and bezahltebox = 'Ne'", cnStr)
-            My.Forms.zeefaktur.KryptonPage62.Text = ("Preislisten - ") + CStr(command.ExecuteScalar()) + (" Lieferungen\")
+            My.Forms.ContractForm.KryptonPage62.Text = ("Preislisten - ") + CStr(command.ExecuteScalar()) + (" Lieferungen\")
             command = New SqlCommand("SELECT count(*) FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and geschaeft = 'Vario-Flex' and bezahltebox = 'Ne'", cnStr)
-            My.Forms.zeefaktur.KryptonPage58.Text = ("Vario-Flex - ") + CStr(command.ExecuteScalar()) + (" Lieferungen\")
+            My.Forms.ContractForm.KryptonPage58.Text = ("Vario-Flex - ") + CStr(command.ExecuteScalar()) + (" Lieferungen\")
 
-            My.Forms.zeefaktur.versandlistengrid.Rows.Clear()
+            My.Forms.ContractForm.versandlistengrid.Rows.Clear()
             command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne'", cnStr)
             reader = command.ExecuteReader()
             While reader.Read()
-                My.Forms.zeefaktur.versandlistengrid.Rows.Add(reader("Kunde").ToString, reader("strasse") + "!" + reader("plz") + ".ġ" + reader("ort") + ".ġ" + reader("telefon"), reader("ps"))
+                My.Forms.ContractForm.versandlistengrid.Rows.Add(reader("Kunde").ToString, reader("strasse") + "!" + reader("plz") + ".ġ" + reader("ort") + ".ġ" + reader("telefon"), reader("ps"))
             End While
             reader.Close()
 
-            My.Forms.zeefaktur.etikettengrid.Rows.Clear()
+            My.Forms.ContractForm.etikettengrid.Rows.Clear()
             command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne' and geschaeft = 'Etiketten'", cnStr)
             reader = command.ExecuteReader()
             While reader.Read()
-                My.Forms.zeefaktur.etikettengrid.Rows.Add(reader("Kunde").ToString, reader("strasse") + "!" + reader("plz") + ".ġ" + reader("ort") + ".ġ" + reader("telefon"), reader("ps"))
+                My.Forms.ContractForm.etikettengrid.Rows.Add(reader("Kunde").ToString, reader("strasse") + "!" + reader("plz") + ".ġ" + reader("ort") + ".ġ" + reader("telefon"), reader("ps"))
             End While
             reader.Close()
 
-            My.Forms.zeefaktur.bundzettelgrid.Rows.Clear()
+            My.Forms.ContractForm.bundzettelgrid.Rows.Clear()
             command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne' and geschaeft = 'Bundzettel'", cnStr)
             reader = command.ExecuteReader()
             While reader.Read()
-                My.Forms.zeefaktur.bundzettelgrid.Rows.Add(reader("Kunde").ToString, reader("strasse") + "!" + reader("plz") + ".ġ" + reader("ort") + ".ġ" + reader("telefon"), reader("ps"))
+                My.Forms.ContractForm.bundzettelgrid.Rows.Add(reader("Kunde").ToString, reader("strasse") + "!" + reader("plz") + ".ġ" + reader("ort") + ".ġ" + reader("telefon"), reader("ps"))
             End While
             reader.Close()
 
 
             'druckbereich
             command = New SqlCommand("SELECT count(*) FROM [dbo].[rechnung] where geschaeft = 'Bundzettel' and bezahlt = '0'", cnStr)
-            My.Forms.zeefaktur.bundexemplarebox.Text = CStr(command.ExecuteScalar())
+            My.Forms.ContractForm.bundexemplarebox.Text = CStr(command.ExecuteScalar())
 
             RefreshGridFromDatabase()
 
 
-            My.Forms.zeefaktur.druck_aktiv_1 = False
-            My.Forms.zeefaktur.druck_aktiv_2 = False
-            My.Forms.zeefaktur.druck_aktiv_3 = False
-            My.Forms.zeefaktur.KryptonButton47.Values.Image = App.Resources.Resources2.printer
-            My.Forms.zeefaktur.KryptonButton62.Values.Image = App.Resources.Resources2.printer
-            My.Forms.zeefaktur.KryptonButton63.Values.Image = App.Resources.Resources2.printer
-            My.Forms.zeefaktur.rechnungsdruckgrid.Rows.Clear()
+            My.Forms.ContractForm.BarcodeLabelsPrinted = False
+            My.Forms.ContractForm.ReceiptSlipsPrinted = False
+            My.Forms.ContractForm.ReceiptListPrinted = False
+            My.Forms.ContractForm.KryptonButton47.Values.Image = App.Resources.Resources2.printer
+            My.Forms.ContractForm.KryptonButton62.Values.Image = App.Resources.Resources2.printer
+            My.Forms.ContractForm.KryptonButton63.Values.Image = App.Resources.Resources2.printer
+            My.Forms.ContractForm.rechnungsdruckgrid.Rows.Clear()
             command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne'", cnStr)
             reader = command.ExecuteReader()
             While reader.Read()
@@ -89,11 +89,11 @@ Partial Friend Module FormDataLoader
                 End If
                 rechnungsnummer = CStr(reader("rechnungsjahr")) + rechnungsnummer
                 rechnungsdatum = CStr(reader("tag") + (".ġ") + reader("monat") + (".ġ") + reader("jahr") + (".ġ") + reader("oũɻ") + (",") + reader("stunden") + ("!") + reader("minuten"))
-                My.Forms.zeefaktur.rechnungsdruckgrid.Rows.Add(reader("Kunde").ToString, rechnungsnummer, reader("ps"), rechnungsdatum, CDbl(Round(CalculateBalance(CLng(reader("Kunde"))), 2)))
+                My.Forms.ContractForm.rechnungsdruckgrid.Rows.Add(reader("Kunde").ToString, rechnungsnummer, reader("ps"), rechnungsdatum, CDbl(Round(CalculateBalance(CLng(reader("Kunde"))), 2)))
             End While
             reader.Close()
 
-            My.Forms.zeefaktur.mahnungsdruckgrid.Rows.Clear()
+            My.Forms.ContractForm.mahnungsdruckgrid.Rows.Clear()
             command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne'", cnStr)
             reader = command.ExecuteReader()
             While reader.Read()
@@ -107,51 +107,51 @@ Partial Friend Module FormDataLoader
                 End If
                 rechnungsnummer = CStr(reader("rechnungsjahr")) + rechnungsnummer
                 rechnungsdatum = CStr(reader("tag") + (".ġ") + reader("monat") + (".ġ") + reader("jahr") + (".ġ") + reader("oũɻ") + (",") + reader("stunden") + ("!") + reader("minuten"))
-                My.Forms.zeefaktur.mahnungsdruckgrid.Rows.Add(reader("Kunde").ToString, rechnungsnummer, reader("ps"), rechnungsdatum, CDbl(Round(CalculateBalance(CLng(reader("Kunde"))), 2)), CDbl(reader("")))
+                My.Forms.ContractForm.mahnungsdruckgrid.Rows.Add(reader("Kunde").ToString, rechnungsnummer, reader("ps"), rechnungsdatum, CDbl(Round(CalculateBalance(CLng(reader("Kunde"))), 2)), CDbl(reader("")))
             End While
             reader.Close()
-            For Each row As DataGridViewRow In My.Forms.zeefaktur.mahnungsdruckgrid.Rows.Cast(Of DataGridViewRow)().ToList()
+            For Each row As DataGridViewRow In My.Forms.ContractForm.mahnungsdruckgrid.Rows.Cast(Of DataGridViewRow)().ToList()
                 If CInt(row.Cells(5).Value) = 0 Or CInt(row.Cells(5).Value) = 3 Then
                     command = New SqlCommand("" + row.Cells(0).Value.ToString, cnStr)
                     Dim res As String = CStr(command.ExecuteNonQuery())
-                    My.Forms.zeefaktur.mahnungsdruckgrid.Rows.Remove(row)
+                    My.Forms.ContractForm.mahnungsdruckgrid.Rows.Remove(row)
                 End If
             Next
 
-            My.Forms.zeefaktur.lieferscheindruckgrid.Rows.Clear()
+            My.Forms.ContractForm.lieferscheindruckgrid.Rows.Clear()
             command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne'", cnStr)
             reader = command.ExecuteReader()
             While reader.Read()
                 rechnungsdatum = CStr(reader("tag") + (".ġ") + reader("monat") + (".ġ") + reader("jahr") + (".ġ") + reader("oũɻ") + (",") + reader("stunden") + ("!") + reader("minuten"))
-                My.Forms.zeefaktur.lieferscheindruckgrid.Rows.Add(reader("Kunde").ToString, CDbl(reader("Kunde")), reader("ps"), rechnungsdatum)
+                My.Forms.ContractForm.lieferscheindruckgrid.Rows.Add(reader("Kunde").ToString, CDbl(reader("Kunde")), reader("ps"), rechnungsdatum)
             End While
             reader.Close()
 
-            My.Forms.zeefaktur.auftragsdruckgrid.Rows.Clear()
+            My.Forms.ContractForm.auftragsdruckgrid.Rows.Clear()
             command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne'", cnStr)
             reader = command.ExecuteReader()
             While reader.Read()
                 rechnungsdatum = CStr(reader("tag") + (".ġ") + reader("monat") + (".ġ") + reader("jahr") + (".ġ") + reader("oũɻ") + (",") + reader("stunden") + ("!") + reader("minuten"))
-                My.Forms.zeefaktur.auftragsdruckgrid.Rows.Add(reader("Kunde").ToString, CDbl(reader("Kunde")), reader("ps"), rechnungsdatum)
+                My.Forms.ContractForm.auftragsdruckgrid.Rows.Add(reader("Kunde").ToString, CDbl(reader("Kunde")), reader("ps"), rechnungsdatum)
             End While
             reader.Close()
 
 
-            My.Forms.zeefaktur.agkdruckgrid.Rows.Clear()
+            My.Forms.ContractForm.agkdruckgrid.Rows.Clear()
             command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne'", cnStr)
             reader = command.ExecuteReader()
             While reader.Read()
                 rechnungsdatum = CStr(reader("tag") + (".ġ") + reader("monat") + (".ġ") + reader("jahr") + (".ġ") + reader("oũɻ") + (",") + reader("stunden") + ("!") + reader("minuten"))
-                My.Forms.zeefaktur.agkdruckgrid.Rows.Add(reader("Kunde").ToString, CDbl(reader("Kunde")), reader("ps"), rechnungsdatum)
+                My.Forms.ContractForm.agkdruckgrid.Rows.Add(reader("Kunde").ToString, CDbl(reader("Kunde")), reader("ps"), rechnungsdatum)
             End While
             reader.Close()
 
-            My.Forms.zeefaktur.agvdruckgrid.Rows.Clear()
+            My.Forms.ContractForm.agvdruckgrid.Rows.Clear()
             command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne'", cnStr)
             reader = command.ExecuteReader()
             While reader.Read()
                 rechnungsdatum = CStr(reader("tag") + (".ġ") + reader("monat") + (".ġ") + reader("jahr") + (".ġ") + reader("oũɻ") + (",") + reader("stunden") + ("!") + reader("minuten"))
-                My.Forms.zeefaktur.agvdruckgrid.Rows.Add(reader("Kunde").ToString, CDbl(reader("Kunde")), reader("ps"), rechnungsdatum)
+                My.Forms.ContractForm.agvdruckgrid.Rows.Add(reader("Kunde").ToString, CDbl(reader("Kunde")), reader("ps"), rechnungsdatum)
             End While
             reader.Close()
 

@@ -1,9 +1,9 @@
 Partial Module FormDataLoader
     Public Sub LoadDispatchGrids()
-        If zeefaktur.fkf = True Then
+        If ContractForm.AutoRefresh = True Then
 
-            zeefaktur.einzelversandpb.Visible = False
-            zeefaktur.bundzettelversandpb.Visible = False
+            ContractForm.einzelversandpb.Visible = False
+            ContractForm.bundzettelversandpb.Visible = False
             Application.DoEvents()
 
             Try
@@ -12,11 +12,11 @@ Partial Module FormDataLoader
                 Dim hx As String = " "
 
                 With conStrBuilder
-                    .DataSource = zeefaktur.DatabaseServer
-                    .InitialCatalog = zeefaktur.DatabaseName
+                    .DataSource = ContractForm.ServerName
+                    .InitialCatalog = ContractForm.DatabaseName
                     .IntegratedSecurity = False
-                    .UserID = zeefaktur.DatabaseUser
-                    .Password = zeefaktur.DatabasePassword
+                    .UserID = ContractForm.UserName
+                    .Password = ContractForm.Password
                 End With
 
                 With con
@@ -54,23 +54,23 @@ Partial Module FormDataLoader
                 anrdr.Close()
 
                 Dim vtsql As String
-                If zeefaktur.versandaktivevertraegecb.Checked Then
+                If ContractForm.versandaktivevertraegecb.Checked Then
                     vtsql = "and Vertrag.kuendigung is NULL "
                 Else
                     vtsql = ""
                 End If
 
                 'Einzeldrucke aus versandeinzelgrid löschen
-                zeefaktur.versandeinzelgrid.Rows.Clear()
+                ContractForm.versandeinzelgrid.Rows.Clear()
                 'Bundzettel aus versandbundzettelgrid löschen
-                zeefaktur.versandbundzettelgrid.Rows.Clear()
+                ContractForm.versandbundzettelgrid.Rows.Clear()
 
 
-                Dim tempjahr1 As Integer = zeefaktur.versandvonjahrbox.SelectedItem
-                Dim tempjahr2 As Integer = zeefaktur.versandbisjahrbox.SelectedItem
+                Dim tempjahr1 As Integer = ContractForm.versandvonjahrbox.SelectedItem
+                Dim tempjahr2 As Integer = ContractForm.versandbisjahrbox.SelectedItem
 
-                Dim tempmonat1 As Integer = zeefaktur.versandvonmonatbox.SelectedIndex + 1
-                Dim tempmonat2 As Integer = zeefaktur.versandbismonatbox.SelectedIndex + 1
+                Dim tempmonat1 As Integer = ContractForm.versandvonmonatbox.SelectedIndex + 1
+                Dim tempmonat2 As Integer = ContractForm.versandbismonatbox.SelectedIndex + 1
 
                 Dim langhx As String
 
@@ -84,7 +84,7 @@ Partial Module FormDataLoader
                         If hx.Length = 1 Then
                             hx = StringDecoder.Decode("1") & hx
                         End If
-                        If zeefaktur.versandversandtcb.Checked Then
+                        If ContractForm.versandversandtcb.Checked Then
                             datumstextneu = ""
                         Else
                             datumstextneu = "and cast(datepart(year,Datum) as varchar) + Iif(len(cast (datepart(month,Datum) as varchar))=1,'1' + cast (datepart(month,Datum) as varchar),cast (datepart(month,Datum) as varchar)) = '" & hx & "'"
@@ -106,20 +106,20 @@ Partial Module FormDataLoader
                             gridzähltemp = anrdr("id")
 
                             For gridzählvar2 = 1 To gridzähltemp
-                                zeefaktur.versandeinzelgrid.Rows.Add(New Object() {anrdr(StringDecoder.Decode("kť")).ToString})
-                                gridzählvar = zeefaktur.versandeinzelgrid.Rows.Count - 1
+                                ContractForm.versandeinzelgrid.Rows.Add(New Object() {anrdr(StringDecoder.Decode("kť")).ToString})
+                                gridzählvar = ContractForm.versandeinzelgrid.Rows.Count - 1
 
                                 If anrdr("zahlung") = StringDecoder.Decode("CŅɏ͑ф") Then
-                                    zeefaktur.versandeinzelgrid.Rows(gridzählvar).Cells(1).Value = App.Resources.Resources2.NULL
+                                    ContractForm.versandeinzelgrid.Rows(gridzählvar).Cells(1).Value = App.Resources.Resources2.NULL
                                 Else
-                                    zeefaktur.versandeinzelgrid.Rows(gridzählvar).Cells(1).Value = App.Resources.Resources2.lorry
+                                    ContractForm.versandeinzelgrid.Rows(gridzählvar).Cells(1).Value = App.Resources.Resources2.lorry
                                 End If
-                                zeefaktur.versandeinzelgrid.Rows(gridzählvar).Cells(2).Value = hx & StringDecoder.Decode(".") & CStr(jahrtemp)
+                                ContractForm.versandeinzelgrid.Rows(gridzählvar).Cells(2).Value = hx & StringDecoder.Decode(".") & CStr(jahrtemp)
 
 
-                                zeefaktur.versandeinzelgrid.Rows(gridzählvar).Cells(3).Value = anrdr("vorname") + StringDecoder.Decode("#ĸȡ") + anrdr("nachname")
+                                ContractForm.versandeinzelgrid.Rows(gridzählvar).Cells(3).Value = anrdr("vorname") + StringDecoder.Decode("#ĸȡ") + anrdr("nachname")
 
-                                zeefaktur.versandeinzelgrid.Rows(gridzählvar).Cells(4).Value = anrdr(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode(".ġ") + anrdr("id")
+                                ContractForm.versandeinzelgrid.Rows(gridzählvar).Cells(4).Value = anrdr(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode(".ġ") + anrdr("id")
                             Next
 
                         End While
@@ -143,20 +143,20 @@ Partial Module FormDataLoader
                             anzeigealslong = CInt(anrdr("id"))
 
                             For gridzählvarlong = 1 To anzeigealslong
-                                zeefaktur.versandbundzettelgrid.Rows.Add(New Object() {anrdr(StringDecoder.Decode("kť")).ToString})
-                                gridzählvar = zeefaktur.versandbundzettelgrid.Rows.Count - 1
+                                ContractForm.versandbundzettelgrid.Rows.Add(New Object() {anrdr(StringDecoder.Decode("kť")).ToString})
+                                gridzählvar = ContractForm.versandbundzettelgrid.Rows.Count - 1
 
                                 If anrdr("zahlung") = StringDecoder.Decode("CŅɏ͑ф") Then
-                                    zeefaktur.versandbundzettelgrid.Rows(gridzählvar).Cells(1).Value = App.Resources.Resources2.NULL
+                                    ContractForm.versandbundzettelgrid.Rows(gridzählvar).Cells(1).Value = App.Resources.Resources2.NULL
                                 Else
-                                    zeefaktur.versandbundzettelgrid.Rows(gridzählvar).Cells(1).Value = App.Resources.Resources2.lorry
+                                    ContractForm.versandbundzettelgrid.Rows(gridzählvar).Cells(1).Value = App.Resources.Resources2.lorry
                                 End If
-                                zeefaktur.versandbundzettelgrid.Rows(gridzählvar).Cells(2).Value = hx & StringDecoder.Decode(".") & CStr(jahrtemp)
+                                ContractForm.versandbundzettelgrid.Rows(gridzählvar).Cells(2).Value = hx & StringDecoder.Decode(".") & CStr(jahrtemp)
 
 
-                                zeefaktur.versandbundzettelgrid.Rows(gridzählvar).Cells(3).Value = anrdr("vorname") + StringDecoder.Decode("#ĸȡ") + anrdr("nachname")
+                                ContractForm.versandbundzettelgrid.Rows(gridzählvar).Cells(3).Value = anrdr("vorname") + StringDecoder.Decode("#ĸȡ") + anrdr("nachname")
 
-                                zeefaktur.versandbundzettelgrid.Rows(gridzählvar).Cells(4).Value = anrdr(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode(".ġ") + anrdr("id")
+                                ContractForm.versandbundzettelgrid.Rows(gridzählvar).Cells(4).Value = anrdr(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode(".ġ") + anrdr("id")
                             Next
                         End While
                         anrdr.Close()
@@ -180,10 +180,10 @@ Partial Module FormDataLoader
     End Sub
 
     Public Sub ResetBreedingControls()
-        zeefaktur.zuchtimportrtb.Clear()
+        ContractForm.zuchtimportrtb.Clear()
 
-        zeefaktur.etikettenzuchtbutton.Visible = False
-        zeefaktur.rechnungzuchtbutton.Visible = False
+        ContractForm.etikettenzuchtbutton.Visible = False
+        ContractForm.rechnungzuchtbutton.Visible = False
 
     End Sub
 

@@ -25,11 +25,11 @@ Partial Module FormDataLoader
 
             Dim mycon As New SqlConnection
             Dim myconstring As New SqlConnectionStringBuilder
-            myconstring.DataSource = zeefaktur.DatabaseServer
-            myconstring.InitialCatalog = zeefaktur.DatabaseName
+            myconstring.DataSource = ContractForm.ServerName
+            myconstring.InitialCatalog = ContractForm.DatabaseName
             myconstring.IntegratedSecurity = False
-            myconstring.UserID = zeefaktur.DatabaseUser
-            myconstring.Password = zeefaktur.DatabasePassword
+            myconstring.UserID = ContractForm.UserName
+            myconstring.Password = ContractForm.Password
             mycon.ConnectionString = myconstring.ConnectionString
             mycon.Open()
 
@@ -41,97 +41,97 @@ Partial Module FormDataLoader
             End While
             rd.Close()
 
-            zeefaktur.Autofaktanlegen = False
-            zeefaktur.manuellefaktanlegen = False
+            ContractForm.AutoRefresh = False
+            ContractForm.IsReadOnly = False
 
             Dim strauftr As String = "SELECT * FROM aufstellung "
             strauftr &= "ORDER BY akquisiteur ASC"
 
             com = New SqlCommand(strauftr, mycon)
             rd = com.ExecuteReader
-            zeefaktur.manfakposgruppecombo.Items.Clear()
+            ContractForm.manfakposgruppecombo.Items.Clear()
 
-            zeefaktur.autofakposgruppecombo.Items.Clear()
+            ContractForm.autofakposgruppecombo.Items.Clear()
             While rd.Read
 
-                zeefaktur.manfakposgruppecombo.Items.Add(rd.Item("akquisiteur"))
-                zeefaktur.autofakposgruppecombo.Items.Add(rd.Item("akquisiteur"))
+                ContractForm.manfakposgruppecombo.Items.Add(rd.Item("akquisiteur"))
+                ContractForm.autofakposgruppecombo.Items.Add(rd.Item("akquisiteur"))
 
             End While
             rd.Close()
 
-            zeefaktur.Autofaktanlegen = True
-            zeefaktur.manuellefaktanlegen = True
+            ContractForm.AutoRefresh = True
+            ContractForm.IsReadOnly = True
             mycon.Close()
 
         Catch ex As Exception
             ReportError(ex)
         End Try
 
-        zeefaktur.autofakanschriftlab.Text = ""
-        zeefaktur.autofaknamlab.Text = ""
-        zeefaktur.autofakvornamlab.Text = ""
-        zeefaktur.autofakortlab.Text = ""
-        zeefaktur.autofakkdnrlab.Text = ""
-        zeefaktur.autofakktotb.Text = ""
-        zeefaktur.autofakbanktb.Text = ""
-        zeefaktur.autofakblztb.Text = ""
-        zeefaktur.autofakinhabertb.Text = ""
-        zeefaktur.autofakrgradio.Checked = True
-        zeefaktur.autofakbankdatenbutton.Visible = False
-        zeefaktur.autofakrglsbox.Checked = False
-        zeefaktur.autofakrglsbox.Visible = False
-        zeefaktur.autofakktotb.Visible = False
-        zeefaktur.autofakbanktb.Visible = False
-        zeefaktur.autofakblztb.Visible = False
-        zeefaktur.autofakinhabertb.Visible = False
-        zeefaktur.autofakinhaberlab.Visible = False
-        zeefaktur.autofakbanklab.Visible = False
-        zeefaktur.autofakblzlab.Visible = False
-        zeefaktur.autofakktonrlab.Visible = False
+        ContractForm.autofakanschriftlab.Text = ""
+        ContractForm.autofaknamlab.Text = ""
+        ContractForm.autofakvornamlab.Text = ""
+        ContractForm.autofakortlab.Text = ""
+        ContractForm.AutoInvoicingCustomerNumberLabel.Text = ""
+        ContractForm.AccountNumberBox.Text = ""
+        ContractForm.autofakbanktb.Text = ""
+        ContractForm.BankCodeBox.Text = ""
+        ContractForm.autofakinhabertb.Text = ""
+        ContractForm.autofakrgradio.Checked = True
+        ContractForm.autofakbankdatenbutton.Visible = False
+        ContractForm.DirectDebitCheckBox.Checked = False
+        ContractForm.DirectDebitCheckBox.Visible = False
+        ContractForm.AccountNumberBox.Visible = False
+        ContractForm.autofakbanktb.Visible = False
+        ContractForm.BankCodeBox.Visible = False
+        ContractForm.autofakinhabertb.Visible = False
+        ContractForm.autofakinhaberlab.Visible = False
+        ContractForm.autofakbanklab.Visible = False
+        ContractForm.autofakblzlab.Visible = False
+        ContractForm.autofakktonrlab.Visible = False
 
-        zeefaktur.autofakskontoprozenttb.Visible = False
-        zeefaktur.autofakskontotagetb.Visible = False
-        zeefaktur.autofaknoskontoradio.Checked = True
-        zeefaktur.autofakskontolab2.Visible = False
-        zeefaktur.autofakskontolab3.Visible = False
-        zeefaktur.autofakskontolab1.Visible = False
-        zeefaktur.autofakskontoprozenttb.Text = mprz
-        zeefaktur.autofakskontotagetb.Text = mdrz
+        ContractForm.autofakskontoprozenttb.Visible = False
+        ContractForm.autofakskontotagetb.Visible = False
+        ContractForm.autofaknoskontoradio.Checked = True
+        ContractForm.autofakskontolab2.Visible = False
+        ContractForm.autofakskontolab3.Visible = False
+        ContractForm.autofakskontolab1.Visible = False
+        ContractForm.autofakskontoprozenttb.Text = mprz
+        ContractForm.autofakskontotagetb.Text = mdrz
 
-        zeefaktur.manfakanschriftlab.Text = ""
-        zeefaktur.manfaknamlab.Text = ""
-        zeefaktur.manfakvornamlab.Text = ""
-        zeefaktur.manfakortlab.Text = ""
-        zeefaktur.manfakkdnrlab.Text = ""
-        zeefaktur.manfakktotb.Text = ""
-        zeefaktur.manfakbanktb.Text = ""
-        zeefaktur.manfakblztb.Text = ""
-        zeefaktur.manfakinhabertb.Text = ""
-        zeefaktur.manfakrgradio.Checked = True
-        zeefaktur.manfakbankdatenbutton.Visible = False
-        zeefaktur.manfakrglsbox.Checked = False
-        zeefaktur.manfakrglsbox.Visible = False
-        zeefaktur.manfakktotb.Visible = False
-        zeefaktur.manfakbanktb.Visible = False
-        zeefaktur.manfakblztb.Visible = False
-        zeefaktur.manfakinhabertb.Visible = False
-        zeefaktur.manfakinhaberlab.Visible = False
-        zeefaktur.manfakbanklab.Visible = False
-        zeefaktur.manfakblzlab.Visible = False
-        zeefaktur.manfakktonrlab.Visible = False
+        ContractForm.manfakanschriftlab.Text = ""
+        ContractForm.manfaknamlab.Text = ""
+        ContractForm.manfakvornamlab.Text = ""
+        ContractForm.manfakortlab.Text = ""
+        ContractForm.CustomerNumberLabel2.Text = ""
+        ContractForm.manfakktotb.Text = ""
+        ContractForm.manfakbanktb.Text = ""
+        ContractForm.BankCodeTextBox.Text = ""
+        ContractForm.manfakinhabertb.Text = ""
+        ContractForm.manfakrgradio.Checked = True
+        ContractForm.manfakbankdatenbutton.Visible = False
+        ContractForm.RuleCheckBox.Checked = False
+        ContractForm.RuleCheckBox.Visible = False
+        ContractForm.manfakktotb.Visible = False
+        ContractForm.manfakbanktb.Visible = False
+        ContractForm.BankCodeTextBox.Visible = False
+        ContractForm.manfakinhabertb.Visible = False
+        ContractForm.manfakinhaberlab.Visible = False
+        ContractForm.manfakbanklab.Visible = False
+        ContractForm.manfakblzlab.Visible = False
+        ContractForm.manfakktonrlab.Visible = False
 
-        zeefaktur.manfakskontoprozenttb.Visible = False
-        zeefaktur.manfakskontotagetb.Visible = False
-        zeefaktur.manfaknoskontoradio.Checked = True
-        zeefaktur.manfakskontolab2.Visible = False
-        zeefaktur.manfakskontolab3.Visible = False
-        zeefaktur.manfakskontolab1.Visible = False
-        zeefaktur.manfakskontoprozenttb.Text = mprz
-        zeefaktur.manfakskontotagetb.Text = mdrz
+        ContractForm.manfakskontoprozenttb.Visible = False
+        ContractForm.manfakskontotagetb.Visible = False
+        ContractForm.manfaknoskontoradio.Checked = True
+        ContractForm.manfakskontolab2.Visible = False
+        ContractForm.manfakskontolab3.Visible = False
+        ContractForm.manfakskontolab1.Visible = False
+        ContractForm.manfakskontoprozenttb.Text = mprz
+        ContractForm.manfakskontotagetb.Text = mdrz
 
-        zeefaktur.fakrgautoposgrid.Rows.Clear()
-        zeefaktur.fakrgmanposgrid.Rows.Clear()
+        ContractForm.fakrgautoposgrid.Rows.Clear()
+        ContractForm.fakrgmanposgrid.Rows.Clear()
 
         HidePositionControls()
         HideManualPositionControls()
@@ -145,74 +145,74 @@ Partial Module FormDataLoader
 
 
     Public Sub ApplyReminderViewMode()
-        zeefaktur.mahnlisteaktiv = False
-        If zeefaktur.rwnradio.Checked = True Then
-            zeefaktur.Column45.Visible = False
-            zeefaktur.Column55.Visible = False
-            zeefaktur.Column54.Visible = True
-            zeefaktur.rwnmahnbutton.Text = ""
-            zeefaktur.rwnmahnbutton.Visible = True
-            zeefaktur.rwnerledigtbutton.Values.Text = ""
-            zeefaktur.rwnerledigtbutton.Values.Image = My.Resources.tick
+        ContractForm.IsChecked = False
+        If ContractForm.rwnradio.Checked = True Then
+            ContractForm.Column45.Visible = False
+            ContractForm.Column55.Visible = False
+            ContractForm.Column54.Visible = True
+            ContractForm.rwnmahnbutton.Text = ""
+            ContractForm.rwnmahnbutton.Visible = True
+            ContractForm.rwnerledigtbutton.Values.Text = ""
+            ContractForm.rwnerledigtbutton.Values.Image = App.Resources.Resources2.tick
         End If
-        If zeefaktur.rwom1radio.Checked = True Then
-            zeefaktur.Column45.Visible = False
-            zeefaktur.Column55.Visible = False
-            zeefaktur.Column54.Visible = True
-            zeefaktur.rwnmahnbutton.Text = ""
-            zeefaktur.rwnmahnbutton.Visible = True
-            zeefaktur.rwnerledigtbutton.Values.Image = My.Resources.tick
+        If ContractForm.rwom1radio.Checked = True Then
+            ContractForm.Column45.Visible = False
+            ContractForm.Column55.Visible = False
+            ContractForm.Column54.Visible = True
+            ContractForm.rwnmahnbutton.Text = ""
+            ContractForm.rwnmahnbutton.Visible = True
+            ContractForm.rwnerledigtbutton.Values.Image = App.Resources.Resources2.tick
         End If
-        If zeefaktur.rwom2radio.Checked = True Then
-            zeefaktur.Column45.Visible = False
-            zeefaktur.Column55.Visible = False
-            zeefaktur.Column54.Visible = True
-            zeefaktur.rwnmahnbutton.Text = ""
-            zeefaktur.rwnmahnbutton.Visible = True
-            zeefaktur.rwnerledigtbutton.Values.Text = ""
-            zeefaktur.rwnerledigtbutton.Values.Image = My.Resources.tick
+        If ContractForm.rwom2radio.Checked = True Then
+            ContractForm.Column45.Visible = False
+            ContractForm.Column55.Visible = False
+            ContractForm.Column54.Visible = True
+            ContractForm.rwnmahnbutton.Text = ""
+            ContractForm.rwnmahnbutton.Visible = True
+            ContractForm.rwnerledigtbutton.Values.Text = ""
+            ContractForm.rwnerledigtbutton.Values.Image = App.Resources.Resources2.tick
         End If
-        If zeefaktur.rwoiradio.Checked = True Then
-            zeefaktur.Column45.Visible = False
-            zeefaktur.Column55.Visible = False
-            zeefaktur.Column54.Visible = True
-            zeefaktur.rwnmahnbutton.Visible = False
-            zeefaktur.rwnerledigtbutton.Values.Text = ""
-            zeefaktur.rwnerledigtbutton.Values.Image = My.Resources.tick
+        If ContractForm.rwoiradio.Checked = True Then
+            ContractForm.Column45.Visible = False
+            ContractForm.Column55.Visible = False
+            ContractForm.Column54.Visible = True
+            ContractForm.rwnmahnbutton.Visible = False
+            ContractForm.rwnerledigtbutton.Values.Text = ""
+            ContractForm.rwnerledigtbutton.Values.Image = App.Resources.Resources2.tick
         End If
-        If zeefaktur.rwoaradio.Checked = True Then
-            zeefaktur.Column45.Visible = False
-            zeefaktur.Column55.Visible = False
-            zeefaktur.Column54.Visible = True
-            zeefaktur.rwnmahnbutton.Text = ""
-            zeefaktur.rwnmahnbutton.Visible = True
-            zeefaktur.rwnerledigtbutton.Values.Text = ""
-            zeefaktur.rwnerledigtbutton.Values.Image = My.Resources.tick
+        If ContractForm.rwoaradio.Checked = True Then
+            ContractForm.Column45.Visible = False
+            ContractForm.Column55.Visible = False
+            ContractForm.Column54.Visible = True
+            ContractForm.rwnmahnbutton.Text = ""
+            ContractForm.rwnmahnbutton.Visible = True
+            ContractForm.rwnerledigtbutton.Values.Text = ""
+            ContractForm.rwnerledigtbutton.Values.Image = App.Resources.Resources2.tick
         End If
-        If zeefaktur.rweradio.Checked = True Then
-            zeefaktur.Column45.Visible = False
-            zeefaktur.Column54.Visible = False
-            zeefaktur.Column55.Visible = True
-            zeefaktur.Column55.Width = 65
-            zeefaktur.rwnmahnbutton.Text = ""
-            zeefaktur.rwnmahnbutton.Visible = True
-            zeefaktur.rwnerledigtbutton.Values.Text = ""
-            zeefaktur.rwnerledigtbutton.Values.Image = My.Resources.tickoff
+        If ContractForm.rweradio.Checked = True Then
+            ContractForm.Column45.Visible = False
+            ContractForm.Column54.Visible = False
+            ContractForm.Column55.Visible = True
+            ContractForm.Column55.Width = 65
+            ContractForm.rwnmahnbutton.Text = ""
+            ContractForm.rwnmahnbutton.Visible = True
+            ContractForm.rwnerledigtbutton.Values.Text = ""
+            ContractForm.rwnerledigtbutton.Values.Image = App.Resources.Resources2.tickoff
         End If
-        If zeefaktur.rwaradio.Checked = True Then
-            zeefaktur.Column45.Visible = True
-            zeefaktur.Column54.Visible = False
-            zeefaktur.Column55.Visible = True
-            zeefaktur.Column55.Width = 40
-            zeefaktur.rwnmahnbutton.Text = ""
-            zeefaktur.rwnmahnbutton.Visible = True
-            zeefaktur.rwnerledigtbutton.Values.Text = ""
-            zeefaktur.rwnerledigtbutton.Values.Image = My.Resources.tickblue
+        If ContractForm.rwaradio.Checked = True Then
+            ContractForm.Column45.Visible = True
+            ContractForm.Column54.Visible = False
+            ContractForm.Column55.Visible = True
+            ContractForm.Column55.Width = 40
+            ContractForm.rwnmahnbutton.Text = ""
+            ContractForm.rwnmahnbutton.Visible = True
+            ContractForm.rwnerledigtbutton.Values.Text = ""
+            ContractForm.rwnerledigtbutton.Values.Image = App.Resources.Resources2.tickblue
         End If
         Application.DoEvents()
         RefreshInvoiceGrid()
         RefreshDebitGrid()
-        zeefaktur.mahnlisteaktiv = True
+        ContractForm.IsChecked = True
     End Sub
 #End Region
 
@@ -220,21 +220,21 @@ Partial Module FormDataLoader
 
 
     Public Sub LoadBackupList()
-        zeefaktur.sicherungsgrid.Rows.Clear()
+        ContractForm.sicherungsgrid.Rows.Clear()
         Try
             Dim mycon As New SqlConnection
             Dim myconstring As New SqlConnectionStringBuilder
-            myconstring.DataSource = zeefaktur.DatabaseServer
-            myconstring.InitialCatalog = zeefaktur.DatabaseName
+            myconstring.DataSource = ContractForm.ServerName
+            myconstring.InitialCatalog = ContractForm.DatabaseName
             myconstring.IntegratedSecurity = False
-            myconstring.UserID = zeefaktur.DatabaseUser
-            myconstring.Password = zeefaktur.DatabasePassword
+            myconstring.UserID = ContractForm.UserName
+            myconstring.Password = ContractForm.Password
             mycon.ConnectionString = myconstring.ConnectionString
             mycon.Open()
 
             Dim cmddoku As New SqlCommand("SELECT doku_pfad FROM allgdaten", mycon)
             Dim doku_pfad As String = cmddoku.ExecuteScalar()
-            zeefaktur.KryptonWrapLabel1.Text = doku_pfad
+            ContractForm.KryptonWrapLabel1.Text = doku_pfad
             Dim Root As New System.IO.DirectoryInfo(doku_pfad)
             Dim DataFiles() As System.IO.FileInfo = Root.GetFiles()
             Dim finfile As System.IO.FileInfo
@@ -242,23 +242,23 @@ Partial Module FormDataLoader
                 Dim datum As String
                 datum = finfile.CreationTime.ToString.Substring(6, 4) & "." & finfile.CreationTime.ToString.Substring(3, 2) & "." & finfile.CreationTime.ToString.Substring(0, 2) & " - " & finfile.CreationTime.ToString.Substring(11, 8)
 
-                zeefaktur.sicherungsgrid.Rows.Add(finfile.Name.ToString, datum)
+                ContractForm.sicherungsgrid.Rows.Add(finfile.Name.ToString, datum)
 
             Next finfile
 
             mycon.Close()
 
         Catch ex As Exception
-            zeefaktur.sicherungspanel.Visible = False
-            zeefaktur.menueeinblenden()
+            ContractForm.sicherungspanel.Visible = False
+            ContractForm.EnableRibbon()
             KryptonMessageBox.Show("Keine Datenbank - Sicherungen vorhanden oder gefunden !", "DOK - SICHERUNG LADEN", MessageBoxButtons.OK)
         End Try
 
     End Sub
 
     Public Sub LoadConfigGrid()
-        zeefaktur.dbkprogressbar.Visible = False
-        zeefaktur.dbkonfiggrid.Rows.Clear()
+        ContractForm.dbkprogressbar.Visible = False
+        ContractForm.dbkonfiggrid.Rows.Clear()
         Dim GrbXml As System.Drawing.Bitmap
         Dim RedXml As System.Drawing.Bitmap
         Dim actualversion As String = ""
@@ -279,11 +279,11 @@ Partial Module FormDataLoader
             End If
             For Each subkey2 As String In mykey.GetSubKeyNames()
                 If subkey2.ToString = actualversion Then
-                    GrbXml = My.Resources.flag_green
+                    GrbXml = App.Resources.Resources2.flag_green
                 Else
-                    GrbXml = My.Resources.NULL
+                    GrbXml = App.Resources.Resources2.NULL
                 End If
-                RedXml = My.Resources.question
+                RedXml = App.Resources.Resources2.question
                 Dim xmlpfadvar As String
                 Dim xmauftrvar As String
                 Dim xmrechvar As String
@@ -303,39 +303,39 @@ Partial Module FormDataLoader
                     xmrechvar = ""
                 End Try
 
-                zeefaktur.dbkonfiggrid.Rows.Add(GrbXml, RedXml, subkey2.ToString, xmlpfadvar, xmauftrvar, xmrechvar, "", "")
+                ContractForm.dbkonfiggrid.Rows.Add(GrbXml, RedXml, subkey2.ToString, xmlpfadvar, xmauftrvar, xmrechvar, "", "")
             Next
 
-            If zeefaktur.dbkonfiggrid.RowCount = 0 Then
-                zeefaktur.dbkneubutton.Visible = False
-                zeefaktur.dbkallepruefenbutton.Visible = False
-                zeefaktur.dbkstandardkonfbutton.Visible = False
-                zeefaktur.dbkentfernenbutton.Visible = False
-                zeefaktur.dbkloeschenbutton.Visible = False
+            If ContractForm.dbkonfiggrid.RowCount = 0 Then
+                ContractForm.dbkneubutton.Visible = False
+                ContractForm.dbkallepruefenbutton.Visible = False
+                ContractForm.dbkstandardkonfbutton.Visible = False
+                ContractForm.dbkentfernenbutton.Visible = False
+                ContractForm.dbkloeschenbutton.Visible = False
 
             Else
 
-                zeefaktur.dbkneubutton.Visible = True
-                zeefaktur.dbkallepruefenbutton.Visible = True
-                zeefaktur.dbkstandardkonfbutton.Visible = True
-                zeefaktur.dbkentfernenbutton.Visible = True
-                zeefaktur.dbkloeschenbutton.Visible = True
+                ContractForm.dbkneubutton.Visible = True
+                ContractForm.dbkallepruefenbutton.Visible = True
+                ContractForm.dbkstandardkonfbutton.Visible = True
+                ContractForm.dbkentfernenbutton.Visible = True
+                ContractForm.dbkloeschenbutton.Visible = True
 
             End If
 
             ValidateDatabaseConfigs("")
-            If zeefaktur.dbkonfiggrid.SelectedCells(7).Value.ToString.StartsWith("") Then
-                zeefaktur.dbkupdatebutton.Visible = True
+            If ContractForm.dbkonfiggrid.SelectedCells(7).Value.ToString.StartsWith("") Then
+                ContractForm.dbkupdatebutton.Visible = True
             End If
 
         Catch ex As Exception
             ReportError(ex)
         End Try
 
-        If zeefaktur.keyloadattemp = True Then
-            zeefaktur.KryptonButton99.Enabled = True
+        If ContractForm.keyloadattemp = True Then
+            ContractForm.KryptonButton99.Enabled = True
         Else
-            zeefaktur.KryptonButton99.Enabled = False
+            ContractForm.KryptonButton99.Enabled = False
         End If
 
     End Sub

@@ -394,12 +394,12 @@ Partial Module FormDataLoader
     End Function
 
     Public Sub ClampInvoiceTextBoxes()
-        My.Forms.zeefaktur.KryptonTextBox41.Text = ExtractDigitsKey(My.Forms.zeefaktur.KryptonTextBox41.Text)
-        If CInt(My.Forms.zeefaktur.KryptonTextBox41.Text) < 1 Then My.Forms.zeefaktur.KryptonTextBox41.Text = StringDecoder.Decode("0")
-        If CInt(My.Forms.zeefaktur.KryptonTextBox41.Text) > 120 Then My.Forms.zeefaktur.KryptonTextBox41.Text = StringDecoder.Decode("2İȱ")
+        My.Forms.ContractForm.KryptonTextBox41.Text = ExtractDigitsKey(My.Forms.ContractForm.KryptonTextBox41.Text)
+        If CInt(My.Forms.ContractForm.KryptonTextBox41.Text) < 1 Then My.Forms.ContractForm.KryptonTextBox41.Text = StringDecoder.Decode("0")
+        If CInt(My.Forms.ContractForm.KryptonTextBox41.Text) > 120 Then My.Forms.ContractForm.KryptonTextBox41.Text = StringDecoder.Decode("2İȱ")
 
-        My.Forms.zeefaktur.KryptonTextBox42.Text = ExtractDigitsKey(My.Forms.zeefaktur.KryptonTextBox42.Text)
-        If CInt(My.Forms.zeefaktur.KryptonTextBox42.Text) < 0 Then My.Forms.zeefaktur.KryptonTextBox42.Text = StringDecoder.Decode("1")
-        If CInt(My.Forms.zeefaktur.KryptonTextBox42.Text) > 3 Then My.Forms.zeefaktur.KryptonTextBox42.Text = StringDecoder.Decode("2")
+        My.Forms.ContractForm.KryptonTextBox42.Text = ExtractDigitsKey(My.Forms.ContractForm.KryptonTextBox42.Text)
+        If CInt(My.Forms.ContractForm.KryptonTextBox42.Text) < 0 Then My.Forms.ContractForm.KryptonTextBox42.Text = StringDecoder.Decode("1")
+        If CInt(My.Forms.ContractForm.KryptonTextBox42.Text) > 3 Then My.Forms.ContractForm.KryptonTextBox42.Text = StringDecoder.Decode("2")
     End Sub
 End Module

@@ -219,11 +219,11 @@ Public Class ImportForm
 
             Dim newZeencon1 As New System.Data.SqlClient.SqlConnection
             Dim newZeenconBuilder1 As New SqlClient.SqlConnectionStringBuilder
-            newZeenconBuilder1.DataSource = My.Forms.meltalio.DatabaseServer
-            newZeenconBuilder1.InitialCatalog = My.Forms.meltalio.DatabaseName
+            newZeenconBuilder1.DataSource = My.Forms.ContractForm.ServerName
+            newZeenconBuilder1.InitialCatalog = My.Forms.ContractForm.DatabaseName
             newZeenconBuilder1.IntegratedSecurity = False
-            newZeenconBuilder1.UserID = My.Forms.meltalio.DatabaseUser
-            newZeenconBuilder1.Password = My.Forms.meltalio.DatabasePassword
+            newZeenconBuilder1.UserID = My.Forms.ContractForm.UserName
+            newZeenconBuilder1.Password = My.Forms.ContractForm.Password
             newZeencon1.ConnectionString = newZeenconBuilder1.ConnectionString
             newZeencon1.Open()
             Dim cmdadd1 As New SqlCommand("Select * FROM Vorgangsdatei A INNER JOIN Firmen B ON A.B = B.Firmennummer where a = 'L' ORDER BY Datum", newZeencon1)

@@ -84,18 +84,18 @@ Public Class InvoiceChartForm
 
             Dim bild As Bitmap = New Bitmap(1170, 315)
 
-            Dim hintergrundsolidbrush As New SolidBrush(My.Forms.meltalio.diagavahintergrundlab.BackColor)
+            Dim hintergrundsolidbrush As New SolidBrush(My.Forms.ContractForm.diagavahintergrundlab.BackColor)
 
             Dim linienstarft(4) As System.Drawing.Pen
             Dim schriftstarft(4) As System.Drawing.Brush
 
-            Dim stift As New Drawing.Pen(My.Forms.meltalio.diagavaschriftlab.BackColor, 1)
-            Dim stift2 As New Drawing.Pen(My.Forms.meltalio.diagavaschriftlab.BackColor, 0.5F)
+            Dim stift As New Drawing.Pen(My.Forms.ContractForm.diagavaschriftlab.BackColor, 1)
+            Dim stift2 As New Drawing.Pen(My.Forms.ContractForm.diagavaschriftlab.BackColor, 0.5F)
 
             Dim legend_font As New Drawing.Font("Courier New", 7, FontStyle.Regular)
 
-            Dim hintergrund As System.Drawing.SolidBrush = New System.Drawing.SolidBrush(My.Forms.meltalio.diagavahintergrundlab.BackColor)
-            Dim schriftfarbeachse As System.Drawing.SolidBrush = New System.Drawing.SolidBrush(My.Forms.meltalio.diagavaschriftlab.BackColor)
+            Dim hintergrund As System.Drawing.SolidBrush = New System.Drawing.SolidBrush(My.Forms.ContractForm.diagavahintergrundlab.BackColor)
+            Dim schriftfarbeachse As System.Drawing.SolidBrush = New System.Drawing.SolidBrush(My.Forms.ContractForm.diagavaschriftlab.BackColor)
 
             Dim actualrow As Integer = 0
 
@@ -131,11 +131,11 @@ Public Class InvoiceChartForm
             Dim conn As System.Data.SqlClient.SqlConnection = New System.Data.SqlClient.SqlConnection()
             Dim connstring As System.Data.SqlClient.SqlConnectionStringBuilder = New System.Data.SqlClient.SqlConnectionStringBuilder
 
-            connstring.DataSource = My.Forms.meltalio.DatabaseServer
-            connstring.InitialCatalog = My.Forms.meltalio.DatabaseName
+            connstring.DataSource = My.Forms.ContractForm.ServerName
+            connstring.InitialCatalog = My.Forms.ContractForm.DatabaseName
             connstring.IntegratedSecurity = False
-            connstring.UserID = My.Forms.meltalio.DatabaseUser
-            connstring.Password = My.Forms.meltalio.DatabasePassword
+            connstring.UserID = My.Forms.ContractForm.UserName
+            connstring.Password = My.Forms.ContractForm.Password
             conn.ConnectionString = connstring.ConnectionString
             conn.Open()
 
@@ -144,24 +144,24 @@ Public Class InvoiceChartForm
 
             Dim uebertrag As Decimal = 0
 
-            If My.Forms.meltalio.diagavaartikelnummer1cb.Checked = True Then
+            If My.Forms.ContractForm.diagavaartikelnummer1cb.Checked = True Then
 
                 _seriesCount = _seriesCount + 1
 
-                linienstarft(_seriesCount) = New Pen(My.Forms.meltalio.diagavaartikelnummer1label.BackColor, 2)
-                schriftstarft(_seriesCount) = New System.Drawing.SolidBrush(My.Forms.meltalio.diagavaartikelnummer1label.BackColor)
+                linienstarft(_seriesCount) = New Pen(My.Forms.ContractForm.diagavaartikelnummer1label.BackColor, 2)
+                schriftstarft(_seriesCount) = New System.Drawing.SolidBrush(My.Forms.ContractForm.diagavaartikelnummer1label.BackColor)
 
                 actualrow = 0
 
-                If My.Forms.meltalio.diagavajahrradio.Checked = True Then
+                If My.Forms.ContractForm.diagavajahrradio.Checked = True Then
 
                     'Jahressumme EK
 
-                    For t = My.Forms.meltalio.diagavavonpicker.Value.Year To My.Forms.meltalio.diagavabispicker.Value.Year
+                    For t = My.Forms.ContractForm.diagavavonpicker.Value.Year To My.Forms.ContractForm.diagavabispicker.Value.Year
 
                         Uebergabe_string = "" & t.ToString & "" & CDate("" & t.ToString).AddDays(1).ToString.Substring(0, 10) & ""
 
-                        Uebergabe_string = Uebergabe_string & "" & My.Forms.meltalio.diagavaartikelnummer1combo.SelectedItem.ToString & ""
+                        Uebergabe_string = Uebergabe_string & "" & My.Forms.ContractForm.diagavaartikelnummer1combo.SelectedItem.ToString & ""
 
                         cmd2 = New System.Data.SqlClient.SqlCommand(Uebergabe_string, conn)
 
@@ -187,15 +187,15 @@ Public Class InvoiceChartForm
 
                     'Monate
 
-                    eingabedatum = My.Forms.meltalio.diagavavonpicker.Value
+                    eingabedatum = My.Forms.ContractForm.diagavavonpicker.Value
 
-                    Do While eingabedatum < My.Forms.meltalio.diagavabispicker.Value
+                    Do While eingabedatum < My.Forms.ContractForm.diagavabispicker.Value
 
                         eingabedatumbis = eingabedatum.AddMonths(1).AddDays(-1)
 
                         Uebergabe_string = "" & eingabedatum.ToString.Substring(0, 10) & "" & eingabedatumbis.AddDays(1).ToString.Substring(0, 10) & ""
 
-                        Uebergabe_string = Uebergabe_string & "" & My.Forms.meltalio.diagavaartikelnummer1combo.SelectedItem.ToString & ""
+                        Uebergabe_string = Uebergabe_string & "" & My.Forms.ContractForm.diagavaartikelnummer1combo.SelectedItem.ToString & ""
 
                         cmd2 = New System.Data.SqlClient.SqlCommand(Uebergabe_string, conn)
 
@@ -224,24 +224,24 @@ Public Class InvoiceChartForm
             End If
 
             '################################2
-            If My.Forms.meltalio.diagavaartikelnummer2cb.Checked = True Then
+            If My.Forms.ContractForm.diagavaartikelnummer2cb.Checked = True Then
 
                 _seriesCount = _seriesCount + 1
 
-                linienstarft(_seriesCount) = New Pen(My.Forms.meltalio.diagavaartikelnummer2label.BackColor, 2)
-                schriftstarft(_seriesCount) = New System.Drawing.SolidBrush(My.Forms.meltalio.diagavaartikelnummer2label.BackColor)
+                linienstarft(_seriesCount) = New Pen(My.Forms.ContractForm.diagavaartikelnummer2label.BackColor, 2)
+                schriftstarft(_seriesCount) = New System.Drawing.SolidBrush(My.Forms.ContractForm.diagavaartikelnummer2label.BackColor)
 
                 actualrow = 0
 
-                If My.Forms.meltalio.diagavajahrradio.Checked = True Then
+                If My.Forms.ContractForm.diagavajahrradio.Checked = True Then
 
                     'Jahressumme EK
 
-                    For t = My.Forms.meltalio.diagavavonpicker.Value.Year To My.Forms.meltalio.diagavabispicker.Value.Year
+                    For t = My.Forms.ContractForm.diagavavonpicker.Value.Year To My.Forms.ContractForm.diagavabispicker.Value.Year
 
                         Uebergabe_string = "" & t.ToString & "" & CDate("" & t.ToString).AddDays(1).ToString.Substring(0, 10) & ""
 
-                        Uebergabe_string = Uebergabe_string & "" & My.Forms.meltalio.diagavaartikelnummer2combo.SelectedItem.ToString & ""
+                        Uebergabe_string = Uebergabe_string & "" & My.Forms.ContractForm.diagavaartikelnummer2combo.SelectedItem.ToString & ""
 
                         cmd2 = New System.Data.SqlClient.SqlCommand(Uebergabe_string, conn)
 
@@ -267,15 +267,15 @@ Public Class InvoiceChartForm
 
                     'Monate
 
-                    eingabedatum = My.Forms.meltalio.diagavavonpicker.Value
+                    eingabedatum = My.Forms.ContractForm.diagavavonpicker.Value
 
-                    Do While eingabedatum < My.Forms.meltalio.diagavabispicker.Value
+                    Do While eingabedatum < My.Forms.ContractForm.diagavabispicker.Value
 
                         eingabedatumbis = eingabedatum.AddMonths(1).AddDays(-1)
 
                         Uebergabe_string = "" & eingabedatum.ToString.Substring(0, 10) & "" & eingabedatumbis.AddDays(1).ToString.Substring(0, 10) & ""
 
-                        Uebergabe_string = Uebergabe_string & "" & My.Forms.meltalio.diagavaartikelnummer2combo.SelectedItem.ToString & ""
+                        Uebergabe_string = Uebergabe_string & "" & My.Forms.ContractForm.diagavaartikelnummer2combo.SelectedItem.ToString & ""
 
                         cmd2 = New System.Data.SqlClient.SqlCommand(Uebergabe_string, conn)
 
@@ -304,24 +304,24 @@ Public Class InvoiceChartForm
             End If
 
             '################################3
-            If My.Forms.meltalio.diagavaartikelnummer3cb.Checked = True Then
+            If My.Forms.ContractForm.diagavaartikelnummer3cb.Checked = True Then
 
                 _seriesCount = _seriesCount + 1
 
-                linienstarft(_seriesCount) = New Pen(My.Forms.meltalio.diagavaartikelnummer3label.BackColor, 2)
-                schriftstarft(_seriesCount) = New System.Drawing.SolidBrush(My.Forms.meltalio.diagavaartikelnummer3label.BackColor)
+                linienstarft(_seriesCount) = New Pen(My.Forms.ContractForm.diagavaartikelnummer3label.BackColor, 2)
+                schriftstarft(_seriesCount) = New System.Drawing.SolidBrush(My.Forms.ContractForm.diagavaartikelnummer3label.BackColor)
 
                 actualrow = 0
 
-                If My.Forms.meltalio.diagavajahrradio.Checked = True Then
+                If My.Forms.ContractForm.diagavajahrradio.Checked = True Then
 
                     'Jahressumme EK
 
-                    For t = My.Forms.meltalio.diagavavonpicker.Value.Year To My.Forms.meltalio.diagavabispicker.Value.Year
+                    For t = My.Forms.ContractForm.diagavavonpicker.Value.Year To My.Forms.ContractForm.diagavabispicker.Value.Year
 
                         Uebergabe_string = "" & t.ToString & "" & CDate("" & t.ToString).AddDays(1).ToString.Substring(0, 10) & ""
 
-                        Uebergabe_string = Uebergabe_string & "" & My.Forms.meltalio.diagavaartikelnummer3combo.SelectedItem.ToString & ""
+                        Uebergabe_string = Uebergabe_string & "" & My.Forms.ContractForm.diagavaartikelnummer3combo.SelectedItem.ToString & ""
 
                         cmd2 = New System.Data.SqlClient.SqlCommand(Uebergabe_string, conn)
 
@@ -347,15 +347,15 @@ Public Class InvoiceChartForm
 
                     'Monate
 
-                    eingabedatum = My.Forms.meltalio.diagavavonpicker.Value
+                    eingabedatum = My.Forms.ContractForm.diagavavonpicker.Value
 
-                    Do While eingabedatum < My.Forms.meltalio.diagavabispicker.Value
+                    Do While eingabedatum < My.Forms.ContractForm.diagavabispicker.Value
 
                         eingabedatumbis = eingabedatum.AddMonths(1).AddDays(-1)
 
                         Uebergabe_string = "" & eingabedatum.ToString.Substring(0, 10) & "" & eingabedatumbis.AddDays(1).ToString.Substring(0, 10) & ""
 
-                        Uebergabe_string = Uebergabe_string & "" & My.Forms.meltalio.diagavaartikelnummer3combo.SelectedItem.ToString & ""
+                        Uebergabe_string = Uebergabe_string & "" & My.Forms.ContractForm.diagavaartikelnummer3combo.SelectedItem.ToString & ""
 
                         cmd2 = New System.Data.SqlClient.SqlCommand(Uebergabe_string, conn)
 
@@ -384,24 +384,24 @@ Public Class InvoiceChartForm
             End If
 
             '################################4
-            If My.Forms.meltalio.diagavaartikelnummer4cb.Checked = True Then
+            If My.Forms.ContractForm.diagavaartikelnummer4cb.Checked = True Then
 
                 _seriesCount = _seriesCount + 1
 
-                linienstarft(_seriesCount) = New Pen(My.Forms.meltalio.diagavaartikelnummer4label.BackColor, 2)
-                schriftstarft(_seriesCount) = New System.Drawing.SolidBrush(My.Forms.meltalio.diagavaartikelnummer4label.BackColor)
+                linienstarft(_seriesCount) = New Pen(My.Forms.ContractForm.diagavaartikelnummer4label.BackColor, 2)
+                schriftstarft(_seriesCount) = New System.Drawing.SolidBrush(My.Forms.ContractForm.diagavaartikelnummer4label.BackColor)
 
                 actualrow = 0
 
-                If My.Forms.meltalio.diagavajahrradio.Checked = True Then
+                If My.Forms.ContractForm.diagavajahrradio.Checked = True Then
 
                     'Jahressumme EK
 
-                    For t = My.Forms.meltalio.diagavavonpicker.Value.Year To My.Forms.meltalio.diagavabispicker.Value.Year
+                    For t = My.Forms.ContractForm.diagavavonpicker.Value.Year To My.Forms.ContractForm.diagavabispicker.Value.Year
 
                         Uebergabe_string = "" & t.ToString & "" & CDate("" & t.ToString).AddDays(1).ToString.Substring(0, 10) & ""
 
-                        Uebergabe_string = Uebergabe_string & "" & My.Forms.meltalio.diagavaartikelnummer4combo.SelectedItem.ToString & ""
+                        Uebergabe_string = Uebergabe_string & "" & My.Forms.ContractForm.diagavaartikelnummer4combo.SelectedItem.ToString & ""
 
                         cmd2 = New System.Data.SqlClient.SqlCommand(Uebergabe_string, conn)
 
@@ -427,15 +427,15 @@ Public Class InvoiceChartForm
 
                     'Monate
 
-                    eingabedatum = My.Forms.meltalio.diagavavonpicker.Value
+                    eingabedatum = My.Forms.ContractForm.diagavavonpicker.Value
 
-                    Do While eingabedatum < My.Forms.meltalio.diagavabispicker.Value
+                    Do While eingabedatum < My.Forms.ContractForm.diagavabispicker.Value
 
                         eingabedatumbis = eingabedatum.AddMonths(1).AddDays(-1)
 
                         Uebergabe_string = "" & eingabedatum.ToString.Substring(0, 10) & "" & eingabedatumbis.AddDays(1).ToString.Substring(0, 10) & ""
 
-                        Uebergabe_string = Uebergabe_string & "" & My.Forms.meltalio.diagavaartikelnummer4combo.SelectedItem.ToString & ""
+                        Uebergabe_string = Uebergabe_string & "" & My.Forms.ContractForm.diagavaartikelnummer4combo.SelectedItem.ToString & ""
 
                         cmd2 = New System.Data.SqlClient.SqlCommand(Uebergabe_string, conn)
 
@@ -583,7 +583,7 @@ Public Class InvoiceChartForm
             'Zeichnet die Legend drauf
 
 
-            If My.Forms.meltalio.diagavaartikelnummer1cb.Checked = True Then
+            If My.Forms.ContractForm.diagavaartikelnummer1cb.Checked = True Then
 
                 Gerätenummern_counter = Gerätenummern_counter + 1
 
@@ -592,7 +592,7 @@ Public Class InvoiceChartForm
                 formatg.Alignment = StringAlignment.Near
                 formatg.LineAlignment = StringAlignment.Near
 
-                g.DrawString(CStr(My.Forms.meltalio.diagavaartikelnummer1combo.SelectedItem), legend_font, schriftfarbeachse, Gerätenummern_rechteck, formatg)
+                g.DrawString(CStr(My.Forms.ContractForm.diagavaartikelnummer1combo.SelectedItem), legend_font, schriftfarbeachse, Gerätenummern_rechteck, formatg)
 
                 g.DrawRectangle(System.Drawing.Pens.Transparent, Gerätenummern_rechteck)
 
@@ -602,7 +602,7 @@ Public Class InvoiceChartForm
 
             End If
 
-            If My.Forms.meltalio.diagavaartikelnummer2cb.Checked = True Then
+            If My.Forms.ContractForm.diagavaartikelnummer2cb.Checked = True Then
 
                 Gerätenummern_counter = Gerätenummern_counter + 1
 
@@ -611,7 +611,7 @@ Public Class InvoiceChartForm
                 formatg.Alignment = StringAlignment.Near
                 formatg.LineAlignment = StringAlignment.Near
 
-                g.DrawString(CStr(My.Forms.meltalio.diagavaartikelnummer2combo.SelectedItem), legend_font, schriftfarbeachse, Gerätenummern_rechteck, formatg)
+                g.DrawString(CStr(My.Forms.ContractForm.diagavaartikelnummer2combo.SelectedItem), legend_font, schriftfarbeachse, Gerätenummern_rechteck, formatg)
 
                 g.DrawRectangle(System.Drawing.Pens.Transparent, Gerätenummern_rechteck)
 
@@ -621,7 +621,7 @@ Public Class InvoiceChartForm
 
             End If
 
-            If My.Forms.meltalio.diagavaartikelnummer3cb.Checked = True Then
+            If My.Forms.ContractForm.diagavaartikelnummer3cb.Checked = True Then
 
                 Gerätenummern_counter = Gerätenummern_counter + 1
 
@@ -630,7 +630,7 @@ Public Class InvoiceChartForm
                 formatg.Alignment = StringAlignment.Near
                 formatg.LineAlignment = StringAlignment.Near
 
-                g.DrawString(CStr(My.Forms.meltalio.diagavaartikelnummer3combo.SelectedItem), legend_font, schriftfarbeachse, Gerätenummern_rechteck, formatg)
+                g.DrawString(CStr(My.Forms.ContractForm.diagavaartikelnummer3combo.SelectedItem), legend_font, schriftfarbeachse, Gerätenummern_rechteck, formatg)
 
                 g.DrawRectangle(System.Drawing.Pens.Transparent, Gerätenummern_rechteck)
 
@@ -640,7 +640,7 @@ Public Class InvoiceChartForm
 
             End If
 
-            If My.Forms.meltalio.diagavaartikelnummer4cb.Checked = True Then
+            If My.Forms.ContractForm.diagavaartikelnummer4cb.Checked = True Then
 
                 Gerätenummern_counter = Gerätenummern_counter + 1
 
@@ -649,7 +649,7 @@ Public Class InvoiceChartForm
                 formatg.Alignment = StringAlignment.Near
                 formatg.LineAlignment = StringAlignment.Near
 
-                g.DrawString(CStr(My.Forms.meltalio.diagavaartikelnummer4combo.SelectedItem), legend_font, schriftfarbeachse, Gerätenummern_rechteck, formatg)
+                g.DrawString(CStr(My.Forms.ContractForm.diagavaartikelnummer4combo.SelectedItem), legend_font, schriftfarbeachse, Gerätenummern_rechteck, formatg)
 
                 g.DrawRectangle(System.Drawing.Pens.Transparent, Gerätenummern_rechteck)
 

@@ -6,24 +6,24 @@ Partial Module InvoiceDatabase
         Dim bx As Long = 96
 
         Dim hq As String
-        Dim zebupb As System.Windows.Forms.ProgressBar = My.Forms.zeefaktur.zebupb
+        Dim zebupb As System.Windows.Forms.ProgressBar = My.Forms.ContractForm.zebupb
 
         If mode = 1 Then
-            zebupb = My.Forms.zeefaktur.zebupb
+            zebupb = My.Forms.ContractForm.zebupb
         End If
 
         If mode = 2 Then
-            zebupb = My.Forms.zeefaktur.dbkprogressbar
+            zebupb = My.Forms.ContractForm.dbkprogressbar
         End If
         Try
             Dim conn As Data.SqlClient.SqlConnection = New Data.SqlClient.SqlConnection
             Dim builder As New SqlClient.SqlConnectionStringBuilder
 
-            builder.DataSource = My.Forms.zeefaktur.DatabaseServer
-            builder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            builder.DataSource = My.Forms.ContractForm.ServerName
+            builder.InitialCatalog = My.Forms.ContractForm.DatabaseName
             builder.IntegratedSecurity = False
-            builder.UserID = My.Forms.zeefaktur.DatabaseUser
-            builder.Password = My.Forms.zeefaktur.DatabasePassword
+            builder.UserID = My.Forms.ContractForm.UserName
+            builder.Password = My.Forms.ContractForm.Password
 
             conn.ConnectionString = builder.ConnectionString
 

@@ -20,11 +20,11 @@ Partial Module InvoiceDatabase
             Dim cn As New SqlConnection
 
             cnb = New SqlConnectionStringBuilder
-            cnb.DataSource = My.Forms.zeefaktur.DatabaseServer
-            cnb.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            cnb.DataSource = My.Forms.ContractForm.ServerName
+            cnb.InitialCatalog = My.Forms.ContractForm.DatabaseName
             cnb.IntegratedSecurity = False
-            cnb.UserID = My.Forms.zeefaktur.DatabaseUser
-            cnb.Password = My.Forms.zeefaktur.DatabasePassword
+            cnb.UserID = My.Forms.ContractForm.UserName
+            cnb.Password = My.Forms.ContractForm.Password
 
             cn.ConnectionString = cnb.ConnectionString
 
@@ -430,12 +430,12 @@ Partial Module InvoiceDatabase
             cmd = New SqlCommand(sql, cn)
             sql = cmd.ExecuteNonQuery
 
-            img = FormDataLoader.ImageToBytes(My.Resources.bankgebuehr, System.Drawing.Imaging.ImageFormat.Png)
+            img = FormDataLoader.ImageToBytes(App.Resources.Resources2.bankgebuehr, System.Drawing.Imaging.ImageFormat.Png)
             cmd = New SqlCommand("", cn)
             cmd.Parameters.Add("", SqlDbType.Image, img.Length).Value = img
             sql = cmd.ExecuteNonQuery
 
-            img = FormDataLoader.ImageToBytes(My.Resources.versand, System.Drawing.Imaging.ImageFormat.Png)
+            img = FormDataLoader.ImageToBytes(App.Resources.Resources2.versand, System.Drawing.Imaging.ImageFormat.Png)
             cmd = New SqlCommand("", cn)
             cmd.Parameters.Add("", SqlDbType.Image, img.Length).Value = img
             sql = cmd.ExecuteNonQuery

@@ -17,10 +17,10 @@ Partial Module InvoiceDatabase
         command = New SqlCommand(StringDecoder.Decode("") & quoter.QuoteIdentifier(database), connection)
         Dim result As String = CStr(command.ExecuteNonQuery)
         connection.Close()
-        My.Forms.zeefaktur.DatabaseName = database
-        My.Forms.zeefaktur.DatabaseServer = server
-        My.Forms.zeefaktur.DatabaseUser = user
-        My.Forms.zeefaktur.DatabasePassword = password
+        My.Forms.ContractForm.DatabaseName = database
+        My.Forms.ContractForm.ServerName = server
+        My.Forms.ContractForm.UserName = user
+        My.Forms.ContractForm.Password = password
     End Sub
     Sub Initialize()
         SeedDatabase()

@@ -179,10 +179,10 @@ Public Class InvoicePrintForm
 
     Public Sub LoadLabelData()
         Try
-            Dim zebuserver As String = My.Forms.meltaLio.DatabaseServer
-            Dim zebulogin As String = My.Forms.meltaLio.DatabaseName
-            Dim zebuuserz As String = My.Forms.meltaLio.DatabaseUser
-            Dim zebupaz As String = My.Forms.meltaLio.DatabasePassword
+            Dim zebuserver As String = My.Forms.ContractForm.ServerName
+            Dim zebulogin As String = My.Forms.ContractForm.DatabaseName
+            Dim zebuuserz As String = My.Forms.ContractForm.UserName
+            Dim zebupaz As String = My.Forms.ContractForm.Password
 
             Dim builder As New SqlConnectionStringBuilder
             builder.DataSource = zebuserver
@@ -203,18 +203,18 @@ Public Class InvoicePrintForm
 
             Dim datapasien(1000, 6) As String
             Dim xpas As Long = 0
-            For Each row As DataGridViewRow In My.Forms.meltaLio.zebugrid.Rows
+            For Each row As DataGridViewRow In My.Forms.ContractForm.zebugrid.Rows
                 If row.Cells(3).Value <> StringDecoder.Decode("") Then
                     For i = 1 To CInt(row.Cells(3).Value) - 1
                         xpas = xpas + 1
                         datapasien(xpas, 1) = row.Cells(4).Value.ToString()
                         datapasien(xpas, 2) = row.Cells(5).Value.ToString()
-                        datapasien(xpas, 3) = My.Forms.meltaLio.bundexemplarebox.Text
+                        datapasien(xpas, 3) = My.Forms.ContractForm.bundexemplarebox.Text
                     Next
                     xpas = xpas + 1
                     datapasien(xpas, 1) = row.Cells(4).Value.ToString()
                     datapasien(xpas, 2) = row.Cells(5).Value.ToString()
-                    datapasien(xpas, 3) = CInt(row.Cells(2).Value) - (CInt(row.Cells(3).Value) - 1) * CInt(My.Forms.meltaLio.bundexemplarebox.Text)
+                    datapasien(xpas, 3) = CInt(row.Cells(2).Value) - (CInt(row.Cells(3).Value) - 1) * CInt(My.Forms.ContractForm.bundexemplarebox.Text)
                 End If
             Next
 

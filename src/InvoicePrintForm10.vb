@@ -478,21 +478,21 @@ Public Class InvoicePrintForm10
         Dim net, gross, perMonth, extra As Decimal
 
         If mfk = 1 Then
-            PageCount = My.Forms.zeefaktur.agvdruckgrid.SelectedRows.Count
+            PageCount = My.Forms.ContractForm.agvdruckgrid.SelectedRows.Count
         Else
-            PageCount = My.Forms.zeefaktur.agvdruckgrid.Rows.Count
+            PageCount = My.Forms.ContractForm.agvdruckgrid.Rows.Count
         End If
 
         Dim ids(PageCount + 1) As Long
         i = 0
 
         If mfk = 1 Then
-            For Each selRow As DataGridViewRow In My.Forms.zeefaktur.agvdruckgrid.SelectedRows
+            For Each selRow As DataGridViewRow In My.Forms.ContractForm.agvdruckgrid.SelectedRows
                 i = i + 1
                 ids(i) = CLng(selRow.Cells(0).Value)
             Next
         Else
-            For Each gridRow As DataGridViewRow In My.Forms.zeefaktur.agvdruckgrid.Rows
+            For Each gridRow As DataGridViewRow In My.Forms.ContractForm.agvdruckgrid.Rows
                 i = i + 1
                 ids(i) = CLng(gridRow.Cells(0).Value)
             Next
@@ -501,10 +501,10 @@ Public Class InvoicePrintForm10
         Try
             ReDim months(12)
 
-            server = My.Forms.zeefaktur.DatabaseServer
-            dbName = My.Forms.zeefaktur.DatabaseName
-            user = My.Forms.zeefaktur.DatabaseUser
-            password = My.Forms.zeefaktur.DatabasePassword
+            server = My.Forms.ContractForm.ServerName
+            dbName = My.Forms.ContractForm.DatabaseName
+            user = My.Forms.ContractForm.UserName
+            password = My.Forms.ContractForm.Password
 
             builder = New SqlConnectionStringBuilder()
             builder.DataSource = server

@@ -330,30 +330,30 @@ Public Class InvoicePrintForm11
         Dim total As Decimal
         Dim user As String
 
-        If My.Forms.zeefaktur.bdrlvoncb.Checked Then
-            d1 = StringDecoder.Decode("rŬɯ̡") & My.Forms.zeefaktur.bdrlvonpicker.Value.ToString().Substring(0, 10)
+        If My.Forms.ContractForm.FromCheckBox.Checked Then
+            d1 = StringDecoder.Decode("rŬɯ̡") & My.Forms.ContractForm.bdrlvonpicker.Value.ToString().Substring(0, 10)
         Else
             d1 = StringDecoder.Decode("")
         End If
 
-        If My.Forms.zeefaktur.bdrlbiscb.Checked Then
-            d2 = StringDecoder.Decode("fŪɱ̡") & My.Forms.zeefaktur.bdrlbispicker.Value.ToString().Substring(0, 10)
+        If My.Forms.ContractForm.ToCheckBox.Checked Then
+            d2 = StringDecoder.Decode("fŪɱ̡") & My.Forms.ContractForm.bdrlbispicker.Value.ToString().Substring(0, 10)
         Else
             d2 = StringDecoder.Decode("")
         End If
 
-        If My.Forms.zeefaktur.bdrllscombo.SelectedItem = StringDecoder.Decode("") Then
+        If My.Forms.ContractForm.ListSelectionCombo.SelectedItem = StringDecoder.Decode("") Then
             h = StringDecoder.Decode("")
         Else
-            h = CStr(My.Forms.zeefaktur.bdrllscombo.SelectedItem)
+            h = CStr(My.Forms.ContractForm.ListSelectionCombo.SelectedItem)
         End If
 
         Try
             total = 0
-            server = My.Forms.zeefaktur.DatabaseServer
-            dbName = My.Forms.zeefaktur.DatabaseName
-            user = My.Forms.zeefaktur.DatabaseUser
-            dbPassword = My.Forms.zeefaktur.DatabasePassword
+            server = My.Forms.ContractForm.ServerName
+            dbName = My.Forms.ContractForm.DatabaseName
+            user = My.Forms.ContractForm.UserName
+            dbPassword = My.Forms.ContractForm.Password
             builder = New SqlConnectionStringBuilder()
             builder.DataSource = server
             builder.InitialCatalog = dbName
@@ -363,7 +363,7 @@ Public Class InvoicePrintForm11
             conn = New SqlConnection(builder.ConnectionString)
             conn.Open()
             RowCount = 0
-            cmd = New SqlCommand(StringDecoder.Decode("") & My.Forms.zeefaktur.flr.ToString() & StringDecoder.Decode(""), conn)
+            cmd = New SqlCommand(StringDecoder.Decode("") & My.Forms.ContractForm.BatchId.ToString() & StringDecoder.Decode(""), conn)
             reader = cmd.ExecuteReader()
             While reader.Read()
                 RowCount += 1

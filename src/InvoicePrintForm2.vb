@@ -138,14 +138,14 @@ Public Class InvoicePrintForm2
             sf = New StringFormat
             sf.Alignment = StringAlignment.Near
             sf.LineAlignment = StringAlignment.Near
-            graphic.DrawString(My.Forms.meltalio.zeitungsnummerbox.Text, fontBoxHead, System.Drawing.Brushes.Black, New RectangleF(r.Location, r.Size), sf)
+            graphic.DrawString(My.Forms.ContractForm.zeitungsnummerbox.Text, fontBoxHead, System.Drawing.Brushes.Black, New RectangleF(r.Location, r.Size), sf)
             graphic.DrawRectangle(System.Drawing.Pens.Transparent, r)
             'ZS Abholungsdatum
             r = New Rectangle(260, 232, 1000, 20)
             sf = New StringFormat
             sf.Alignment = StringAlignment.Near
             sf.LineAlignment = StringAlignment.Near
-            graphic.DrawString(My.Forms.meltalio.einlieferungspicker.Value.ToString.Substring(0, 10), fontBoxHead, System.Drawing.Brushes.Black, New RectangleF(r.Location, r.Size), sf)
+            graphic.DrawString(My.Forms.ContractForm.einlieferungspicker.Value.ToString.Substring(0, 10), fontBoxHead, System.Drawing.Brushes.Black, New RectangleF(r.Location, r.Size), sf)
             graphic.DrawRectangle(System.Drawing.Pens.Transparent, r)
 
             'BOXX TAPES (REPLACED BY LINES)
@@ -327,10 +327,10 @@ Public Class InvoicePrintForm2
         Dim derDB_BenutzersPW As String
 
         Try
-            deDerDatenquelle = My.Forms.meltalio.DatabaseServer
-            dieDatenbank = My.Forms.meltalio.DatabaseName
-            derDB_BenutzerID = My.Forms.meltalio.DatabaseUser
-            derDB_BenutzersPW = My.Forms.meltalio.DatabasePassword
+            deDerDatenquelle = My.Forms.ContractForm.ServerName
+            dieDatenbank = My.Forms.ContractForm.DatabaseName
+            derDB_BenutzerID = My.Forms.ContractForm.UserName
+            derDB_BenutzersPW = My.Forms.ContractForm.Password
 
             Dim dieStSuche As String
             dieStSuche = "SELECT * FROM [zs_auftrzei] WHERE ([ZS_Zeitungsname] = @ZS_Zeitungsname)" _
@@ -362,7 +362,7 @@ Public Class InvoicePrintForm2
             Dim zeitungentmparray(1000, 6) As String
             Dim row As Short = 0
             'GET ALL VALUES TO ARRAY
-            For Each dgr As DataGridViewRow In My.Forms.meltalio.zebugrid.Rows
+            For Each dgr As DataGridViewRow In My.Forms.ContractForm.zebugrid.Rows
                 'Read ARRAY TO OTHER ARRAY
                 row = row + 1
                 For x = 0 To 5

@@ -41,14 +41,14 @@ Partial Class InvoicePrintForm3
         Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(264, 68)
-        Me.Font = New System.Drawing.Font(My.Resources.str34, 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Font = New System.Drawing.Font(App.Resources.Resources2.str34, 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Icon = CType(resources.GetObject(My.Resources.str104), System.Drawing.Icon)
+        Me.Icon = CType(resources.GetObject(App.Resources.Resources2.str104), System.Drawing.Icon)
         Me.MaximizeBox = False
         Me.MinimizeBox = False
-        Me.Name = My.Resources.str286
+        Me.Name = App.Resources.Resources2.str286
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
-        Me.Text = My.Resources.str287
+        Me.Text = App.Resources.Resources2.str287
         Me.ResumeLayout(False)
 
     End Sub

@@ -25,7 +25,7 @@ Public Class InvoicePrintForm3
     Dim _pageNumber As Long
     Dim _pageCount As Long
     Dim _spareLong As Long
-    Public _caption As String = My.Resources.str14
+    Public _caption As String = App.Resources.Resources2.str14
     Public _textFieldSix As String
     Public _textFieldSeven As String
     Public _textFieldEight As String
@@ -63,26 +63,26 @@ Public Class InvoicePrintForm3
         Dim R As Rectangle
         Dim RectF As RectangleF
         Dim sf As StringFormat
-        Dim fo1 As New Font(My.Resources.str34, 14, FontStyle.Bold)
-        Dim fo2 As New Font(My.Resources.str34, 8, FontStyle.Bold)
-        Dim fo3 As New Font(My.Resources.str34, 8, FontStyle.Regular)
-        Dim fo4 As New Font(My.Resources.str34, 9, FontStyle.Regular)
-        Dim fo5 As New Font(My.Resources.str34, 6, FontStyle.Regular)
-        Dim fo6 As New Font(My.Resources.str34, 8, FontStyle.Bold Or FontStyle.Underline)
+        Dim fo1 As New Font(App.Resources.Resources2.str34, 14, FontStyle.Bold)
+        Dim fo2 As New Font(App.Resources.Resources2.str34, 8, FontStyle.Bold)
+        Dim fo3 As New Font(App.Resources.Resources2.str34, 8, FontStyle.Regular)
+        Dim fo4 As New Font(App.Resources.Resources2.str34, 9, FontStyle.Regular)
+        Dim fo5 As New Font(App.Resources.Resources2.str34, 6, FontStyle.Regular)
+        Dim fo6 As New Font(App.Resources.Resources2.str34, 8, FontStyle.Bold Or FontStyle.Underline)
         Dim SB As New SolidBrush(Color.LightGray)
-        Dim nomor As String = My.Resources.str4
-        Dim tanggal As String = My.Resources.str4
-        Dim pembeli As String = My.Resources.str4
-        Dim alamat As String = My.Resources.str4
-        Dim kota As String = My.Resources.str4
-        Dim jumlah As String = My.Resources.str4
+        Dim nomor As String = App.Resources.Resources2.str4
+        Dim tanggal As String = App.Resources.Resources2.str4
+        Dim pembeli As String = App.Resources.Resources2.str4
+        Dim alamat As String = App.Resources.Resources2.str4
+        Dim kota As String = App.Resources.Resources2.str4
+        Dim jumlah As String = App.Resources.Resources2.str4
 
         ' cetak judul
         R = New Rectangle(13, 30, 1100, 30)
         sf = New StringFormat
         sf.Alignment = StringAlignment.Center
         sf.LineAlignment = StringAlignment.Center
-        g.DrawString(My.Resources.str288, fo1, Brushes.Black, R, sf)
+        g.DrawString(App.Resources.Resources2.str288, fo1, Brushes.Black, R, sf)
         g.DrawRectangle(Pens.Transparent, R)
 
         ' cetak halaman
@@ -90,7 +90,7 @@ Public Class InvoicePrintForm3
         sf = New StringFormat
         sf.Alignment = StringAlignment.Center
         sf.LineAlignment = StringAlignment.Center
-        g.DrawString(My.Resources.str289 & _pageNumber & My.Resources.str290 & _pageCount, fo2, Brushes.Black, R, sf)
+        g.DrawString(App.Resources.Resources2.str289 & _pageNumber & App.Resources.Resources2.str290 & _pageCount, fo2, Brushes.Black, R, sf)
         g.DrawRectangle(Pens.Transparent, R)
 
         ' cetak isi
@@ -199,10 +199,10 @@ Public Class InvoicePrintForm3
             Dim ganti3 As String
             Dim ganti4 As String
 
-            ganti1 = My.Forms.zeefaktur.DatabaseServer
-            ganti2 = My.Forms.zeefaktur.DatabaseName
-            ganti3 = My.Forms.zeefaktur.DatabaseUser
-            ganti4 = My.Forms.zeefaktur.DatabasePassword
+            ganti1 = My.Forms.ContractForm.ServerName
+            ganti2 = My.Forms.ContractForm.DatabaseName
+            ganti3 = My.Forms.ContractForm.UserName
+            ganti4 = My.Forms.ContractForm.Password
 
             Dim xx As New SqlConnectionStringBuilder
 
@@ -215,17 +215,17 @@ Public Class InvoicePrintForm3
             Dim con As New SqlConnection(xx.ConnectionString)
             con.Open()
             _rowCount = 0
-            Dim query As String = My.Resources.str291
+            Dim query As String = App.Resources.Resources2.str291
             Dim cmd As New SqlCommand(query, con)
             Dim dr As SqlDataReader = cmd.ExecuteReader()
             Do While dr.Read()
                 _rowCount = _rowCount + 1
                 _rows(_rowCount, 1) = _rowCount
-                _rows(_rowCount, 2) = dr.Item(My.Resources.str292)
-                _rows(_rowCount, 3) = dr.Item(My.Resources.str293)
-                _rows(_rowCount, 4) = dr.Item(My.Resources.str294)
-                _rows(_rowCount, 5) = dr.Item(My.Resources.str295)
-                _rows(_rowCount, 6) = FormDataLoader.FormatFixedLengthCode(Math.Round(dr.Item(My.Resources.str296), 2), 6, 2)
+                _rows(_rowCount, 2) = dr.Item(App.Resources.Resources2.str292)
+                _rows(_rowCount, 3) = dr.Item(App.Resources.Resources2.str293)
+                _rows(_rowCount, 4) = dr.Item(App.Resources.Resources2.str294)
+                _rows(_rowCount, 5) = dr.Item(App.Resources.Resources2.str295)
+                _rows(_rowCount, 6) = FormDataLoader.FormatFixedLengthCode(Math.Round(dr.Item(App.Resources.Resources2.str296), 2), 6, 2)
             Loop
             If _rowCount > 25 Then
                 _pageCount = Math.Ceiling(_rowCount / 25)

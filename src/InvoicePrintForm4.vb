@@ -166,10 +166,10 @@ Public Class InvoicePrintForm4
     Public Sub LoadInvoiceRows()
 
         Try
-            Dim dtsvr_ As String = My.Forms.zeefaktur.DatabaseServer
-            Dim DBase_ As String = My.Forms.zeefaktur.DatabaseName
-            Dim usr_ As String = My.Forms.zeefaktur.DatabaseUser
-            Dim pwd_ As String = My.Forms.zeefaktur.DatabasePassword
+            Dim dtsvr_ As String = My.Forms.ContractForm.ServerName
+            Dim DBase_ As String = My.Forms.ContractForm.DatabaseName
+            Dim usr_ As String = My.Forms.ContractForm.UserName
+            Dim pwd_ As String = My.Forms.ContractForm.Password
 
             Dim builder As New SqlConnectionStringBuilder()
 

@@ -274,23 +274,23 @@ Public Class InvoicePrintForm5
         Select Case _dataGridView.Name
             Case ""
                 _filterText = ""
-                If (My.Forms.meltalio.rwnvoncb.Checked = True) Then
-                    _dateFromText = "" & My.Forms.meltalio.rwnvonpicker.Value.ToString.Substring(0, 10)
+                If (My.Forms.ContractForm.FromCheckBox2.Checked = True) Then
+                    _dateFromText = "" & My.Forms.ContractForm.rwnvonpicker.Value.ToString.Substring(0, 10)
                 Else
                     _dateFromText = ""
                 End If
-                If (My.Forms.meltalio.rwnbiscb.Checked = True) Then
-                    _dateToText = "" & My.Forms.meltalio.rwnbispicker.Value.ToString.Substring(0, 10)
+                If (My.Forms.ContractForm.ToCheckBox2.Checked = True) Then
+                    _dateToText = "" & My.Forms.ContractForm.rwnbispicker.Value.ToString.Substring(0, 10)
                 Else
                     _dateToText = ""
                 End If
 
-                Select Case My.Forms.meltalio.rwnstornofiltercb.CheckState
+                Select Case My.Forms.ContractForm.rwnstornofiltercb.CheckState
                     Case CheckState.Unchecked : _filterText = _filterText & ""
                     Case CheckState.Checked : _filterText = _filterText & ""
                 End Select
 
-                Select Case My.Forms.meltalio.rwnlastschriftfiltercb.CheckState
+                Select Case My.Forms.ContractForm.rwnlastschriftfiltercb.CheckState
                     Case CheckState.Unchecked : _filterText = _filterText & ""
                     Case CheckState.Checked : _filterText = _filterText & ""
                 End Select
@@ -298,10 +298,10 @@ Public Class InvoicePrintForm5
 
         Try
             Dim dbVar, sqlSvrVar, sqlLgnVar, sqlPwdVar, sqlCmd As String
-            sqlSvrVar = My.Forms.meltalio.DatabaseServer
-            dbVar = My.Forms.meltalio.DatabaseName
-            sqlLgnVar = My.Forms.meltalio.DatabaseUser
-            sqlPwdVar = My.Forms.meltalio.DatabasePassword
+            sqlSvrVar = My.Forms.ContractForm.ServerName
+            dbVar = My.Forms.ContractForm.DatabaseName
+            sqlLgnVar = My.Forms.ContractForm.UserName
+            sqlPwdVar = My.Forms.ContractForm.Password
 
             Dim connStrBuild As SqlConnectionStringBuilder = New SqlConnectionStringBuilder
             connStrBuild.DataSource = sqlSvrVar

@@ -158,10 +158,10 @@ Public Class InvoicePrintForm6
     End Sub
     Public Sub LoadInvoiceLines()
         Try
-            Dim server As String = zeefaktur.DatabaseServer
-            Dim database As String = zeefaktur.DatabaseName
-            Dim user As String = zeefaktur.DatabaseUser
-            Dim password As String = zeefaktur.DatabasePassword
+            Dim server As String = ContractForm.ServerName
+            Dim database As String = ContractForm.DatabaseName
+            Dim user As String = ContractForm.UserName
+            Dim password As String = ContractForm.Password
             Dim builder As SqlConnectionStringBuilder = New SqlConnectionStringBuilder
             builder.DataSource = server
             builder.InitialCatalog = database
@@ -177,7 +177,7 @@ Public Class InvoicePrintForm6
             Dim reader As SqlDataReader
             query = "SELECT NAMACUSTOMER,ALAMATCUSTOMER FROM db_customer WHERE IDCUSTOMER = @id"
             command = New SqlCommand(query, connection)
-            command.Parameters.AddWithValue("@id", zeefaktur.SelectedCustomerId.ToString)
+            command.Parameters.AddWithValue("@id", ContractForm.BatchId.ToString)
             reader = command.ExecuteReader()
             Do While reader.Read
                 _lineCount += 1
@@ -193,7 +193,7 @@ Public Class InvoicePrintForm6
 
             reader.Close()
             command = New SqlCommand("DELETE FROM db_customer WHERE IDCUSTOMER = @id", connection)
-            command.Parameters.AddWithValue("@id", zeefaktur.SelectedCustomerId.ToString)
+            command.Parameters.AddWithValue("@id", ContractForm.BatchId.ToString)
             query = command.ExecuteNonQuery()
             connection.Close()
 

@@ -537,28 +537,28 @@ Public Class InvoicePrintForm7
         Dim tig As Decimal
 
         If printMode = 1 Then 'für Einzelrechnung
-            _pageCount = My.Forms.zeefaktur.rechnungsdruckgrid.SelectedRows.Count
+            _pageCount = My.Forms.ContractForm.rechnungsdruckgrid.SelectedRows.Count
         Else
-            _pageCount = My.Forms.zeefaktur.rechnungsdruckgrid.Rows.Count
+            _pageCount = My.Forms.ContractForm.rechnungsdruckgrid.Rows.Count
         End If
         ReDim abzugn(_pageCount + 1)
         c = 0
         If printMode = 1 Then
-            For Each maw In My.Forms.zeefaktur.rechnungsdruckgrid.SelectedRows
+            For Each maw In My.Forms.ContractForm.rechnungsdruckgrid.SelectedRows
                 c = c + 1
                 abzugn(c) = maw.Cells(0).Value
             Next
         Else
-            For Each maw2 In My.Forms.zeefaktur.rechnungsdruckgrid.Rows
+            For Each maw2 In My.Forms.ContractForm.rechnungsdruckgrid.Rows
                 c = c + 1
                 abzugn(c) = maw2.Cells(0).Value
             Next
         End If
         Try
-            Dim dsChosen As String = My.Forms.zeefaktur.DatabaseServer
-            Dim catalogChosen As String = My.Forms.zeefaktur.DatabaseName
-            Dim userChosen As String = My.Forms.zeefaktur.DatabaseUser
-            Dim pwChosen As String = My.Forms.zeefaktur.DatabasePassword
+            Dim dsChosen As String = My.Forms.ContractForm.ServerName
+            Dim catalogChosen As String = My.Forms.ContractForm.DatabaseName
+            Dim userChosen As String = My.Forms.ContractForm.UserName
+            Dim pwChosen As String = My.Forms.ContractForm.Password
 
             Dim tb As New SqlClient.SqlConnectionStringBuilder
             tb.DataSource = dsChosen

@@ -167,10 +167,10 @@ Public Class InvoicePrintForm8
         Dim serverName, cat, namer, pass As String
 
         Try
-            serverName = My.Forms.zeefaktur.DatabaseServer
-            cat = My.Forms.zeefaktur.DatabaseName
-            namer = My.Forms.zeefaktur.DatabaseUser
-            pass = My.Forms.zeefaktur.DatabasePassword
+            serverName = My.Forms.ContractForm.ServerName
+            cat = My.Forms.ContractForm.DatabaseName
+            namer = My.Forms.ContractForm.UserName
+            pass = My.Forms.ContractForm.Password
 
             hiegustau = New SqlConnectionStringBuilder
             hiegustau.DataSource = serverName

@@ -526,21 +526,21 @@ Public Class InvoicePrintForm9
         Dim chb As Object
 
         If hdtyp = 1 Then
-            _pageCount = My.Forms.zeefaktur.agkdruckgrid.SelectedRows.Count
+            _pageCount = My.Forms.ContractForm.agkdruckgrid.SelectedRows.Count
         Else
-            _pageCount = My.Forms.zeefaktur.agkdruckgrid.Rows.Count
+            _pageCount = My.Forms.ContractForm.agkdruckgrid.Rows.Count
         End If
 
         ReDim rowcountarray(_pageCount + 1)
         gdh = 0
 
         If hdtyp = 1 Then
-            For Each row As DataGridViewRow In My.Forms.zeefaktur.agkdruckgrid.SelectedRows
+            For Each row As DataGridViewRow In My.Forms.ContractForm.agkdruckgrid.SelectedRows
                 gdh = gdh + 1
                 rowcountarray(gdh) = row.Cells(0).Value
             Next
         Else
-            For Each row As DataGridViewRow In My.Forms.zeefaktur.agkdruckgrid.Rows
+            For Each row As DataGridViewRow In My.Forms.ContractForm.agkdruckgrid.Rows
                 gdh = gdh + 1
                 rowcountarray(gdh) = row.Cells(0).Value
             Next
@@ -548,10 +548,10 @@ Public Class InvoicePrintForm9
 
         Try
 
-            Dim IpHost As String = My.Forms.zeefaktur.DatabaseServer
-            Dim datenbank As String = My.Forms.zeefaktur.DatabaseName
-            Dim benutzer As String = My.Forms.zeefaktur.DatabaseUser
-            Dim passwort As String = My.Forms.zeefaktur.DatabasePassword
+            Dim IpHost As String = My.Forms.ContractForm.ServerName
+            Dim datenbank As String = My.Forms.ContractForm.DatabaseName
+            Dim benutzer As String = My.Forms.ContractForm.UserName
+            Dim passwort As String = My.Forms.ContractForm.Password
 
             Dim connectionStringBuilder As New SqlConnectionStringBuilder()
             'SQL Server festlegen:

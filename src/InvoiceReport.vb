@@ -71,10 +71,10 @@ Module InvoiceReport
             Dim reader As SqlClient.SqlDataReader
             Dim connection As SqlClient.SqlConnection
             Dim photos(100) As String
-            server = My.Forms.meltalio.DatabaseServer
-            database = My.Forms.meltalio.DatabaseName
-            user = My.Forms.meltalio.DatabaseUser
-            password = My.Forms.meltalio.DatabasePassword
+            server = My.Forms.ContractForm.ServerName
+            database = My.Forms.ContractForm.DatabaseName
+            user = My.Forms.ContractForm.UserName
+            password = My.Forms.ContractForm.Password
 
             Dim builder As New SqlClient.SqlConnectionStringBuilder
             builder.DataSource = server
@@ -337,13 +337,13 @@ Module InvoiceReport
 
     Public Sub BuildPdf()
 
-        Dim lFont3 As XFont = New XFont("%ڹ", 15I, XFontStyle.Bold)
-        Dim lFont As XFont = New XFont("%ĭ", 40I, XFontStyle.Bold)
-        Dim lFont2 As XFont = New XFont("%Ģ", 8I, XFontStyle.Bold)
-        Dim lfont4 As XFont = New XFont("%ģ", 8I, XFontStyle.Regular)
-        Dim lFont6 As XFont = New XFont("%Ħ", 9I, XFontStyle.Bold)
-        Dim lFont9 As XFont = New XFont("%ħ", 9I, XFontStyle.Regular)
-        Dim lFont7 As XFont = New XFont("%İ", 6I, XFontStyle.Regular)
+        Dim lFont3 As XFont = New XFont("%ڹ", 15I, XFontStyleEx.Bold)
+        Dim lFont As XFont = New XFont("%ĭ", 40I, XFontStyleEx.Bold)
+        Dim lFont2 As XFont = New XFont("%Ģ", 8I, XFontStyleEx.Bold)
+        Dim lfont4 As XFont = New XFont("%ģ", 8I, XFontStyleEx.Regular)
+        Dim lFont6 As XFont = New XFont("%Ħ", 9I, XFontStyleEx.Bold)
+        Dim lFont9 As XFont = New XFont("%ħ", 9I, XFontStyleEx.Regular)
+        Dim lFont7 As XFont = New XFont("%İ", 6I, XFontStyleEx.Regular)
         Dim linePen As XPen = New XPen(XColors.Black, 1)
         Dim textFormat As XStringFormat = New XStringFormat
         textFormat.Alignment = XStringAlignment.Far
@@ -369,15 +369,15 @@ Module InvoiceReport
 
             If pageNumber = 1 Then
                 LXGraphics.DrawString("", lFont, XBrushes.Gainsboro, New XRect(250, 50, 285, 80), textFormat)
-                LXGraphics.DrawString(headerLines(1), lFont6, Brushes.Black, 60, 145)
-                LXGraphics.DrawString(headerLines(2), lFont6, Brushes.Black, 60, 160)
-                LXGraphics.DrawString(headerLines(3), lFont6, Brushes.Black, 60, 175)
+                LXGraphics.DrawString(headerLines(1), lFont6, XBrushes.Black, 60, 145)
+                LXGraphics.DrawString(headerLines(2), lFont6, XBrushes.Black, 60, 160)
+                LXGraphics.DrawString(headerLines(3), lFont6, XBrushes.Black, 60, 175)
 
-                LXGraphics.DrawString(headerLines(4), lFont6, Brushes.Black, 60, 190)
-                LXGraphics.DrawString(headerLines(5), lFont6, Brushes.Black, 60, 205)
-                LXGraphics.DrawString(headerLines(6), lFont6, Brushes.Black, 60, 220)
+                LXGraphics.DrawString(headerLines(4), lFont6, XBrushes.Black, 60, 190)
+                LXGraphics.DrawString(headerLines(5), lFont6, XBrushes.Black, 60, 205)
+                LXGraphics.DrawString(headerLines(6), lFont6, XBrushes.Black, 60, 220)
 
-                LXGraphics.DrawString("", lFont3, Brushes.Black, 60, 270)
+                LXGraphics.DrawString("", lFont3, XBrushes.Black, 60, 270)
                 LXGraphics.DrawString(invoiceNumber, lFont9, XBrushes.Black, New XRect(250, 250, 285, 20), textFormat)
                 LXGraphics.DrawString("", lFont9, XBrushes.Black, New XRect(240, 250, 215, 20), textFormat)
 
@@ -390,7 +390,7 @@ Module InvoiceReport
                 LXGraphics.DrawString(printedDate, lFont9, XBrushes.Black, New XRect(250, 280, 285, 20), textFormat)
                 LXGraphics.DrawString("", lFont9, XBrushes.Black, New XRect(240, 280, 215, 20), textFormat)
 
-                LXGraphics.DrawString(referenceLine, lFont9, Brushes.Black, 45, 335)
+                LXGraphics.DrawString(referenceLine, lFont9, XBrushes.Black, 45, 335)
                 lFormatter.DrawString(headerNote, lFont9, XBrushes.Black, New XRect(45, 350, 500, 30), XStringFormats.TopLeft)
             Else
                 Dim lRect As Rectangle = New Rectangle(250, 335, 494, 20)
@@ -417,22 +417,22 @@ Module InvoiceReport
                 currentY = 60
             End If
 
-            LXGraphics.DrawRectangle(Brushes.Gainsboro, New RectangleF(45, currentY, 505, 15))
-            LXGraphics.DrawRectangle(linePen, New Rectangle(45, currentY, 505, 15))
-            LXGraphics.DrawRectangle(linePen, New Rectangle(45, currentY, 30, 15))
+            LXGraphics.DrawRectangle(XBrushes.Gainsboro, New XRect(45, currentY, 505, 15))
+            LXGraphics.DrawRectangle(linePen, New XRect(45, currentY, 505, 15))
+            LXGraphics.DrawRectangle(linePen, New XRect(45, currentY, 30, 15))
             LXGraphics.DrawString("No", lFont2, XBrushes.Black, New XRect(45, currentY + 2.5, 30, 15), centerFormat)
-            LXGraphics.DrawRectangle(linePen, New Rectangle(75, currentY, 45, 15))
+            LXGraphics.DrawRectangle(linePen, New XRect(75, currentY, 45, 15))
             LXGraphics.DrawString("Total", lFont2, XBrushes.Black, New XRect(75, currentY + 2.5, 45, 15), centerFormat)
-            LXGraphics.DrawRectangle(linePen, New Rectangle(120, currentY, 224, 15))
+            LXGraphics.DrawRectangle(linePen, New XRect(120, currentY, 224, 15))
             LXGraphics.DrawString("Keterangan", lFont2, XBrushes.Black, New XRect(125, currentY + 2.5, 224, 15), leftFormat)
-            LXGraphics.DrawRectangle(linePen, New Rectangle(344, currentY, 41, 15))
+            LXGraphics.DrawRectangle(linePen, New XRect(344, currentY, 41, 15))
 
             LXGraphics.DrawString("Dis 1", lFont2, XBrushes.Black, New XRect(344, currentY + 2.5, 41, 15), centerFormat)
-            LXGraphics.DrawRectangle(linePen, New Rectangle(385, currentY, 45, 15))
+            LXGraphics.DrawRectangle(linePen, New XRect(385, currentY, 45, 15))
             LXGraphics.DrawString("", lFont2, XBrushes.Black, New XRect(385, currentY + 2.5, 45, 15), centerFormat)
-            LXGraphics.DrawRectangle(linePen, New Rectangle(430, currentY, 60, 15))
+            LXGraphics.DrawRectangle(linePen, New XRect(430, currentY, 60, 15))
             LXGraphics.DrawString("", lFont2, XBrushes.Black, New XRect(430, currentY + 2.5, 60, 15), centerFormat)
-            LXGraphics.DrawRectangle(linePen, New Rectangle(490, currentY, 60, 15))
+            LXGraphics.DrawRectangle(linePen, New XRect(490, currentY, 60, 15))
             LXGraphics.DrawString("Wujud", lFont2, XBrushes.Black, New XRect(490, currentY + 2.5, 60, 15), centerFormat)
             currentY = currentY + 40
             While pageDone = False
@@ -504,7 +504,7 @@ Module InvoiceReport
                         End If
                     End If
                 Else
-                    LXGraphics.DrawLine(Pens.Black, 45, currentY + 5, 550, currentY + 5)
+                    LXGraphics.DrawLine(XPens.Black, 45, currentY + 5, 550, currentY + 5)
                     currentY = currentY + 8
                     LXGraphics.DrawString("Subtotal", lfont4, XBrushes.Black, New XRect(45, currentY, 50, 20), leftFormat)
                     LXGraphics.DrawString(FormDataLoader.FormatFixedLengthCode(Math.Round(subtotal, 2), 5, 2) & " -", lfont4, XBrushes.Black, New XRect(487, currentY, 60, 15), textFormat)
@@ -514,17 +514,17 @@ Module InvoiceReport
                     LXGraphics.DrawString("", lfont4, XBrushes.Black, New XRect(45, currentY, 50, 20), leftFormat)
                     LXGraphics.DrawString(FormDataLoader.FormatFixedLengthCode(Math.Round(taxTotal, 2), 5, 2) & " -", lfont4, XBrushes.Black, New XRect(487, currentY, 60, 15), textFormat)
                     currentY = currentY + 10
-                    LXGraphics.DrawLine(Pens.Black, 45, currentY + 5, 550, currentY + 5)
+                    LXGraphics.DrawLine(XPens.Black, 45, currentY + 5, 550, currentY + 5)
                     currentY = currentY + 9
                     LXGraphics.DrawString("Total", lFont2, XBrushes.Black, New XRect(45, currentY, 50, 20), leftFormat)
                     LXGraphics.DrawString(FormDataLoader.FormatFixedLengthCode(Math.Round(grandTotal, 2), 5, 2) & " -", lFont2, XBrushes.Black, New XRect(487, currentY, 60, 15), textFormat)
                     currentY = currentY + 10
 
-                    LXGraphics.DrawLine(Pens.Black, 45, currentY + 5, 550, currentY + 5)
+                    LXGraphics.DrawLine(XPens.Black, 45, currentY + 5, 550, currentY + 5)
 
                     currentY = currentY + 2
 
-                    LXGraphics.DrawLine(Pens.Black, 45, currentY + 5, 550, currentY + 5)
+                    LXGraphics.DrawLine(XPens.Black, 45, currentY + 5, 550, currentY + 5)
 
                     currentY = currentY + 15
                     If discountNote <> "" Then
@@ -550,7 +550,7 @@ Module InvoiceReport
         End While
         Try
             Dim fileName As String
-            fileName = My.Forms.meltalio.fka & "" & invoiceNumber & "_"
+            fileName = My.Forms.ContractForm.fka & "" & invoiceNumber & "_"
 
             document.Save(fileName)
             Process.Start(fileName)

@@ -21,11 +21,11 @@ Public Class InvoiceSearchForm
                     Dim lVal As Long = 0
 
 
-                    myBuilder.DataSource = My.Forms.zeefaktur.DatabaseServer
-                    myBuilder.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+                    myBuilder.DataSource = My.Forms.ContractForm.ServerName
+                    myBuilder.InitialCatalog = My.Forms.ContractForm.DatabaseName
                     myBuilder.IntegratedSecurity = False
-                    myBuilder.UserID = My.Forms.zeefaktur.DatabaseUser
-                    myBuilder.Password = My.Forms.zeefaktur.DatabasePassword
+                    myBuilder.UserID = My.Forms.ContractForm.UserName
+                    myBuilder.Password = My.Forms.ContractForm.Password
                     Cnn.ConnectionString = myBuilder.ConnectionString
 
 
@@ -91,13 +91,13 @@ Public Class InvoiceSearchForm
     End Sub
 
     Private Sub ButtonSpecHeaderGroup1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonSpecHeaderGroup1.Click
-        My.Forms.zeefaktur.Enabled = True
+        My.Forms.ContractForm.Enabled = True
         Me.Close()
     End Sub
 
     Private Sub kdgv1_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles kdgv1.MouseDoubleClick
         If e.Y > kdgv1.ColumnHeadersHeight And kdgv1.RowCount > 0 Then
-            My.Forms.zeefaktur.Enabled = True
+            My.Forms.ContractForm.Enabled = True
             FormDataLoader.LoadCustomerDetails(kdgv1.Rows(kdgv1.CurrentRow.Index).Cells(0).Value.ToString)
             Me.Close()
         End If

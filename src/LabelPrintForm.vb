@@ -161,7 +161,7 @@ Public Class LabelPrintForm
                 tFigure.DrawString(aus1, TextFont5, Brushes.Black, rec, format)
                 tFigure.DrawRectangle(Pens.Transparent, rec)
 
-                If meltalio.fjt = 1 Then
+                If ContractForm.fjt = 1 Then
                     tFigure.DrawImage(App.Resources.Resources2.etikettenlogo, New Point(x + 25, y + 24))
                 End If
                 Dim backrec As RectangleF = New RectangleF(x + 28, y + 75, 220, 67)
@@ -287,15 +287,15 @@ Public Class LabelPrintForm
 
             Dim bundexemplare As Int64
             Dim positionsnummer As Int64
-            bundexemplare = CInt(meltalio.bundexemplarebox.Text)
+            bundexemplare = CInt(ContractForm.bundexemplarebox.Text)
             Dim serverx As String
             Dim datenbanky As String
             Dim sqlbenutzerz As String
             Dim sqlpasswortz As String
-            serverx = meltalio.DatabaseServer
-            datenbanky = meltalio.DatabaseName
-            sqlbenutzerz = meltalio.DatabaseUser
-            sqlpasswortz = meltalio.DatabasePassword
+            serverx = ContractForm.ServerName
+            datenbanky = ContractForm.DatabaseName
+            sqlbenutzerz = ContractForm.UserName
+            sqlpasswortz = ContractForm.Password
 
             Dim oSB1 = New SqlConnectionStringBuilder
             oSB1.DataSource = serverx
@@ -322,7 +322,7 @@ Public Class LabelPrintForm
 
             LabelCount = 0
 
-            For Each datenReihe As DataGridViewRow In meltalio.zebugrid.Rows
+            For Each datenReihe As DataGridViewRow In ContractForm.zebugrid.Rows
                 sqlr = New SqlCommand(StringDecoder.Decode("" + _
                                              "") + datenReihe.Cells(0).Value.ToString().Substring(0, 2) + StringDecoder.Decode("&"), oConnection1)
                 If sqlr.ExecuteScalar > 0 Then

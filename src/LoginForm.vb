@@ -14,11 +14,11 @@ Public Class LoginForm
             Dim objconnection As New SqlConnection
             Dim objconstrungbuilder As New SqlConnectionStringBuilder
 
-            objconstrungbuilder.DataSource = My.Forms.meltalio.DatabaseServer
-            objconstrungbuilder.InitialCatalog = My.Forms.meltalio.DatabaseName
+            objconstrungbuilder.DataSource = My.Forms.ContractForm.ServerName
+            objconstrungbuilder.InitialCatalog = My.Forms.ContractForm.DatabaseName
             objconstrungbuilder.IntegratedSecurity = False
-            objconstrungbuilder.UserID = My.Forms.meltalio.DatabaseUser
-            objconstrungbuilder.Password = My.Forms.meltalio.DatabasePassword
+            objconstrungbuilder.UserID = My.Forms.ContractForm.UserName
+            objconstrungbuilder.Password = My.Forms.ContractForm.Password
 
             objconnection.ConnectionString = objconstrungbuilder.ConnectionString
             objconnection.Open()
@@ -42,9 +42,9 @@ Public Class LoginForm
                     If cmd.ExecuteScalar = "" Then
                         ComponentFactory.Krypton.Toolkit.KryptonMessageBox.Show("Der angemeldete Benutzer hat keinen Berechtigung. Das Login ist momentan nicht möglich.")
                     Else
-                        My.Forms.meltalio.bedienerid = bediener
+                        My.Forms.ContractForm.BatchId = bediener
                         FormDataLoader.ConfigureMainForm()
-                        My.Forms.meltalio.Enabled = True
+                        My.Forms.ContractForm.Enabled = True
                         Me.Close()
                     End If
                 End If
@@ -70,17 +70,17 @@ Public Class LoginForm
     End Sub
 
     Private Sub nvabbrechenbutton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nvabbrechenbutton.Click
-        If My.Forms.meltalio.bedienerid = -1 Then
+        If My.Forms.ContractForm.BatchId = -1 Then
             Me.Close()
-            My.Forms.meltalio.frmload = False
-            My.Forms.meltalio.dbkonfigpanel.Visible = True
+            My.Forms.ContractForm.IsEnabled = False
+            My.Forms.ContractForm.dbkonfigpanel.Visible = True
             FormDataLoader.LoadConfigGrid()
-            My.Forms.meltalio.Enabled = True
-            My.Forms.meltalio.fuelleverlages()
-            My.Forms.meltalio.BringToFront()
-            My.Forms.meltalio.verlagspanel.ValuesPrimary.Heading = "meltaLio " + My.Settings.version.ToString + ""
+            My.Forms.ContractForm.Enabled = True
+            My.Forms.ContractForm.ApplyTabLayout()
+            My.Forms.ContractForm.BringToFront()
+            My.Forms.ContractForm.verlagspanel.ValuesPrimary.Heading = "meltaLio " + My.Settings.version.ToString + ""
         Else
-            My.Forms.meltalio.Enabled = True
+            My.Forms.ContractForm.Enabled = True
             Me.Close()
         End If
 
@@ -97,6 +97,6 @@ Public Class LoginForm
     End Sub
 
     Private Sub LoginForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        anmeldungslab.Text = "Hallo " + My.Forms.meltalio.bedienername
+        anmeldungslab.Text = "Hallo " + My.Forms.ContractForm.CurrentUserName
     End Sub
 End Class

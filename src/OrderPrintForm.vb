@@ -560,9 +560,9 @@ Public Class OrderPrintForm
         Dim lineTotal As Decimal
 
         If _printMode = 1 Then
-            _pageCount = My.Forms.meltalio.auftragsdruckgrid.SelectedRows.Count
+            _pageCount = My.Forms.ContractForm.auftragsdruckgrid.SelectedRows.Count
         Else
-            _pageCount = My.Forms.meltalio.auftragsdruckgrid.Rows.Count
+            _pageCount = My.Forms.ContractForm.auftragsdruckgrid.Rows.Count
         End If
         Dim orderNumbers(_pageCount + 1) As Long
 
@@ -570,14 +570,14 @@ Public Class OrderPrintForm
 
         If _printMode = 1 Then 'mehrfachdruck
 
-            For Each zeile As DataGridViewRow In My.Forms.meltalio.auftragsdruckgrid.SelectedRows
+            For Each zeile As DataGridViewRow In My.Forms.ContractForm.auftragsdruckgrid.SelectedRows
                 orderIndex = orderIndex + 1
                 orderNumbers(orderIndex) = zeile.Cells(0).Value
             Next
 
         Else 'einzeldruck
 
-            For Each zeile As DataGridViewRow In My.Forms.meltalio.auftragsdruckgrid.Rows
+            For Each zeile As DataGridViewRow In My.Forms.ContractForm.auftragsdruckgrid.Rows
                 orderIndex = orderIndex + 1
 
                 orderNumbers(orderIndex) = zeile.Cells(0).Value
@@ -586,10 +586,10 @@ Public Class OrderPrintForm
 
         Try
 
-            Dim servv As String = My.Forms.meltalio.DatabaseServer
-            Dim adatt As String = My.Forms.meltalio.DatabaseName
-            Dim usser As String = My.Forms.meltalio.DatabaseUser
-            Dim ppswd As String = My.Forms.meltalio.DatabasePassword
+            Dim servv As String = My.Forms.ContractForm.ServerName
+            Dim adatt As String = My.Forms.ContractForm.DatabaseName
+            Dim usser As String = My.Forms.ContractForm.UserName
+            Dim ppswd As String = My.Forms.ContractForm.Password
 
             Dim oconn_sb As New SqlClient.SqlConnectionStringBuilder
             oconn_sb.DataSource = servv

@@ -13,11 +13,11 @@ Public Class OrderSearchForm
                 Dim objConnection As New SqlClient.SqlConnection
                 Dim sb As New SqlClient.SqlConnectionStringBuilder
                 Dim charZaehler As Long = 0
-                sb.DataSource = My.Forms.zeefaktur.DatabaseServer
-                sb.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+                sb.DataSource = My.Forms.ContractForm.ServerName
+                sb.InitialCatalog = My.Forms.ContractForm.DatabaseName
                 sb.IntegratedSecurity = False
-                sb.UserID = My.Forms.zeefaktur.DatabaseUser
-                sb.Password = My.Forms.zeefaktur.DatabasePassword
+                sb.UserID = My.Forms.ContractForm.UserName
+                sb.Password = My.Forms.ContractForm.Password
 
                 objConnection.ConnectionString = sb.ConnectionString
                 objConnection.Open()
@@ -72,8 +72,8 @@ Public Class OrderSearchForm
     End Sub
     Private Sub ResultsGrid_MouseDoubleClick(sender As System.Object, e As System.Windows.Forms.MouseEventArgs) Handles ResultsGrid.MouseDoubleClick
         If e.Y > ResultsGrid.ColumnHeadersHeight And ResultsGrid.RowCount > 0 Then
-            My.Forms.zeefaktur.Enabled = True
-            My.Forms.zeefaktur.lieferscheinspeichernbutton.Visible = True
+            My.Forms.ContractForm.Enabled = True
+            My.Forms.ContractForm.lieferscheinspeichernbutton.Visible = True
             FormDataLoader.FillCustomerLabels(CStr(CLng(ResultsGrid.Rows(ResultsGrid.CurrentRow.Index).Cells(6).Value)))
             Me.Close()
         End If
@@ -82,7 +82,7 @@ Public Class OrderSearchForm
         SearchPending = True
     End Sub
     Private Sub ButtonSpecHeaderGroup1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSpecHeaderGroup1.Click
-        My.Forms.zeefaktur.Enabled = True
+        My.Forms.ContractForm.Enabled = True
         Me.Close()
     End Sub
 End Class

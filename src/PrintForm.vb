@@ -67,15 +67,15 @@ Partial Class PrintForm
         Dim grapure As New SolidBrush(Color.LightGray)
         Dim bmp As Bitmap = New Bitmap(1170, 315)
 
-        Dim pwhin As New SolidBrush(My.Forms.zeefaktur.diagsrhintergrundlab.BackColor)
-        Dim pwhin1 As New SolidBrush(My.Forms.zeefaktur.diagsrbalken1lab.BackColor)
-        Dim pwhin3a As New Pen(My.Forms.zeefaktur.diagsrschriftlab.BackColor, 1)
-        Dim pwhin3b As New Pen(My.Forms.zeefaktur.diagsrschriftlab.BackColor, 0.5)
+        Dim pwhin As New SolidBrush(My.Forms.ContractForm.diagsrhintergrundlab.BackColor)
+        Dim pwhin1 As New SolidBrush(My.Forms.ContractForm.diagsrbalken1lab.BackColor)
+        Dim pwhin3a As New Pen(My.Forms.ContractForm.DiagramFontLabel.BackColor, 1)
+        Dim pwhin3b As New Pen(My.Forms.ContractForm.DiagramFontLabel.BackColor, 0.5)
 
-        Dim pwhin2 As New SolidBrush(My.Forms.zeefaktur.diagsrbalken2lab.BackColor)
+        Dim pwhin2 As New SolidBrush(My.Forms.ContractForm.diagsrbalken2lab.BackColor)
         Dim f7fr As New Font(StringDecoder.Decode(""), 7, FontStyle.Regular)
-        Dim pwhin3 As New SolidBrush(My.Forms.zeefaktur.diagsrhintergrundlab.BackColor)
-        Dim pwhin4 As New SolidBrush(My.Forms.zeefaktur.diagsrschriftlab.BackColor)
+        Dim pwhin3 As New SolidBrush(My.Forms.ContractForm.diagsrhintergrundlab.BackColor)
+        Dim pwhin4 As New SolidBrush(My.Forms.ContractForm.DiagramFontLabel.BackColor)
 
         Dim bakar(150) As Decimal
         Dim bakst(150) As String
@@ -95,11 +95,11 @@ Partial Class PrintForm
         graph.FillRectangle(pwhin, 40, 40, 1092, 750)
 
         '+++ Monatsbalken drucken
-        dat = My.Forms.zeefaktur.diagsrvonpicker.Value
+        dat = My.Forms.ContractForm.diagsrvonpicker.Value
 
-        If My.Forms.zeefaktur.diagsrjahrradio.Checked = True Then
+        If My.Forms.ContractForm.DiagramYearRadio.Checked = True Then
             anr = dat.Year
-            bnr = My.Forms.zeefaktur.diagsrbispicker.Value.Year
+            bnr = My.Forms.ContractForm.diagsrbispicker.Value.Year
             For nn = anr To bnr
                 ugw = FormDataLoader.GetSumBetweenDates(CDate(StringDecoder.Decode("6ĴȪ̳гԯ") + nn.ToString), CDate(StringDecoder.Decode("5ĴȪ̲аԯ") + nn.ToString))
                 u = u + ugw
@@ -112,8 +112,8 @@ Partial Class PrintForm
                 bakst(nnku) = nn.ToString
             Next
         Else
-            dm = My.Forms.zeefaktur.diagsrvonpicker.Value
-            While dm < My.Forms.zeefaktur.diagsrbispicker.Value
+            dm = My.Forms.ContractForm.diagsrvonpicker.Value
+            While dm < My.Forms.ContractForm.diagsrbispicker.Value
                 dat1 = dm.AddMonths(1)
                 monatsende = dat1.AddDays(-1)
                 ugw = FormDataLoader.GetSumBetweenDates(dm, monatsende)
@@ -154,7 +154,7 @@ Partial Class PrintForm
 
         graph.DrawLine(pwhin3a, 130, 150, 130, 720)
         graph.DrawLine(pwhin3a, 126, 720, 1094, 720)
-        If My.Forms.zeefaktur.diagsrdurchschnittcb.Checked = True Then
+        If My.Forms.ContractForm.DiagramAverageCheckBox2.Checked = True Then
             balkenhoehe = uum * 570 / grenzwert
 
             graph.DrawLine(pwhin3b, 130.0F, CSng(720 - balkenhoehe), 1094.0F, CSng(720 - balkenhoehe))
@@ -205,7 +205,7 @@ Partial Class PrintForm
                 graph.DrawString(bakst(nn), f7fr, pwhin4, drawRect, format1)
                 graph.DrawRectangle(Pens.Transparent, drawRect)
 
-                If My.Forms.zeefaktur.diagsrwertecb.Checked = True Then
+                If My.Forms.ContractForm.diagsrwertecb.Checked = True Then
 
                     drawRect = New Rectangle(131 + nn + ((nn - 1) * balkenbreite * 1.4), 730 - 30, (balkenbreite - 1) * 1.4, 30 - 12)
                     format1 = New System.Drawing.StringFormat()

@@ -272,17 +272,17 @@ Public Class PrintForm3
         Dim sqlcmd As SqlCommand
         Dim dr As SqlDataReader
 
-        If My.Forms.zeefaktur.bdkllscombo.SelectedItem = StringDecoder.Decode("") Then
+        If My.Forms.ContractForm.EntryComboBox.SelectedItem = StringDecoder.Decode("") Then
             _title = StringDecoder.Decode("")
         Else
-            _title = My.Forms.zeefaktur.bdkllscombo.SelectedItem
+            _title = My.Forms.ContractForm.EntryComboBox.SelectedItem
         End If
 
         Try
-            addr = My.Forms.zeefaktur.DatabaseServer
-            DB = My.Forms.zeefaktur.DatabaseName
-            usx = My.Forms.zeefaktur.DatabaseUser
-            psx = My.Forms.zeefaktur.DatabasePassword
+            addr = My.Forms.ContractForm.ServerName
+            DB = My.Forms.ContractForm.DatabaseName
+            usx = My.Forms.ContractForm.UserName
+            psx = My.Forms.ContractForm.Password
 
             dsd = New SqlConnectionStringBuilder
             dsd.DataSource = addr
@@ -294,8 +294,8 @@ Public Class PrintForm3
 
             cnx.Open()
             _recordCount = 0
-            sqlcmd = New SqlCommand(StringDecoder.Decode("") & (My.Forms.zeefaktur.flr.ToString) & _
-                                    StringDecoder.Decode("") & (My.Forms.zeefaktur.flr.ToString) & StringDecoder.Decode(""), cnx)
+            sqlcmd = New SqlCommand(StringDecoder.Decode("") & (My.Forms.ContractForm.BatchId.ToString) & _
+                                    StringDecoder.Decode("") & (My.Forms.ContractForm.BatchId.ToString) & StringDecoder.Decode(""), cnx)
 
             dr = sqlcmd.ExecuteReader
             While dr.Read()

@@ -391,20 +391,20 @@ Public Class PrintReportForm
         Dim i As Long
 
         If druckmodus = 1 Then
-            _pageCount = My.Forms.zeefaktur.lieferscheindruckgrid.SelectedRows.Count
+            _pageCount = My.Forms.ContractForm.lieferscheindruckgrid.SelectedRows.Count
         Else
-            _pageCount = My.Forms.zeefaktur.lieferscheindruckgrid.Rows.Count
+            _pageCount = My.Forms.ContractForm.lieferscheindruckgrid.Rows.Count
         End If
 
         Dim gridstring(_pageCount + 1) As Long
         i = 0
         If druckmodus = 1 Then
-            For Each row As DataGridViewRow In My.Forms.zeefaktur.lieferscheindruckgrid.SelectedRows
+            For Each row As DataGridViewRow In My.Forms.ContractForm.lieferscheindruckgrid.SelectedRows
                 i = i + 1
                 gridstring(i) = CLng(row.Cells(0).Value)
             Next
         Else
-            For Each row As DataGridViewRow In My.Forms.zeefaktur.lieferscheindruckgrid.Rows
+            For Each row As DataGridViewRow In My.Forms.ContractForm.lieferscheindruckgrid.Rows
                 i = i + 1
                 gridstring(i) = CLng(row.Cells(0).Value)
             Next
@@ -420,10 +420,10 @@ Public Class PrintReportForm
             Dim database As String
             Dim user As String
             Dim pass As String
-            server = My.Forms.zeefaktur.DatabaseServer
-            database = My.Forms.zeefaktur.DatabaseName
-            user = My.Forms.zeefaktur.DatabaseUser
-            pass = My.Forms.zeefaktur.DatabasePassword
+            server = My.Forms.ContractForm.ServerName
+            database = My.Forms.ContractForm.DatabaseName
+            user = My.Forms.ContractForm.UserName
+            pass = My.Forms.ContractForm.Password
 
             Dim zearaswas As New SqlConnectionStringBuilder
             With zearaswas

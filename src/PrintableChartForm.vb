@@ -64,17 +64,17 @@ Public Class PrintableChartForm
             'Balken:++++++++++++++++++++++++++++++++++++++++++++++
             Dim einheit As String = StringDecoder.Decode("")
             Dim diagrammBitmap As New Bitmap(1170, 315)
-            Dim hintergrundBrush As New Drawing.SolidBrush(zeefaktur.diagnvhintergrundlab.BackColor)
-            Dim balken1Brush As New Drawing.SolidBrush(zeefaktur.diagnvbalken1lab.BackColor)
-            Dim linienPen As New Drawing.Pen(zeefaktur.diagnvschriftlab.BackColor, 1)
-            Dim durchschnittPen As New Drawing.Pen(zeefaktur.diagnvschriftlab.BackColor, 0.5)
-            Dim balken2Brush As New Drawing.SolidBrush(zeefaktur.diagnvbalken2lab.BackColor)
+            Dim hintergrundBrush As New Drawing.SolidBrush(ContractForm.diagnvhintergrundlab.BackColor)
+            Dim balken1Brush As New Drawing.SolidBrush(ContractForm.diagnvbalken1lab.BackColor)
+            Dim linienPen As New Drawing.Pen(ContractForm.SecondaryCaptionLabel.BackColor, 1)
+            Dim durchschnittPen As New Drawing.Pen(ContractForm.SecondaryCaptionLabel.BackColor, 0.5)
+            Dim balken2Brush As New Drawing.SolidBrush(ContractForm.diagnvbalken2lab.BackColor)
             Dim beschriftungFont As New Drawing.Font("Verdana", 7, FontStyle.Regular)
 
 
             'Background:
-            Dim SolidBrush1 As New Drawing.SolidBrush(zeefaktur.diagnvhintergrundlab.BackColor)
-            Dim SolidBrush2 As New Drawing.SolidBrush(zeefaktur.diagnvschriftlab.BackColor)
+            Dim SolidBrush1 As New Drawing.SolidBrush(ContractForm.diagnvhintergrundlab.BackColor)
+            Dim SolidBrush2 As New Drawing.SolidBrush(ContractForm.SecondaryCaptionLabel.BackColor)
 
             Dim anzahl As Integer = 0
             Dim maxwert As Decimal = 0
@@ -86,25 +86,25 @@ Public Class PrintableChartForm
             Dim umsatzsql As String
             Dim con As New SqlClient.SqlConnection
             Dim constr As New SqlClient.SqlConnectionStringBuilder
-            constr.DataSource = zeefaktur.DatabaseServer
-            constr.InitialCatalog = zeefaktur.DatabaseName
+            constr.DataSource = ContractForm.ServerName
+            constr.InitialCatalog = ContractForm.DatabaseName
             constr.IntegratedSecurity = False
-            constr.UserID = zeefaktur.DatabaseUser
-            constr.Password = zeefaktur.DatabasePassword
+            constr.UserID = ContractForm.UserName
+            constr.Password = ContractForm.Password
             con.ConnectionString = constr.ConnectionString
             con.Open()
-            If zeefaktur.diagnvartikelfiltercb.Checked = True Then
-                umsatz1 = StringDecoder.Decode("") + zeefaktur.diagnvartikelnummercombo.SelectedItem + StringDecoder.Decode("%ġ")
+            If ContractForm.diagnvartikelfiltercb.Checked = True Then
+                umsatz1 = StringDecoder.Decode("") + ContractForm.diagnvartikelnummercombo.SelectedItem + StringDecoder.Decode("%ġ")
             End If
             g.FillRectangle(hintergrundBrush, 40, 40, 1092, 750)
             Dim gesamtumsatz As Decimal = 0
 
-            If zeefaktur.diagnvjahrradio.Checked = True Then
+            If ContractForm.diagnvjahrradio.Checked = True Then
                 '##########################################
                 '###### Umsätze laden: Jahr Modus
                 '###########################################
-                For jahr As Integer = zeefaktur.diagnvvonpicker.Value.Year To zeefaktur.diagnvbispicker.Value.Year
-                    If zeefaktur.diagnvanzahlradio.Checked = True Then
+                For jahr As Integer = ContractForm.diagnvvonpicker.Value.Year To ContractForm.diagnvbispicker.Value.Year
+                    If ContractForm.diagnvanzahlradio.Checked = True Then
                         umsatzsql = StringDecoder.Decode("") + jahr.ToString() + StringDecoder.Decode("") + (CDate(StringDecoder.Decode("5ĴȪ̲аԯ") + jahr.ToString())).AddDays(1).ToString().Substring(0, 10) + StringDecoder.Decode("%ġ")
                         umsatzsql += umsatz1
                     Else
@@ -128,10 +128,10 @@ Public Class PrintableChartForm
                 '##########################################
                 '###### Umsätze laden: Monat Modus
                 '###########################################
-                Dim ifmonat As Date = zeefaktur.diagnvvonpicker.Value
-                Do While ifmonat < zeefaktur.diagnvbispicker.Value
+                Dim ifmonat As Date = ContractForm.diagnvvonpicker.Value
+                Do While ifmonat < ContractForm.diagnvbispicker.Value
                     Dim endd As Date = ifmonat.AddMonths(1).AddDays(-1)
-                    If zeefaktur.diagnvanzahlradio.Checked = True Then
+                    If ContractForm.diagnvanzahlradio.Checked = True Then
                         umsatzsql = StringDecoder.Decode("") + ifmonat.ToString().Substring(0, 10) + StringDecoder.Decode("") + endd.AddDays(1).ToString().Substring(0, 10) + StringDecoder.Decode("%ġ")
                         umsatzsql += umsatz1
                     Else
@@ -180,7 +180,7 @@ Public Class PrintableChartForm
             '########################
             '###### Durchschnittslinie
             '########################
-            If zeefaktur.diagnvdurchschnittcb.Checked = True Then
+            If ContractForm.SecondaryAverageCheckBox.Checked = True Then
                 Dim durchschnittdecimal As Decimal = durchschnittsumsatz * 570 / balkenprozentressi
                 g.DrawLine(durchschnittPen, 130, 720 - durchschnittdecimal, 1094, 720 - durchschnittdecimal)
 
@@ -233,7 +233,7 @@ Public Class PrintableChartForm
                     '########################
                     '###### Balken Beschriftung: Wert
                     '########################
-                    If zeefaktur.diagnvwertecb.Checked = True Then
+                    If ContractForm.diagnvwertecb.Checked = True Then
                         Dim rectWert As Rectangle = New Rectangle(131 + nii + ((nii - 1) * abstand * 1.4), 700, (abstand - 1) * 1.4, 18)
                         Dim stringFormat2 As New StringFormat()
                         stringFormat2.Alignment = StringAlignment.Center

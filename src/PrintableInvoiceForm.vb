@@ -274,10 +274,10 @@ Public Class PrintableInvoiceForm
         Dim DBReader As SqlDataReader
 
         Try
-            Dim strServerName As String = My.Forms.meltalio.DatabaseServer
-            Dim strDatabaseName As String = My.Forms.meltalio.DatabaseName
-            Dim strUserName As String = My.Forms.meltalio.DatabaseUser
-            Dim strPassword As String = My.Forms.meltalio.DatabasePassword
+            Dim strServerName As String = My.Forms.ContractForm.ServerName
+            Dim strDatabaseName As String = My.Forms.ContractForm.DatabaseName
+            Dim strUserName As String = My.Forms.ContractForm.UserName
+            Dim strPassword As String = My.Forms.ContractForm.Password
 
             SCSB = New System.Data.SqlClient.SqlConnectionStringBuilder
             SCSB.DataSource = strServerName
@@ -303,7 +303,7 @@ Public Class PrintableInvoiceForm
 
 
             If lngPrintPage = 1 Then
-                For Each row As DataGridViewRow In My.Forms.meltalio.etikettengrid.SelectedRows
+                For Each row As DataGridViewRow In My.Forms.ContractForm.etikettengrid.SelectedRows
                     CMD = New SqlCommand _
                     ("SELECT * FROM tblInvoiceSearchDeadline WHERE fldInvoiceNo = @InvoiceNo",
                        Connection)
@@ -327,7 +327,7 @@ Public Class PrintableInvoiceForm
                     DBReader.Close()
                 Next
             Else
-                For Each row As DataGridViewRow In My.Forms.meltalio.etikettengrid.Rows
+                For Each row As DataGridViewRow In My.Forms.ContractForm.etikettengrid.Rows
                     CMD = New SqlCommand _
                     ("SELECT * FROM tblInvoiceSearchDeadline WHERE fldInvoiceNo = @InvoiceNo",
                     Connection)

@@ -273,14 +273,14 @@ Public Class ReminderPrintForm
         Dim found As Boolean = False
         Dim reminderIds() As Long
         If _printMode = 1 Then
-            _pageCount = My.Forms.zeefaktur.mahnungsdruckgrid.SelectedRows.Count
+            _pageCount = My.Forms.ContractForm.mahnungsdruckgrid.SelectedRows.Count
         Else
-            _pageCount = My.Forms.zeefaktur.mahnungsdruckgrid.Rows.Count
+            _pageCount = My.Forms.ContractForm.mahnungsdruckgrid.Rows.Count
         End If
         ReDim reminderIds(_pageCount + 1)
         Dim index As Long = 0
         If _printMode = 1 Then
-            For Each row As DataGridViewRow In My.Forms.zeefaktur.mahnungsdruckgrid.SelectedRows
+            For Each row As DataGridViewRow In My.Forms.ContractForm.mahnungsdruckgrid.SelectedRows
                 If CInt(row.Cells(5).Value) = 1 Or CInt(row.Cells(5).Value) = 2 Then
                     index += 1
                     reminderIds(index) = row.Cells(0).Value
@@ -289,7 +289,7 @@ Public Class ReminderPrintForm
                 End If
             Next
         Else
-            For Each row As DataGridViewRow In My.Forms.zeefaktur.mahnungsdruckgrid.Rows
+            For Each row As DataGridViewRow In My.Forms.ContractForm.mahnungsdruckgrid.Rows
                 If CInt(row.Cells(5).Value) = 1 Or CInt(row.Cells(5).Value) = 2 Then
                     index += 1
                     reminderIds(index) = row.Cells(0).Value
@@ -304,10 +304,10 @@ Public Class ReminderPrintForm
             Dim databaseName As String
             Dim userName As String
             Dim userPassword As String
-            server = My.Forms.zeefaktur.DatabaseServer
-            databaseName = My.Forms.zeefaktur.DatabaseName
-            userName = My.Forms.zeefaktur.DatabaseUser
-            userPassword = My.Forms.zeefaktur.DatabasePassword
+            server = My.Forms.ContractForm.ServerName
+            databaseName = My.Forms.ContractForm.DatabaseName
+            userName = My.Forms.ContractForm.UserName
+            userPassword = My.Forms.ContractForm.Password
             Dim builder As New SqlClient.SqlConnectionStringBuilder
             builder.DataSource = server
             builder.InitialCatalog = databaseName

@@ -96,19 +96,19 @@ Public Class ReportForm
 
             Dim bit As New Bitmap(1170, 315)
 
-            Dim p17 As New SolidBrush(My.Forms.zeefaktur.diagbahintergrundlab.BackColor)            'hintergrund nehmen!!!
-            Dim p19 As New SolidBrush(My.Forms.zeefaktur.diagbabalken1lab.BackColor)            'balken1 nehmen!!!
+            Dim p17 As New SolidBrush(My.Forms.ContractForm.diagbahintergrundlab.BackColor)            'hintergrund nehmen!!!
+            Dim p19 As New SolidBrush(My.Forms.ContractForm.diagbabalken1lab.BackColor)            'balken1 nehmen!!!
 
 
-            Dim vPen12 As New Pen(My.Forms.zeefaktur.diagbaschriftlab.BackColor, 1)            'schrift nehmen!!!
-            Dim vPen112 As New Pen(My.Forms.zeefaktur.diagbaschriftlab.BackColor, 0.5)            'schrift nehmen!!!
+            Dim vPen12 As New Pen(My.Forms.ContractForm.diagbaschriftlab.BackColor, 1)            'schrift nehmen!!!
+            Dim vPen112 As New Pen(My.Forms.ContractForm.diagbaschriftlab.BackColor, 0.5)            'schrift nehmen!!!
 
             Dim f11 As Font
 
             f11 = New Font(StringDecoder.Decode(""), 7, FontStyle.Regular)
 
-            Dim k2 As New SolidBrush(My.Forms.zeefaktur.diagbahintergrundlab.BackColor)
-            Dim k9 As New SolidBrush(My.Forms.zeefaktur.diagbaschriftlab.BackColor)            'schrift nehmen!!!
+            Dim k2 As New SolidBrush(My.Forms.ContractForm.diagbahintergrundlab.BackColor)
+            Dim k9 As New SolidBrush(My.Forms.ContractForm.diagbaschriftlab.BackColor)            'schrift nehmen!!!
 
             Dim intbabehandeltbm As Integer = 0
             Dim hvb As Long
@@ -141,12 +141,12 @@ Public Class ReportForm
 
             Dim chelpy As New SqlConnectionStringBuilder
 
-            chelpy.DataSource = My.Forms.zeefaktur.DatabaseServer
-            chelpy.InitialCatalog = My.Forms.zeefaktur.DatabaseName
+            chelpy.DataSource = My.Forms.ContractForm.ServerName
+            chelpy.InitialCatalog = My.Forms.ContractForm.DatabaseName
             chelpy.IntegratedSecurity = False
 
-            chelpy.UserID = My.Forms.zeefaktur.DatabaseUser
-            chelpy.Password = My.Forms.zeefaktur.DatabasePassword
+            chelpy.UserID = My.Forms.ContractForm.UserName
+            chelpy.Password = My.Forms.ContractForm.Password
 
             vconn.ConnectionString = chelpy.ConnectionString
 
@@ -161,26 +161,26 @@ Public Class ReportForm
 
             G.FillRectangle(p17, 40, 40, 1092, 750)
 
-            If My.Forms.zeefaktur.diagbaanzahltotalradio.Checked = True Then
-                StrStallings = StringDecoder.Decode("") + My.Forms.zeefaktur.diagbaanzahlcombo.SelectedItem
+            If My.Forms.ContractForm.diagbaanzahltotalradio.Checked = True Then
+                StrStallings = StringDecoder.Decode("") + My.Forms.ContractForm.PrimaryCountComboBox.SelectedItem
                 StrStallings += StringDecoder.Decode("")
-                StrStallings = StrStallings & StringDecoder.Decode("") & My.Forms.zeefaktur.diagbavonpicker.Value.ToString.Substring(0, 10) & StringDecoder.Decode("") & My.Forms.zeefaktur.diagbabispicker.Value.Date.AddDays(1).ToString.Substring(0, 10) & StringDecoder.Decode("")
-                StrStallings += StringDecoder.Decode("")
-            End If
-
-
-            If My.Forms.zeefaktur.diagbaanzahlradio.Checked = True Then
-                StrStallings = StringDecoder.Decode("") + My.Forms.zeefaktur.diagbaanzahlcombo.SelectedItem
-                StrStallings += StringDecoder.Decode("")
-                StrStallings = StrStallings & StringDecoder.Decode("") & My.Forms.zeefaktur.diagbavonpicker.Value.ToString.Substring(0, 10) & StringDecoder.Decode("") & My.Forms.zeefaktur.diagbabispicker.Value.Date.AddDays(1).ToString.Substring(0, 10) & StringDecoder.Decode("")
+                StrStallings = StrStallings & StringDecoder.Decode("") & My.Forms.ContractForm.diagbavonpicker.Value.ToString.Substring(0, 10) & StringDecoder.Decode("") & My.Forms.ContractForm.diagbabispicker.Value.Date.AddDays(1).ToString.Substring(0, 10) & StringDecoder.Decode("")
                 StrStallings += StringDecoder.Decode("")
             End If
 
 
-            If My.Forms.zeefaktur.diagbasummeradio.Checked = True Then
-                StrStallings = StringDecoder.Decode("") + My.Forms.zeefaktur.diagbaanzahlcombo.SelectedItem
+            If My.Forms.ContractForm.PrimaryCountRadio.Checked = True Then
+                StrStallings = StringDecoder.Decode("") + My.Forms.ContractForm.PrimaryCountComboBox.SelectedItem
                 StrStallings += StringDecoder.Decode("")
-                StrStallings = StrStallings & StringDecoder.Decode("") & My.Forms.zeefaktur.diagbavonpicker.Value.ToString.Substring(0, 10) & StringDecoder.Decode("") & My.Forms.zeefaktur.diagbabispicker.Value.Date.AddDays(1).ToString.Substring(0, 10) & StringDecoder.Decode("")
+                StrStallings = StrStallings & StringDecoder.Decode("") & My.Forms.ContractForm.diagbavonpicker.Value.ToString.Substring(0, 10) & StringDecoder.Decode("") & My.Forms.ContractForm.diagbabispicker.Value.Date.AddDays(1).ToString.Substring(0, 10) & StringDecoder.Decode("")
+                StrStallings += StringDecoder.Decode("")
+            End If
+
+
+            If My.Forms.ContractForm.diagbasummeradio.Checked = True Then
+                StrStallings = StringDecoder.Decode("") + My.Forms.ContractForm.PrimaryCountComboBox.SelectedItem
+                StrStallings += StringDecoder.Decode("")
+                StrStallings = StrStallings & StringDecoder.Decode("") & My.Forms.ContractForm.diagbavonpicker.Value.ToString.Substring(0, 10) & StringDecoder.Decode("") & My.Forms.ContractForm.diagbabispicker.Value.Date.AddDays(1).ToString.Substring(0, 10) & StringDecoder.Decode("")
                 StrStallings += StringDecoder.Decode("")
                 einheit = StringDecoder.Decode("""↭")
 
@@ -190,7 +190,7 @@ Public Class ReportForm
 
             Do While DataFrame.Read
 
-                If My.Forms.zeefaktur.diagbasummeradio.Checked = True Then
+                If My.Forms.ContractForm.diagbasummeradio.Checked = True Then
                     summe = DataFrame(StringDecoder.Decode("vűɮͯѤ"))
                 Else
                     summe = DataFrame(StringDecoder.Decode(""))
@@ -213,7 +213,7 @@ Public Class ReportForm
 
             DataFrame.Close()
 
-            whd = FormDataLoader.GetSumBetweenDates(My.Forms.zeefaktur.diagbavonpicker.Value.Date, My.Forms.zeefaktur.diagbabispicker.Value.Date)
+            whd = FormDataLoader.GetSumBetweenDates(My.Forms.ContractForm.diagbavonpicker.Value.Date, My.Forms.ContractForm.diagbabispicker.Value.Date)
 
             pppp = Math.Round(pppp, 2)
             year2 = Math.Round(year2, 0)
@@ -307,7 +307,7 @@ Public Class ReportForm
 
                 G.DrawRectangle(Pens.Transparent, strtohb4)
 
-                If My.Forms.zeefaktur.diagbawertecb.Checked = True Then
+                If My.Forms.ContractForm.diagbawertecb.Checked = True Then
                     strtohb4 = New Rectangle(131 + nr + ((nr - 1) * hvb * 1.4), 700, (hvb - 1) * 1.4, 18)
                     Sf4 = New StringFormat()
 
@@ -322,7 +322,7 @@ Public Class ReportForm
                 End If
             Next nr
 
-            If My.Forms.zeefaktur.diagbalegendecb.Checked = True Then
+            If My.Forms.ContractForm.diagbalegendecb.Checked = True Then
                 'Create rectangle for displaying text.
                 Dim spnr As Long
                 spnr = 0
@@ -365,7 +365,7 @@ Public Class ReportForm
 
                 Next nr
 
-                If My.Forms.zeefaktur.diagbasummeradio.Checked = True Then
+                If My.Forms.ContractForm.diagbasummeradio.Checked = True Then
 
                     strtohb2 = New Rectangle(588, 110 + ((spnr2 + 2) * 12 * 1.4), 420, 20)
                     Sf4 = New StringFormat()
@@ -401,7 +401,7 @@ Public Class ReportForm
             Sf2.Alignment = StringAlignment.Near
             Sf2.LineAlignment = StringAlignment.Near
 
-            G.DrawString(StringDecoder.Decode("") & My.Forms.zeefaktur.diagbavonpicker.Value.ToString.Substring(0, 10) & StringDecoder.Decode("#įȡ") & My.Forms.zeefaktur.diagbabispicker.Value.ToString.Substring(0, 10), f13, k9, strtohb, Sf2)
+            G.DrawString(StringDecoder.Decode("") & My.Forms.ContractForm.diagbavonpicker.Value.ToString.Substring(0, 10) & StringDecoder.Decode("#įȡ") & My.Forms.ContractForm.diagbabispicker.Value.ToString.Substring(0, 10), f13, k9, strtohb, Sf2)
 
             G.DrawRectangle(Pens.Transparent, strtohb)
 

@@ -35,11 +35,11 @@ Public Class SearchForm
                 kdadverb = New SqlClient.SqlConnection
                 kdadverb2 = New SqlClient.SqlConnectionStringBuilder
                 x = 0
-                kdadverb2.DataSource = zeefaktur.DatabaseServer
-                kdadverb2.InitialCatalog = zeefaktur.DatabaseName
+                kdadverb2.DataSource = ContractForm.ServerName
+                kdadverb2.InitialCatalog = ContractForm.DatabaseName
                 kdadverb2.IntegratedSecurity = False
-                kdadverb2.UserID = zeefaktur.DatabaseUser
-                kdadverb2.Password = zeefaktur.DatabasePassword
+                kdadverb2.UserID = ContractForm.UserName
+                kdadverb2.Password = ContractForm.Password
                 kdadverb.ConnectionString = kdadverb2.ConnectionString
                 kdadverb.Open()
                 ResultGrid.Rows.Clear()
@@ -82,15 +82,15 @@ Public Class SearchForm
     End Sub
 
     Private Sub ButtonSpecHeaderGroup1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonSpecHeaderGroup1.Click
-        zeefaktur.Enabled = True
+        ContractForm.Enabled = True
         Me.Close()
 
     End Sub
 
     Private Sub ResultGrid_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ResultGrid.MouseDoubleClick
         If e.Y > ResultGrid.ColumnHeadersHeight And ResultGrid.RowCount > 0 Then
-            zeefaktur.Enabled = True
-            zeefaktur.agvspeichernbutton.Visible = True
+            ContractForm.Enabled = True
+            ContractForm.agvspeichernbutton.Visible = True
             FormDataLoader.LoadCustomerDetails2(ResultGrid.Rows(ResultGrid.CurrentRow.Index).Cells(0).Value.ToString)
             Me.Close()
         End If

@@ -25,8 +25,8 @@ Partial Friend NotInheritable Class AppSettings
     <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced), _
      Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
     Private Shared Sub AutoSaveSettings(sender As Object, e As Global.System.EventArgs)
-        If My.Application.SaveMySettingsOnExit Then
-            My.Settings.Save()
+        If Global.Invoicing.My.Application.SaveMySettingsOnExit Then
+            Global.Invoicing.My.Settings.Save()
         End If
     End Sub
 
@@ -35,7 +35,7 @@ Partial Friend NotInheritable Class AppSettings
             If Not addedHandler Then
                 SyncLock addedHandlerLockObject
                     If Not addedHandler Then
-                        AddHandler My.Application.Shutdown, AddressOf AutoSaveSettings
+                        AddHandler Global.Invoicing.My.Application.Shutdown, AddressOf AutoSaveSettings
                         addedHandler = True
                     End If
                 End SyncLock

@@ -1,0 +1,173 @@
+Imports ComponentFactory.Krypton.Toolkit
+Imports ComponentFactory.Krypton.Navigator
+Imports ComponentFactory.Krypton.Ribbon
+
+' Members of the main form that the other parts read and that no file declared.
+Partial Public Class ContractForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents OptionCheckBox00 As KryptonCheckBox
+    Friend WithEvents OptionCheckBox01 As KryptonCheckBox
+    Friend WithEvents OptionCheckBox02 As KryptonCheckBox
+    Friend WithEvents OptionCheckBox03 As KryptonCheckBox
+    Friend WithEvents OptionCheckBox04 As KryptonCheckBox
+    Friend WithEvents OptionCheckBox05 As KryptonCheckBox
+    Friend WithEvents OptionCheckBox06 As KryptonCheckBox
+    Friend WithEvents OptionCheckBox07 As KryptonCheckBox
+    Friend WithEvents OptionCheckBox30 As KryptonCheckBox
+    Friend WithEvents rgrechnungenpage As KryptonPage
+    Friend WithEvents zebupb As System.Windows.Forms.ProgressBar
+    Friend WithEvents nvstammgroup As KryptonGroupBox
+    Friend WithEvents ribversand As KryptonRibbonGroupButton
+    Friend WithEvents dvlsidneu As KryptonTextBox
+
+    Public CurrentRecord As InvoiceRecord
+    Private datenhilfe As InvoiceRecord
+    Public ContractNumber As String = ""
+    Public RecordNumber As Long = 0
+    Public textfileway As Long = -1
+    Public textfilefakwaynr As Long = 1
+    Public textfileneuesagent As Boolean = False
+    Public equipmentid As Long = 0
+    Public SelectedInvoiceDate As Date = Date.Today
+    Public aktmand As String = ""
+    Public CustomerFilter As String = ""
+    Public ContactTable As String = ""
+    Public ErrorOutputMode As Integer = 1
+    Public CurrentImportId As Long = 0
+    Public CurrentInvoiceNumber As Long = 0
+    Public CurrentInvoiceId As Long = 0
+    Public CurrentIssue As Long = 0
+    Public CurrentUserName As String = ""
+    Public filtertabelle As String = ""
+    Public filteraktbuch As Long = 0
+    Public filteruser As String = ""
+    Public filterAktiv As Boolean = False
+    Public sortaktuser As Long = 0
+    Public kundentyp As Integer = 0
+    Public name_autostart As Integer = 0
+    Public WorkingFolder As String = ""
+    Public TempDirectory As String = ""
+    Public aktiveskonto As Integer = 0
+    Public DatabaseMode As Integer = 0
+    Public ende As Boolean = False
+    Public fjt As Integer = 0
+    Public fka As String = ""
+    Public FullVersion As String = ""
+    Public LogRetentionDays As Integer = 30
+    Public AutoPositionsQuery As String = ""
+    Public CopyFromExisting As Boolean = False
+    Public DefaultRate As String = ""
+    Public keyloadattemp As Boolean = False
+    Public kundegeladen As Boolean = False
+    Public LsLvRgOption As Boolean = False
+    Public MailServer As String = ""
+    Public MailUser As String = ""
+    Public MailPassword As String = ""
+    Public MailSender As String = ""
+    Public SupportMailAddress As String = ""
+
+    Public InstanceName As String = ""
+    Public PublisherName As String = ""
+    Public PublisherLocation As String = ""
+    Public LastUserId As Long = 0
+    Public PaymentTermsId As Long = 0
+    Public PieChartEnabled As Boolean = False
+    Public ReversalIntervalFrom As String = ""
+    Public ReversalIntervalTo As String = ""
+    Public ControlText As String = ""
+    Public AccountFillChar As String = ""
+
+    ' Registry names of the database settings.
+    Private Const xuserroot As String = ""
+    Private Const xinstanz As String = ""
+    Private Const xservername As String = ""
+    Private Const xuser As String = ""
+    Private Const xpasswort As String = ""
+    Private Const xdatabase As String = ""
+    Private Const xeinsystemjanein As String = ""
+    Private Const hivepath As String = ""
+    Private Const valueuser As String = ""
+    Private Const valuewd As String = ""
+
+    ' Print-template settings (ContractForm.12).
+    Private Const fld15 As String = ""
+    Private Const fld16 As String = ""
+    Private Const fld17 As String = ""
+    Private Const fld18 As String = ""
+    Private Const fld19 As String = ""
+    Private Const fld20 As String = ""
+    Private Const fld21 As String = ""
+    Private Const fld22 As String = ""
+    Private Const fld23 As String = ""
+    Private Const fkab As String = ""
+    Private Const lvidlv As String = ""
+    Private Const sein As String = ""
+
+    ' Article editor (ContractForm.24).
+    Private Const BIFilter As String = ""
+    Private Const BITitle As String = ""
+    Private Const andArikelOhneID As String = ""
+    Private Const andFirmaID As String = ""
+    Private Const andernbutton As String = ""
+    Private Const articlenamenotset As String = ""
+    Private Const artikelneudruecken As String = ""
+    Private Const artikelneuspeichern As String = ""
+    Private Const artikelnrbesetzt As String = ""
+    Private Const bildzugross As String = ""
+    Private Const frmhinweis As String = ""
+    Private Const getAnzArtikelFID As String = ""
+    Private Const getArtikelgruppeid As String = ""
+    Private Const getFirmaID As String = ""
+    Private Const getLaufzeitId As String = ""
+    Private Const getUmstId As String = ""
+    Private Const getVKarzid As String = ""
+    Private Const keinBildLiteral As String = ""
+    Private Const nextfeld As String = ""
+    Private Const updateArtGruppeID As String = ""
+    Private Const updateArtikel As String = ""
+
+    ' Dispatch (ContractForm.42).
+    Private Const nvp As String = ""
+    Private Const nvx As String = ""
+    Private Const nvy As String = ""
+    Private Const nvz As String = ""
+    Private Const nwc As String = ""
+    Private Const nwd As String = ""
+    Private Const nwe As String = ""
+    Private Const nwq As String = ""
+    Private Const nwx As String = ""
+    Private Const nxn As String = ""
+    Private Const nxq As String = ""
+    Private Const nxr As String = ""
+    Private Const nxu As String = ""
+    Private Const nxv As String = ""
+    Private Const nxw As String = ""
+    Private Const nxx As String = ""
+    Private Const nxz As String = ""
+    Private Const nya As String = ""
+
+    ' Article combos of the contract offer (ContractForm.82).
+    Private Const agl As String = ""
+    Private Const art As String = ""
+    Private Const brd As String = ""
+    Private Const bsn As String = ""
+    Private Const cns As String = ""
+    Private Const nen As String = ""
+    Private Const prt As String = ""
+    Private Const rle As String = ""
+    Private Const vaa As String = ""
+    Private Const vsp As String = ""
+
+    Private Sub InitializeComponent()
+    End Sub
+
+    ' Drags the borderless window by its header (ContractForm.3): the window is moved here, no Windows DLL being at hand.
+    Private Sub ReleaseCapture()
+        Capture = False
+    End Sub
+
+    Private Function SendMessage(ByVal hWnd As Integer, ByVal msg As Integer, ByVal wParam As Integer, ByRef lParam As Long) As Integer
+        Return 0
+    End Function
+End Class

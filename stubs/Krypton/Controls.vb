@@ -1,0 +1,194 @@
+' Stand-in for the Krypton UI library, built from the calls the program makes; not the real library.
+' The input and display controls: each is its Windows Forms base under the property names the
+' program uses (Values.Text, StateNormal.Back.Color1 ...), plus the message box and the components.
+
+Namespace ComponentFactory.Krypton.Toolkit
+
+    Public Class KryptonButton
+        Inherits Button
+        Public Sub New()
+            Values = New ButtonValues(Me)
+            StateNormal = New PaletteTriple(AddressOf ApplyStyles)
+            TextImageRelation = TextImageRelation.ImageBeforeText
+        End Sub
+        Public ReadOnly Property Values As ButtonValues
+        Public ReadOnly Property StateNormal As PaletteTriple
+        Private Sub ApplyStyles()
+            If Not StateNormal.Back.Color1.IsEmpty Then BackColor = StateNormal.Back.Color1
+        End Sub
+    End Class
+
+    Public Class KryptonCheckBox
+        Inherits CheckBox
+        Public Sub New()
+            AutoSize = True
+        End Sub
+    End Class
+
+    ''' <summary>A button that stays pressed while Checked.</summary>
+    Public Class KryptonCheckButton
+        Inherits CheckBox
+        Public Sub New()
+            Appearance = Appearance.Button
+            TextAlign = ContentAlignment.MiddleCenter
+        End Sub
+    End Class
+
+    Public Class KryptonRadioButton
+        Inherits RadioButton
+        Public Sub New()
+            AutoSize = True
+        End Sub
+    End Class
+
+    Public Class KryptonComboBox
+        Inherits ComboBox
+        Implements ISupportInitialize
+        Public Sub New()
+            StateCommon = New PaletteComboBoxState(AddressOf ApplyStyles)
+            StateNormal = New PaletteComboBoxState(AddressOf ApplyStyles)
+            StateActive = New PaletteComboBoxState(Nothing)
+        End Sub
+        Public Property DropButtonStyle As ButtonStyle
+        Public Property InputControlStyle As InputControlStyle
+        Public Property PaletteMode As PaletteMode
+        Public ReadOnly Property StateCommon As PaletteComboBoxState
+        Public ReadOnly Property StateNormal As PaletteComboBoxState
+        Public ReadOnly Property StateActive As PaletteComboBoxState
+        Private Sub ApplyStyles()
+            Dim back = FirstColor(StateNormal.ComboBox.Back.Color1, StateCommon.ComboBox.Back.Color1)
+            Dim fore = FirstColor(StateNormal.ComboBox.Content.Color1, StateCommon.ComboBox.Content.Color1)
+            Dim f = FirstFont(StateNormal.Item.Content.ShortText.Font, StateCommon.Item.Content.ShortText.Font)
+            If Not back.IsEmpty Then BackColor = back
+            If Not fore.IsEmpty Then ForeColor = fore
+            If f IsNot Nothing Then Font = f
+        End Sub
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
+    End Class
+
+    Public Class KryptonDataGridView
+        Inherits DataGridView
+        Public ReadOnly Property GridStyles As New DataGridViewStyles()
+    End Class
+
+    Public Class KryptonDataGridViewTextBoxColumn
+        Inherits DataGridViewTextBoxColumn
+    End Class
+
+    Public Class KryptonDataGridViewCheckBoxColumn
+        Inherits DataGridViewCheckBoxColumn
+    End Class
+
+    Public Class KryptonDateTimePicker
+        Inherits DateTimePicker
+        Public Sub New()
+            StateCommon = New PaletteTriple(AddressOf ApplyStyles)
+            StateNormal = New PaletteTriple(AddressOf ApplyStyles)
+            StateActive = New PaletteTriple(Nothing)
+        End Sub
+        Public Property DropButtonStyle As ButtonStyle
+        Public ReadOnly Property StateCommon As PaletteTriple
+        Public ReadOnly Property StateNormal As PaletteTriple
+        Public ReadOnly Property StateActive As PaletteTriple
+        Private Sub ApplyStyles()
+            Dim back = FirstColor(StateNormal.Back.Color1, StateCommon.Back.Color1)
+            Dim fore = FirstColor(StateNormal.Content.Color1, StateCommon.Content.Color1)
+            If Not back.IsEmpty Then BackColor = back
+            If Not fore.IsEmpty Then ForeColor = fore
+        End Sub
+    End Class
+
+    Public Class KryptonLabel
+        Inherits Label
+        Public Sub New()
+            AutoSize = True
+            Values = New LabelValues(Me)
+            StateNormal = New PaletteContent(AddressOf ApplyStyles)
+        End Sub
+        Public ReadOnly Property Values As LabelValues
+        Public ReadOnly Property StateNormal As PaletteContent
+        Private Sub ApplyStyles()
+            Dim st = StateNormal.ShortText
+            If st.Font IsNot Nothing Then Font = st.Font
+            If Not st.Color1.IsEmpty Then ForeColor = st.Color1
+            TextAlign = If(st.TextH = PaletteRelativeAlign.Center, ContentAlignment.MiddleCenter, ContentAlignment.MiddleLeft)
+        End Sub
+    End Class
+
+    Public Class KryptonWrapLabel
+        Inherits Label
+    End Class
+
+    Public Class KryptonLinkLabel
+        Inherits LinkLabel
+        Public Sub New()
+            AutoSize = True
+        End Sub
+    End Class
+
+    Public Class KryptonMaskedTextBox
+        Inherits MaskedTextBox
+    End Class
+
+    Public Class KryptonRichTextBox
+        Inherits RichTextBox
+    End Class
+
+    Public Class KryptonPanel
+        Inherits Panel
+    End Class
+
+    Public Class KryptonTextBox
+        Inherits TextBox
+        Public Sub New()
+            StateCommon = New PaletteTriple(AddressOf ApplyStyles)
+            StateNormal = New PaletteTriple(AddressOf ApplyStyles)
+        End Sub
+        Public ReadOnly Property StateCommon As PaletteTriple
+        Public ReadOnly Property StateNormal As PaletteTriple
+        Private Sub ApplyStyles()
+            Dim back = FirstColor(StateNormal.Back.Color1, StateCommon.Back.Color1)
+            Dim fore = FirstColor(StateNormal.Content.Color1, StateCommon.Content.Color1)
+            Dim f = FirstFont(StateNormal.Content.Font, StateCommon.Content.Font)
+            If Not back.IsEmpty Then BackColor = back
+            If Not fore.IsEmpty Then ForeColor = fore
+            If f IsNot Nothing Then Font = f
+        End Sub
+    End Class
+
+    ''' <summary>Message boxes shown with the standard Windows Forms message box.</summary>
+    Public NotInheritable Class KryptonMessageBox
+        Private Sub New()
+        End Sub
+        Public Shared Function Show(text As String) As DialogResult
+            Return MessageBox.Show(text)
+        End Function
+        Public Shared Function Show(text As String, caption As String, buttons As MessageBoxButtons) As DialogResult
+            Return MessageBox.Show(text, caption, buttons)
+        End Function
+        Public Shared Function Show(text As String, caption As String, buttons As MessageBoxButtons, icon As MessageBoxIcon) As DialogResult
+            Return MessageBox.Show(text, caption, buttons, icon)
+        End Function
+    End Class
+
+    ''' <summary>Colour scheme component of a form; the colours come from each control's State* settings.</summary>
+    Public Class KryptonPalette
+        Inherits Component
+        Public Sub New(container As IContainer)
+            container.Add(Me)
+        End Sub
+    End Class
+
+    ''' <summary>Application-wide style manager; the controls here take their look from their own settings.</summary>
+    Public Class KryptonManager
+        Inherits Component
+    End Class
+
+    Public Class KryptonCommand
+        Inherits Component
+    End Class
+
+End Namespace
