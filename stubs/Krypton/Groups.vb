@@ -129,7 +129,7 @@ Namespace ComponentFactory.Krypton.Toolkit
 
         Private ReadOnly Property BarHeight As Integer
             Get
-                Return Math.Max(22, Font.Height + 9)
+                Return Font.Height + 6
             End Get
         End Property
 
@@ -146,10 +146,10 @@ Namespace ComponentFactory.Krypton.Toolkit
 
         ''' <summary>Button specs sit right-aligned in the primary bar, the first one rightmost.</summary>
         Private Sub LayoutSpecs()
-            Dim size = BarHeight - 6, x = Width - 4
+            Dim size = BarHeight - 4, x = Width - 3
             For Each spec In ButtonSpecs
                 x -= size
-                spec.Button.SetBounds(x, 3, size, size)
+                spec.Button.SetBounds(x, 2, size, size)
                 spec.Button.BringToFront()
                 x -= 2
             Next
@@ -168,7 +168,7 @@ Namespace ComponentFactory.Krypton.Toolkit
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
             MyBase.OnPaint(e)
             Dim h = BarHeight
-            Dim textRight = Width - 4 - ButtonSpecs.Count * (h - 4)
+            Dim textRight = Width - 4 - ButtonSpecs.Count * (h - 2)
             DrawBar(e.Graphics, New Rectangle(0, 0, Width, h), StateNormal.HeaderPrimary, ValuesPrimary, textRight, True)
             If _secondaryVisible Then
                 DrawBar(e.Graphics, New Rectangle(0, Height - h, Width, h), StateNormal.HeaderSecondary, ValuesSecondary, Width - 4, False)
