@@ -437,7 +437,7 @@ Partial Module FormDataLoader
 
         Try
             'Zugriff auf Schl?sselobjekt in der Registry
-            Key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(StringDecoder.Decode("ɪȝݤМчҪѠКܷѠͳǠ୰ͧ԰ϥϫϰͰ"))
+            Key = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(StringDecoder.Decode("ɪȝݤМчҪѠКܷѠͳǠ୰ͧ԰ϥϫϰͰ"))
 
             'Pr?fung:Wenn Schl?ssel nicht existiert (kein Zugriffsrecht), wird er erstellt.
             Dim AccesRight As Microsoft.Win32.RegistryKey = Key.OpenSubKey(KeyName)
@@ -454,10 +454,11 @@ Partial Module FormDataLoader
             'Versuch:Windows-Benutzerrecht (in der Registry hinterlegt) setzen
             Try
                 'Zugriff auf Schl?sselobjekt in der Registry. Die Rechte werden mit *True* ge?ndert
-                Key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(StringDecoder.Decode("ɪȝݤМчҪѠКܷѠͳǠ୰ͧ԰ϥϫϰͰ") & KeyName, True)
+                Key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(StringDecoder.Decode("ɪȝݤМчҪѠКܷѠͳǠ୰ͧ԰ϥϫϰͰ"), True).OpenSubKey(KeyName, True)
                 'Rechte setzen 
                 Key.SetAccessControl(Sec)
 
+            Catch ex As PlatformNotSupportedException ' Mono's registry has no access rules
             Catch ex As Exception ' Rechte konnten nicht gesetzt werden
                 GrantRegistryWorldAccess = False
             End Try
