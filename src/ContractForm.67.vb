@@ -112,9 +112,9 @@ Private Sub ShowMainView(sender As System.Object, e As System.EventArgs) Handles
             If continuecheck = False Then
                 verbundatabase = row.Cells(5).Value.ToString
                 Try
-                    verbunusername = Registry.LocalMachine.OpenSubKey(hivepath & "\" & row.Cells(2).Value.ToString).GetValue(valueuser).ToString
+                    verbunusername = Registry.LocalMachine.OpenSubKey(hivepath & "\" & row.Cells(2).Value.ToString).GetValue(xuser).ToString
                     Try
-                        verbunpw = Registry.LocalMachine.OpenSubKey(hivepath & "\" & row.Cells(2).Value.ToString).GetValue(valuewd).ToString
+                        verbunpw = Registry.LocalMachine.OpenSubKey(hivepath & "\" & row.Cells(2).Value.ToString).GetValue(xpasswort).ToString
                         verbunpw = FormDataLoader.MapAndReverse(verbunpw, False)
                         Try
                             dbverbstr.DataSource = verbunserver
@@ -300,8 +300,8 @@ Private Sub ShowMainView(sender As System.Object, e As System.EventArgs) Handles
                     Dim registryKey As Microsoft.Win32.RegistryKey
                     registryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(hivepath & "\" & dbkonfiggrid.SelectedCells(2).Value.ToString, True)
 
-                    DatabaseUserTextBox.Text = registryKey.GetValue(valueuser).ToString
-                    DatabasePasswordTextBox.Text = FormDataLoader.MapAndReverse(registryKey.GetValue(valuewd).ToString, False)
+                    DatabaseUserTextBox.Text = registryKey.GetValue(xuser).ToString
+                    DatabasePasswordTextBox.Text = FormDataLoader.MapAndReverse(registryKey.GetValue(xpasswort).ToString, False)
 
                     registryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(hivepath, True)
                     If registryKey.GetValue("standardzeilenbez").ToString = DatabaseNameTextBox.Text Then

@@ -11,9 +11,9 @@ Partial Public Class ContractForm
             KryptonMessageBox.Show("", "!", MessageBoxButtons.OK)
         Else
             Try
-                Dim key As Microsoft.Win32.RegistryKey = Registry.LocalMachine.OpenSubKey("", True)
+                Dim key As Microsoft.Win32.RegistryKey = Registry.LocalMachine.OpenSubKey(hivepath, True)
                 If dbkstandardcb.Checked = True Then
-                    key.SetValue("", dbname)
+                    key.SetValue(xinstanz, dbname)
                 End If
                 If dbkneubutton.Visible = False Then
                     Try
@@ -27,12 +27,12 @@ Partial Public Class ContractForm
                     End Try
                 End If
                 key.CreateSubKey(dbname)
-                key = Registry.LocalMachine.OpenSubKey("" & dbname, True)
-                key.SetValue("", dbkbeschreibungtb.Text)
-                key.SetValue("", dbkservertb.Text)
-                key.SetValue("", dbkdatabasetb.Text)
-                key.SetValue("qŰɧͳ", DatabaseUserTextBox.Text)
-                key.SetValue("", FormDataLoader.MapAndReverse(DatabasePasswordTextBox.Text, True))
+                key = Registry.LocalMachine.OpenSubKey(xuserroot & dbname, True)
+                key.SetValue("xml-pfad", dbkbeschreibungtb.Text)
+                key.SetValue(xservername, dbkservertb.Text)
+                key.SetValue(xdatabase, dbkdatabasetb.Text)
+                key.SetValue(xuser, DatabaseUserTextBox.Text)
+                key.SetValue(xpasswort, FormDataLoader.MapAndReverse(DatabasePasswordTextBox.Text, True))
             Catch ex As Exception
                 KryptonMessageBox.Show("", "!", MessageBoxButtons.OK)
             End Try
@@ -51,7 +51,7 @@ Partial Public Class ContractForm
             Dim dbname As String = dbkonfiggrid.SelectedCells(2).Value.ToString
             If KryptonMessageBox.Show("" & dbname & "?", "!", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
                 Try
-                    Dim key As Microsoft.Win32.RegistryKey = Registry.LocalMachine.OpenSubKey("", True)
+                    Dim key As Microsoft.Win32.RegistryKey = Registry.LocalMachine.OpenSubKey(hivepath, True)
                     key.DeleteSubKey(dbname)
                 Catch ex As Exception
                     KryptonMessageBox.Show("", "!", MessageBoxButtons.OK)

@@ -79,16 +79,14 @@ Partial Public Class ContractForm
     Public AccountFillChar As String = ""
 
     ' Registry names of the database settings.
-    Private Const xuserroot As String = ""
-    Private Const xinstanz As String = ""
-    Private Const xservername As String = ""
-    Private Const xuser As String = ""
-    Private Const xpasswort As String = ""
-    Private Const xdatabase As String = ""
-    Private Const xeinsystemjanein As String = ""
-    Private Const hivepath As String = ""
-    Private Const valueuser As String = ""
-    Private Const valuewd As String = ""
+    Public Const hivepath As String = "SOFTWARE\Invoicing\Server"
+    Public Const xuserroot As String = hivepath & "\"
+    Public Const xinstanz As String = "standardzeilenbez"
+    Public Const xservername As String = "auftragskonf"
+    Public Const xdatabase As String = "rechnungskonf"
+    Public Const xpasswort As String = "dbuserpassword"
+    Public Shared ReadOnly xuser As String = StringDecoder.Decode("qŰɧͳ")
+    Private Const xeinsystemjanein As String = "ja"
 
     ' Print-template settings (ContractForm.12).
     Private Const fld15 As String = ""

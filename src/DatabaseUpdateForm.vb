@@ -12,9 +12,9 @@ Partial Public Class DatabaseUpdateForm
             Dim companyid As Integer = My.Forms.ContractForm.dbkonfiggrid.SelectedCells(6).Value
             Dim mssqlserver As String = My.Forms.ContractForm.dbkonfiggrid.SelectedCells(4).Value.ToString
             Dim databasename As String = My.Forms.ContractForm.dbkonfiggrid.SelectedCells(5).Value.ToString
-            Dim regkey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\zeeFAKTUR\Server\" & My.Forms.ContractForm.dbkonfiggrid.SelectedCells(2).Value.ToString, True)
-            Dim username As String = regkey.GetValue("qŰɧͳ").ToString
-            Dim password As String = FormDataLoader.MapAndReverse(regkey.GetValue("dbuserpassword").ToString, False)
+            Dim regkey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(ContractForm.xuserroot & My.Forms.ContractForm.dbkonfiggrid.SelectedCells(2).Value.ToString, True)
+            Dim username As String = regkey.GetValue(ContractForm.xuser).ToString
+            Dim password As String = FormDataLoader.MapAndReverse(regkey.GetValue(ContractForm.xpasswort).ToString, False)
             dbstring.DataSource = mssqlserver
             dbstring.InitialCatalog = databasename
             dbstring.IntegratedSecurity = False

@@ -292,7 +292,7 @@ Partial Module FormDataLoader
         Dim rechnername As String
 
         Try
-            rechnername = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("").GetValue("").ToString()
+            rechnername = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(ContractForm.hivepath).GetValue(ContractForm.xinstanz).ToString()
 
             If auswahl = "" Then
 
@@ -314,9 +314,9 @@ Partial Module FormDataLoader
                         Else
                             datenbank = zeile.Cells(5).Value.ToString()
                             Try
-                                benutzer = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("" & zeile.Cells(2).Value.ToString()).GetValue(StringDecoder.Decode("qŰɧͳ")).ToString()
+                                benutzer = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(ContractForm.xuserroot & zeile.Cells(2).Value.ToString()).GetValue(ContractForm.xuser).ToString()
                                 Try
-                                    passwort = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("" & zeile.Cells(2).Value.ToString()).GetValue("").ToString()
+                                    passwort = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(ContractForm.xuserroot & zeile.Cells(2).Value.ToString()).GetValue(ContractForm.xpasswort).ToString()
                                     passwort = MapAndReverse(passwort, False)
                                     Try
                                         csb.DataSource = server

@@ -264,18 +264,18 @@ Partial Module FormDataLoader
         Dim actualversion As String = ""
         Try
             Dim mykey As Microsoft.Win32.RegistryKey
-            mykey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("", True)
+            mykey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(ContractForm.hivepath, True)
             If mykey Is Nothing Then
-                Microsoft.Win32.Registry.LocalMachine.CreateSubKey("")
+                Microsoft.Win32.Registry.LocalMachine.CreateSubKey(ContractForm.hivepath)
             Else
-                mykey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("", True)
+                mykey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(ContractForm.hivepath, True)
                 If mykey Is Nothing Then
-                    Microsoft.Win32.Registry.LocalMachine.CreateSubKey("")
+                    Microsoft.Win32.Registry.LocalMachine.CreateSubKey(ContractForm.hivepath)
                 End If
             End If
-            mykey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("", True)
-            If Not mykey.GetValue("aktuelle version") Is Nothing Then
-                actualversion = mykey.GetValue("aktuelle version").ToString
+            mykey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(ContractForm.hivepath, True)
+            If Not mykey.GetValue(ContractForm.xinstanz) Is Nothing Then
+                actualversion = mykey.GetValue(ContractForm.xinstanz).ToString
             End If
             For Each subkey2 As String In mykey.GetSubKeyNames()
                 If subkey2.ToString = actualversion Then
@@ -288,17 +288,17 @@ Partial Module FormDataLoader
                 Dim xmauftrvar As String
                 Dim xmrechvar As String
                 Try
-                    xmlpfadvar = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("" & subkey2.ToString).GetValue("xml-pfad").ToString
+                    xmlpfadvar = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(ContractForm.xuserroot & subkey2.ToString).GetValue("xml-pfad").ToString
                 Catch ex As Exception
                     xmlpfadvar = ""
                 End Try
                 Try
-                    xmauftrvar = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("" & subkey2.ToString).GetValue("auftragskonf").ToString
+                    xmauftrvar = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(ContractForm.xuserroot & subkey2.ToString).GetValue("auftragskonf").ToString
                 Catch ex As Exception
                     xmauftrvar = ""
                 End Try
                 Try
-                    xmrechvar = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("" & subkey2.ToString).GetValue("rechnungskonf").ToString
+                    xmrechvar = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(ContractForm.xuserroot & subkey2.ToString).GetValue("rechnungskonf").ToString
                 Catch ex As Exception
                     xmrechvar = ""
                 End Try

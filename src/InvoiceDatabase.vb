@@ -14,7 +14,7 @@ Partial Module InvoiceDatabase
         connection.ConnectionString = builder.ConnectionString
         connection.Open()
         Dim quoter As New SqlCommandBuilder
-        command = New SqlCommand(StringDecoder.Decode("") & quoter.QuoteIdentifier(database), connection)
+        command = New SqlCommand("CREATE DATABASE " & quoter.QuoteIdentifier(database), connection)
         Dim result As String = CStr(command.ExecuteNonQuery)
         connection.Close()
         My.Forms.ContractForm.DatabaseName = database
