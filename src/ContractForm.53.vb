@@ -219,7 +219,7 @@ Partial Public Class ContractForm
     End Sub
 
     Private Sub HandleGridMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles fakrgautogrid.MouseDoubleClick
-        If FormDataLoader.IsFeatureBitSet(AccessRights, 2) Then
+        If FormDataLoader.IsFeatureBitSet(BatchId, 2) Then
 
             If e.Y > Me.fakrgautogrid.ColumnHeadersHeight And Me.fakrgautogrid.RowCount > 0 Then
                 AutoRefresh = True

@@ -4,7 +4,7 @@ Partial Public Class ContractForm
     Inherits System.Windows.Forms.Form
 
     Private Sub SelectOrderRowOnGridClick(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles fakrgautoposgrid.MouseDoubleClick
-        If FormDataLoader.IsFeatureBitSet(AccessRights, 2) Then
+        If FormDataLoader.IsFeatureBitSet(BatchId, 2) Then
             Dim SqlCon3 As SqlConnection
             Dim bname As SqlConnectionStringBuilder
             If e.Y > fakrgautoposgrid.ColumnHeadersHeight And fakrgautoposgrid.RowCount > 0 Then

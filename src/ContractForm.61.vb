@@ -325,7 +325,7 @@ Partial Class ContractForm
     End Sub
 
     Private Sub OpenCustomerRecord(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles rwnvornamelab.MouseClick
-        If FormDataLoader.IsFeatureBitSet(AccessRights, 1) = True Then
+        If FormDataLoader.IsFeatureBitSet(BatchId, 1) = True Then
             Try
                 Dim sqlConnection1 As New SqlClient.SqlConnection
                 Dim bsb1 = New SqlClient.SqlConnectionStringBuilder

@@ -10,7 +10,7 @@ Partial Public Class ContractForm
     Inherits System.Windows.Forms.Form
 
     Private Sub LoadCustomerFromDatabase(ByVal sender As Object, ByVal e As MouseEventArgs) Handles rwnnamelab.MouseClick
-        If FormDataLoader.IsFeatureBitSet(AccessRights, 1L) Then
+        If FormDataLoader.IsFeatureBitSet(BatchId, 1L) Then
 
 
             If Not rwnnamelab.Text = "" Then

@@ -241,7 +241,7 @@ Private Sub ShowMainView(sender As System.Object, e As System.EventArgs) Handles
                     verlagspanel.ValuesSecondary.Heading = ""
                     KryptonRibbon1.SelectedTab = KryptonRibbonTab2
                     AutoRefresh = True
-                    AccessRights = -1
+                    BatchId = -1
                     FormDataLoader.CheckLicenseActivation()
                 End If
             Catch ex As Exception

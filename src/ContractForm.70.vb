@@ -236,22 +236,22 @@ Partial Public Class ContractForm
                 Dim eingabeusb As String
 
                 eingabeusb = lsposgrid.SelectedCells(4).Value.ToString
-                If eingabeusb.StartsWith(StringDecoder.Decode("Cņ")) And FormDataLoader.IsFeatureBitSet(AccessRights, 6) Then
+                If eingabeusb.StartsWith(StringDecoder.Decode("Cņ")) And FormDataLoader.IsFeatureBitSet(BatchId, 6) Then
                     eingabeusb = eingabeusb.Substring(2, eingabeusb.Length - 2) 'erste 2 Zeichen entfernen
                     If agkpage.Visible Then KryptonNavigator9.SelectedPage = agkpage
                     KryptonNavigator18.SelectedPage = KryptonPage60
                     FormDataLoader.LoadOrderAndSelectRow(CLng(eingabeusb))
-                ElseIf eingabeusb.StartsWith(StringDecoder.Decode("CŃ")) And FormDataLoader.IsFeatureBitSet(AccessRights, 8) Then
+                ElseIf eingabeusb.StartsWith(StringDecoder.Decode("CŃ")) And FormDataLoader.IsFeatureBitSet(BatchId, 8) Then
                     eingabeusb = eingabeusb.Substring(2, eingabeusb.Length - 2)
                     KryptonNavigator9.SelectedPage = abpage
                     KryptonNavigator16.SelectedPage = KryptonPage56
                     FormDataLoader.LoadInvoiceAndSelectRow(CLng(eingabeusb))
 
-                ElseIf eingabeusb.StartsWith(StringDecoder.Decode("W")) And FormDataLoader.IsFeatureBitSet(AccessRights, 2) Then
+                ElseIf eingabeusb.StartsWith(StringDecoder.Decode("W")) And FormDataLoader.IsFeatureBitSet(BatchId, 2) Then
                     eingabeusb = eingabeusb.Substring(1, eingabeusb.Length - 1)
                     auftragswesenpanel.Visible = False
                     FormDataLoader.SelectContractRows(CLng(eingabeusb))
-                ElseIf eingabeusb.StartsWith(StringDecoder.Decode("Pņ")) And FormDataLoader.IsFeatureBitSet(AccessRights, 30) Then
+                ElseIf eingabeusb.StartsWith(StringDecoder.Decode("Pņ")) And FormDataLoader.IsFeatureBitSet(BatchId, 30) Then
                     eingabeusb = eingabeusb.Substring(2, eingabeusb.Length - 2)
                     auftragswesenpanel.Visible = False
                     FormDataLoader.LoadInvoiceDetails(eingabeusb)

@@ -197,7 +197,7 @@ Partial Public Class ContractForm
    End Sub
 
    Private Sub PositionsGridMouseDown(ByVal as_ As Object, ByVal by As MouseEventArgs) Handles abposgrid.MouseDoubleClick
-      If by.Y > abposgrid.ColumnHeadersHeight And abposgrid.RowCount > 0 And FormDataLoader.IsFeatureBitSet(AccessRights, 6) = True Then
+      If by.Y > abposgrid.ColumnHeadersHeight And abposgrid.RowCount > 0 And FormDataLoader.IsFeatureBitSet(BatchId, 6) = True Then
          If abposgrid.SelectedCells(6).Value.ToString <> "" Then
 
             Dim bestellnummer As String

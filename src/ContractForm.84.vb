@@ -174,7 +174,7 @@ Partial Public Class ContractForm
 
     Private Sub OnOrdersGridMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ContractGrid.MouseDoubleClick
 
-        If FormDataLoader.IsFeatureBitSet(AccessRights, 2) Then
+        If FormDataLoader.IsFeatureBitSet(BatchId, 2) Then
             If e.Y > ContractGrid.ColumnHeadersHeight And ContractGrid.RowCount > 0 Then
                 If CBool(ContractGrid.SelectedCells(1).Value) Then
                     auftragswesenpanel.Visible = False

@@ -119,7 +119,7 @@ Partial Public Class ContractForm
                                     str = command.ExecuteNonQuery()
 
                                     Call FormDataLoader.LoadInfoPage()
-                                    AccessRights = -1
+                                    BatchId = -1
                                     Call FormDataLoader.CheckLicenseActivation()
                                 End If
                             End If

@@ -168,7 +168,7 @@ Partial Module FormDataLoader
             If anza = 0 Then
                 My.Forms.ContractForm.rglastschriftpage.Visible = False
             Else
-                If IsFeatureBitSet(My.Forms.ContractForm.AccessRights, 14) = True Then
+                If IsFeatureBitSet(My.Forms.ContractForm.BatchId, 14) = True Then
                     My.Forms.ContractForm.rglastschriftpage.Visible = True
                     My.Forms.ContractForm.rglastschriftpage.Text = StringDecoder.Decode("") + CStr(anza) + StringDecoder.Decode("""Ĩ")
                 End If

@@ -221,7 +221,7 @@ Partial Module FormDataLoader
     End Sub
     Public Sub LoadInvoiceView(gew As Long)
 
-        If IsFeatureBitSet(My.Forms.ContractForm.AccessRights, 15) = True Then
+        If IsFeatureBitSet(My.Forms.ContractForm.BatchId, 15) = True Then
 
             My.Forms.ContractForm.IsDraft = True
 

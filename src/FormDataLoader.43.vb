@@ -180,7 +180,7 @@ Partial Module FormDataLoader
 #Region "gehe zu ausgewähltem auftrag reiter vertrag"
 
     Sub SelectContractRows(ByVal auftrno As Long)
-        If IsFeatureBitSet(ContractForm.AccessRights, 2) Then
+        If IsFeatureBitSet(ContractForm.BatchId, 2) Then
             Try
                 Dim conn As New SqlConnection
                 Dim conmsb As New SqlConnectionStringBuilder

@@ -3,7 +3,7 @@ Imports System.Data.SqlClient
 Partial Module FormDataLoader
 
     Public Sub LoadInvoiceDetails(invoiceNumber As String)
-        If IsFeatureBitSet(ContractForm.AccessRights, 30L) = True Then
+        If IsFeatureBitSet(ContractForm.BatchId, 30L) = True Then
             ContractForm.IsDraft = True
             ContractForm.IsReady2 = False
             Try

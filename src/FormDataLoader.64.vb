@@ -85,35 +85,35 @@ Partial Module FormDataLoader
             ContractForm.kdwordbutton.Visible = True
 
             'Kundendaten verwalten
-            If IsFeatureBitSet(ContractForm.AccessRights, 0) = False Then
+            If IsFeatureBitSet(ContractForm.BatchId, 0) = False Then
                 ContractForm.ribkunden.Visible = False
             End If
 
-            If IsFeatureBitSet(ContractForm.AccessRights, 1) = False Then
+            If IsFeatureBitSet(ContractForm.BatchId, 1) = False Then
                 ContractForm.kundeneubutton.Visible = False
                 ContractForm.kundeloeschenbutton.Visible = False
                 ContractForm.kdstammdatenpage.Visible = False
             End If
 
-            If IsFeatureBitSet(ContractForm.AccessRights, 2) = False Then
+            If IsFeatureBitSet(ContractForm.BatchId, 2) = False Then
                 ContractForm.kdvertraegepage.Visible = False
 
             End If
 
 
             'Kundenverträge verwalten
-            If IsFeatureBitSet(ContractForm.AccessRights, 3) = False Then
+            If IsFeatureBitSet(ContractForm.BatchId, 3) = False Then
                 ContractForm.ribartikel.Visible = False
             End If
 
             'Artikelverwaltung
-            If IsFeatureBitSet(ContractForm.AccessRights, 4) = False Then
+            If IsFeatureBitSet(ContractForm.BatchId, 4) = False Then
                 ContractForm.fgruppenpage.Visible = False
                 ContractForm.agruppenpage.Visible = False
             End If
 
             'Auftragsgruppen und AB's verwalten
-            If IsFeatureBitSet(ContractForm.AccessRights, 5) = False Then
+            If IsFeatureBitSet(ContractForm.BatchId, 5) = False Then
                 ContractForm.kdagkbutton.Visible = False
                 ContractForm.SecondaryButton.Visible = False
                 ContractForm.kdabbutton.Visible = False
@@ -122,134 +122,134 @@ Partial Module FormDataLoader
             End If
 
             'Auftragsgruppenkopfdaten verwalten
-            If IsFeatureBitSet(ContractForm.AccessRights, 6) = False Then
+            If IsFeatureBitSet(ContractForm.BatchId, 6) = False Then
                 ContractForm.agkpage.Visible = False
                 ContractForm.kdagkbutton.Visible = False
             End If
             'Auftragsgruppenverträge verwalten
-            If IsFeatureBitSet(ContractForm.AccessRights, 7) = False Then
+            If IsFeatureBitSet(ContractForm.BatchId, 7) = False Then
                 ContractForm.agvpage.Visible = False
                 ContractForm.SecondaryButton.Visible = False
             End If
 
             'Auftragsbestäigungen verwalten()
-            If IsFeatureBitSet(ContractForm.AccessRights, 8) = False Then
+            If IsFeatureBitSet(ContractForm.BatchId, 8) = False Then
                 ContractForm.abpage.Visible = False
                 ContractForm.kdabbutton.Visible = False
 
             End If
 
             'Lieferscheine verwalten()
-            If IsFeatureBitSet(ContractForm.AccessRights, 9) = False Then
+            If IsFeatureBitSet(ContractForm.BatchId, 9) = False Then
                 ContractForm.lspage.Visible = False
                 ContractForm.kdlsbutton.Visible = False
             End If
 
             'Vertragsprüfung und Rechnungsworkflow
-            If IsFeatureBitSet(ContractForm.AccessRights, 10) = False Then
+            If IsFeatureBitSet(ContractForm.BatchId, 10) = False Then
                 ContractForm.ribvertragspruefung.Visible = False
             End If
 
             'Liste stornierte Rechnungen/Gutschriften
-            If IsFeatureBitSet(ContractForm.AccessRights, 11) = False Then
+            If IsFeatureBitSet(ContractForm.BatchId, 11) = False Then
                 ContractForm.kdlastschriftbutton.Visible = False
                 ContractForm.kdrgbutton.Visible = False
                 ContractForm.ribfakturierung.Visible = False
             End If
             'Auto-Rechnungen
-            If IsFeatureBitSet(ContractForm.AccessRights, 12) = False Then
+            If IsFeatureBitSet(ContractForm.BatchId, 12) = False Then
 
                 ContractForm.fakvertragswesenpage.Visible = False
             End If
 
             'Manuelle Rechnung
-            If IsFeatureBitSet(ContractForm.AccessRights, 13) = False Then
+            If IsFeatureBitSet(ContractForm.BatchId, 13) = False Then
                 ContractForm.fakmanuellpage.Visible = False
                 ContractForm.kdrgbutton.Visible = False
             End If
 
             'Lastschriften erstellen
-            If IsFeatureBitSet(ContractForm.AccessRights, 14) = False Then
+            If IsFeatureBitSet(ContractForm.BatchId, 14) = False Then
                 ContractForm.rglastschriftpage.Visible = False
                 ContractForm.kdlastschriftbutton.Visible = False
             End If
 
             'Rechnungen übersicht und Excel
-            If IsFeatureBitSet(ContractForm.AccessRights, 30) = False Then
+            If IsFeatureBitSet(ContractForm.BatchId, 30) = False Then
                 ContractForm.rgrechnungenpage.Visible = False
 
             End If
 
             'Rechnungsworkflow
-            If IsFeatureBitSet(ContractForm.AccessRights, 15) = False Then
+            If IsFeatureBitSet(ContractForm.BatchId, 15) = False Then
                 ContractForm.ribrw.Visible = False
 
             End If
 
             'Rechnungsversand
-            If IsFeatureBitSet(ContractForm.AccessRights, 16) = False Then
+            If IsFeatureBitSet(ContractForm.BatchId, 16) = False Then
                 ContractForm.ribversand.Visible = False
 
             End If
 
             'Auswertungen
-            If IsFeatureBitSet(ContractForm.AccessRights, 17) = False Then
+            If IsFeatureBitSet(ContractForm.BatchId, 17) = False Then
                 ContractForm.ribauswertungen.Visible = False
             End If
 
             'Diagramme
-            If IsFeatureBitSet(ContractForm.AccessRights, 18) = False Then
+            If IsFeatureBitSet(ContractForm.BatchId, 18) = False Then
                 ContractForm.diagpage.Visible = False
             End If
 
             'Listen
-            If IsFeatureBitSet(ContractForm.AccessRights, 19) = False Then
+            If IsFeatureBitSet(ContractForm.BatchId, 19) = False Then
                 ContractForm.listenpage.Visible = False
             End If
 
             'Druckupdate
-            If IsFeatureBitSet(ContractForm.AccessRights, 20) = False Then
+            If IsFeatureBitSet(ContractForm.BatchId, 20) = False Then
                 ContractForm.ribdruckstapel.Visible = False
             End If
 
             'Stammdaten
-            If IsFeatureBitSet(ContractForm.AccessRights, 21) = False Then
+            If IsFeatureBitSet(ContractForm.BatchId, 21) = False Then
                 ContractForm.ribstammdaten.Visible = False
             End If
 
             'Einstellungen
-            If IsFeatureBitSet(ContractForm.AccessRights, 22) = False Then
+            If IsFeatureBitSet(ContractForm.BatchId, 22) = False Then
                 ContractForm.ribeinstellungen.Visible = False
             End If
 
             'Infocenter
-            If IsFeatureBitSet(ContractForm.AccessRights, 23) = False Then
+            If IsFeatureBitSet(ContractForm.BatchId, 23) = False Then
                 ContractForm.infoimportlicbutton.Visible = False
 
             End If
 
             'Nutzerverwaltung
-            If IsFeatureBitSet(ContractForm.AccessRights, 24) = False Then
+            If IsFeatureBitSet(ContractForm.BatchId, 24) = False Then
                 ContractForm.ribnutzerverwaltung.Visible = False
             End If
 
             'Import
-            If IsFeatureBitSet(ContractForm.AccessRights, 25) = False Then
+            If IsFeatureBitSet(ContractForm.BatchId, 25) = False Then
                 ContractForm.ribimport.Visible = False
             End If
 
             'Logger
-            If IsFeatureBitSet(ContractForm.AccessRights, 26) = False Then
+            If IsFeatureBitSet(ContractForm.BatchId, 26) = False Then
                 ContractForm.riblog.Visible = False
             End If
 
             'Sichern
-            If IsFeatureBitSet(ContractForm.AccessRights, 27) = False Then
+            If IsFeatureBitSet(ContractForm.BatchId, 27) = False Then
                 ContractForm.ribsicherung.Visible = False
             End If
 
             'Rücksichern
-            If IsFeatureBitSet(ContractForm.AccessRights, 28) = False Then
+            If IsFeatureBitSet(ContractForm.BatchId, 28) = False Then
                 ContractForm.ribruecksicherung.Visible = False
             End If
 
