@@ -54,7 +54,7 @@ Partial Public Class ContractForm
                 spezialagentur = CType(objReader("spezialkundenbox"), String)
             End While
             objReader.Close()
-            objCommand = New SqlCommand("", objConnection)
+            objCommand = New SqlCommand("SELECT mwstsatz FROM allgdaten", objConnection)
             Amount = CType(objCommand.ExecuteScalar, Decimal)
             objConnection.Close()
             Try

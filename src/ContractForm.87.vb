@@ -157,8 +157,6 @@ Partial Public Class ContractForm
     Private Const vaa As String = ""
     Private Const vsp As String = ""
 
-    Private Sub InitializeComponent()
-    End Sub
 
     ' Drags the borderless window by its header (ContractForm.3): the window is moved here, no Windows DLL being at hand.
     Private Sub ReleaseCapture()

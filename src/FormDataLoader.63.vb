@@ -17,13 +17,13 @@ Partial Module FormDataLoader
             conn.ConnectionString = connstr.ConnectionString
             conn.Open()
 
-            Dim cmd As New SqlClient.SqlCommand(StringDecoder.Decode(""), conn)
+            Dim cmd As New SqlClient.SqlCommand("SELECT COUNT(*) FROM licence", conn)
             If cmd.ExecuteScalar <> 1 Then
                 RV = False
             End If
 
             If RV = True Then
-                cmd = New SqlClient.SqlCommand(StringDecoder.Decode(""), conn)
+                cmd = New SqlClient.SqlCommand("SELECT licence FROM licence", conn)
                 If IsDBNull(cmd.ExecuteScalar) Then
                     RV = False
                 Else
@@ -100,12 +100,12 @@ Partial Module FormDataLoader
             Dim fa As String = StringDecoder.Decode("")
             Dim beide As String = StringDecoder.Decode("")
 
-            Dim cmd As New SqlCommand(StringDecoder.Decode("") & My.Forms.ContractForm.BatchId.ToString, conn)
+            Dim cmd As New SqlCommand("SELECT * FROM tblbediener WHERE id = " & My.Forms.ContractForm.BatchId.ToString, conn)
 
             Dim dr As SqlDataReader = cmd.ExecuteReader
             While dr.Read
                 firma = CStr(dr.Item(StringDecoder.Decode("jŢɯͤ")))
-                fa = CStr(dr.Item(StringDecoder.Decode("")))
+                fa = CStr(dr.Item("vorname"))
                 beide = CStr(dr.Item(StringDecoder.Decode("iūɤͫѯ")))
             End While
             dr.Close()
@@ -150,14 +150,14 @@ Partial Module FormDataLoader
             conn.ConnectionString = connstr.ConnectionString
             conn.Open()
 
-            Dim cmd As New SqlClient.SqlCommand(StringDecoder.Decode("") & userId.ToString, conn)
+            Dim cmd As New SqlClient.SqlCommand("SELECT COUNT(*) FROM tblbediener WHERE id = " & userId.ToString, conn)
             If cmd.ExecuteScalar <> 1 Then
                 RV = False
             End If
 
             If RV = True Then
                 Dim rechte As String = StringDecoder.Decode("")
-                cmd = New SqlClient.SqlCommand(StringDecoder.Decode("") & userId.ToString, conn)
+                cmd = New SqlClient.SqlCommand("SELECT rechte FROM tblbediener WHERE id = " & userId.ToString, conn)
                 Dim rechtedez As Long = cmd.ExecuteScalar
                 For i As Integer = 30 To 0 Step -1
                     If rechtedez / 2 ^ i >= 1 Then
@@ -195,7 +195,7 @@ Partial Module FormDataLoader
             conn.Open()
 
             My.Forms.ContractForm.nvgrid.Rows.Clear()
-            Dim cmd As New SqlCommand(StringDecoder.Decode(""), conn)
+            Dim cmd As New SqlCommand("SELECT * FROM tblbediener ORDER BY id", conn)
             Dim dr As SqlDataReader = cmd.ExecuteReader
             While dr.Read
                 Dim aktiv As Boolean
@@ -204,7 +204,7 @@ Partial Module FormDataLoader
                 Else
                     aktiv = False
                 End If
-                My.Forms.ContractForm.nvgrid.Rows.Add(dr.Item(StringDecoder.Decode("kť")).ToString, dr.Item(StringDecoder.Decode("iūɤͫѯ")).ToString, dr.Item(StringDecoder.Decode("jŢɯͤ")).ToString, dr.Item(StringDecoder.Decode("")).ToString, aktiv)
+                My.Forms.ContractForm.nvgrid.Rows.Add(dr.Item(StringDecoder.Decode("kť")).ToString, dr.Item(StringDecoder.Decode("iūɤͫѯ")).ToString, dr.Item(StringDecoder.Decode("jŢɯͤ")).ToString, dr.Item("vorname").ToString, aktiv)
             End While
             dr.Close()
             conn.Close()
@@ -228,7 +228,7 @@ Partial Module FormDataLoader
             conn.Open()
 
             If My.Forms.ContractForm.BatchId = -1 Then
-                Dim cmd As New SqlCommand(StringDecoder.Decode("") & username.Replace("'", "''") & StringDecoder.Decode(""), conn)
+                Dim cmd As New SqlCommand("SELECT id FROM tblbediener WHERE ntlogin = '" & username.Replace("'", "''") & "'", conn)
                 If Not IsNothing(cmd.ExecuteScalar) Then
                     My.Forms.ContractForm.BatchId = cmd.ExecuteScalar
                     ConfigureMainForm()

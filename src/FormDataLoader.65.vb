@@ -21,7 +21,17 @@ Partial Module FormDataLoader
     Public Sub RefreshArticleGallery()
     End Sub
 
+    ' Texts of the error report (ErrorReportForm) by their code.
     Public Function Txt(ByVal code As String) As String
+        Select Case code
+            Case "02522" : Return "Bitte beschreiben Sie hier, was Sie zuletzt getan haben."
+            Case "02523" : Return "Fehlerbericht Version "
+            Case "02524" : Return "Fehlermeldung:"
+            Case "02525" : Return "Beschreibung des Anwenders:"
+            Case "02526" : Return "Der Fehlerbericht wurde gesendet."
+            Case "02527" : Return "Fehlerbericht"
+            Case "02528" : Return "Der Fehlerbericht konnte nicht gesendet werden."
+        End Select
         Return code
     End Function
 End Module
