@@ -158,6 +158,15 @@ Partial Public Class ContractForm
     Private Const vsp As String = ""
 
 
+    ' Mono keeps the window disabled when the form is enabled again after it was disabled while loading (ReportError, login): enable its window here.
+    Protected Overrides Sub OnEnabledChanged(ByVal e As EventArgs)
+        MyBase.OnEnabledChanged(e)
+        Dim platform As Type = GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUI")
+        If Enabled AndAlso IsHandleCreated AndAlso platform IsNot Nothing Then
+            platform.GetMethod("EnableWindow", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).Invoke(Nothing, New Object() {Handle, True})
+        End If
+    End Sub
+
     ' Drags the borderless window by its header (ContractForm.3): the window is moved here, no Windows DLL being at hand.
     Private Sub ReleaseCapture()
         Capture = False

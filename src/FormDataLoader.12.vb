@@ -55,7 +55,7 @@ Partial Module FormDataLoader
                     ImportFromText = LineBuffer.LineCount
                 Else
 
-                    sc = New SqlCommand(StringDecoder.Decode(""), sqlCon)
+                    sc = New SqlCommand("DELETE FROM blz", sqlCon)
                     rezultat = sc.ExecuteNonQuery
 
                     rb = LineBuffer.LineCount
@@ -81,8 +81,8 @@ Partial Module FormDataLoader
                             sqlrpl(12) = LineBuffer.Lines(lin).Substring(159, 1)
                             sqlrpl(13) = LineBuffer.Lines(lin).Substring(160, 8)
                             Dim sqlq As String
-                            sqlq = StringDecoder.Decode("")
-                            sqlq += StringDecoder.Decode("")
+                            sqlq = "INSERT INTO blz (blz, bezeichnung, plz, ort, kurzbezeichnung, pan, bic, pruefziffer, aenderung, loeschung, nachfolgeblz, merkmal) "
+                            sqlq += "VALUES ('"
                             sqlq += sqlrpl(1) & StringDecoder.Decode("$ĮȦ")
                             sqlq += sqlrpl(3) & StringDecoder.Decode("$ĮȦ")
                             sqlq += sqlrpl(4) & StringDecoder.Decode("$ĮȦ")

@@ -21,6 +21,8 @@ Partial Module InvoiceDatabase
 
             cn.ConnectionString = cnb.ConnectionString
 
+            ' The pool still holds the failed logins from before the database existed.
+            SqlConnection.ClearAllPools()
             cn.Open()
 
             For Each sql As String In SchemaTables()
@@ -789,6 +791,19 @@ Partial Module InvoiceDatabase
                 "[rechte] bigint NULL",
                 "[ntlogin] nvarchar(255) NULL",
                 "[vorname] nvarchar(255) NULL"),
+            CreateTable("blz",
+                "[blz] nvarchar(8) NULL",
+                "[bezeichnung] nvarchar(58) NULL",
+                "[plz] nvarchar(5) NULL",
+                "[ort] nvarchar(35) NULL",
+                "[kurzbezeichnung] nvarchar(27) NULL",
+                "[pan] nvarchar(5) NULL",
+                "[bic] nvarchar(11) NULL",
+                "[pruefziffer] nvarchar(2) NULL",
+                "[aenderung] nvarchar(1) NULL",
+                "[loeschung] nvarchar(1) NULL",
+                "[nachfolgeblz] nvarchar(8) NULL",
+                "[merkmal] nvarchar(1) NULL"),
             CreateTable("licence",
                 "[licence] nvarchar(max) NULL"),
             CreateTable("mastertbl",
