@@ -326,7 +326,7 @@ Partial Module FormDataLoader
                                         csb.Password = passwort
                                         cn.ConnectionString = csb.ConnectionString
                                         cn.Open()
-                                        cmd = New SqlClient.SqlCommand("", cn)
+                                        cmd = New SqlClient.SqlCommand("Select max(buchversion) from dbversion", cn)
                                         zeile.Cells(6).Value = cmd.ExecuteScalar().ToString()
                                         cn.Close()
 

@@ -50,7 +50,7 @@ Partial Module InvoiceDatabase
             sql = cmd.ExecuteNonQuery
 
             ' The first user: login admin, password admin, every right; the system user who creates the database is logged in as him.
-            cmd = New SqlCommand("INSERT INTO tblbediener (id, login, passwort, rechte, ntlogin, vorname) VALUES (1, @login, @passwort, @rechte, @ntlogin, '')", cn)
+            cmd = New SqlCommand("INSERT INTO tblbediener (id, login, passwort, rechte, ntlogin, name, vorname) VALUES (1, @login, @passwort, @rechte, @ntlogin, 'Administrator', '')", cn)
             cmd.Parameters.AddWithValue("@login", "admin")
             cmd.Parameters.AddWithValue("@ntlogin", Environment.UserName)
             cmd.Parameters.AddWithValue("@passwort", FormDataLoader.MapAndReverse("admin", True))

@@ -72,6 +72,15 @@ Namespace ComponentFactory.Krypton.Toolkit
     Public Class KryptonDataGridView
         Inherits DataGridView
         Public ReadOnly Property GridStyles As New DataGridViewStyles()
+
+        ' Mono selects a row it adds before it sets the row's values; the program's handlers expect them set, so they hear of it afterwards.
+        Protected Overrides Sub OnSelectionChanged(e As EventArgs)
+            If IsHandleCreated AndAlso CurrentRow IsNot Nothing AndAlso CurrentRow.Cells.Cast(Of DataGridViewCell)().All(Function(c) c.Value Is Nothing) Then
+                BeginInvoke(New Action(Sub() MyBase.OnSelectionChanged(e)))
+            Else
+                MyBase.OnSelectionChanged(e)
+            End If
+        End Sub
     End Class
 
     Public Class KryptonDataGridViewTextBoxColumn
