@@ -6,7 +6,7 @@ Public Class ChangePasswordForm
         KryptonMaskedTextBox1.Text = FormDataLoader.RemoveAmpersands(KryptonMaskedTextBox1.Text)
         KryptonMaskedTextBox2.Text = FormDataLoader.RemoveAmpersands(KryptonMaskedTextBox2.Text)
         If (KryptonMaskedTextBox1.Text <> KryptonMaskedTextBox2.Text) Then
-            ComponentFactory.Krypton.Toolkit.KryptonMessageBox.Show(StringDecoder.Decode("Repeat password salah"), StringDecoder.Decode("Kirim"), MessageBoxButtons.OK, MessageBoxIcon.None)
+            ComponentFactory.Krypton.Toolkit.KryptonMessageBox.Show("Repeat password salah", "Kirim", MessageBoxButtons.OK, MessageBoxIcon.None)
         Else
             Try
                 Dim ssl As New SqlConnection
@@ -21,12 +21,13 @@ Public Class ChangePasswordForm
                 ssl.Open()
                 Dim s As String
                 Dim sy As SqlCommand
-                sy = New SqlCommand(StringDecoder.Decode("Select [ResetCount] from [karyawan] where [id]=") + My.Forms.ContractForm.BatchId.ToString, ssl)
+                sy = New SqlCommand("Select [ResetCount] from [tblbediener] where [id]=" + My.Forms.ContractForm.BatchId.ToString, ssl)
                 s = CStr(sy.ExecuteScalar)
-                If (ComponentFactory.Krypton.Toolkit.KryptonMessageBox.Show(StringDecoder.Decode("Password sudah dikirim, ") + s + StringDecoder.Decode("kali sebelumnya. Kirim lagi?"), StringDecoder.Decode("Repeat password"), MessageBoxButtons.YesNo) = DialogResult.Yes) Then
-                    sy = New SqlCommand(StringDecoder.Decode("update [karyawan] set [password]=") + FormDataLoader.MapAndReverse(KryptonMaskedTextBox1.Text, True) + StringDecoder.Decode(", ResetCount=ResetCount+1 WHERE [id]=") + My.Forms.ContractForm.BatchId.ToString, ssl)
+                If (ComponentFactory.Krypton.Toolkit.KryptonMessageBox.Show("Password sudah dikirim, " + s + "kali sebelumnya. Kirim lagi?", "Repeat password", MessageBoxButtons.YesNo) = DialogResult.Yes) Then
+                    sy = New SqlCommand("update [tblbediener] set [passwort]=@passwort, ResetCount=ResetCount+1 WHERE [id]=" + My.Forms.ContractForm.BatchId.ToString, ssl)
+                    sy.Parameters.AddWithValue("@passwort", FormDataLoader.MapAndReverse(KryptonMaskedTextBox1.Text, True))
                     s = CStr(sy.ExecuteNonQuery)
-                    ComponentFactory.Krypton.Toolkit.KryptonMessageBox.Show(StringDecoder.Decode("Password berhasil dikirim"), StringDecoder.Decode("Kirim"), MessageBoxButtons.OK)
+                    ComponentFactory.Krypton.Toolkit.KryptonMessageBox.Show("Password berhasil dikirim", "Kirim", MessageBoxButtons.OK)
                 End If
                 ssl.Close()
             Catch ex As Exception

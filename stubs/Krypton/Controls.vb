@@ -173,13 +173,21 @@ Namespace ComponentFactory.Krypton.Toolkit
         Private Sub New()
         End Sub
         Public Shared Function Show(text As String) As DialogResult
-            Return MessageBox.Show(text)
+            Return MessageBox.Show(Owner(), text)
         End Function
         Public Shared Function Show(text As String, caption As String, buttons As MessageBoxButtons) As DialogResult
-            Return MessageBox.Show(text, caption, buttons)
+            Return MessageBox.Show(Owner(), text, caption, buttons)
         End Function
         Public Shared Function Show(text As String, caption As String, buttons As MessageBoxButtons, icon As MessageBoxIcon) As DialogResult
-            Return MessageBox.Show(text, caption, buttons, icon)
+            Return MessageBox.Show(Owner(), text, caption, buttons, icon)
+        End Function
+
+        ' The box belongs to the form shown last, so it stays above it.
+        Private Shared Function Owner() As IWin32Window
+            For i As Integer = Application.OpenForms.Count - 1 To 0 Step -1
+                If Application.OpenForms(i).Visible Then Return Application.OpenForms(i)
+            Next
+            Return Nothing
         End Function
     End Class
 
