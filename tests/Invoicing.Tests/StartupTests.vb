@@ -1,0 +1,63 @@
+' Start-up jobs through the program's own code against the SQL Server stand-in: a new database
+' (N4), the login by system user name (U1), the rights of the user, the login form with a
+' changed password (P1) and the licence check, which stays in force.
+Imports Xunit
+
+<Collection("SqlServer")>
+Public Class StartupTests
+    Private ReadOnly db As SqlServerFixture
+    Private Shared created As Boolean
+
+    Public Sub New(fixture As SqlServerFixture)
+        db = fixture
+        If Not created Then
+            ' What ContractForm.TestConnection2 runs for the "new database" button.
+            InvoiceDatabase.ExecuteScript("127.0.0.1," & db.Port, "neu", "sa", "geheim")
+            InvoiceDatabase.PrepareDatabase()
+            InvoiceDatabase.Initialize()
+            created = True
+        End If
+    End Sub
+
+    Private Function Neu(sql As String) As Object
+        Using c = db.Open("neu"), cmd As New System.Data.SqlClient.SqlCommand(sql, c)
+            Return cmd.ExecuteScalar()
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub A_new_database_has_the_supported_version_and_the_first_user()
+        Assert.Equal(CInt(Global.Invoicing.My.MySettingsProperty.Settings.supporteddbversion), CInt(Neu("select mpdbversion from velag")))
+        Assert.Equal(CInt(Global.Invoicing.My.MySettingsProperty.Settings.supporteddbversion), CInt(Neu("Select max(buchversion) from dbversion")))
+        Assert.Equal(FormDataLoader.MapAndReverse("admin", True), CStr(Neu("select passwort from tblbediener where login = 'admin'")))
+    End Sub
+
+    <Fact>
+    Public Sub The_system_user_who_made_the_database_is_logged_in_with_every_right()
+        Global.Invoicing.My.MyProject.Forms.ContractForm.BatchId = -1
+        FormDataLoader.CheckLicenseActivation()
+        Assert.Equal(1, Global.Invoicing.My.MyProject.Forms.ContractForm.BatchId)
+        Assert.True(FormDataLoader.IsFeatureBitSet(1, 0))
+        Assert.True(FormDataLoader.IsFeatureBitSet(1, 30))
+        Assert.False(FormDataLoader.IsFeatureBitSet(2, 0))
+    End Sub
+
+    <Fact>
+    Public Sub The_login_form_accepts_a_changed_password()
+        Using c = db.Open("neu"), cmd As New System.Data.SqlClient.SqlCommand("update tblbediener set passwort = @p where id = 1", c)
+            cmd.Parameters.AddWithValue("@p", FormDataLoader.MapAndReverse("neu123", True))
+            cmd.ExecuteNonQuery()
+        End Using
+        Global.Invoicing.My.MyProject.Forms.ContractForm.BatchId = -1
+        Dim login As New LoginForm
+        login.logintb.Text = "admin"
+        login.passwordtb.Text = "neu123"
+        login.TryLogin()
+        Assert.Equal(1, Global.Invoicing.My.MyProject.Forms.ContractForm.BatchId)
+    End Sub
+
+    <Fact>
+    Public Sub An_unlicensed_database_stays_unlicensed()
+        Assert.False(FormDataLoader.IsLicenseValid())
+    End Sub
+End Class
