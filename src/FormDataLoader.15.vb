@@ -115,10 +115,10 @@ Partial Module FormDataLoader
             Dim com As SqlClient.SqlCommand
             Dim sql As String
 
-            sql = "" & Date.Now.AddDays(-ContractForm.LogRetentionDays).ToString _
-                & "" & Date.Now.ToString _
-                & "" & text _
-                & ""
+            sql = "DELETE FROM eventlog WHERE zeit < '" & Date.Now.AddDays(-ContractForm.LogRetentionDays).ToString _
+                & "'; INSERT INTO eventlog (zeit, field, value) VALUES ('" & Date.Now.ToString _
+                & "', 'Protokoll', '" & text _
+                & "')"
 
             com = New SqlClient.SqlCommand(sql, con)
             sql = com.ExecuteNonQuery
