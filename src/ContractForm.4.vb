@@ -9,7 +9,7 @@ Partial Public Class ContractForm
             Dim objConnection As New SqlConnection
             Dim sqlconstr As New SqlConnectionStringBuilder
             Dim instanz As String
-            Dim RegKey8 As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(xuserroot)
+            Dim RegKey8 As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(hivepath)
             instanz = RegKey8.GetValue(xinstanz).ToString
             InstanceName = instanz
             RegKey8 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(xuserroot & instanz)

@@ -1,5 +1,6 @@
 ' Start-up jobs through the program's own code against the SQL Server stand-in: a new database
-' (N4), the login by system user name (U1), the rights of the user, the login form with a
+' (N4), a saved configuration and the switch to it (N2, N1), the version check (N3), deleting a
+' database (N5), the login by system user name (U1), the rights of the user, the login form with a
 ' changed password (P1) and the licence check, which stays in force.
 Imports Xunit
 
@@ -17,6 +18,51 @@ Public Class StartupTests
             InvoiceDatabase.Initialize()
             created = True
         End If
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        main.ServerName = "127.0.0.1," & db.Port
+        main.DatabaseName = "neu"
+    End Sub
+
+    ' What the panel's "Speichern" does with the fields typed in, then the grid of configurations.
+    Private Shared Sub SaveConfiguration(name As String, database As String, server As String)
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        main.DatabaseNameTextBox.Text = name
+        main.dbkbeschreibungtb.Text = "Test"
+        main.dbkservertb.Text = server
+        main.dbkdatabasetb.Text = database
+        main.DatabaseUserTextBox.Text = "sa"
+        main.DatabasePasswordTextBox.Text = "geheim"
+        main.dbkstandardcb.Checked = True
+        GetType(ContractForm).GetMethod("SaveDatabaseSettings", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(main, New Object() {Nothing, EventArgs.Empty})
+    End Sub
+
+    <Fact>
+    Public Sub A_saved_configuration_is_the_database_the_program_switches_to()
+        SaveConfiguration("neucfg", "neu", "127.0.0.1," & db.Port)
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        main.DatabaseName = ""
+        main.LoadDatabaseState()
+        Assert.True(main.IsEnabled)
+        Assert.Equal("neu", main.DatabaseName)
+        Assert.True(FormDataLoader.ValidateDatabaseConfigs(""))
+        Microsoft.Win32.Registry.LocalMachine.OpenSubKey(ContractForm.hivepath, True).DeleteSubKey("neucfg")
+    End Sub
+
+    <Fact>
+    Public Sub A_database_is_deleted_with_the_master_password()
+        InvoiceDatabase.ExecuteScript("127.0.0.1," & db.Port, "weg", "sa", "geheim")
+        InvoiceDatabase.PrepareDatabase()
+        InvoiceDatabase.Initialize()
+        SaveConfiguration("wegcfg", "weg", "127.0.0.1," & db.Port)
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        For Each row As System.Windows.Forms.DataGridViewRow In main.dbkonfiggrid.Rows
+            row.Selected = row.Cells(2).Value.ToString = "wegcfg"
+        Next
+        Dim prompt As New dbdeletepwenter
+        prompt.passwordtb.Text = "admin"
+        prompt.DeleteDatabase()
+        Assert.False(IO.File.Exists(IO.Path.Combine(db.DataFolder, "weg.sqlite")))
+        Assert.Null(Microsoft.Win32.Registry.LocalMachine.OpenSubKey(ContractForm.xuserroot & "wegcfg"))
     End Sub
 
     Private Function Neu(sql As String) As Object
@@ -43,7 +89,7 @@ Public Class StartupTests
     End Sub
 
     <Fact>
-    Public Sub The_login_form_accepts_a_changed_password()
+    Public Sub The_login_form_accepts_a_changed_password_and_the_user_gets_in()
         Using c = db.Open("neu"), cmd As New System.Data.SqlClient.SqlCommand("update tblbediener set passwort = @p where id = 1", c)
             cmd.Parameters.AddWithValue("@p", FormDataLoader.MapAndReverse("neu123", True))
             cmd.ExecuteNonQuery()
