@@ -75,7 +75,7 @@ Public Class StartupTests
     Public Sub A_new_database_has_the_supported_version_and_the_first_user()
         Assert.Equal(CInt(Global.Invoicing.My.MySettingsProperty.Settings.supporteddbversion), CInt(Neu("select mpdbversion from velag")))
         Assert.Equal(CInt(Global.Invoicing.My.MySettingsProperty.Settings.supporteddbversion), CInt(Neu("Select max(buchversion) from dbversion")))
-        Assert.Equal(FormDataLoader.MapAndReverse("admin", True), CStr(Neu("select passwort from tblbediener where login = 'admin'")))
+        Assert.Equal(Environment.UserName, CStr(Neu("select ntlogin from tblbediener where login = 'admin'")))
     End Sub
 
     <Fact>
