@@ -35,6 +35,19 @@ Namespace ComponentFactory.Krypton.Toolkit
         Friend Class SpecButton
             Inherits Button
             Public Close As Boolean
+
+            ' The spec is drawn on its header, so a press on it is also a press on the header (the main window's header handles them by position).
+            Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
+                MyBase.OnMouseDown(e)
+                Dim header As Control = Parent
+                While header IsNot Nothing AndAlso TypeOf header IsNot KryptonHeaderGroup
+                    header = header.Parent
+                End While
+                If header IsNot Nothing Then
+                    Dim p As Point = header.PointToClient(PointToScreen(e.Location))
+                    DirectCast(header, KryptonHeaderGroup).PressHeader(New MouseEventArgs(e.Button, e.Clicks, p.X, p.Y, e.Delta))
+                End If
+            End Sub
             Protected Overrides Sub OnPaint(e As PaintEventArgs)
                 MyBase.OnPaint(e)
                 If Not Close Then Return
@@ -91,6 +104,10 @@ Namespace ComponentFactory.Krypton.Toolkit
     Public Class KryptonHeaderGroup
         Inherits Panel
         Implements ISupportInitialize
+
+        Friend Sub PressHeader(e As MouseEventArgs)
+            OnMouseDown(e)
+        End Sub
         Private _secondaryVisible As Boolean = True
         Private Shared ReadOnly DefaultBar As Color = Color.FromArgb(214, 226, 242)
 
