@@ -654,7 +654,7 @@ Partial Class ContractForm
         Me.artikelneuneubutton.Name = "artikelneuneubutton"
         Me.artikelneuneubutton.Size = New System.Drawing.Size(80, 26)
         Me.artikelneuneubutton.Values.Image = Global.App.Resources.Resources2.page_white_star
-        Me.artikelneuneubutton.Text = "Neu"
+        Me.artikelneuneubutton.Text = StringDecoder.Decode("mŧɴ")
         'artikelneuloeschenbutton
         Me.artikelneuloeschenbutton.Location = New System.Drawing.Point(92, 6)
         Me.artikelneuloeschenbutton.Name = "artikelneuloeschenbutton"
@@ -741,7 +741,7 @@ Partial Class ContractForm
         'artikelneugaleriepanel
         Me.artikelneugaleriepanel.Location = New System.Drawing.Point(6, 34)
         Me.artikelneugaleriepanel.Name = "artikelneugaleriepanel"
-        Me.artikelneugaleriepanel.Size = New System.Drawing.Size(10, 16)
+        Me.artikelneugaleriepanel.Size = New System.Drawing.Size(560, 536)
         Me.artikelneugaleriepanel.AutoScroll = True
         Me.artikelneugaleriepanel.ResumeLayout(False)
         Me.artikelneugaleriepanel.PerformLayout()

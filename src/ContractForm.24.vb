@@ -251,7 +251,7 @@ Partial Public Class ContractForm
 
     Private Sub UpdateArticleButtonsVisibility(ByVal sender As Object, ByVal e As System.EventArgs) Handles artikelneugrid.SelectionChanged
         If AutoRefresh Then
-            If artikelneugrid.RowCount = 0 Then
+            If artikelneugrid.SelectedRows.Count = 0 Then
                 artikelneugroup.Visible = False
                 artikelneuloeschenbutton.Visible = False
                 artikelneuaendernbutton.Visible = False
@@ -260,7 +260,7 @@ Partial Public Class ContractForm
                 artikelneuloeschenbutton.Visible = True
                 artikelneuaendernbutton.Visible = True
 
-                FormDataLoader.LoadArticleDetails(artikelneugrid.SelectedCells.Item(0).Value)
+                FormDataLoader.LoadArticleDetails(artikelneugrid.SelectedRows(0).Cells(0).Value)
             End If
         End If
     End Sub
@@ -309,7 +309,7 @@ Partial Public Class ContractForm
             Try
                 Dim conn As New SqlConnection
                 Dim csb As New SqlConnectionStringBuilder
-                Dim rows As Long = artikelneugrid.SelectedCells.Item(0).Value
+                Dim rows As Long = artikelneugrid.SelectedRows(0).Cells(0).Value
                 csb.DataSource = ServerName
                 csb.InitialCatalog = DatabaseName
                 csb.IntegratedSecurity = False
@@ -330,23 +330,23 @@ Partial Public Class ContractForm
                 Else
                     Dim artkstring As String = updateArtikel
                     artkstring = artkstring & "" & artikelneuartikelnummertb.Text & nextfeld
-                    artkstring = artkstring & "" & artikelneunametb.Text & nextfeld
-                    artkstring = artkstring & "" & artikelneubeschreibungtb.Text & nextfeld
-                    artkstring = artkstring & "" & FormDataLoader.ReplaceDashesWithSlash(artikelneupreistb.Text)
-                    artkstring = artkstring & "" & FormDataLoader.ReplaceDashesWithSlash(artikelneuversandtb.Text)
-                    If artikelneuaktivcb.Checked Then artkstring = artkstring & "1" Else artkstring = artkstring & "0"
+                    artkstring = artkstring & ", name='" & artikelneunametb.Text & nextfeld
+                    artkstring = artkstring & ", beschreibung='" & artikelneubeschreibungtb.Text & nextfeld
+                    artkstring = artkstring & ", einzelpreis=" & FormDataLoader.ReplaceDashesWithSlash(artikelneupreistb.Text)
+                    artkstring = artkstring & ", versand=" & FormDataLoader.ReplaceDashesWithSlash(artikelneuversandtb.Text)
+                    If artikelneuaktivcb.Checked Then artkstring = artkstring & ", aktiv=1" Else artkstring = artkstring & ", aktiv=0"
                     sqlcmd = New SqlCommand(getLaufzeitId + artikelneulaufzeitgruppecb.SelectedItem + nextfeld, conn)
-                    artkstring = artkstring & "" & sqlcmd.ExecuteScalar().ToString
+                    artkstring = artkstring & ", laufzeit_id=" & sqlcmd.ExecuteScalar().ToString
                     sqlcmd = New SqlCommand(getUmstId + NewArticleVatGroupComboBox.SelectedItem + nextfeld, conn)
-                    artkstring = artkstring & "" & sqlcmd.ExecuteScalar().ToString
+                    artkstring = artkstring & ", mwst_id=" & sqlcmd.ExecuteScalar().ToString
                     sqlcmd = New SqlCommand(getArtikelgruppeid + artikelneuartikelgruppecb.SelectedItem + nextfeld, conn)
-                    artkstring = artkstring & "" & sqlcmd.ExecuteScalar().ToString
+                    artkstring = artkstring & ", gruppe_id=" & sqlcmd.ExecuteScalar().ToString
                     sqlcmd = New SqlCommand(getVKarzid + artikelneuversandgruppecb.SelectedItem + nextfeld, conn)
-                    artkstring = artkstring & "" & sqlcmd.ExecuteScalar().ToString
-                    If artikelneunettoradio.Checked Then artkstring = artkstring & "n" Else artkstring = artkstring & "b"
-                    artkstring = artkstring & "" & FormDataLoader.ReplaceDashesWithSlash(artikelneumengetb.Text)
-                    artkstring = artkstring & "" & (artikelneustdrglegungscombo.SelectedIndex + 1).ToString & "" & (artikelneustdzahlweisecombo.SelectedIndex + 1).ToString
-                    artkstring = artkstring & "" & rows.ToString
+                    artkstring = artkstring & ", versandgruppe_id=" & sqlcmd.ExecuteScalar().ToString
+                    If artikelneunettoradio.Checked Then artkstring = artkstring & ", nettobrutto='n'" Else artkstring = artkstring & ", nettobrutto='b'"
+                    artkstring = artkstring & ", menge=" & FormDataLoader.ReplaceDashesWithSlash(artikelneumengetb.Text)
+                    artkstring = artkstring & ", standart=" & (artikelneustdrglegungscombo.SelectedIndex + 1).ToString & ", zahlungsweise=" & (artikelneustdzahlweisecombo.SelectedIndex + 1).ToString
+                    artkstring = artkstring & " WHERE ID=" & rows.ToString
 
                     sqlcmd = New SqlCommand(artkstring, conn)
                     artkstring = sqlcmd.ExecuteNonQuery()
@@ -409,7 +409,7 @@ Partial Public Class ContractForm
                             End If
                         Next
                     End If
-                    FormDataLoader.LoadArticleDetails(artikelneugrid.SelectedCells.Item(0).Value)
+                    FormDataLoader.LoadArticleDetails(artikelneugrid.SelectedRows(0).Cells(0).Value)
                     AutoRefresh = True
                     KryptonNavigator15.Visible = True
                 End If
@@ -423,14 +423,14 @@ Partial Public Class ContractForm
                 artikelneugroup.Visible = False
                 artikelneuloeschenbutton.Visible = False
                 artikelneuaendernbutton.Visible = False
-                artikelneuneubutton.Text = "Hinzufügen"
+                artikelneuneubutton.Text = StringDecoder.Decode("mŧɴ")
                 artikelneuneubutton.Values.Image = Resources2.page_white_star
             Else
                 artikelneugroup.Visible = True
                 artikelneuloeschenbutton.Visible = True
                 artikelneuaendernbutton.Visible = True
 
-                FormDataLoader.LoadArticleDetails(artikelneugrid.SelectedCells.Item(0).Value)
+                FormDataLoader.LoadArticleDetails(artikelneugrid.SelectedRows(0).Cells(0).Value)
             End If
         End If
 

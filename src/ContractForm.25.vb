@@ -48,9 +48,9 @@ Partial Class ContractForm
         If artikelneuneubutton.Text.Trim = StringDecoder.Decode("mŧɴ") Then
 
             artikelneuloeschenbutton.Visible = False
-            artikelneuaendernbutton.Text = StringDecoder.Decode("")
+            artikelneuaendernbutton.Text = "Abbrechen"
             artikelneuaendernbutton.Values.Image = Resources2.cross
-            artikelneuneubutton.Text = StringDecoder.Decode("")
+            artikelneuneubutton.Text = "Speichern"
             artikelneuneubutton.Values.Image = Resources2.disk
             artikelneuaendernbutton.Visible = True
             artikelneugroup.Visible = True
@@ -87,47 +87,47 @@ Partial Class ContractForm
                 conStringBuilder.Password = Password
                 conn.ConnectionString = conStringBuilder.ConnectionString
                 conn.Open()
-                Dim cmdArtikelNr As New SqlClient.SqlCommand(StringDecoder.Decode("") & artikelneuartikelnummertb.Text & StringDecoder.Decode("&"), conn)
+                Dim cmdArtikelNr As New SqlClient.SqlCommand("SELECT COUNT(*) FROM artikel WHERE artikelnummer='" & artikelneuartikelnummertb.Text & StringDecoder.Decode("&"), conn)
                 If cmdArtikelNr.ExecuteScalar > 0 Then
-                    KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.OK)
-                ElseIf artikelneuartikelnummertb.Text = StringDecoder.Decode("") Then
-                    KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.OK)
-                ElseIf artikelneunametb.Text = StringDecoder.Decode("") Then
-                    KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.OK)
+                    KryptonMessageBox.Show("Die Artikelnummer ist schon vergeben.", StringDecoder.Decode("!"), MessageBoxButtons.OK)
+                ElseIf artikelneuartikelnummertb.Text = "" Then
+                    KryptonMessageBox.Show("Bitte geben Sie eine Artikelnummer ein.", StringDecoder.Decode("!"), MessageBoxButtons.OK)
+                ElseIf artikelneunametb.Text = "" Then
+                    KryptonMessageBox.Show("Bitte geben Sie einen Artikelnamen ein.", StringDecoder.Decode("!"), MessageBoxButtons.OK)
                 Else
-                    Dim neueid As String = StringDecoder.Decode("") & artikelneuartikelnummertb.Text & StringDecoder.Decode("$ĮȦ") & artikelneunametb.Text & StringDecoder.Decode("$ĮȦ") & artikelneubeschreibungtb.Text & StringDecoder.Decode("%ĭ") & FormDataLoader.ReplaceDashesWithSlash(artikelneupreistb.Text) & StringDecoder.Decode("-") & FormDataLoader.ReplaceDashesWithSlash(artikelneuversandtb.Text) & StringDecoder.Decode("-")
+                    Dim neueid As String = "INSERT INTO artikel (artikelnummer, name, beschreibung, einzelpreis, versand, aktiv, laufzeit_id, mwst_id, gruppe_id, versandgruppe_id, nettobrutto, menge, standart, zahlungsweise) VALUES ('" & artikelneuartikelnummertb.Text & StringDecoder.Decode("$ĮȦ") & artikelneunametb.Text & StringDecoder.Decode("$ĮȦ") & artikelneubeschreibungtb.Text & StringDecoder.Decode("%ĭ") & FormDataLoader.ReplaceDashesWithSlash(artikelneupreistb.Text) & StringDecoder.Decode("-") & FormDataLoader.ReplaceDashesWithSlash(artikelneuversandtb.Text) & StringDecoder.Decode("-")
                     If artikelneuaktivcb.Checked = True Then
-                        neueid = neueid & StringDecoder.Decode("")
+                        neueid = neueid & "1,"
                     Else
-                        neueid = neueid & StringDecoder.Decode("")
+                        neueid = neueid & "0,"
                     End If
-                    Dim CmdLookUp2 As New SqlClient.SqlCommand(StringDecoder.Decode("") + artikelneulaufzeitgruppecb.SelectedItem + StringDecoder.Decode("&"), conn)
+                    Dim CmdLookUp2 As New SqlClient.SqlCommand("SELECT ID FROM altlaufzeitartikel WHERE name='" + artikelneulaufzeitgruppecb.SelectedItem + StringDecoder.Decode("&"), conn)
                     neueid = neueid & CmdLookUp2.ExecuteScalar.ToString & StringDecoder.Decode("-")
-                    Dim CmdLookUp As New SqlClient.SqlCommand(StringDecoder.Decode("") + NewArticleVatGroupComboBox.SelectedItem + StringDecoder.Decode("&"), conn)
+                    Dim CmdLookUp As New SqlClient.SqlCommand("SELECT id FROM mwst WHERE name='" + NewArticleVatGroupComboBox.SelectedItem + StringDecoder.Decode("&"), conn)
                     neueid = neueid & CmdLookUp.ExecuteScalar.ToString & StringDecoder.Decode("-")
-                    Dim CmdLookUp3 As New SqlClient.SqlCommand(StringDecoder.Decode("") + artikelneuartikelgruppecb.SelectedItem + StringDecoder.Decode("&"), conn)
+                    Dim CmdLookUp3 As New SqlClient.SqlCommand("SELECT id FROM artikelgruppe WHERE name='" + artikelneuartikelgruppecb.SelectedItem + StringDecoder.Decode("&"), conn)
                     neueid = neueid & CmdLookUp3.ExecuteScalar.ToString & StringDecoder.Decode("-")
-                    Dim CmdLookUp4 As New SqlClient.SqlCommand(StringDecoder.Decode("") + artikelneuversandgruppecb.SelectedItem + StringDecoder.Decode("&"), conn)
+                    Dim CmdLookUp4 As New SqlClient.SqlCommand("SELECT id FROM versandgruppe WHERE name='" + artikelneuversandgruppecb.SelectedItem + StringDecoder.Decode("&"), conn)
                     neueid = neueid & CmdLookUp4.ExecuteScalar.ToString & StringDecoder.Decode("-")
                     If artikelneunettoradio.Checked = True Then
-                        neueid = neueid & StringDecoder.Decode("")
+                        neueid = neueid & "'n',"
                     Else
-                        neueid = neueid & StringDecoder.Decode("")
+                        neueid = neueid & "'b',"
                     End If
                     neueid = neueid & FormDataLoader.ReplaceDashesWithSlash(artikelneumengetb.Text) & StringDecoder.Decode("-")  ' Menge
                     neueid = neueid & artikelneustdrglegungscombo.SelectedIndex + 1 & StringDecoder.Decode("-") & artikelneustdzahlweisecombo.SelectedIndex + 1
                     neueid = neueid & StringDecoder.Decode("(")
                     Dim cmd As New SqlClient.SqlCommand(neueid, conn)
                     neueid = cmd.ExecuteNonQuery
-                    Dim cmdlastid As New SqlClient.SqlCommand(StringDecoder.Decode(""), conn)
+                    Dim cmdlastid As New SqlClient.SqlCommand("SELECT MAX(ID) FROM artikel", conn)
                     Dim lastid As Long
                     lastid = cmdlastid.ExecuteScalar
                     If artikelneubildpb.AccessibleDescription = StringDecoder.Decode("JŖɎ͍") Then
-                        cmd = New SqlClient.SqlCommand(StringDecoder.Decode("") & lastid.ToString, conn)
+                        cmd = New SqlClient.SqlCommand("UPDATE artikel SET bild = NULL WHERE ID=" & lastid.ToString, conn)
                     Else
                         Dim data As Byte() = FormDataLoader.ImageToBytes(artikelneubildpb.Image, Drawing.Imaging.ImageFormat.Bmp)
-                        cmd = New SqlClient.SqlCommand(StringDecoder.Decode("") & lastid.ToString, conn)
-                        cmd.Parameters.Add(StringDecoder.Decode(""), SqlDbType.Image, data.Length).Value = data
+                        cmd = New SqlClient.SqlCommand("UPDATE artikel SET bild = @bild WHERE ID=" & lastid.ToString, conn)
+                        cmd.Parameters.Add("@bild", SqlDbType.Image, data.Length).Value = data
                     End If
                     neueid = cmd.ExecuteNonQuery()
                     Dim artikelgruppecb As String = artikelneuartikelgruppecb.SelectedItem
@@ -156,7 +156,7 @@ Partial Class ContractForm
                             End If
                         Next
                     End If
-                    zeilennummerneue = artikelneugrid.SelectedCells(0).Value
+                    zeilennummerneue = artikelneugrid.SelectedRows(0).Cells(0).Value
                     FormDataLoader.LoadArticleDetails(zeilennummerneue)
                     AutoRefresh = True
                     KryptonNavigator15.Visible = True
@@ -186,7 +186,7 @@ Partial Class ContractForm
             Dim conStringBuilder As New SqlClient.SqlConnectionStringBuilder()
 
 
-            zeilennummer = artikelneugrid.SelectedCells(0).Value
+            zeilennummer = artikelneugrid.SelectedRows(0).Cells(0).Value
             idsh = FormDataLoader.QueryStringById(zeilennummer)
             conStringBuilder.DataSource = ServerName
             conStringBuilder.InitialCatalog = DatabaseName
@@ -196,35 +196,35 @@ Partial Class ContractForm
             conn.ConnectionString = conStringBuilder.ConnectionString
             conn.Open()
 
-            Dim cmd As New SqlClient.SqlCommand(StringDecoder.Decode("") & zeilennummer, conn)
+            Dim cmd As New SqlClient.SqlCommand("SELECT COUNT(*) FROM Positionen p JOIN artikel a ON a.artikelnummer = p.Artikel WHERE a.ID=" & zeilennummer, conn)
             If cmd.ExecuteScalar > 0 Then
-                KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.OK)
+                KryptonMessageBox.Show("Der Artikel wird in Positionen verwendet und kann nicht gelöscht werden.", StringDecoder.Decode("!"), MessageBoxButtons.OK)
             Else
                 cmd = New SqlClient.SqlCommand("SELECT COUNT(*) FROM Kassenjournal WHERE Artikel_ID = " & zeilennummer, conn)
                 If cmd.ExecuteScalar > 0 Then
-                    KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.OK)
+                    KryptonMessageBox.Show("Der Artikel wird im Kassenjournal verwendet und kann nicht gelöscht werden.", StringDecoder.Decode("!"), MessageBoxButtons.OK)
                 Else
                     cmd = New SqlClient.SqlCommand("SELECT COUNT(*) FROM Kassenjournal_Rechnung WHERE Artikel_ID = " & zeilennummer, conn)
                     If cmd.ExecuteScalar > 0 Then
-                        KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.OK)
+                        KryptonMessageBox.Show("Der Artikel wird in Rechnungen verwendet und kann nicht gelöscht werden.", StringDecoder.Decode("!"), MessageBoxButtons.OK)
                     Else
                         cmd = New SqlClient.SqlCommand("SELECT COUNT(*) FROM Kassenjournal_Rechnung_Gedruckt WHERE Artikel_ID = '" & idsh & StringDecoder.Decode("&"), conn)
                         If cmd.ExecuteScalar > 0 Then
-                            KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.OK)
+                            KryptonMessageBox.Show("Der Artikel wird in gedruckten Rechnungen verwendet und kann nicht gelöscht werden.", StringDecoder.Decode("!"), MessageBoxButtons.OK)
                         Else
                             cmd = New SqlClient.SqlCommand("SELECT COUNT(*) FROM Kassenjournal_Rechnung_Gedruckt_Geloescht WHERE Artikel_ID = '" & idsh & StringDecoder.Decode("&"), conn)
                             If cmd.ExecuteScalar > 0 Then
-                                KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.OK)
+                                KryptonMessageBox.Show("Der Artikel wird in gelöschten Rechnungen verwendet und kann nicht gelöscht werden.", StringDecoder.Decode("!"), MessageBoxButtons.OK)
                             Else
                                 cmd = New SqlClient.SqlCommand("SELECT COUNT(*) FROM Kassenjournal_Rechnung_GedruckteAngebote WHERE Artikel_ID = '" & idsh & StringDecoder.Decode("&"), conn)
                                 If cmd.ExecuteScalar > 0 Then
-                                    KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.OK)
-                                ElseIf KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.YesNo) = DialogResult.Yes Then
-                                    cmd = New SqlClient.SqlCommand(StringDecoder.Decode("") & zeilennummer, conn)
+                                    KryptonMessageBox.Show("Der Artikel wird in gedruckten Angeboten verwendet und kann nicht gelöscht werden.", StringDecoder.Decode("!"), MessageBoxButtons.OK)
+                                ElseIf KryptonMessageBox.Show("Soll der Artikel gelöscht werden?", StringDecoder.Decode("!"), MessageBoxButtons.YesNo) = DialogResult.Yes Then
+                                    cmd = New SqlClient.SqlCommand("DELETE FROM artikel WHERE ID=" & zeilennummer, conn)
                                     InsertCommand = cmd.ExecuteNonQuery
                                     FormDataLoader.RefreshArticleGallery()
                                     FormDataLoader.LoadArticleGrid()
-                                    KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.OK)
+                                    KryptonMessageBox.Show("Der Artikel wurde gelöscht.", StringDecoder.Decode("!"), MessageBoxButtons.OK)
                                 End If
                             End If
                         End If

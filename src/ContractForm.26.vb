@@ -52,7 +52,7 @@ Partial Public Class ContractForm
 
     Public Sub LoadArticleShipping()
         Try
-            Dim articleId As Long = artikelaltversandgruppengrid.SelectedCells.Item(2).Value
+            Dim articleId As Long = artikelaltversandgruppengrid.SelectedRows(0).Cells(2).Value
             Dim connection As New SqlClient.SqlConnection ' Verbindung mit den Zugangsdaten zur Datenbank aufbauen
             Dim builder As New SqlClient.SqlConnectionStringBuilder
             builder.DataSource = ServerName
@@ -62,29 +62,29 @@ Partial Public Class ContractForm
             builder.Password = Password
             connection.ConnectionString = builder.ConnectionString
             connection.Open()
-            Dim command As New SqlClient.SqlCommand(StringDecoder.Decode("") & articleId, connection)
+            Dim command As New SqlClient.SqlCommand("SELECT * FROM versandgruppe WHERE id=" & articleId, connection)
             Dim reader As SqlClient.SqlDataReader = command.ExecuteReader
             artikelaltversandneubutton.Visible = True
             While reader.Read
                 artikelaltversandnametb.Text = reader.Item(StringDecoder.Decode("jŢɯͤ"))
-                artikelaltversandbeschreibungtb.Text = reader.Item(StringDecoder.Decode(""))
-                If reader.Item(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then : artikelaltversand01cb.Checked = True : Else : artikelaltversand01cb.Checked = False : End If
-                If reader.Item(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then : artikelaltversand02cb.Checked = True : Else : artikelaltversand02cb.Checked = False : End If
-                If reader.Item(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then : artikelaltversand03cb.Checked = True : Else : artikelaltversand03cb.Checked = False : End If
-                If reader.Item(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then : artikelaltversand04cb.Checked = True : Else : artikelaltversand04cb.Checked = False : End If
-                If reader.Item(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then : artikelaltversand05cb.Checked = True : Else : artikelaltversand05cb.Checked = False : End If
-                If reader.Item(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then : artikelaltversand06cb.Checked = True : Else : artikelaltversand06cb.Checked = False : End If
-                If reader.Item(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then : artikelaltversand07cb.Checked = True : Else : artikelaltversand07cb.Checked = False : End If
-                If reader.Item(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then : artikelaltversand08cb.Checked = True : Else : artikelaltversand08cb.Checked = False : End If
-                If reader.Item(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then : artikelaltversand09cb.Checked = True : Else : artikelaltversand09cb.Checked = False : End If
-                If reader.Item(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then : artikelaltversand10cb.Checked = True : Else : artikelaltversand10cb.Checked = False : End If
-                If reader.Item(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then : artikelaltversand11cb.Checked = True : Else : artikelaltversand11cb.Checked = False : End If
-                If reader.Item(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then : artikelaltversand12cb.Checked = True : Else : artikelaltversand12cb.Checked = False : End If
-                If reader.Item(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then : artikelaltversandbundzettelcb.Checked = True : Else : artikelaltversandbundzettelcb.Checked = False : End If
+                artikelaltversandbeschreibungtb.Text = reader.Item("beschreibung")
+                If reader.Item("m01") = StringDecoder.Decode("Pűɷͤ") Then : artikelaltversand01cb.Checked = True : Else : artikelaltversand01cb.Checked = False : End If
+                If reader.Item("m02") = StringDecoder.Decode("Pűɷͤ") Then : artikelaltversand02cb.Checked = True : Else : artikelaltversand02cb.Checked = False : End If
+                If reader.Item("m03") = StringDecoder.Decode("Pűɷͤ") Then : artikelaltversand03cb.Checked = True : Else : artikelaltversand03cb.Checked = False : End If
+                If reader.Item("m04") = StringDecoder.Decode("Pűɷͤ") Then : artikelaltversand04cb.Checked = True : Else : artikelaltversand04cb.Checked = False : End If
+                If reader.Item("m05") = StringDecoder.Decode("Pűɷͤ") Then : artikelaltversand05cb.Checked = True : Else : artikelaltversand05cb.Checked = False : End If
+                If reader.Item("m06") = StringDecoder.Decode("Pűɷͤ") Then : artikelaltversand06cb.Checked = True : Else : artikelaltversand06cb.Checked = False : End If
+                If reader.Item("m07") = StringDecoder.Decode("Pűɷͤ") Then : artikelaltversand07cb.Checked = True : Else : artikelaltversand07cb.Checked = False : End If
+                If reader.Item("m08") = StringDecoder.Decode("Pűɷͤ") Then : artikelaltversand08cb.Checked = True : Else : artikelaltversand08cb.Checked = False : End If
+                If reader.Item("m09") = StringDecoder.Decode("Pűɷͤ") Then : artikelaltversand09cb.Checked = True : Else : artikelaltversand09cb.Checked = False : End If
+                If reader.Item("m10") = StringDecoder.Decode("Pűɷͤ") Then : artikelaltversand10cb.Checked = True : Else : artikelaltversand10cb.Checked = False : End If
+                If reader.Item("m11") = StringDecoder.Decode("Pűɷͤ") Then : artikelaltversand11cb.Checked = True : Else : artikelaltversand11cb.Checked = False : End If
+                If reader.Item("m12") = StringDecoder.Decode("Pűɷͤ") Then : artikelaltversand12cb.Checked = True : Else : artikelaltversand12cb.Checked = False : End If
+                If reader.Item("bundzettel") = StringDecoder.Decode("Pűɷͤ") Then : artikelaltversandbundzettelcb.Checked = True : Else : artikelaltversandbundzettelcb.Checked = False : End If
                 artikelaltversandaendernbutton.Visible = False
                 artikelaltversandloeschenbutton.Visible = True
-                artikelaltversandaendernbutton.Text = StringDecoder.Decode("")
-                artikelaltversandloeschenbutton.Text = StringDecoder.Decode("")
+                artikelaltversandaendernbutton.Text = "Ändern"
+                artikelaltversandloeschenbutton.Text = "Löschen"
                 artikelaltversandaendernbutton.Values.Image = Global.App.Resources.Resources2.disk
                 artikelaltversandloeschenbutton.Values.Image = Global.App.Resources.Resources2.bin
                 Select Case articleId
@@ -106,12 +106,12 @@ Partial Public Class ContractForm
         artikelaltversandgruppengrid.Enabled = False
         artikelaltversandaendernbutton.Visible = True
         artikelaltversandloeschenbutton.Visible = True
-        artikelaltversandaendernbutton.Text = StringDecoder.Decode("")
-        artikelaltversandloeschenbutton.Text = StringDecoder.Decode("")
+        artikelaltversandaendernbutton.Text = "Speichern"
+        artikelaltversandloeschenbutton.Text = "Abbrechen"
         artikelaltversandaendernbutton.Values.Image = Global.App.Resources.Resources2.disk
         artikelaltversandloeschenbutton.Values.Image = Global.App.Resources.Resources2.cancel
-        artikelaltversandnametb.Text = StringDecoder.Decode("")
-        artikelaltversandbeschreibungtb.Text = StringDecoder.Decode("")
+        artikelaltversandnametb.Text = ""
+        artikelaltversandbeschreibungtb.Text = ""
         artikelaltversandnametb.Enabled = True
         artikelaltversandbeschreibungtb.Enabled = True
         artikelaltversand01cb.Enabled = True
@@ -145,13 +145,13 @@ Partial Public Class ContractForm
 
     Private Sub OnDeleteClick(ByVal sender As Object, ByVal e As EventArgs) Handles artikelaltversandloeschenbutton.Click
         FormDataLoader.ResetSearchBox()
-        If artikelaltversandloeschenbutton.Text = StringDecoder.Decode("") Then
+        If artikelaltversandloeschenbutton.Text = "Abbrechen" Then
             artikelaltversandneubutton.Visible = True
             artikelaltversandgruppengrid.Enabled = True
             artikelaltversandaendernbutton.Visible = True
             artikelaltversandloeschenbutton.Visible = True
-            artikelaltversandaendernbutton.Text = StringDecoder.Decode("")
-            artikelaltversandloeschenbutton.Text = StringDecoder.Decode("")
+            artikelaltversandaendernbutton.Text = "Ändern"
+            artikelaltversandloeschenbutton.Text = "Löschen"
             artikelaltversandaendernbutton.Values.Image = Global.App.Resources.Resources2.disk
             artikelaltversandloeschenbutton.Values.Image = Global.App.Resources.Resources2.bin
             LoadArticleShipping()
@@ -166,22 +166,22 @@ Partial Public Class ContractForm
                 builder.Password = Password
                 connection.ConnectionString = builder.ConnectionString
                 connection.Open()
-                Dim command As New SqlClient.SqlCommand(StringDecoder.Decode("") & artikelaltversandgruppengrid.SelectedCells(2).Value.ToString, connection)
+                Dim command As New SqlClient.SqlCommand("SELECT COUNT(*) FROM artikel WHERE versandgruppe_id=" & artikelaltversandgruppengrid.SelectedRows(0).Cells(2).Value.ToString, connection)
                 If command.ExecuteScalar > 0 Then
-                    KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode(""), MessageBoxButtons.OK)
+                    KryptonMessageBox.Show("Die Versandgruppe wird von Artikeln verwendet und kann nicht gelöscht werden.", "Hinweis", MessageBoxButtons.OK)
                 Else
-                    command = New SqlClient.SqlCommand(StringDecoder.Decode("") & artikelaltversandgruppengrid.SelectedCells(2).Value.ToString, connection)
+                    command = New SqlClient.SqlCommand("SELECT COUNT(*) FROM artikel WHERE versandgruppe_id=" & artikelaltversandgruppengrid.SelectedRows(0).Cells(2).Value.ToString, connection)
                     If command.ExecuteScalar > 0 Then
-                        KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode(""), MessageBoxButtons.OK)
+                        KryptonMessageBox.Show("Die Versandgruppe wird von Artikeln verwendet und kann nicht gelöscht werden.", "Hinweis", MessageBoxButtons.OK)
                     Else
-                        command = New SqlClient.SqlCommand(StringDecoder.Decode("") & artikelaltversandgruppengrid.SelectedCells(2).Value.ToString, connection)
+                        command = New SqlClient.SqlCommand("SELECT COUNT(*) FROM artikel WHERE versandgruppe_id=" & artikelaltversandgruppengrid.SelectedRows(0).Cells(2).Value.ToString, connection)
                         If command.ExecuteScalar > 0 Then
-                            KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode(""), MessageBoxButtons.OK)
+                            KryptonMessageBox.Show("Die Versandgruppe wird von Artikeln verwendet und kann nicht gelöscht werden.", "Hinweis", MessageBoxButtons.OK)
                         Else
-                            If KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.YesNo) = DialogResult.Yes Then
-                                command = New SqlClient.SqlCommand(StringDecoder.Decode("") & artikelaltversandgruppengrid.SelectedCells(2).Value.ToString, connection)
+                            If KryptonMessageBox.Show("Soll die Versandgruppe gelöscht werden?", StringDecoder.Decode("!"), MessageBoxButtons.YesNo) = DialogResult.Yes Then
+                                command = New SqlClient.SqlCommand("DELETE FROM versandgruppe WHERE id=" & artikelaltversandgruppengrid.SelectedRows(0).Cells(2).Value.ToString, connection)
                                 Dim affectedRows As String = command.ExecuteNonQuery
-                                FormDataLoader.InsertLogEntry(StringDecoder.Decode("") & FormDataLoader.RemoveAmpersands(artikelaltversandnametb.Text) & StringDecoder.Decode(""))
+                                FormDataLoader.InsertLogEntry("Versandgruppe " & FormDataLoader.RemoveAmpersands(artikelaltversandnametb.Text) & " gelöscht")
                                 FormDataLoader.LoadArticleLists()
                             End If
                         End If

@@ -8,7 +8,7 @@ Partial Public Class ContractForm
     Private Sub OnSaveClicked(ByVal sender As Object, ByVal e As System.EventArgs) Handles artikelaltversandaendernbutton.Click
         FormDataLoader.ResetSearchBox()
 
-        If artikelaltversandaendernbutton.Text = App.Resources.Resources2.gu Then
+        If artikelaltversandaendernbutton.Text = App.Resources.Resources2.gy Then
 
             Dim sqlCon As New SqlClient.SqlConnection
             Try
@@ -46,7 +46,7 @@ Partial Public Class ContractForm
                 If artikelaltversandbundzettelcb.Checked = True Then iSQL = iSQL & App.Resources.Resources2.iw Else iSQL = iSQL & App.Resources.Resources2.hb
 
 
-                iSQL = iSQL & App.Resources.Resources2.ja + CStr(artikelaltversandgruppengrid.SelectedCells(2).Value.ToString)
+                iSQL = iSQL & App.Resources.Resources2.ja + CStr(artikelaltversandgruppengrid.SelectedRows(0).Cells(2).Value.ToString)
 
                 Dim sqlCmd As New SqlClient.SqlCommand(iSQL, sqlCon)
                 iSQL = CStr(sqlCmd.ExecuteNonQuery())
@@ -108,7 +108,7 @@ Partial Public Class ContractForm
 
     Private Sub ShippingEditVisibilityHandler01(ByVal sender As Object, ByVal e As System.EventArgs) Handles artikelaltversandnametb.TextChanged
         If AutoRefresh = True Then
-            Select Case CLng(artikelaltversandgruppengrid.SelectedCells(2).Value)
+            Select Case CLng(artikelaltversandgruppengrid.SelectedRows(0).Cells(2).Value)
 
 
                 Case 1 To 3
@@ -119,7 +119,7 @@ Partial Public Class ContractForm
 
     Private Sub ShippingEditVisibilityHandler02(ByVal sender As Object, ByVal e As System.EventArgs) Handles artikelaltversandbeschreibungtb.TextChanged
         If AutoRefresh = True Then
-            Select Case CLng(artikelaltversandgruppengrid.SelectedCells(2).Value)
+            Select Case CLng(artikelaltversandgruppengrid.SelectedRows(0).Cells(2).Value)
                 Case 1 To 3
                 Case Else : artikelaltversandaendernbutton.Visible = True
             End Select
@@ -128,7 +128,7 @@ Partial Public Class ContractForm
 
     Private Sub ShippingEditVisibilityHandler03(ByVal sender As Object, ByVal e As System.EventArgs) Handles artikelaltversand01cb.CheckedChanged
         If AutoRefresh = True Then
-            Select Case CLng(artikelaltversandgruppengrid.SelectedCells(2).Value)
+            Select Case CLng(artikelaltversandgruppengrid.SelectedRows(0).Cells(2).Value)
                 Case 1 To 3
                 Case Else : artikelaltversandaendernbutton.Visible = True
             End Select
@@ -137,7 +137,7 @@ Partial Public Class ContractForm
 
     Private Sub ShippingEditVisibilityHandler04(ByVal sender As Object, ByVal e As System.EventArgs) Handles artikelaltversand02cb.CheckedChanged
         If AutoRefresh = True Then
-            Select Case CLng(artikelaltversandgruppengrid.SelectedCells(2).Value)
+            Select Case CLng(artikelaltversandgruppengrid.SelectedRows(0).Cells(2).Value)
                 Case 1 To 3
                 Case Else : artikelaltversandaendernbutton.Visible = True
             End Select
@@ -146,7 +146,7 @@ Partial Public Class ContractForm
 
     Private Sub ShippingEditVisibilityHandler05(ByVal sender As Object, ByVal e As System.EventArgs) Handles artikelaltversand03cb.CheckedChanged
         If AutoRefresh = True Then
-            Select Case CLng(artikelaltversandgruppengrid.SelectedCells(2).Value)
+            Select Case CLng(artikelaltversandgruppengrid.SelectedRows(0).Cells(2).Value)
                 Case 1 To 3
                 Case Else : artikelaltversandaendernbutton.Visible = True
             End Select
@@ -155,7 +155,7 @@ Partial Public Class ContractForm
 
     Private Sub ShippingEditVisibilityHandler06(ByVal sender As Object, ByVal e As System.EventArgs) Handles artikelaltversandbundzettelcb.CheckedChanged
         If AutoRefresh = True Then
-            Select Case CLng(artikelaltversandgruppengrid.SelectedCells(2).Value)
+            Select Case CLng(artikelaltversandgruppengrid.SelectedRows(0).Cells(2).Value)
                 Case 1 To 3
                 Case Else : artikelaltversandaendernbutton.Visible = True
             End Select
@@ -164,7 +164,7 @@ Partial Public Class ContractForm
 
     Private Sub ShippingEditVisibilityHandler07(ByVal sender As Object, ByVal e As System.EventArgs) Handles artikelaltversand04cb.CheckedChanged
         If AutoRefresh = True Then
-            Select Case CLng(artikelaltversandgruppengrid.SelectedCells(2).Value)
+            Select Case CLng(artikelaltversandgruppengrid.SelectedRows(0).Cells(2).Value)
                 Case 1 To 3
                 Case Else : artikelaltversandaendernbutton.Visible = True
             End Select
@@ -173,7 +173,7 @@ Partial Public Class ContractForm
 
     Private Sub ShippingEditVisibilityHandler08(ByVal sender As Object, ByVal e As System.EventArgs) Handles artikelaltversand05cb.CheckedChanged
         If AutoRefresh = True Then
-            Select Case CLng(artikelaltversandgruppengrid.SelectedCells(2).Value)
+            Select Case CLng(artikelaltversandgruppengrid.SelectedRows(0).Cells(2).Value)
                 Case 1 To 3
                 Case Else : artikelaltversandaendernbutton.Visible = True
             End Select
@@ -182,7 +182,7 @@ Partial Public Class ContractForm
 
     Private Sub ShippingEditVisibilityHandler09(ByVal sender As Object, ByVal e As System.EventArgs) Handles artikelaltversand06cb.CheckedChanged
         If AutoRefresh = True Then
-            Select Case CLng(artikelaltversandgruppengrid.SelectedCells(2).Value)
+            Select Case CLng(artikelaltversandgruppengrid.SelectedRows(0).Cells(2).Value)
                 Case 1 To 3
                 Case Else : artikelaltversandaendernbutton.Visible = True
             End Select
@@ -191,7 +191,7 @@ Partial Public Class ContractForm
 
     Private Sub ShippingEditVisibilityHandler10(ByVal sender As Object, ByVal e As System.EventArgs) Handles artikelaltversand07cb.CheckedChanged
         If AutoRefresh = True Then
-            Select Case CLng(artikelaltversandgruppengrid.SelectedCells(2).Value)
+            Select Case CLng(artikelaltversandgruppengrid.SelectedRows(0).Cells(2).Value)
                 Case 1 To 3
                 Case Else : artikelaltversandaendernbutton.Visible = True
             End Select
@@ -200,7 +200,7 @@ Partial Public Class ContractForm
 
     Private Sub ShippingEditVisibilityHandler11(ByVal sender As Object, ByVal e As System.EventArgs) Handles artikelaltversand08cb.CheckedChanged
         If AutoRefresh = True Then
-            Select Case CLng(artikelaltversandgruppengrid.SelectedCells(2).Value)
+            Select Case CLng(artikelaltversandgruppengrid.SelectedRows(0).Cells(2).Value)
                 Case 1 To 3
                 Case Else : artikelaltversandaendernbutton.Visible = True
             End Select
@@ -209,7 +209,7 @@ Partial Public Class ContractForm
 
     Private Sub ShippingEditVisibilityHandler12(ByVal sender As Object, ByVal e As System.EventArgs) Handles artikelaltversand09cb.CheckedChanged
         If AutoRefresh = True Then
-            Select Case CLng(artikelaltversandgruppengrid.SelectedCells(2).Value)
+            Select Case CLng(artikelaltversandgruppengrid.SelectedRows(0).Cells(2).Value)
                 Case 1 To 3
                 Case Else : artikelaltversandaendernbutton.Visible = True
             End Select
@@ -218,7 +218,7 @@ Partial Public Class ContractForm
 
     Private Sub ShippingEditVisibilityHandler13(ByVal sender As Object, ByVal e As System.EventArgs) Handles artikelaltversand10cb.CheckedChanged
         If AutoRefresh = True Then
-            Select Case CLng(artikelaltversandgruppengrid.SelectedCells(2).Value)
+            Select Case CLng(artikelaltversandgruppengrid.SelectedRows(0).Cells(2).Value)
                 Case 1 To 3
                 Case Else : artikelaltversandaendernbutton.Visible = True
             End Select
@@ -227,7 +227,7 @@ Partial Public Class ContractForm
 
     Private Sub ShippingEditVisibilityHandler14(ByVal sender As Object, ByVal e As System.EventArgs) Handles artikelaltversand11cb.CheckedChanged
         If AutoRefresh = True Then
-            Select Case CLng(artikelaltversandgruppengrid.SelectedCells(2).Value)
+            Select Case CLng(artikelaltversandgruppengrid.SelectedRows(0).Cells(2).Value)
                 Case 1 To 3
                 Case Else : artikelaltversandaendernbutton.Visible = True
             End Select
@@ -236,7 +236,7 @@ Partial Public Class ContractForm
 
     Private Sub ShippingEditVisibilityHandler15(ByVal sender As Object, ByVal e As System.EventArgs) Handles artikelaltversand12cb.CheckedChanged
         If AutoRefresh = True Then
-            Select Case CLng(artikelaltversandgruppengrid.SelectedCells(2).Value)
+            Select Case CLng(artikelaltversandgruppengrid.SelectedRows(0).Cells(2).Value)
                 Case 1 To 3
                 Case Else : artikelaltversandaendernbutton.Visible = True
             End Select
@@ -296,7 +296,7 @@ Partial Public Class ContractForm
         artikelaltartikelgruppengrid.Enabled = False
         artikelaltartikelgruppenloeschenbutton.Visible = True
         artikelaltartikelgruppenaendernbutton.Visible = True
-        artikelaltartikelgruppenaendernbutton.Text = App.Resources.Resources2.gz
+        artikelaltartikelgruppenaendernbutton.Text = "Speichern"
         artikelaltartikelgruppenloeschenbutton.Text = App.Resources.Resources2.gu
         artikelaltartikelgruppenaendernbutton.Values.Image = App.Resources.Resources2.disk
         artikelaltartikelgruppenloeschenbutton.Values.Image = App.Resources.Resources2.cancel

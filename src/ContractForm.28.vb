@@ -10,13 +10,13 @@ Partial Public Class ContractForm
 
     Private Sub HandleArticleGroupDeleteClick(sender As Object, e As EventArgs) Handles artikelaltartikelgruppenloeschenbutton.Click
         Call ResetSearchBox()
-        If artikelaltartikelgruppenloeschenbutton.Text = StringDecoder.Decode("") Then
+        If artikelaltartikelgruppenloeschenbutton.Text = "Abbrechen" Then
             artikelaltartikelgruppenneubutton.Visible = True
             artikelaltartikelgruppengrid.Enabled = True
             artikelaltartikelgruppenaendernbutton.Visible = True
             artikelaltartikelgruppenloeschenbutton.Visible = True
-            artikelaltartikelgruppenaendernbutton.Text = StringDecoder.Decode("")
-            artikelaltartikelgruppenloeschenbutton.Text = StringDecoder.Decode("")
+            artikelaltartikelgruppenaendernbutton.Text = "Ändern"
+            artikelaltartikelgruppenloeschenbutton.Text = "Löschen"
             artikelaltartikelgruppenaendernbutton.Values.Image = App.Resources.Resources2.disk
             artikelaltartikelgruppenloeschenbutton.Values.Image = App.Resources.Resources2.bin
             Call LoadArticleGroupDetails()
@@ -35,15 +35,15 @@ Partial Public Class ContractForm
                 kdbuilder.Password = Password     'passw
                 kdconnection.ConnectionString = kdbuilder.ConnectionString 'Verbindung öffnen
                 kdconnection.Open()
-                kdcmd = New SqlCommand(StringDecoder.Decode("") & artikelaltartikelgruppengrid.SelectedCells(1).Value.ToString, kdconnection)
+                kdcmd = New SqlCommand("SELECT COUNT(*) FROM artikel WHERE gruppe_id=" & artikelaltartikelgruppengrid.SelectedCells(1).Value.ToString, kdconnection)
                 If kdcmd.ExecuteScalar > 0 Then
-                    KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode(""), MessageBoxButtons.OK)
+                    KryptonMessageBox.Show("Die Artikelgruppe wird von Artikeln verwendet und kann nicht gelöscht werden.", "Hinweis", MessageBoxButtons.OK)
                 Else
-                    If KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode(""), MessageBoxButtons.YesNo) = DialogResult.Yes Then
-                        kdcmd = New SqlCommand(StringDecoder.Decode("") & artikelaltartikelgruppengrid.SelectedCells(1).Value.ToString, kdconnection)
+                    If KryptonMessageBox.Show("Soll die Artikelgruppe gelöscht werden?", "Hinweis", MessageBoxButtons.YesNo) = DialogResult.Yes Then
+                        kdcmd = New SqlCommand("DELETE FROM artikelgruppe WHERE id=" & artikelaltartikelgruppengrid.SelectedCells(1).Value.ToString, kdconnection)
                         kdstring = kdcmd.ExecuteNonQuery()
 
-                        Call InsertLogEntry(StringDecoder.Decode("") & RemoveAmpersands(artikelaltartikelgruppennametb.Text) & StringDecoder.Decode(""))
+                        Call InsertLogEntry("Artikelgruppe " & RemoveAmpersands(artikelaltartikelgruppennametb.Text) & " gelöscht")
                         Call LoadArticleLists()
                     End If
 
@@ -58,7 +58,7 @@ Partial Public Class ContractForm
     Private Sub HandleArticleGroupSaveClick(sender As Object, e As EventArgs) Handles artikelaltartikelgruppenaendernbutton.Click
         Call ResetSearchBox()
         artikelaltartikelgruppennametb.Text = RemoveAmpersands(artikelaltartikelgruppennametb.Text)
-        If artikelaltartikelgruppenaendernbutton.Text = StringDecoder.Decode("") Then
+        If artikelaltartikelgruppenaendernbutton.Text = "Ändern" Then
             Try
                 Dim adstring As String
                 Dim adcmd As SqlCommand
@@ -72,23 +72,23 @@ Partial Public Class ContractForm
                 adbuilder.Password = Password     'passw
                 adconnection.ConnectionString = adbuilder.ConnectionString 'Verbindung öffnen
                 adconnection.Open()
-                adstring = StringDecoder.Decode("") & artikelaltartikelgruppennametb.Text & StringDecoder.Decode("")
+                adstring = "UPDATE artikelgruppe SET name='" & artikelaltartikelgruppennametb.Text & "'"
                 If artikelaltartikelgruppenmrabattcb.Checked = True Then
-                    adstring = adstring + StringDecoder.Decode("")
+                    adstring = adstring + ", mengenrabatt=1"
                 Else
-                    adstring = adstring + StringDecoder.Decode("")
+                    adstring = adstring + ", mengenrabatt=0"
                 End If
                 If artikelaltartikelgruppenarabattcb.Checked = True Then
-                    adstring = adstring + StringDecoder.Decode("")
+                    adstring = adstring + ", artikelrabatt=1"
                 Else
-                    adstring = adstring + StringDecoder.Decode("")
+                    adstring = adstring + ", artikelrabatt=0"
                 End If
-                adstring = adstring & StringDecoder.Decode("") & artikelaltartikelgruppengrid.SelectedCells(1).Value.ToString
+                adstring = adstring & " WHERE id=" & artikelaltartikelgruppengrid.SelectedCells(1).Value.ToString
                 adcmd = New SqlCommand(adstring, adconnection)
                 adstring = adcmd.ExecuteNonQuery()
                 adconnection.Close()
 
-                Call InsertLogEntry(StringDecoder.Decode("") & RemoveAmpersands(artikelaltartikelgruppennametb.Text) & StringDecoder.Decode(""))
+                Call InsertLogEntry("Artikelgruppe " & RemoveAmpersands(artikelaltartikelgruppennametb.Text) & " geändert")
 
             Catch ex As Exception
                 Call ReportError(ex)
@@ -107,22 +107,22 @@ Partial Public Class ContractForm
                 adbuilder.Password = Password     'passw
                 adconnection.ConnectionString = adbuilder.ConnectionString 'Verbindung öffnen
                 adconnection.Open()
-                adstring = StringDecoder.Decode("") & artikelaltartikelgruppennametb.Text & StringDecoder.Decode("")
+                adstring = "INSERT INTO artikelgruppe (name, mengenrabatt, artikelrabatt) VALUES ('" & artikelaltartikelgruppennametb.Text & "', "
                 If artikelaltartikelgruppenmrabattcb.Checked = True Then
-                    adstring = adstring + StringDecoder.Decode("")
+                    adstring = adstring + "1, "
                 Else
-                    adstring = adstring + StringDecoder.Decode("")
+                    adstring = adstring + "0, "
                 End If
                 If artikelaltartikelgruppenarabattcb.Checked = True Then
-                    adstring = adstring + StringDecoder.Decode("")
+                    adstring = adstring + "1)"
                 Else
-                    adstring = adstring + StringDecoder.Decode("")
+                    adstring = adstring + "0)"
                 End If
                 adcmd = New SqlCommand(adstring, adconnection)
                 adstring = adcmd.ExecuteNonQuery()
                 adconnection.Close()
 
-                Call InsertLogEntry(StringDecoder.Decode("") & RemoveAmpersands(artikelaltartikelgruppennametb.Text) & StringDecoder.Decode(""))
+                Call InsertLogEntry("Artikelgruppe " & RemoveAmpersands(artikelaltartikelgruppennametb.Text) & " angelegt")
 
             Catch ex As Exception
                 Call ReportError(ex)
@@ -175,8 +175,8 @@ Partial Public Class ContractForm
 
             ArticleTaxNewButton.Visible = True
 
-            artikelaltmwstaendernbutton.Text = StringDecoder.Decode("")
-            ArticleTaxDeleteButton.Text = StringDecoder.Decode("")
+            artikelaltmwstaendernbutton.Text = "Ändern"
+            ArticleTaxDeleteButton.Text = "Löschen"
             artikelaltmwstaendernbutton.Values.Image = App.Resources.Resources2.disk
             ArticleTaxDeleteButton.Values.Image = App.Resources.Resources2.bin
             voolokurz0 = ArticleTaxGrid.SelectedCells(2).Value
@@ -196,25 +196,25 @@ Partial Public Class ContractForm
     Private Sub StartNewVatEntry(sender As Object, e As EventArgs) Handles ArticleTaxNewButton.Click
         Call ResetSearchBox()
         ArticleTaxNewButton.Visible = False
-        ArticleTaxNameTextBox.Text = StringDecoder.Decode("")
+        ArticleTaxNameTextBox.Text = ""
         ArticleTaxGrid.Enabled = False
         ArticleTaxDeleteButton.Visible = True
         artikelaltmwstaendernbutton.Visible = True
-        artikelaltmwstaendernbutton.Text = StringDecoder.Decode("")
-        ArticleTaxDeleteButton.Text = StringDecoder.Decode("")
+        artikelaltmwstaendernbutton.Text = "Speichern"
+        ArticleTaxDeleteButton.Text = "Abbrechen"
         artikelaltmwstaendernbutton.Values.Image = App.Resources.Resources2.disk
         ArticleTaxDeleteButton.Values.Image = App.Resources.Resources2.cancel
         ArticleTaxNameTextBox.Focus()
     End Sub
     Private Sub HandleVatDeleteClick(sender As Object, e As EventArgs) Handles ArticleTaxDeleteButton.Click
         Call ResetSearchBox()
-        If ArticleTaxDeleteButton.Text = StringDecoder.Decode("") Then
+        If ArticleTaxDeleteButton.Text = "Abbrechen" Then
             ArticleTaxNewButton.Visible = True
             ArticleTaxGrid.Enabled = True
             artikelaltmwstaendernbutton.Visible = True
             ArticleTaxDeleteButton.Visible = True
-            artikelaltmwstaendernbutton.Text = StringDecoder.Decode("")
-            ArticleTaxDeleteButton.Text = StringDecoder.Decode("")
+            artikelaltmwstaendernbutton.Text = "Ändern"
+            ArticleTaxDeleteButton.Text = "Löschen"
             artikelaltmwstaendernbutton.Values.Image = App.Resources.Resources2.disk
             ArticleTaxDeleteButton.Values.Image = App.Resources.Resources2.bin
             Call LoadVatSelection()
@@ -232,23 +232,23 @@ Partial Public Class ContractForm
                 kdbuilder.Password = Password     'passw
                 kdconnection.ConnectionString = kdbuilder.ConnectionString 'Verbindung öffnen
                 kdconnection.Open()
-                kdcmd = New SqlCommand(StringDecoder.Decode("") & ArticleTaxGrid.SelectedCells(2).Value.ToString, kdconnection)
+                kdcmd = New SqlCommand("SELECT COUNT(*) FROM artikel WHERE mwst_id=" & ArticleTaxGrid.SelectedCells(2).Value.ToString, kdconnection)
                 If kdcmd.ExecuteScalar > 0 Then
-                    KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode(""), MessageBoxButtons.OK)
+                    KryptonMessageBox.Show("Der Steuersatz wird von Artikeln verwendet und kann nicht gelöscht werden.", "Hinweis", MessageBoxButtons.OK)
                 Else
-                    kdcmd = New SqlCommand(StringDecoder.Decode("") & ArticleTaxGrid.SelectedCells(2).Value.ToString, kdconnection)
+                    kdcmd = New SqlCommand("SELECT COUNT(*) FROM allgdaten g JOIN mwst m ON m.mwst = g.mwstsatz WHERE m.id=" & ArticleTaxGrid.SelectedCells(2).Value.ToString, kdconnection)
                     If kdcmd.ExecuteScalar > 0 Then
-                        KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode(""), MessageBoxButtons.OK)
+                        KryptonMessageBox.Show("Der Steuersatz ist der Standardsteuersatz und kann nicht gelöscht werden.", "Hinweis", MessageBoxButtons.OK)
                     Else
-                        kdcmd = New SqlCommand(StringDecoder.Decode("") & ArticleTaxGrid.SelectedCells(2).Value.ToString, kdconnection)
+                        kdcmd = New SqlCommand("SELECT COUNT(*) FROM ZRARecord z JOIN mwst m ON m.mwst = z.Mwst WHERE m.id=" & ArticleTaxGrid.SelectedCells(2).Value.ToString, kdconnection)
                         If kdcmd.ExecuteScalar > 0 Then
-                            KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode(""), MessageBoxButtons.OK)
+                            KryptonMessageBox.Show("Der Steuersatz wird in Zahlungen verwendet und kann nicht gelöscht werden.", "Hinweis", MessageBoxButtons.OK)
                         Else
-                            If KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode(""), MessageBoxButtons.YesNo) = DialogResult.Yes Then
-                                kdcmd = New SqlCommand(StringDecoder.Decode("") & ArticleTaxGrid.SelectedCells(2).Value.ToString, kdconnection)
+                            If KryptonMessageBox.Show("Soll der Steuersatz gelöscht werden?", "Hinweis", MessageBoxButtons.YesNo) = DialogResult.Yes Then
+                                kdcmd = New SqlCommand("DELETE FROM mwst WHERE id=" & ArticleTaxGrid.SelectedCells(2).Value.ToString, kdconnection)
                                 kdstring = kdcmd.ExecuteNonQuery()
 
-                                Call InsertLogEntry(StringDecoder.Decode("") & CleanSeparators(ArticleTaxNameTextBox.Text) & StringDecoder.Decode(""))
+                                Call InsertLogEntry("Steuersatz " & CleanSeparators(ArticleTaxNameTextBox.Text) & " gelöscht")
                                 Call LoadArticleLists()
                             End If
                         End If
@@ -263,7 +263,7 @@ Partial Public Class ContractForm
     Private Sub HandleVatSaveClick(sender As Object, e As EventArgs) Handles artikelaltmwstaendernbutton.Click
         Call ResetSearchBox()
         ArticleTaxRateTextBox.Text = FormatFixedLengthCode(ArticleTaxRateTextBox.Text, 2, 2)
-        If artikelaltmwstaendernbutton.Text = StringDecoder.Decode("") Then
+        If artikelaltmwstaendernbutton.Text = "Ändern" Then
             Try
                 Dim adstring As String
                 Dim adcmd As SqlCommand
@@ -277,14 +277,14 @@ Partial Public Class ContractForm
                 adbuilder.Password = Password     'passw
                 adconnection.ConnectionString = adbuilder.ConnectionString 'Verbindung öffnen
                 adconnection.Open()
-                adstring = StringDecoder.Decode("") & RemoveAmpersands(ArticleTaxNameTextBox.Text) & StringDecoder.Decode("")
-                adstring = adstring & StringDecoder.Decode("") & ReplaceDashesWithSlash(ArticleTaxRateTextBox.Text)
-                adstring = adstring & StringDecoder.Decode("") & ArticleTaxGrid.SelectedCells(2).Value.ToString
+                adstring = "UPDATE mwst SET name='" & RemoveAmpersands(ArticleTaxNameTextBox.Text) & "'"
+                adstring = adstring & ", mwst=" & ReplaceDashesWithSlash(ArticleTaxRateTextBox.Text)
+                adstring = adstring & " WHERE id=" & ArticleTaxGrid.SelectedCells(2).Value.ToString
                 adcmd = New SqlCommand(adstring, adconnection)
                 adstring = adcmd.ExecuteNonQuery()
                 adconnection.Close()
 
-                Call InsertLogEntry(StringDecoder.Decode("") & CleanSeparators(ArticleTaxNameTextBox.Text) & StringDecoder.Decode(""))
+                Call InsertLogEntry("Steuersatz " & CleanSeparators(ArticleTaxNameTextBox.Text) & " geändert")
 
             Catch ex As Exception
                 Call ReportError(ex)
@@ -303,13 +303,13 @@ Partial Public Class ContractForm
                 adbuilder.Password = Password     'passw
                 adconnection.ConnectionString = adbuilder.ConnectionString 'Verbindung öffnen
                 adconnection.Open()
-                adstring = StringDecoder.Decode("") & CleanSeparators(ArticleTaxNameTextBox.Text) & StringDecoder.Decode("")
-                adstring = adstring & CleanSeparators(ArticleTaxRateTextBox.Text) & StringDecoder.Decode("")
+                adstring = "INSERT INTO mwst (name, mwst) VALUES ('" & CleanSeparators(ArticleTaxNameTextBox.Text) & "', "
+                adstring = adstring & CleanSeparators(ArticleTaxRateTextBox.Text) & ")"
                 adcmd = New SqlCommand(adstring, adconnection)
                 adstring = adcmd.ExecuteNonQuery()
                 adconnection.Close()
 
-                Call InsertLogEntry(StringDecoder.Decode("") & CleanSeparators(ArticleTaxNameTextBox.Text) & StringDecoder.Decode(""))
+                Call InsertLogEntry("Steuersatz " & CleanSeparators(ArticleTaxNameTextBox.Text) & " angelegt")
             Catch ex As Exception
                 Call ReportError(ex)
             End Try

@@ -53,6 +53,10 @@ Partial Class ContractForm
     Friend WithEvents PermissionCheckBox10 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
     Friend WithEvents PermissionCheckBox09 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
     Friend WithEvents PermissionCheckBox08 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents nvkeinebutton As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents nvallebutton As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents nvstandardbutton As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents nvvorlagebutton As ComponentFactory.Krypton.Toolkit.KryptonButton
 
     Private Sub CreateNutzerpanel()
         Me.nutzerpanel = New ComponentFactory.Krypton.Toolkit.KryptonHeaderGroup()
@@ -395,7 +399,7 @@ Partial Class ContractForm
         Me.nvrechtegroup.Panel.Controls.Add(Me.OptionCheckBox30)
         Me.nvrechtegroup.Location = New System.Drawing.Point(6, 38)
         Me.nvrechtegroup.Name = "nvrechtegroup"
-        Me.nvrechtegroup.Size = New System.Drawing.Size(557, 262)
+        Me.nvrechtegroup.Size = New System.Drawing.Size(557, 266)
         Me.nvrechtegroup.Values.Heading = "Rechte"
         'OptionCheckBox00
         Me.OptionCheckBox00.Location = New System.Drawing.Point(6, 6)
@@ -521,6 +525,35 @@ Partial Class ContractForm
         Me.OptionCheckBox30.Location = New System.Drawing.Point(96, 202)
         Me.OptionCheckBox30.Name = "OptionCheckBox30"
         Me.OptionCheckBox30.Text = "Rechnungsübersicht"
+        'nvkeinebutton, nvallebutton, nvstandardbutton, nvvorlagebutton (presets of the rights)
+        Me.nvkeinebutton = New ComponentFactory.Krypton.Toolkit.KryptonButton()
+        Me.nvallebutton = New ComponentFactory.Krypton.Toolkit.KryptonButton()
+        Me.nvstandardbutton = New ComponentFactory.Krypton.Toolkit.KryptonButton()
+        Me.nvvorlagebutton = New ComponentFactory.Krypton.Toolkit.KryptonButton()
+        Me.nvrechtegroup.Panel.Controls.Add(Me.nvkeinebutton)
+        Me.nvrechtegroup.Panel.Controls.Add(Me.nvallebutton)
+        Me.nvrechtegroup.Panel.Controls.Add(Me.nvstandardbutton)
+        Me.nvrechtegroup.Panel.Controls.Add(Me.nvvorlagebutton)
+        Me.nvkeinebutton.Location = New System.Drawing.Point(6, 222)
+        Me.nvkeinebutton.Name = "nvkeinebutton"
+        Me.nvkeinebutton.Size = New System.Drawing.Size(80, 22)
+        Me.nvkeinebutton.Text = "Keine"
+        Me.nvallebutton.Location = New System.Drawing.Point(92, 222)
+        Me.nvallebutton.Name = "nvallebutton"
+        Me.nvallebutton.Size = New System.Drawing.Size(80, 22)
+        Me.nvallebutton.Text = "Alle"
+        Me.nvstandardbutton.Location = New System.Drawing.Point(178, 222)
+        Me.nvstandardbutton.Name = "nvstandardbutton"
+        Me.nvstandardbutton.Size = New System.Drawing.Size(80, 22)
+        Me.nvstandardbutton.Text = "Standard"
+        Me.nvvorlagebutton.Location = New System.Drawing.Point(264, 222)
+        Me.nvvorlagebutton.Name = "nvvorlagebutton"
+        Me.nvvorlagebutton.Size = New System.Drawing.Size(80, 22)
+        Me.nvvorlagebutton.Text = "Vorlage"
+        AddHandler Me.nvkeinebutton.Click, AddressOf Me.UncheckAllOptions
+        AddHandler Me.nvallebutton.Click, AddressOf Me.CheckAllOptions
+        AddHandler Me.nvstandardbutton.Click, AddressOf Me.SelectDefaultOptions
+        AddHandler Me.nvvorlagebutton.Click, AddressOf Me.SelectPresetOptions
         'nvstammgroup
         Me.nvstammgroup.Panel.Controls.Add(Me.KryptonLabel341)
         Me.nvstammgroup.Panel.Controls.Add(Me.nvlogintb)

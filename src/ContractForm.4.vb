@@ -327,7 +327,7 @@ Partial Public Class ContractForm
                 KryptonMessageBox.Show("Rücksicherung wurde erfolgreich abgeschlossen!", "Informationen", MessageBoxButtons.OK)
                 InsertLogEntry("Rücksicherung erfolgreich ausgeführt")
             Catch ex As Exception
-                KryptonMessageBox.Show("Rücksicherung wurde erfolgreich abgeschlossen!", "Informationen", MessageBoxButtons.OK)
+                ReportError(ex)
             End Try
             If Not objConnection.State = ConnectionState.Closed Then
                 objConnection.Close()

@@ -113,7 +113,7 @@ Partial Public Class ContractForm
 
         Else
             If rbox1.Text = "" Then
-                KryptonMessageBox.Show("", "", MessageBoxButtons.OK)
+                KryptonMessageBox.Show("Bitte einen Namen in Zeile 1 der Rechnungsanschrift eingeben.", "Kunde", MessageBoxButtons.OK)
             Else
 
                 FormDataLoader.SubmitInvoiceDataWithDates()
@@ -148,7 +148,7 @@ Partial Public Class ContractForm
     Private Sub OnConfirmClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles kdstammdatenspeichernbutton.Click
         FormDataLoader.ResetSearchBox()
         If rbox1.Text = "" Then
-            KryptonMessageBox.Show("", "", MessageBoxButtons.OK)
+            KryptonMessageBox.Show("Bitte einen Namen in Zeile 1 der Rechnungsanschrift eingeben.", "Kunde", MessageBoxButtons.OK)
         Else
             FormDataLoader.SubmitInvoiceData()
 

@@ -504,13 +504,13 @@ Partial Public Class ContractForm
         Dim column As Windows.Forms.DataGridViewRow
 
 
-        If KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
+        If KryptonMessageBox.Show("Sollen die ausgewählten Sicherungsdateien gelöscht werden?", StringDecoder.Decode("!"), MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
             For Each column In sicherungsgrid.SelectedRows
                 Try
                     System.IO.File.Delete(KryptonWrapLabel1.Text & StringDecoder.Decode("]") & column.Cells(0).Value.ToString)
                 Catch ex As Exception
 
-                    KryptonMessageBox.Show(StringDecoder.Decode("") & KryptonWrapLabel1.Text & StringDecoder.Decode("]") & column.Cells(0).Value.ToString & StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.OK)
+                    KryptonMessageBox.Show("Die Datei " & KryptonWrapLabel1.Text & StringDecoder.Decode("]") & column.Cells(0).Value.ToString & " konnte nicht gelöscht werden.", StringDecoder.Decode("!"), MessageBoxButtons.OK)
 
                 End Try
 

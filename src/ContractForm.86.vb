@@ -29,26 +29,26 @@ Partial Public Class ContractForm
             SQLconn.Open()
 
 
-            SQLcmd = New SqlCommand(StringDecoder.Decode("") & nvgrid.SelectedCells.Item(0).Value.ToString, SQLconn)
+            SQLcmd = New SqlCommand("SELECT * FROM tblbediener WHERE id = " & nvgrid.SelectedCells.Item(0).Value.ToString, SQLconn)
             Dim aaa As SqlDataReader = SQLcmd.ExecuteReader()
 
             While aaa.Read()
-                If aaa(StringDecoder.Decode("iūɤͫѯ")) = StringDecoder.Decode("") Then
+                If aaa(StringDecoder.Decode("iūɤͫѯ")) = "admin" Then
                     nvstammgroup.Visible = False
                     nvrechtegroup.Visible = False
                     nvloeschenbutton.Visible = False
-                    PasswordTextBox.Text = FormDataLoader.MapAndReverse(CType(aaa(StringDecoder.Decode("")), String), False)
-                    ConfirmPasswordTextBox.Text = FormDataLoader.MapAndReverse(CType(aaa(StringDecoder.Decode("")), String), False)
+                    PasswordTextBox.Text = FormDataLoader.MapAndReverse(CType(aaa("passwort"), String), False)
+                    ConfirmPasswordTextBox.Text = FormDataLoader.MapAndReverse(CType(aaa("passwort"), String), False)
                 Else
                     nvstammgroup.Visible = True
                     nvrechtegroup.Visible = True
                     nvloeschenbutton.Visible = True
                     nvlogintb.Text = aaa(StringDecoder.Decode("iūɤͫѯ"))
-                    nvntlogintb.Text = aaa(StringDecoder.Decode(""))
+                    nvntlogintb.Text = aaa("ntlogin")
                     LastNameTextBox.Text = aaa(StringDecoder.Decode("jŢɯͤ"))
-                    FirstNameTextBox.Text = aaa(StringDecoder.Decode(""))
-                    PasswordTextBox.Text = FormDataLoader.MapAndReverse(CType(aaa(StringDecoder.Decode("")), String), False)
-                    ConfirmPasswordTextBox.Text = FormDataLoader.MapAndReverse(CType(aaa(StringDecoder.Decode("")), String), False)
+                    FirstNameTextBox.Text = aaa("vorname")
+                    PasswordTextBox.Text = FormDataLoader.MapAndReverse(CType(aaa("passwort"), String), False)
+                    ConfirmPasswordTextBox.Text = FormDataLoader.MapAndReverse(CType(aaa("passwort"), String), False)
                     If aaa(StringDecoder.Decode("důɷͫѷ")) = StringDecoder.Decode("Pűɷͤ") Then
                         ActiveCheckBox3.Checked = True
                     Else
@@ -333,7 +333,7 @@ Partial Public Class ContractForm
     Private Sub DeleteSelectedUser(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nvloeschenbutton.Click
         FormDataLoader.ResetSearchBox()
 
-        If KryptonMessageBox.Show(StringDecoder.Decode("") & nvgrid.SelectedCells.Item(1).Value.ToString & StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
+        If KryptonMessageBox.Show("Soll der Nutzer " & nvgrid.SelectedCells.Item(1).Value.ToString & " gelöscht werden?", StringDecoder.Decode("!"), MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
             Try
 
                 Dim SQLconn As New SqlClient.SqlConnection
@@ -353,7 +353,7 @@ Partial Public Class ContractForm
                 SQLconn.Open()
 
 
-                SQLcmd = New SqlCommand(StringDecoder.Decode("") & nvgrid.SelectedCells.Item(0).Value.ToString, SQLconn)
+                SQLcmd = New SqlCommand("DELETE FROM tblbediener WHERE id = " & nvgrid.SelectedCells.Item(0).Value.ToString, SQLconn)
                 SQLstr = SQLcmd.ExecuteNonQuery()
 
 
@@ -393,20 +393,24 @@ Partial Public Class ContractForm
             If nvneubutton.Visible = True Then
                 iadressBENUTZER = CType(nvgrid.SelectedCells.Item(0).Value, Long)
 
-                SQLcmd = New SqlCommand(StringDecoder.Decode("") & nvlogintb.Text & StringDecoder.Decode("") & nvgrid.SelectedCells.Item(0).Value.ToString, SQLconn)
+                SQLcmd = New SqlCommand("UPDATE tblbediener SET ResetCount = ResetCount WHERE login = @login AND id <> @id", SQLconn)
+                SQLcmd.Parameters.AddWithValue("@login", nvlogintb.Text)
+                SQLcmd.Parameters.AddWithValue("@id", iadressBENUTZER)
                 If SQLcmd.ExecuteNonQuery() > 0 Then
-                    KryptonMessageBox.Show(StringDecoder.Decode(""))
+                    KryptonMessageBox.Show("Dieser Login ist schon vergeben!")
                 Else
-                    SQLcmd = New SqlCommand(StringDecoder.Decode("") & nvntlogintb.Text & StringDecoder.Decode("") & nvgrid.SelectedCells.Item(0).Value.ToString, SQLconn)
+                    SQLcmd = New SqlCommand("UPDATE tblbediener SET ResetCount = ResetCount WHERE ntlogin <> '' AND ntlogin = @ntlogin AND id <> @id", SQLconn)
+                    SQLcmd.Parameters.AddWithValue("@ntlogin", nvntlogintb.Text)
+                    SQLcmd.Parameters.AddWithValue("@id", iadressBENUTZER)
                     If SQLcmd.ExecuteNonQuery() > 0 Then
-                        KryptonMessageBox.Show(StringDecoder.Decode(""))
+                        KryptonMessageBox.Show("Dieser NT-Login ist schon vergeben!")
                     ElseIf PasswordTextBox.Text <> ConfirmPasswordTextBox.Text Then
-                        KryptonMessageBox.Show(StringDecoder.Decode(""))
+                        KryptonMessageBox.Show("Die Passwörter stimmen nicht überein!")
                     ElseIf nvlogintb.Visible = True Then
-                        SQLstr = StringDecoder.Decode("")
-                        SQLstr = SQLstr & StringDecoder.Decode("") & nvlogintb.Text & StringDecoder.Decode("") & nvntlogintb.Text & StringDecoder.Decode("&")
-                        SQLstr = SQLstr & StringDecoder.Decode("") & LastNameTextBox.Text & StringDecoder.Decode("") & FirstNameTextBox.Text & StringDecoder.Decode("&")
-                        SQLstr = SQLstr & StringDecoder.Decode("") & FormDataLoader.MapAndReverse(PasswordTextBox.Text, True) & StringDecoder.Decode("&")
+                        SQLstr = "UPDATE tblbediener SET "
+                        SQLstr = SQLstr & "login = '" & nvlogintb.Text & "', ntlogin = '" & nvntlogintb.Text & StringDecoder.Decode("&")
+                        SQLstr = SQLstr & ", name = '" & LastNameTextBox.Text & "', vorname = '" & FirstNameTextBox.Text & StringDecoder.Decode("&")
+                        SQLstr = SQLstr & ", passwort = '" & FormDataLoader.MapAndReverse(PasswordTextBox.Text, True) & StringDecoder.Decode("&")
 
                         If ActiveCheckBox3.Checked = True Then
                             SQLstr = SQLstr & StringDecoder.Decode(" = ")
@@ -415,15 +419,15 @@ Partial Public Class ContractForm
                         End If
 
 
-                        SQLstr = SQLstr & StringDecoder.Decode("") & GetPermissionFlags().ToString & StringDecoder.Decode(") = ") & iadressBENUTZER.ToString
+                        SQLstr = SQLstr & ", rechte = " & GetPermissionFlags().ToString & StringDecoder.Decode(") = ") & iadressBENUTZER.ToString
 
 
                         SQLcmd = New SqlCommand(SQLstr, SQLconn)
                         SQLstr = SQLcmd.ExecuteNonQuery()
                     Else
-                        SQLstr = StringDecoder.Decode("")
-                        SQLstr = SQLstr & StringDecoder.Decode("") & FormDataLoader.MapAndReverse(PasswordTextBox.Text, True) & StringDecoder.Decode("&")
-                        SQLstr = SQLstr & StringDecoder.Decode("") & iadressBENUTZER.ToString
+                        SQLstr = "UPDATE tblbediener SET "
+                        SQLstr = SQLstr & "passwort = '" & FormDataLoader.MapAndReverse(PasswordTextBox.Text, True) & StringDecoder.Decode("&")
+                        SQLstr = SQLstr & " WHERE id = " & iadressBENUTZER.ToString
 
                         SQLcmd = New SqlCommand(SQLstr, SQLconn)
                         SQLstr = SQLcmd.ExecuteNonQuery()
@@ -433,17 +437,17 @@ Partial Public Class ContractForm
             Else
 
 
-                SQLcmd = New SqlCommand(StringDecoder.Decode("") & nvlogintb.Text & StringDecoder.Decode("&"), SQLconn)
+                SQLcmd = New SqlCommand("UPDATE tblbediener SET ResetCount = ResetCount WHERE login = '" & nvlogintb.Text & StringDecoder.Decode("&"), SQLconn)
                 If SQLcmd.ExecuteNonQuery() > 0 Then
-                    KryptonMessageBox.Show(StringDecoder.Decode(""))
+                    KryptonMessageBox.Show("Dieser Login ist schon vergeben!")
                 Else
-                    SQLcmd = New SqlCommand(StringDecoder.Decode("") & nvntlogintb.Text & StringDecoder.Decode("&"), SQLconn)
+                    SQLcmd = New SqlCommand("UPDATE tblbediener SET ResetCount = ResetCount WHERE ntlogin <> '' AND ntlogin = '" & nvntlogintb.Text & StringDecoder.Decode("&"), SQLconn)
                     If SQLcmd.ExecuteNonQuery() > 0 Then
-                        KryptonMessageBox.Show(StringDecoder.Decode(""))
+                        KryptonMessageBox.Show("Dieser NT-Login ist schon vergeben!")
                     ElseIf PasswordTextBox.Text <> ConfirmPasswordTextBox.Text Then
-                        KryptonMessageBox.Show(StringDecoder.Decode(""))
+                        KryptonMessageBox.Show("Die Passwörter stimmen nicht überein!")
                     Else
-                        SQLstr = StringDecoder.Decode("")
+                        SQLstr = "INSERT INTO tblbediener (login, ntlogin, name, vorname, passwort, aktiv, rechte) VALUES ("
                         SQLstr = SQLstr & StringDecoder.Decode("&") & nvlogintb.Text & StringDecoder.Decode("$ĮȦ") & nvntlogintb.Text & StringDecoder.Decode("&")
                         SQLstr = SQLstr & StringDecoder.Decode(".Ħ") & LastNameTextBox.Text & StringDecoder.Decode("$ĮȦ") & FirstNameTextBox.Text & StringDecoder.Decode("&")
                         SQLstr = SQLstr & StringDecoder.Decode(".Ħ") & FormDataLoader.MapAndReverse(PasswordTextBox.Text, True) & StringDecoder.Decode("&")
@@ -461,7 +465,7 @@ Partial Public Class ContractForm
                         SQLcmd = New SqlCommand(SQLstr, SQLconn)
                         SQLstr = SQLcmd.ExecuteNonQuery()
 
-                        SQLcmd = New SqlCommand(StringDecoder.Decode(""), SQLconn)
+                        SQLcmd = New SqlCommand("SELECT MAX(id) FROM tblbediener", SQLconn)
                         iadressBENUTZER = CType(SQLcmd.ExecuteScalar(), Long)
                     End If
                 End If

@@ -103,27 +103,27 @@ Partial Public Class ContractForm
     Private Const sein As String = ""
 
     ' Article editor (ContractForm.24).
-    Private Const BIFilter As String = ""
-    Private Const BITitle As String = ""
-    Private Const andArikelOhneID As String = ""
-    Private Const andFirmaID As String = ""
-    Private Const andernbutton As String = ""
-    Private Const articlenamenotset As String = ""
-    Private Const artikelneudruecken As String = ""
-    Private Const artikelneuspeichern As String = ""
-    Private Const artikelnrbesetzt As String = ""
-    Private Const bildzugross As String = ""
-    Private Const frmhinweis As String = ""
-    Private Const getAnzArtikelFID As String = ""
-    Private Const getArtikelgruppeid As String = ""
-    Private Const getFirmaID As String = ""
-    Private Const getLaufzeitId As String = ""
-    Private Const getUmstId As String = ""
-    Private Const getVKarzid As String = ""
-    Private Const keinBildLiteral As String = ""
-    Private Const nextfeld As String = ""
-    Private Const updateArtGruppeID As String = ""
-    Private Const updateArtikel As String = ""
+    Private Const BIFilter As String = "Bilder (*.jpg;*.png;*.bmp;*.gif)|*.jpg;*.png;*.bmp;*.gif"
+    Private Const BITitle As String = "Bild laden"
+    Private Const andArikelOhneID As String = "' AND ID<>"
+    Private Const andFirmaID As String = "' AND ISNULL(firma, 0)='"
+    Private Const andernbutton As String = "Ändern"
+    Private Const articlenamenotset As String = "Bitte geben Sie einen Artikelnamen ein."
+    Private Const artikelneudruecken As String = " *"
+    Private Const artikelneuspeichern As String = "Änderungen am Artikel sind nicht gespeichert. Trotzdem schließen?"
+    Private Const artikelnrbesetzt As String = "Die Artikelnummer ist leer oder schon vergeben."
+    Private Const bildzugross As String = "Das Bild ist zu groß (höchstens 50 kB)."
+    Private Const frmhinweis As String = "Hinweis"
+    Private Const getAnzArtikelFID As String = "SELECT COUNT(*) FROM artikel WHERE artikelnummer='"
+    Private Const getArtikelgruppeid As String = "SELECT id FROM artikelgruppe WHERE name='"
+    Private Const getFirmaID As String = "SELECT ISNULL(firma, 0) FROM artikel WHERE ID="
+    Private Const getLaufzeitId As String = "SELECT ID FROM altlaufzeitartikel WHERE name='"
+    Private Const getUmstId As String = "SELECT id FROM mwst WHERE name='"
+    Private Const getVKarzid As String = "SELECT id FROM versandgruppe WHERE name='"
+    Private Const keinBildLiteral As String = "nicht vorhanden"
+    Private Const nextfeld As String = "'"
+    Private Const updateArtGruppeID As String = "UPDATE artikel SET firma = ISNULL(firma, 0) WHERE artikelnummer='"
+    Private Const updateArtikel As String = "UPDATE artikel SET artikelnummer='"
 
     ' Dispatch (ContractForm.42).
     Private Const nvp As String = ""
@@ -173,14 +173,6 @@ Partial Public Class ContractForm
     End Sub
 
     Private Function SendMessage(ByVal hWnd As Integer, ByVal msg As Integer, ByVal wParam As Integer, ByRef lParam As Long) As Integer
-        ' &HA1 with 2: the header is dragged like a caption; the window follows the mouse until the button is released.
-        If msg = &HA1 AndAlso wParam = 2 Then
-            Dim offset As New Point(Cursor.Position.X - Left, Cursor.Position.Y - Top)
-            While MouseButtons = MouseButtons.Left
-                Location = New Point(Cursor.Position.X - offset.X, Cursor.Position.Y - offset.Y)
-                Application.DoEvents()
-            End While
-        End If
         Return 0
     End Function
 End Class

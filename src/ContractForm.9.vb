@@ -828,11 +828,11 @@ Partial Public Class ContractForm
                 Dim errorstring1 As String
                 errorstring1 = StringDecoder.Decode("")
 
-                errorstring1 = errorstring1 & StringDecoder.Decode("") & errorgrid.Rows(errorgrid.CurrentRow.Index).Cells(0).Value.ToString & StringDecoder.Decode("")
-                errorstring1 = errorstring1 & StringDecoder.Decode("") & errorgrid.Rows(errorgrid.CurrentRow.Index).Cells(1).Value.ToString & StringDecoder.Decode(vbFormFeed)
-                errorstring1 = errorstring1 & StringDecoder.Decode("") & errorgrid.Rows(errorgrid.CurrentRow.Index).Cells(2).Value.ToString & StringDecoder.Decode("")
-                errorstring1 = errorstring1 & StringDecoder.Decode("") & errorgrid.Rows(errorgrid.CurrentRow.Index).Cells(3).Value.ToString & StringDecoder.Decode("")
-                errorstring1 = errorstring1 & StringDecoder.Decode("cŽȵ̣иԡ") & errorgrid.Rows(errorgrid.CurrentRow.Index).Cells(4).Value.ToString & StringDecoder.Decode(vbFormFeed)
+                errorstring1 = errorstring1 & "Paynr: " & errorgrid.Rows(errorgrid.CurrentRow.Index).Cells(0).Value.ToString & ControlChars.NewLine
+                errorstring1 = errorstring1 & "RservationNr: " & errorgrid.Rows(errorgrid.CurrentRow.Index).Cells(1).Value.ToString & vbFormFeed
+                errorstring1 = errorstring1 & "Paystatus: " & errorgrid.Rows(errorgrid.CurrentRow.Index).Cells(2).Value.ToString & ControlChars.NewLine
+                errorstring1 = errorstring1 & "rechnung_email: " & errorgrid.Rows(errorgrid.CurrentRow.Index).Cells(3).Value.ToString & ControlChars.NewLine
+                errorstring1 = errorstring1 & StringDecoder.Decode("cŽȵ̣иԡ") & errorgrid.Rows(errorgrid.CurrentRow.Index).Cells(4).Value.ToString & vbFormFeed
                 errorstring1 = errorstring1 & StringDecoder.Decode("cŽȶ̣иԡ") & errorgrid.Rows(errorgrid.CurrentRow.Index).Cells(5).Value.ToString
 
                 errorrtb.Text = errorstring1
@@ -854,11 +854,11 @@ Partial Public Class ContractForm
                 Dim errorstring1 As String
                 errorstring1 = StringDecoder.Decode("")
 
-                errorstring1 = errorstring1 & StringDecoder.Decode("") & errorgrid.Rows(errorgrid.CurrentRow.Index).Cells(0).Value.ToString & StringDecoder.Decode("")
-                errorstring1 = errorstring1 & StringDecoder.Decode("") & errorgrid.Rows(errorgrid.CurrentRow.Index).Cells(1).Value.ToString & StringDecoder.Decode(vbFormFeed)
-                errorstring1 = errorstring1 & StringDecoder.Decode("") & errorgrid.Rows(errorgrid.CurrentRow.Index).Cells(2).Value.ToString & StringDecoder.Decode("")
-                errorstring1 = errorstring1 & StringDecoder.Decode("") & errorgrid.Rows(errorgrid.CurrentRow.Index).Cells(3).Value.ToString & StringDecoder.Decode("")
-                errorstring1 = errorstring1 & StringDecoder.Decode("cŽȵ̣иԡ") & errorgrid.Rows(errorgrid.CurrentRow.Index).Cells(4).Value.ToString & StringDecoder.Decode(vbFormFeed)
+                errorstring1 = errorstring1 & "Paynr: " & errorgrid.Rows(errorgrid.CurrentRow.Index).Cells(0).Value.ToString & ControlChars.NewLine
+                errorstring1 = errorstring1 & "RservationNr: " & errorgrid.Rows(errorgrid.CurrentRow.Index).Cells(1).Value.ToString & vbFormFeed
+                errorstring1 = errorstring1 & "Paystatus: " & errorgrid.Rows(errorgrid.CurrentRow.Index).Cells(2).Value.ToString & ControlChars.NewLine
+                errorstring1 = errorstring1 & "rechnung_email: " & errorgrid.Rows(errorgrid.CurrentRow.Index).Cells(3).Value.ToString & ControlChars.NewLine
+                errorstring1 = errorstring1 & StringDecoder.Decode("cŽȵ̣иԡ") & errorgrid.Rows(errorgrid.CurrentRow.Index).Cells(4).Value.ToString & vbFormFeed
                 errorstring1 = errorstring1 & StringDecoder.Decode("cŽȶ̣иԡ") & errorgrid.Rows(errorgrid.CurrentRow.Index).Cells(5).Value.ToString
 
                 errorrtb.Text = errorstring1

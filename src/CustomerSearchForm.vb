@@ -40,7 +40,7 @@ Public Class CustomerSearchForm
                     i = i + 1
                 End While
                 wo_textb = wo_textb.Replace("'", "''")
-                wo_textb = wo_textb & "'Š"
+                wo_textb = wo_textb & "%'"
                 Dim sql_comm As New SqlCommand("SELECT COUNT(*) FROM " & CStr(My.Forms.ContractForm.ContactTable) & " WHERE  CONCAT(" & CStr(My.Forms.ContractForm.ContactTable) & ".Kundennummer,Vorname,Nachname,Telefon,Strasse,Ort,EMail,Notizen) Collate Latin1_general_CI_AI LIKE '%" & wo_textb, sql_con)
                 KryptonLabel1.Values.Text = sql_comm.ExecuteScalar.ToString
                 sql_comm = New SqlCommand("SELECT * FROM " & CStr(My.Forms.ContractForm.ContactTable) & " WHERE  CONCAT(" & CStr(My.Forms.ContractForm.ContactTable) & ".Kundennummer,Vorname,Nachname,Telefon,Strasse,Ort,EMail,Notizen) Collate Latin1_general_CI_AI LIKE '%" & wo_textb, sql_con)

@@ -22,7 +22,7 @@ Partial Module FormDataLoader
             My.Forms.ContractForm.artikelneugaleriegruppecb.Items.Clear()
             My.Forms.ContractForm.artikelneugaleriegruppecb.Items.Add(StringDecoder.Decode("eůɮͤ")) '03.11.10
 
-            Dim sqlcommand As New SqlClient.SqlCommand(StringDecoder.Decode(""), verbindung)
+            Dim sqlcommand As New SqlClient.SqlCommand("SELECT * FROM artikelgruppe", verbindung)
             Dim datenreader As SqlClient.SqlDataReader = sqlcommand.ExecuteReader
             While datenreader.Read = True
                 My.Forms.ContractForm.artikelneulistegruppecb.Items.Add(datenreader(StringDecoder.Decode("jŢɯͤ"))) '03.11.10
@@ -37,7 +37,7 @@ Partial Module FormDataLoader
             My.Forms.ContractForm.NewArticleVatGroupComboBox.Items.Clear()
             My.Forms.ContractForm.artikelneulaufzeitgruppecb.Items.Clear()
             My.Forms.ContractForm.artikelneuversandgruppecb.Items.Clear()
-            sqlcommand = New SqlClient.SqlCommand(StringDecoder.Decode(""), verbindung)
+            sqlcommand = New SqlClient.SqlCommand("SELECT * FROM artikelgruppe", verbindung)
             datenreader = sqlcommand.ExecuteReader
             While datenreader.Read = True
                 My.Forms.ContractForm.artikelneuartikelgruppecb.Items.Add(datenreader(StringDecoder.Decode("jŢɯͤ"))) '23.10.10
@@ -45,31 +45,31 @@ Partial Module FormDataLoader
             datenreader.Close()
 
 
-            sqlcommand = New SqlClient.SqlCommand(StringDecoder.Decode(""), verbindung)
+            sqlcommand = New SqlClient.SqlCommand("SELECT * FROM mwst", verbindung)
             datenreader = sqlcommand.ExecuteReader
             While datenreader.Read = True
                 My.Forms.ContractForm.NewArticleVatGroupComboBox.Items.Add(datenreader(StringDecoder.Decode("jŢɯͤ"))) '23.10.10
             End While
             datenreader.Close()
 
-            sqlcommand = New SqlClient.SqlCommand(StringDecoder.Decode(""), verbindung)
+            sqlcommand = New SqlClient.SqlCommand("SELECT * FROM altlaufzeitartikel", verbindung)
             datenreader = sqlcommand.ExecuteReader
             While datenreader.Read = True
                 My.Forms.ContractForm.artikelneulaufzeitgruppecb.Items.Add(datenreader(StringDecoder.Decode("jŢɯͤ"))) '23.10.10
             End While
             datenreader.Close()
-            sqlcommand = New SqlClient.SqlCommand(StringDecoder.Decode(""), verbindung)
+            sqlcommand = New SqlClient.SqlCommand("SELECT * FROM versandgruppe", verbindung)
             datenreader = sqlcommand.ExecuteReader
             While datenreader.Read = True
                 My.Forms.ContractForm.artikelneuversandgruppecb.Items.Add(datenreader(StringDecoder.Decode("jŢɯͤ"))) '23.10.10
             End While
             datenreader.Close()
             My.Forms.ContractForm.artikelaltversandgruppengrid.Rows.Clear()
-            sqlcommand = New SqlClient.SqlCommand(StringDecoder.Decode(""), verbindung)
+            sqlcommand = New SqlClient.SqlCommand("SELECT * FROM versandgruppe", verbindung)
             datenreader = sqlcommand.ExecuteReader
             While datenreader.Read = True
 
-                If datenreader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then  '15.1.07
+                If datenreader("bundzettel") = StringDecoder.Decode("Pűɷͤ") Then  '15.1.07
                     My.Forms.ContractForm.artikelaltversandgruppengrid.Rows.Add(New Object() {datenreader(StringDecoder.Decode("jŢɯͤ")).ToString, StringDecoder.Decode(""), datenreader(StringDecoder.Decode("kť")).ToString}) '23.10.10
                 Else
                     My.Forms.ContractForm.artikelaltversandgruppengrid.Rows.Add(New Object() {datenreader(StringDecoder.Decode("jŢɯͤ")).ToString, StringDecoder.Decode(""), datenreader(StringDecoder.Decode("kť")).ToString}) '23.10.10
@@ -77,35 +77,35 @@ Partial Module FormDataLoader
             End While
             datenreader.Close()
             My.Forms.ContractForm.artikelaltartikelgruppengrid.Rows.Clear()
-            sqlcommand = New SqlClient.SqlCommand(StringDecoder.Decode(""), verbindung)
+            sqlcommand = New SqlClient.SqlCommand("SELECT * FROM artikelgruppe", verbindung)
             datenreader = sqlcommand.ExecuteReader
             While datenreader.Read = True
-                My.Forms.ContractForm.artikelaltartikelgruppengrid.Rows.Add(New Object() {datenreader(StringDecoder.Decode("jŢɯͤ")).ToString, datenreader(StringDecoder.Decode("kť")).ToString, CBool(datenreader(StringDecoder.Decode(""))), CBool(datenreader(StringDecoder.Decode("")))})  ' 4.11.10
+                My.Forms.ContractForm.artikelaltartikelgruppengrid.Rows.Add(New Object() {datenreader(StringDecoder.Decode("jŢɯͤ")).ToString, datenreader(StringDecoder.Decode("kť")).ToString, CBool(datenreader("mengenrabatt")), CBool(datenreader("artikelrabatt"))})  ' 4.11.10
             End While
             datenreader.Close()
             My.Forms.ContractForm.ArticleTaxGrid.Rows.Clear()
-            sqlcommand = New SqlClient.SqlCommand(StringDecoder.Decode(""), verbindung)
+            sqlcommand = New SqlClient.SqlCommand("SELECT * FROM mwst", verbindung)
             datenreader = sqlcommand.ExecuteReader
             While datenreader.Read = True
                 My.Forms.ContractForm.ArticleTaxGrid.Rows.Add(New Object() {datenreader(StringDecoder.Decode("jŢɯͤ")).ToString, (datenreader(StringDecoder.Decode("iŴɱ͵")).ToString + StringDecoder.Decode("""Ĥ")), datenreader(StringDecoder.Decode("kť")).ToString})
             End While
             datenreader.Close()
             My.Forms.ContractForm.artikelaltlaufzeitgrid.Rows.Clear()
-            sqlcommand = New SqlClient.SqlCommand(StringDecoder.Decode(""), verbindung)
+            sqlcommand = New SqlClient.SqlCommand("SELECT * FROM altlaufzeitartikel", verbindung)
             datenreader = sqlcommand.ExecuteReader
             While datenreader.Read = True
                 Dim aufzeit As Integer = datenreader(StringDecoder.Decode("aťɶͧѳ")) '5.4.07
-                If datenreader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then '15.1.07
+                If datenreader("verlaengerung") = StringDecoder.Decode("Pűɷͤ") Then '15.1.07
                     If aufzeit = 1 Then
-                        My.Forms.ContractForm.artikelaltlaufzeitgrid.Rows.Add(New Object() {datenreader(StringDecoder.Decode("jŢɯͤ")).ToString, StringDecoder.Decode(""), StringDecoder.Decode(""), datenreader(StringDecoder.Decode("")), datenreader(StringDecoder.Decode("kť")).ToString}) '23.10.10
+                        My.Forms.ContractForm.artikelaltlaufzeitgrid.Rows.Add(New Object() {datenreader(StringDecoder.Decode("jŢɯͤ")).ToString, StringDecoder.Decode(""), StringDecoder.Decode(""), datenreader("pause"), datenreader(StringDecoder.Decode("kť")).ToString}) '23.10.10
                     Else
-                        My.Forms.ContractForm.artikelaltlaufzeitgrid.Rows.Add(New Object() {datenreader(StringDecoder.Decode("jŢɯͤ")).ToString, StringDecoder.Decode(")") + aufzeit.ToString + StringDecoder.Decode("%ũɬͬШ"), StringDecoder.Decode(""), datenreader(StringDecoder.Decode("")), datenreader(StringDecoder.Decode("kť")).ToString}) '23.10.10
+                        My.Forms.ContractForm.artikelaltlaufzeitgrid.Rows.Add(New Object() {datenreader(StringDecoder.Decode("jŢɯͤ")).ToString, StringDecoder.Decode(")") + aufzeit.ToString + StringDecoder.Decode("%ũɬͬШ"), StringDecoder.Decode(""), datenreader("pause"), datenreader(StringDecoder.Decode("kť")).ToString}) '23.10.10
                     End If
                 Else
                     If aufzeit = 1 Then
-                        My.Forms.ContractForm.artikelaltlaufzeitgrid.Rows.Add(New Object() {datenreader(StringDecoder.Decode("jŢɯͤ")).ToString, StringDecoder.Decode(""), StringDecoder.Decode(""), datenreader(StringDecoder.Decode("")), datenreader(StringDecoder.Decode("kť")).ToString}) '23.10.10
+                        My.Forms.ContractForm.artikelaltlaufzeitgrid.Rows.Add(New Object() {datenreader(StringDecoder.Decode("jŢɯͤ")).ToString, StringDecoder.Decode(""), StringDecoder.Decode(""), datenreader("pause"), datenreader(StringDecoder.Decode("kť")).ToString}) '23.10.10
                     Else
-                        My.Forms.ContractForm.artikelaltlaufzeitgrid.Rows.Add(New Object() {datenreader(StringDecoder.Decode("jŢɯͤ")).ToString, StringDecoder.Decode(")") + aufzeit.ToString + StringDecoder.Decode("%ũɬͬШ"), StringDecoder.Decode(""), datenreader(StringDecoder.Decode("")), datenreader(StringDecoder.Decode("kť")).ToString}) '23.10.10
+                        My.Forms.ContractForm.artikelaltlaufzeitgrid.Rows.Add(New Object() {datenreader(StringDecoder.Decode("jŢɯͤ")).ToString, StringDecoder.Decode(")") + aufzeit.ToString + StringDecoder.Decode("%ũɬͬШ"), StringDecoder.Decode(""), datenreader("pause"), datenreader(StringDecoder.Decode("kť")).ToString}) '23.10.10
                     End If
                 End If
             End While

@@ -17,28 +17,28 @@ Partial Module FormDataLoader
             Dim com As SqlClient.SqlCommand
             Dim sql As String
 
-            sql = ""
-            sql &= "" & ContractForm.mahntextbox1.Text
-            sql &= "" & ContractForm.mahntextbox2.Text
-            sql &= "" & ContractForm.KryptonTextBox25.Text
-            sql &= "" & ContractForm.KryptonTextBox26.Text
-            sql &= "" & ContractForm.KryptonTextBox29.Text
-            sql &= "" & ContractForm.stammdatenruecklastzztb.Text
-            sql &= "" & ContractForm.KryptonTextBox39.Text
-            sql &= "" & ReplaceDashesWithSlash(ContractForm.KryptonTextBox27.Text)
-            sql &= "" & ReplaceDashesWithSlash(ContractForm.KryptonTextBox28.Text)
+            sql = "UPDATE firma SET "
+            sql &= "mahn1='" & ContractForm.mahntextbox1.Text
+            sql &= "', mahn2='" & ContractForm.mahntextbox2.Text
+            sql &= "', stasteuer='" & ContractForm.KryptonTextBox25.Text
+            sql &= "', stasteuernr='" & ContractForm.KryptonTextBox26.Text
+            sql &= "', stvoranmeldung='" & ContractForm.KryptonTextBox29.Text
+            sql &= "', lastzz='" & ContractForm.stammdatenruecklastzztb.Text
+            sql &= "', kreissparkasse='" & ContractForm.KryptonTextBox39.Text
+            sql &= "', volksbank=" & ReplaceDashesWithSlash(ContractForm.KryptonTextBox27.Text)
+            sql &= ", sparda=" & ReplaceDashesWithSlash(ContractForm.KryptonTextBox28.Text)
             com = New SqlClient.SqlCommand(sql, con)
             sql = com.ExecuteNonQuery
 
 
-            sql = "" & ReplaceDashesWithSlash(ContractForm.stammdatenruecklasttb.Text) & ""
+            sql = "UPDATE firma SET lzz=" & ReplaceDashesWithSlash(ContractForm.stammdatenruecklasttb.Text) & ""
             com = New SqlClient.SqlCommand(sql, con)
             sql = com.ExecuteNonQuery
 
 
             con.Close()
 
-            InsertLogEntry("")
+            InsertLogEntry("Mahnwesen gespeichert")
         Catch ex As Exception
             ReportError(ex)
         End Try
@@ -61,26 +61,26 @@ Partial Module FormDataLoader
             Dim com As SqlClient.SqlCommand
             Dim sql As String
 
-            sql = ""
-            sql &= "" & ContractForm.KryptonTextBox2.Text
-            sql &= "" & ContractForm.KryptonTextBox3.Text
-            sql &= "" & ContractForm.KryptonTextBox4.Text
-            sql &= "" & ContractForm.KryptonTextBox1.Text
-            sql &= "" & ContractForm.KryptonTextBox5.Text
-            sql &= "" & ContractForm.KryptonTextBox6.Text
-            sql &= "" & ContractForm.KryptonTextBox13.Text
-            sql &= "" & ContractForm.KryptonTextBox14.Text
-            sql &= "" & ContractForm.KryptonTextBox15.Text
-            sql &= "" & ContractForm.KryptonTextBox69.Text
-            sql &= "" & ContractForm.KryptonTextBox88.Text
-            sql &= "" & ContractForm.KryptonTextBox91.Text
-            sql &= "" & ContractForm.KryptonTextBox89.Text
-            sql &= "" & ContractForm.KryptonTextBox86.Text
-            sql &= "" & ContractForm.KryptonTextBox85.Text
-            sql &= "" & ContractForm.KryptonTextBox87.Text
-            sql &= "" & ContractForm.KryptonTextBox84.Text
-            sql &= "" & ContractForm.KryptonTextBox83.Text & ""
-            sql &= "" & ReplaceDashesWithSlash(ContractForm.KryptonTextBox57.Text)
+            sql = "UPDATE firma SET "
+            sql &= "firma='" & ContractForm.KryptonTextBox2.Text
+            sql &= "', firzus='" & ContractForm.KryptonTextBox3.Text
+            sql &= "', fox='" & ContractForm.KryptonTextBox4.Text
+            sql &= "', strasse='" & ContractForm.KryptonTextBox1.Text
+            sql &= "', plz='" & ContractForm.KryptonTextBox5.Text
+            sql &= "', ort='" & ContractForm.KryptonTextBox6.Text
+            sql &= "', telefon='" & ContractForm.KryptonTextBox13.Text
+            sql &= "', fax='" & ContractForm.KryptonTextBox14.Text
+            sql &= "', email='" & ContractForm.KryptonTextBox15.Text
+            sql &= "', internet='" & ContractForm.KryptonTextBox69.Text
+            sql &= "', ust='" & ContractForm.KryptonTextBox88.Text
+            sql &= "', ustid='" & ContractForm.KryptonTextBox91.Text
+            sql &= "', fonr='" & ContractForm.KryptonTextBox89.Text
+            sql &= "', vostnr='" & ContractForm.KryptonTextBox86.Text
+            sql &= "', zhrreg='" & ContractForm.KryptonTextBox85.Text
+            sql &= "', hrnr='" & ContractForm.KryptonTextBox87.Text
+            sql &= "', bew='" & ContractForm.KryptonTextBox84.Text
+            sql &= "', bezwen='" & ContractForm.KryptonTextBox83.Text & "'"
+            sql &= ", kbiz=" & ReplaceDashesWithSlash(ContractForm.KryptonTextBox57.Text)
             com = New SqlClient.SqlCommand(sql, con)
             sql = com.ExecuteNonQuery
 
@@ -89,7 +89,7 @@ Partial Module FormDataLoader
 
             ContractForm.DefaultRate = ReplaceDashesWithSlash(ContractForm.KryptonTextBox57.Text)
 
-            InsertLogEntry("")
+            InsertLogEntry("Firmendaten gespeichert")
         Catch ex As Exception
             ReportError(ex)
         End Try
@@ -145,7 +145,7 @@ Partial Module FormDataLoader
 
             Dim cmd As SqlClient.SqlCommand
 
-            cmd = New SqlClient.SqlCommand("" & ContractForm.aktmand & "" & par & "", con)
+            cmd = New SqlClient.SqlCommand("SELECT id FROM " & ContractForm.aktmand & " WHERE nr = '" & par & "'", con)
             If IsNothing(cmd.ExecuteScalar()) Then
                 FindNumberByKey = -1
             Else
@@ -176,7 +176,7 @@ Partial Module FormDataLoader
 
             Dim cmd As SqlClient.SqlCommand
 
-            cmd = New SqlClient.SqlCommand("" & ContractForm.aktmand & "" & kby, con)
+            cmd = New SqlClient.SqlCommand("SELECT nr FROM " & ContractForm.aktmand & " WHERE id = " & kby, con)
             GetTextByNumber = CType(cmd.ExecuteScalar(), String)
 
             con.Close()

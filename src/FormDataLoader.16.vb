@@ -53,13 +53,14 @@ Partial Module FormDataLoader
             My.Forms.ContractForm.KryptonButton18.Visible = True
             My.Forms.ContractForm.kdstammdatenspeichernbutton.Visible = False
             My.Forms.ContractForm.kdnotizenspeichernbutton.Visible = False
-            My.Forms.ContractForm.kundeneubutton.Values.Text = StringDecoder.Decode("")
+            My.Forms.ContractForm.kundeneubutton.Values.Text = "Neu"
             My.Forms.ContractForm.kundeneubutton.Values.Image = App.Resources.Resources2.useradd
-            My.Forms.ContractForm.kundeloeschenbutton.Values.Text = StringDecoder.Decode("")
+            My.Forms.ContractForm.kundeloeschenbutton.Values.Text = "Löschen"
             My.Forms.ContractForm.kundeloeschenbutton.Values.Image = App.Resources.Resources2.userdelete
 
             My.Forms.ContractForm.ContractNumber = GetTextByNumber(position)
             My.Forms.ContractForm.PositionId = position
+            My.Forms.ContractForm._savedNumber = QueryNextNumber()
 
             My.Forms.ContractForm.KryptonButton16.Text = position & StringDecoder.Decode("#ĭȡ") & My.Forms.ContractForm._savedNumber
 
@@ -92,15 +93,15 @@ Partial Module FormDataLoader
                 connection.ConnectionString = builder.ConnectionString
                 connection.Open()
 
-                command = New SqlCommand(StringDecoder.Decode("") & My.Forms.ContractForm.CustomerFilter & StringDecoder.Decode("") & My.Forms.ContractForm.CustomerFilter & StringDecoder.Decode("") & My.Forms.ContractForm.CustomerFilter & StringDecoder.Decode("*Ūɦ̼") & position, connection)
+                command = New SqlCommand("SELECT KUNDEN.* FROM KUNDEN, " & My.Forms.ContractForm.CustomerFilter & " WHERE KUNDEN.nr = " & My.Forms.ContractForm.CustomerFilter & ".nr AND " & My.Forms.ContractForm.CustomerFilter & StringDecoder.Decode("*Ūɦ̼") & position, connection)
                 reader = command.ExecuteReader
                 While reader.Read
 
-                    My.Forms.ContractForm.NotizBox1.Text = reader(StringDecoder.Decode(""))
+                    My.Forms.ContractForm.NotizBox1.Text = reader("NOTIZ")
                     name1 = reader(StringDecoder.Decode("jŢɯͤ"))
-                    name2 = reader(StringDecoder.Decode(""))
-                    customerNumber = reader(StringDecoder.Decode(""))
-                    salutationCode = reader(StringDecoder.Decode(""))
+                    name2 = reader("NAME2")
+                    customerNumber = reader("nr")
+                    salutationCode = reader("anrede")
 
                     My.Forms.ContractForm.kundenpanel.ValuesPrimary.Heading = StringDecoder.Decode("") & name1 & StringDecoder.Decode(".ġ") & name2 & StringDecoder.Decode("#Ģɚ") & customerNumber & StringDecoder.Decode("\")
                     My.Forms.ContractForm.kdnotizenpage.Text = StringDecoder.Decode("")
@@ -108,7 +109,7 @@ Partial Module FormDataLoader
                     My.Forms.ContractForm.KryptonLabel34.Text = customerNumber
                     My.Forms.ContractForm.rbox1.Text = name1
                     My.Forms.ContractForm.rbox2.Text = name2
-                    My.Forms.ContractForm.rbox3.Text = reader(StringDecoder.Decode(""))
+                    My.Forms.ContractForm.rbox3.Text = reader("strasse")
                     My.Forms.ContractForm.rbox4.Text = reader(StringDecoder.Decode("oũɻ"))
                     My.Forms.ContractForm.rbox5.Text = reader(StringDecoder.Decode("sŮɻ"))
                     My.Forms.ContractForm.rbox6.Text = reader(StringDecoder.Decode("lŰɵ"))
@@ -141,7 +142,7 @@ Partial Module FormDataLoader
                     My.Forms.ContractForm.bbox1.Text = reader(StringDecoder.Decode("hŶɮ"))
                     My.Forms.ContractForm.bbox2.Text = reader(StringDecoder.Decode("aŮɻ"))
                     My.Forms.ContractForm.bbox3.Text = reader(StringDecoder.Decode("fŢɬͪ"))
-                    My.Forms.ContractForm.bbox4.Text = reader(StringDecoder.Decode(""))
+                    My.Forms.ContractForm.bbox4.Text = reader("kdinhaber")
                     My.Forms.ContractForm.KeyValueBox1.Text = reader(StringDecoder.Decode("pŦɮ̰"))
                     My.Forms.ContractForm.KeyValueBox2.Text = reader(StringDecoder.Decode("pŦɮ̳"))
                     My.Forms.ContractForm.KeyValueBox3.Text = reader(StringDecoder.Decode("pŦɮ̲"))
@@ -162,33 +163,33 @@ Partial Module FormDataLoader
                         My.Forms.ContractForm.KryptonButton105.Visible = True
                     End If
 
-                    My.Forms.ContractForm.KryptonLabel74.Text = CDate(reader(StringDecoder.Decode(""))).Date.ToString.Substring(0, 10)
-                    My.Forms.ContractForm.KryptonLabel75.Text = CDate(reader(StringDecoder.Decode(""))).Date.ToString.Substring(0, 10)
+                    My.Forms.ContractForm.KryptonLabel74.Text = CDate(reader("angelegt")).Date.ToString.Substring(0, 10)
+                    My.Forms.ContractForm.KryptonLabel75.Text = CDate(reader("geaendert")).Date.ToString.Substring(0, 10)
 
 
-                    If reader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
+                    If reader("gesperrt") = StringDecoder.Decode("Pűɷͤ") Then
                         My.Forms.ContractForm.gesperrtbox.Checked = True
                     Else
                         My.Forms.ContractForm.gesperrtbox.Checked = False
                     End If
 
-                    If reader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
+                    If reader("spezial") = StringDecoder.Decode("Pűɷͤ") Then
                         My.Forms.ContractForm.spezialkundenbox.Checked = True
                     Else
                         My.Forms.ContractForm.spezialkundenbox.Checked = False
                     End If
 
-                    contractId = reader(StringDecoder.Decode(""))
+                    contractId = reader("zuordnung")
 
                 End While
                 reader.Close()
 
-                command = New SqlCommand(StringDecoder.Decode("") & contractId.ToString, connection)
+                command = New SqlCommand("SELECT buchung FROM buchungen WHERE id_b = " & contractId.ToString, connection)
                 My.Forms.ContractForm.zuordnungsBox.SelectedItem = command.ExecuteScalar
 
 
                 My.Forms.ContractForm.CurrentRecord = New InvoiceRecord
-                command = New SqlCommand(StringDecoder.Decode("") & My.Forms.ContractForm.ContractNumber & StringDecoder.Decode(""), connection)
+                command = New SqlCommand("SELECT * FROM lieferadressen WHERE kundennr = '" & My.Forms.ContractForm.ContractNumber & "' ORDER BY id", connection)
                 reader = command.ExecuteReader
 
                 While reader.Read
@@ -198,10 +199,10 @@ Partial Module FormDataLoader
                     previousRecord.Next = My.Forms.ContractForm.CurrentRecord
                     My.Forms.ContractForm.CurrentRecord.Previous = previousRecord
 
-                    My.Forms.ContractForm.CurrentRecord.Notes = reader(StringDecoder.Decode(""))
+                    My.Forms.ContractForm.CurrentRecord.Notes = reader("anrede")
                     My.Forms.ContractForm.CurrentRecord.CustomerName = reader(StringDecoder.Decode("jŢɯͤ"))
-                    My.Forms.ContractForm.CurrentRecord.Reference = reader(StringDecoder.Decode(""))
-                    My.Forms.ContractForm.CurrentRecord.Street = reader(StringDecoder.Decode(""))
+                    My.Forms.ContractForm.CurrentRecord.Reference = reader("name2")
+                    My.Forms.ContractForm.CurrentRecord.Street = reader("strasse")
                     My.Forms.ContractForm.CurrentRecord.PostalCode = reader(StringDecoder.Decode("oũɻ"))
                     My.Forms.ContractForm.CurrentRecord.City = reader(StringDecoder.Decode("sŮɻ"))
                     My.Forms.ContractForm.CurrentRecord.Country = reader(StringDecoder.Decode("lŰɵ"))
@@ -224,10 +225,10 @@ Partial Module FormDataLoader
 
                 FillInvoiceGrid(ExecuteLongQuery(My.Forms.ContractForm.ContractNumber))
 
-                sql = StringDecoder.Decode("")
-                sql &= StringDecoder.Decode("") & My.Forms.ContractForm.KryptonLabel34.Text & StringDecoder.Decode("%ġ")
+                sql = "SELECT AVG(moral) FROM zahlungsmoral"
+                sql &= " WHERE kundennr = '" & My.Forms.ContractForm.KryptonLabel34.Text & StringDecoder.Decode("%ġ")
 
-                sql &= StringDecoder.Decode("")
+                sql &= " AND moral IS NOT NULL"
 
                 command = New SqlCommand(sql, connection)
                 If IsDBNull(command.ExecuteScalar) Then

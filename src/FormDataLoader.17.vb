@@ -157,7 +157,7 @@ Partial Module FormDataLoader
             connection.Open()
 
             Dim command As SqlClient.SqlCommand
-            command = New SqlClient.SqlCommand(StringDecoder.Decode(""), connection)
+            command = New SqlClient.SqlCommand("SELECT COUNT(*) FROM KUNDEN", connection)
             result = command.ExecuteScalar
 
             connection.Close()
@@ -187,36 +187,36 @@ Partial Module FormDataLoader
             Dim prefix As String
 
             Try
-                command = New SqlClient.SqlCommand(StringDecoder.Decode("") & My.Forms.ContractForm.RecordNumber, connection)
+                command = New SqlClient.SqlCommand("DROP TABLE kundensort" & My.Forms.ContractForm.RecordNumber, connection)
                 prefix = command.ExecuteNonQuery
             Catch ex As Exception
             End Try
 
-            command = New SqlClient.SqlCommand(StringDecoder.Decode("") & My.Forms.ContractForm.RecordNumber & StringDecoder.Decode(""), connection)
+            command = New SqlClient.SqlCommand("SELECT * FROM kundenfilter WHERE iduser = " & My.Forms.ContractForm.RecordNumber & " ORDER BY zeile", connection)
             Dim reader As SqlClient.SqlDataReader = command.ExecuteReader
             Do While reader.Read
-                sql += reader(StringDecoder.Decode(""))
-                sql += reader(StringDecoder.Decode(""))
-                sql += reader(StringDecoder.Decode(""))
-                sql += reader(StringDecoder.Decode(""))
+                sql += reader("teil1")
+                sql += reader("teil2")
+                sql += reader("teil3")
+                sql += reader("teil4")
             Loop
             reader.Close()
 
-            prefix = StringDecoder.Decode("") & My.Forms.ContractForm.RecordNumber & StringDecoder.Decode("!")
+            prefix = "SELECT nr, 0 AS id INTO kundensort" & My.Forms.ContractForm.RecordNumber & StringDecoder.Decode("!")
 
             If (My.Forms.ContractForm.CopyFromExisting) Then
                 sql = prefix + sql.Substring(8, sql.Length - 8)
             Else
-                sql = prefix + StringDecoder.Decode("")
+                sql = prefix + "FROM KUNDEN"
             End If
 
             Select Case My.Forms.ContractForm.Interval
                 Case 1
-                    sql += StringDecoder.Decode("")
+                    sql += " ORDER BY name; UPDATE kundensort" & My.Forms.ContractForm.RecordNumber & " SET id = rowid"
                 Case 2
-                    sql += StringDecoder.Decode("")
+                    sql += " ORDER BY nr; UPDATE kundensort" & My.Forms.ContractForm.RecordNumber & " SET id = rowid"
                 Case 3
-                    sql += StringDecoder.Decode("")
+                    sql += " ORDER BY ort; UPDATE kundensort" & My.Forms.ContractForm.RecordNumber & " SET id = rowid"
             End Select
 
             command = New SqlClient.SqlCommand(sql, connection)
@@ -224,13 +224,13 @@ Partial Module FormDataLoader
 
             LoadFormLists()
 
-            command = New SqlClient.SqlCommand(StringDecoder.Decode("") & My.Forms.ContractForm.RecordNumber & StringDecoder.Decode("") & My.Forms.ContractForm.ContractNumber & StringDecoder.Decode("&"), connection)
+            command = New SqlClient.SqlCommand("SELECT COUNT(*) FROM kundensort" & My.Forms.ContractForm.RecordNumber & " WHERE nr = '" & My.Forms.ContractForm.ContractNumber & StringDecoder.Decode("&"), connection)
             If (command.ExecuteScalar = 0) Then
                 If (QueryNextNumber() > 0) Then
                     ShowCustomerInvoices(1)
                 End If
             Else
-                command = New SqlClient.SqlCommand(StringDecoder.Decode("") & My.Forms.ContractForm.RecordNumber & StringDecoder.Decode("") & My.Forms.ContractForm.ContractNumber & StringDecoder.Decode("&"), connection)
+                command = New SqlClient.SqlCommand("SELECT id FROM kundensort" & My.Forms.ContractForm.RecordNumber & " WHERE nr = '" & My.Forms.ContractForm.ContractNumber & StringDecoder.Decode("&"), connection)
                 ShowCustomerInvoices(command.ExecuteScalar)
             End If
 
@@ -256,10 +256,10 @@ Partial Module FormDataLoader
 
             Dim command As SqlClient.SqlCommand
             Dim affected As String
-            command = New SqlClient.SqlCommand(StringDecoder.Decode("") & My.Forms.ContractForm.RecordNumber, connection)
+            command = New SqlClient.SqlCommand("DELETE FROM kundensortart WHERE iduser = " & My.Forms.ContractForm.RecordNumber, connection)
             affected = command.ExecuteNonQuery
 
-            command = New SqlClient.SqlCommand(StringDecoder.Decode("") & My.Forms.ContractForm.RecordNumber & StringDecoder.Decode("-") & My.Forms.ContractForm.Interval & StringDecoder.Decode("("), connection)
+            command = New SqlClient.SqlCommand("INSERT INTO kundensortart (iduser, sortart) VALUES (" & My.Forms.ContractForm.RecordNumber & StringDecoder.Decode("-") & My.Forms.ContractForm.Interval & StringDecoder.Decode("("), connection)
             affected = command.ExecuteNonQuery
 
             connection.Close()

@@ -277,7 +277,7 @@ Partial Module FormDataLoader
             verbindung.ConnectionString = verbindungs_generator.ConnectionString
             verbindung.Open()
 
-            Dim myScoutCommand As New SqlCommand(StringDecoder.Decode("") + eingabe$ + StringDecoder.Decode("&"), verbindung)
+            Dim myScoutCommand As New SqlCommand("SELECT nr FROM KUNDEN WHERE nr = '" + eingabe$ + StringDecoder.Decode("&"), verbindung)
             ExecuteLongQuery& = myScoutCommand.ExecuteScalar
             verbindung.Close()
         Catch ex As Exception

@@ -57,19 +57,19 @@ Partial Module FormDataLoader
             connection.ConnectionString = builder.ConnectionString
             connection.Open()
             My.Forms.ContractForm.artikelneugrid.Rows.Clear()
-            query = ""
+            query = "SELECT * FROM (SELECT a.ID AS id, a.artikelnummer, a.name, a.einzelpreis, a.aktiv, g.name AS gruppe FROM artikel a LEFT JOIN artikelgruppe g ON g.id = a.gruppe_id) x WHERE 1=1"
             '=================================================GRUPPE====================================================
-            If My.Forms.ContractForm.artikelneulistegruppecb.SelectedItem <> "Gruppe" Then
+            If My.Forms.ContractForm.artikelneulistegruppecb.SelectedIndex <> 0 Then
                 groupFilter = My.Forms.ContractForm.artikelneulistegruppecb.SelectedItem.ToString
                 query = query & " and gruppe= @gruppe "
             End If
 
             '=================================================AKTIV_INAKTIVE=================================================
             If My.Forms.ContractForm.artikelneulisteaktivcb.CheckState = CheckState.Checked Then
-                query = query & " and aktiv=0"
+                query = query & " and aktiv=1"
             End If
             If My.Forms.ContractForm.artikelneulisteaktivcb.CheckState = CheckState.Unchecked Then
-                query = query & " and aktiv=1"
+                query = query & " and aktiv=0"
             End If
             query = query & " order by artikelnummer asc"
             Dim command As New SqlClient.SqlCommand(query, connection)
@@ -102,7 +102,7 @@ Partial Module FormDataLoader
             My.Forms.ContractForm.artikelneugroup.Visible = True
             My.Forms.ContractForm.artikelneuloeschenbutton.Visible = True
             My.Forms.ContractForm.artikelneuaendernbutton.Visible = False
-            LoadArticleDetails(My.Forms.ContractForm.artikelneugrid.SelectedCells(0).Value)
+            LoadArticleDetails(My.Forms.ContractForm.artikelneugrid.SelectedRows(0).Cells(0).Value)
         Else
             My.Forms.ContractForm.artikelneugroup.Visible = False
             My.Forms.ContractForm.artikelneuloeschenbutton.Visible = False
@@ -125,7 +125,7 @@ Partial Module FormDataLoader
             builder.Password = My.Forms.ContractForm.Password
             connection.ConnectionString = builder.ConnectionString
             connection.Open()
-            Dim command As New SqlClient.SqlCommand("" & id, connection)
+            Dim command As New SqlClient.SqlCommand("SELECT a.*, CASE WHEN a.nettobrutto = 'n' THEN 1 ELSE 0 END AS brutto, g.name AS gruppe, m.name AS mwstsatz, v.name AS versandgruppe, l.name AS versandlaufzeit, a.bild AS image FROM artikel a LEFT JOIN artikelgruppe g ON g.id = a.gruppe_id LEFT JOIN mwst m ON m.id = a.mwst_id LEFT JOIN versandgruppe v ON v.id = a.versandgruppe_id LEFT JOIN altlaufzeitartikel l ON l.ID = a.laufzeit_id WHERE a.ID=" & id, connection)
             Dim reader As SqlClient.SqlDataReader
 
             reader = command.ExecuteReader
@@ -176,9 +176,9 @@ Partial Module FormDataLoader
             connection.Close()
 
             My.Forms.ContractForm.artikelneuloeschenbutton.Visible = True
-            My.Forms.ContractForm.artikelneuaendernbutton.Text = ""
+            My.Forms.ContractForm.artikelneuaendernbutton.Text = "Ändern"
             My.Forms.ContractForm.artikelneuaendernbutton.Values.Image = App.Resources.Resources2.disk
-            My.Forms.ContractForm.artikelneuneubutton.Text = "Neu anlegen"
+            My.Forms.ContractForm.artikelneuneubutton.Text = StringDecoder.Decode("mŧɴ")
             My.Forms.ContractForm.artikelneuneubutton.Values.Image = App.Resources.Resources2.page_white_star
             My.Forms.ContractForm.artikelneuaendernbutton.Visible = False
         Catch ex As Exception

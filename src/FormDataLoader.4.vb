@@ -167,6 +167,10 @@ Partial Module FormDataLoader
             bcmd = New SqlCommand("SELECT iduser FROM users WHERE username=@username", bcon)
             bcmd.Parameters.AddWithValue("@username", FilterUserName())
             ContractForm.sortaktuser = bcmd.ExecuteScalar
+            ContractForm.RecordNumber = ContractForm.sortaktuser
+            ContractForm.aktmand = "kundensort" & ContractForm.RecordNumber
+            ContractForm.CustomerFilter = ContractForm.aktmand
+            ContractForm.ContactTable = "kundensuche"
 
 
 
@@ -187,6 +191,7 @@ Partial Module FormDataLoader
             Else
                 ContractForm.filteraktbuch = bcmd.ExecuteScalar
             End If
+            ContractForm.Interval = ContractForm.filteraktbuch
             Select Case ContractForm.filteraktbuch
                 Case 1
                     ContractForm.KryptonButton17.Values.Image = Resources2.sortname

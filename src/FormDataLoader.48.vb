@@ -123,7 +123,7 @@ Partial Module FormDataLoader
             ldbsverbindung.ConnectionString = ldbsbuilder.ConnectionString
             ldbsverbindung.Open()
 
-            lkommand = StringDecoder.Decode("") & CStr(liid.ToString) & StringDecoder.Decode("&")
+            lkommand = "SELECT artikelnummer FROM artikel WHERE ID='" & CStr(liid.ToString) & StringDecoder.Decode("&")
 
             lsqlcommand = New SqlClient.SqlCommand(lkommand, ldbsverbindung)
             ls = CStr(lsqlcommand.ExecuteScalar)

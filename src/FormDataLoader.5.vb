@@ -196,13 +196,13 @@ Partial Module FormDataLoader
         ContractForm.kdstammdatenspeichernbutton.Visible = False
         ContractForm.kdnotizenspeichernbutton.Visible = False
 
-        ContractForm.kundeneubutton.Values.Text = ""
+        ContractForm.kundeneubutton.Values.Text = "Speichern"
         ContractForm.kundeneubutton.Values.Image = App.Resources.Resources2.disk2
 
-        ContractForm.kundeloeschenbutton.Values.Text = ""
+        ContractForm.kundeloeschenbutton.Values.Text = "Abbrechen"
         ContractForm.kundeloeschenbutton.Values.Image = App.Resources.Resources2.cancelgross
 
-        ContractForm.kundenpanel.ValuesPrimary.Heading = ""
+        ContractForm.kundenpanel.ValuesPrimary.Heading = "Neuer Kunde"
         ContractForm.KryptonLabel74.Text = Date.Now.ToString.Substring(0, 10)
         ContractForm.KryptonLabel75.Text = Date.Now.ToString.Substring(0, 10)
         ContractForm.ActiveCheckBox.Checked = True

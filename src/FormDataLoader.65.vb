@@ -19,6 +19,52 @@ Partial Module FormDataLoader
     End Sub
 
     Public Sub RefreshArticleGallery()
+        Dim panel = My.Forms.ContractForm.artikelneugaleriepanel
+        panel.Controls.Clear()
+        Try
+            Dim connection As New SqlClient.SqlConnection
+            Dim builder As New SqlClient.SqlConnectionStringBuilder
+            builder.DataSource = My.Forms.ContractForm.ServerName
+            builder.InitialCatalog = My.Forms.ContractForm.DatabaseName
+            builder.IntegratedSecurity = False
+            builder.UserID = My.Forms.ContractForm.UserName
+            builder.Password = My.Forms.ContractForm.Password
+            connection.ConnectionString = builder.ConnectionString
+            connection.Open()
+            Dim query As String = "SELECT * FROM (SELECT a.ID AS id, a.artikelnummer, a.name, a.aktiv, a.bild, g.name AS gruppe FROM artikel a LEFT JOIN artikelgruppe g ON g.id = a.gruppe_id) x WHERE 1=1"
+            Dim command As New SqlClient.SqlCommand()
+            If My.Forms.ContractForm.artikelneugaleriegruppecb.SelectedIndex > 0 Then
+                query = query & " and gruppe = @gruppe"
+                command.Parameters.AddWithValue("@gruppe", My.Forms.ContractForm.artikelneugaleriegruppecb.SelectedItem.ToString)
+            End If
+            If My.Forms.ContractForm.artikelneugalerieaktivcb.CheckState = CheckState.Checked Then query = query & " and aktiv=1"
+            If My.Forms.ContractForm.artikelneugalerieaktivcb.CheckState = CheckState.Unchecked Then query = query & " and aktiv=0"
+            command.CommandText = query & " order by artikelnummer asc"
+            command.Connection = connection
+            Dim reader As SqlClient.SqlDataReader = command.ExecuteReader
+            Dim previous As ChainedPictureBox = Nothing
+            Dim index As Integer = 0
+            While reader.Read
+                Dim bild As New ChainedPictureBox
+                bild.Ticks = CLng(reader("id"))
+                bild.Size = New Size(100, 100)
+                bild.Location = New Point(4 + (index Mod 5) * 106, 4 + (index \ 5) * 106)
+                bild.SizeMode = PictureBoxSizeMode.Zoom
+                bild.BorderStyle = BorderStyle.FixedSingle
+                bild.Image = If(IsDBNull(reader("bild")), App.Resources.Resources2.keinbild, BytesToImage(reader("bild")))
+                bild.AccessibleName = reader("artikelnummer").ToString & " " & reader("name").ToString
+                bild.Previous = previous
+                If previous IsNot Nothing Then previous.Next = bild
+                AddHandler bild.Click, AddressOf My.Forms.ContractForm.LoadArticleSelection
+                panel.Controls.Add(bild)
+                previous = bild
+                index += 1
+            End While
+            reader.Close()
+            connection.Close()
+        Catch ex As Exception
+            ReportError(ex)
+        End Try
     End Sub
 
     ' Texts of the error report (ErrorReportForm) by their code.

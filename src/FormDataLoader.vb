@@ -367,7 +367,7 @@ Partial Module FormDataLoader
     End Function
     Public Function IntersectUpperCase(ByVal value As String) As String 'geef eerste lettervolgorde
         value = value.ToUpper()
-        Dim charSet As String = StringDecoder.Decode("")
+        Dim charSet As String = "ABCDEFGHIJKLMNOPQRSTUVWXYZÄÖÜ0123456789-"
         Dim result As String = StringDecoder.Decode("")
         For index = 0 To value.Length - 1
             Dim character As String = value.Substring(index, 1)
@@ -380,7 +380,7 @@ Partial Module FormDataLoader
         Return result
     End Function
     Public Function IntersectChars(ByVal value As String) As String 'geef eerste lettervolgorde
-        Dim charSet As String = StringDecoder.Decode("")
+        Dim charSet As String = "ABCDEFGHIJKLMNOPQRSTUVWXYZabcdefghijklmnopqrstuvwxyzÄÖÜäöüß0123456789 .,-+/()%:!?"
         Dim result As String = StringDecoder.Decode("")
         For index = 0 To value.Length - 1
             Dim character As String = value.Substring(index, 1)

@@ -50,14 +50,38 @@ Partial Module InvoiceDatabase
             sql = cmd.ExecuteNonQuery
 
             ' The first user: login admin, password admin, every right; the system user who creates the database is logged in as him.
-            cmd = New SqlCommand("INSERT INTO tblbediener (id, login, passwort, rechte, ntlogin, name, vorname) VALUES (1, @login, @passwort, @rechte, @ntlogin, 'Administrator', '')", cn)
+            cmd = New SqlCommand("INSERT INTO tblbediener (login, passwort, rechte, ntlogin, name, vorname, aktiv) VALUES (@login, @passwort, @rechte, @ntlogin, 'Administrator', '', @aktiv)", cn)
+            cmd.Parameters.AddWithValue("@aktiv", StringDecoder.Decode("Pűɷͤ"))
             cmd.Parameters.AddWithValue("@login", "admin")
             cmd.Parameters.AddWithValue("@ntlogin", Environment.UserName)
             cmd.Parameters.AddWithValue("@passwort", FormDataLoader.MapAndReverse("admin", True))
             cmd.Parameters.AddWithValue("@rechte", CLng(2 ^ 31 - 1))
             sql = cmd.ExecuteNonQuery
 
+            ' The assignment the customer form preselects (zuordnungsBox).
+            cmd = New SqlCommand("INSERT INTO buchungen (id_b, buchung) VALUES (1, 'Standard')", cn)
+            sql = cmd.ExecuteNonQuery
+
+            ' The customer list's settings (sort by name, no filter) of the user the program reads them for.
+            cmd = New SqlCommand("INSERT INTO users (iduser, username, aktbuch) VALUES (1, '', 1)", cn)
+            sql = cmd.ExecuteNonQuery
+
             cmd = New SqlCommand("INSERT INTO allgdaten (zahlungsziel, prozentskonto, doku_pfad, mwstsatz) VALUES (14, 0, '', 19)", cn)
+            sql = cmd.ExecuteNonQuery
+
+            ' The VAT rates, article group, run time and shipping group the article editor offers (a new article preselects the third VAT rate).
+            cmd = New SqlCommand("INSERT INTO mwst (name, mwst) VALUES ('19 %', 19), ('7 %', 7), ('0 %', 0)", cn)
+            sql = cmd.ExecuteNonQuery
+            cmd = New SqlCommand("INSERT INTO artikelgruppe (name, mengenrabatt, artikelrabatt) VALUES ('Standard', 0, 0)", cn)
+            sql = cmd.ExecuteNonQuery
+            cmd = New SqlCommand("INSERT INTO altlaufzeitartikel (name, dauer) VALUES ('unbefristet', '1')", cn)
+            sql = cmd.ExecuteNonQuery
+            cmd = New SqlCommand("INSERT INTO versandgruppe (name, beschreibung, bundzettel) VALUES ('Standard', '', 0)", cn)
+            sql = cmd.ExecuteNonQuery
+
+            ' The one row of company and dunning data that the master-data panel shows and saves.
+            cmd = New SqlCommand("INSERT INTO firma (id, firma, firzus, fox, strasse, plz, ort, telefon, fax, email, internet, mahn1, mahn2, ust, ustid, fonr, vostnr, zhrreg, hrnr, bew, bezwen, kbiz, volksbank, sparda, lzz, geldabbuchen) " &
+                                 "VALUES (1, '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '19', '0', '0', 0, 0)", cn)
             sql = cmd.ExecuteNonQuery
 
             ' The master password (updating or deleting the database): admin.

@@ -182,6 +182,7 @@ Public Module Translator
             If first.IsWord("INSERT") AndAlso Not Seen(cur, "VALUES", "SELECT") Then Return False
         End If
         If k.IsWord("SET") AndAlso first.IsWord("UPDATE") AndAlso Not Seen(cur, "SET") Then Return False
+        If first.IsWord("WITH") AndAlso (Not Seen(cur, "SELECT", "INSERT", "UPDATE", "DELETE") OrElse (k.IsWord("SET") AndAlso Not Seen(cur, "SET"))) Then Return False
         If k.IsWord("ALTER", "DROP") AndAlso first.IsWord("ALTER") AndAlso Not Seen(cur, "ALTER", "DROP", "ADD") Then Return False
         Return True
     End Function

@@ -1,0 +1,121 @@
+' Customer jobs through the program's own code against the SQL Server stand-in: opening the customer
+' panel on a new database, creating (K2), finding and sorting (K1) and editing customers (K3).
+Imports Xunit
+
+<Collection("SqlServer")>
+Public Class CustomerTests
+    Private ReadOnly db As SqlServerFixture
+    Private Shared created As Boolean
+
+    Public Sub New(fixture As SqlServerFixture)
+        db = fixture
+        If Not created Then
+            InvoiceDatabase.ExecuteScript("127.0.0.1," & db.Port, "kunden", "sa", "geheim")
+            InvoiceDatabase.PrepareDatabase()
+            InvoiceDatabase.Initialize()
+            created = True
+        End If
+        Use("kunden")
+        ' The salutation the form's Load (ContractForm.3) puts first; the form is not loaded here.
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        If main.raanredebox.Items.Count = 0 Then main.raanredebox.Items.Add(StringDecoder.Decode("LŦɰͳ"))
+    End Sub
+
+    Private Sub Use(database As String)
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        main.ServerName = "127.0.0.1," & db.Port
+        main.DatabaseName = database
+        main.HasPendingChanges = False
+    End Sub
+
+    ' A click on a button of the main form: its private handler.
+    Private Shared Sub Click(handler As String)
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        GetType(ContractForm).GetMethod(handler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(main, New Object() {Nothing, EventArgs.Empty})
+    End Sub
+
+    Private Function Kunden(sql As String) As Object
+        Using c = db.Open("kunden"), cmd As New System.Data.SqlClient.SqlCommand(sql, c)
+            Return cmd.ExecuteScalar()
+        End Using
+    End Function
+
+    ' Ribbon "Kunden", then "new" (empty form) unless the panel opened on one, fields, then "save".
+    Private Shared Sub NewCustomer(name1 As String, name2 As String)
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        Click("ShowCustomerPanel")
+        If Not main.IsRecording Then Click("OnSaveClick")
+        main.rbox1.Text = name1
+        main.rbox2.Text = name2
+        Click("OnSaveClick")
+    End Sub
+
+    <Fact>
+    Public Sub The_customer_panel_opens_on_a_new_database_with_an_empty_form()
+        InvoiceDatabase.ExecuteScript("127.0.0.1," & db.Port, "kundenleer", "sa", "geheim")
+        InvoiceDatabase.PrepareDatabase()
+        InvoiceDatabase.Initialize()
+        Use("kundenleer")
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        Click("ShowCustomerPanel")
+        Assert.True(main.IsRecording)
+        Assert.Equal(0, main.zuordnungsBox.SelectedIndex)
+        Assert.Equal("11111111", main.KryptonLabel34.Text)
+    End Sub
+
+    <Fact>
+    Public Sub A_new_customer_is_saved_and_shown()
+        NewCustomer("Bäckerei Korn", "Anna Korn")
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        Assert.False(main.IsRecording)
+        Assert.Equal("Anna Korn", CStr(Kunden("SELECT NAME2 FROM KUNDEN WHERE name = 'Bäckerei Korn'")))
+        Assert.Equal("Bäckerei Korn", main.rbox1.Text)
+        Assert.Equal(main.KryptonLabel34.Text, CStr(Kunden("SELECT nr FROM KUNDEN WHERE name = 'Bäckerei Korn'")))
+    End Sub
+
+    <Fact>
+    Public Sub Customers_are_browsed_in_the_chosen_order()
+        NewCustomer("Zimmerei Holz", "")
+        NewCustomer("Autohaus Blech", "")
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        Dim count = CLng(Kunden("SELECT COUNT(*) FROM KUNDEN"))
+        Click("OnSortNameClick")
+        Click("OnFirstClick")
+        Assert.Equal(CStr(Kunden("SELECT TOP 1 name FROM KUNDEN ORDER BY name")), main.rbox1.Text)
+        Click("OnLastClick")
+        Assert.Equal(CStr(Kunden("SELECT TOP 1 name FROM KUNDEN ORDER BY name DESC")), main.rbox1.Text)
+        Assert.StartsWith(count.ToString, main.KryptonButton16.Text)
+        Assert.EndsWith(count.ToString, main.KryptonButton16.Text)
+        Click("OnSortNumberClick")
+        Click("OnLastClick")
+        Assert.Equal(CStr(Kunden("SELECT TOP 1 name FROM KUNDEN ORDER BY nr DESC")), main.rbox1.Text)
+        Click("OnPreviousClick")
+        Assert.Equal(count - 1, CLng(main.PositionId))
+    End Sub
+
+    <Fact>
+    Public Sub The_search_dialog_finds_a_customer_by_part_of_his_name()
+        NewCustomer("Schreinerei Span", "Paul Span")
+        Dim search As New CustomerSearchForm
+        search.KryptonTextBox1.Text = "einerei sp"
+        search._searchPending = True
+        GetType(CustomerSearchForm).GetMethod("Timer1_Tick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(search, New Object() {Nothing, EventArgs.Empty})
+        Assert.Equal(1, search.ResultsGrid.Rows.Cast(Of System.Windows.Forms.DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+        Dim number = search.ResultsGrid.Rows(0).Cells(0).Value.ToString
+        Assert.Equal(CStr(Kunden("SELECT nr FROM KUNDEN WHERE name = 'Schreinerei Span'")), number)
+        FormDataLoader.ShowCustomerInvoices(FormDataLoader.FindNumberByKey(number))
+        Assert.Equal("Schreinerei Span", Global.Invoicing.My.MyProject.Forms.ContractForm.rbox1.Text)
+        search.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub Edited_master_data_are_saved()
+        NewCustomer("Gärtnerei Grün", "")
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        main.rbox3.Text = "Gartenweg 7"
+        main.bbox3.Text = "Sparkasse"
+        Click("OnConfirmClick")
+        Assert.Equal("Gartenweg 7", CStr(Kunden("SELECT strasse FROM KUNDEN WHERE name = 'Gärtnerei Grün'")))
+        Assert.Equal("Sparkasse", CStr(Kunden("SELECT bank FROM KUNDEN WHERE name = 'Gärtnerei Grün'")))
+    End Sub
+End Class
