@@ -120,11 +120,11 @@ Partial Public Class ContractForm
             CType(ButtonSpecHeaderGroup5, ButtonSpecAny).Enabled = ComponentFactory.Krypton.Toolkit.ButtonEnabled.False
 
 
-            ProgressBar1.Maximum = FormDataLoader.ImportFromText(0)
-            ProgressBar1.Value = 0
-            ProgressBar1.Visible = True
+            zebupb.Maximum = FormDataLoader.ImportFromText(0)
+            zebupb.Value = 0
+            zebupb.Visible = True
             FormDataLoader.ImportFromText(1)
-            ProgressBar1.Visible = False
+            zebupb.Visible = False
 
             CType(ButtonSpecHeaderGroup5, ButtonSpecAny).Enabled = ComponentFactory.Krypton.Toolkit.ButtonEnabled.True
             IsLocked = False

@@ -414,7 +414,7 @@ Partial Public Class ContractForm
 
                 CurrentInvoiceId = fakrgmangrid.SelectedCells.Item(0).Value
 
-                Dim command As New SqlCommand("" _
+                Dim command As New SqlCommand("SELECT * FROM rgmankopf WHERE ID = " _
                                & CurrentInvoiceId.ToString, conn)
 
                 Dim SQLREADER As SqlDataReader = command.ExecuteReader
@@ -422,18 +422,18 @@ Partial Public Class ContractForm
                 While SQLREADER.Read
 
                     manfaknamlab.Text = SQLREADER("Name")
-                    manfakvornamlab.Text = SQLREADER("")
-                    manfakanschriftlab.Text = SQLREADER("")
-                    manfakortlab.Text = SQLREADER("PLZOrt") + " " + SQLREADER("") + " " + SQLREADER("Land")
-                    CustomerNumberLabel2.Text = "" + SQLREADER("")
+                    manfakvornamlab.Text = SQLREADER("Vorname")
+                    manfakanschriftlab.Text = SQLREADER("Adresse")
+                    manfakortlab.Text = SQLREADER("PLZOrt") + " " + SQLREADER("Ort") + " " + SQLREADER("Land")
+                    CustomerNumberLabel2.Text = "Kundennummer : " + SQLREADER("Kundennummer")
 
                     manfakbembox.Text = SQLREADER("faksBem")
 
-                    manfakrgpicker1.Value = SQLREADER("")
-                    manfakrgpicker2.Value = SQLREADER("")
-                    manfakrgpicker3.Value = SQLREADER("")
-                    manfakrgpicker4.Value = SQLREADER("")
-                    manfakrgpicker5.Value = SQLREADER("")
+                    manfakrgpicker1.Value = SQLREADER("Datum")
+                    manfakrgpicker2.Value = SQLREADER("Lieferdatum")
+                    manfakrgpicker3.Value = SQLREADER("Zahlungsziel")
+                    manfakrgpicker4.Value = SQLREADER("Skontodatum")
+                    manfakrgpicker5.Value = SQLREADER("Mahndatum")
 
                     If SQLREADER("faksLieferschein") = "Ja" Then
                         manfaklsradio.Checked = True
@@ -442,24 +442,24 @@ Partial Public Class ContractForm
                     End If
 
 
-                    If SQLREADER("") = "Ja" Then
+                    If SQLREADER("faksRegel") = "Ja" Then
                         RuleCheckBox.Checked = True
                     Else
                         RuleCheckBox.Checked = False
                     End If
 
                     manfakktotb.Text = SQLREADER("fakskonu")
-                    BankCodeTextBox.Text = SQLREADER("")
+                    BankCodeTextBox.Text = SQLREADER("faksblz")
                     manfakbanktb.Text = SQLREADER("fakssqlbem")
-                    manfakinhabertb.Text = SQLREADER("")
+                    manfakinhabertb.Text = SQLREADER("faksInhaber")
 
                     If CDec(SQLREADER("fakstage")) = 0 Then
                         manfaknoskontoradio.Checked = True
                     Else
                         manfakskontoradio.Checked = True
                     End If
-                    manfakskontoprozenttb.Text = SQLREADER("")
-                    manfakskontotagetb.Text = SQLREADER("")
+                    manfakskontoprozenttb.Text = SQLREADER("faksProzent")
+                    manfakskontotagetb.Text = SQLREADER("fakstage")
 
                     manfakfussbox.Text = SQLREADER("faksFuss")
 

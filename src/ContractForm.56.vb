@@ -129,14 +129,15 @@ Partial Public Class ContractForm
             If fakrgmanposgrid.Rows.Count >= 200 Then
                 KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.OK)
             Else
-                Dim cmd As New SqlCommand(StringDecoder.Decode(""), conia)
+                Dim cmd As New SqlCommand("SELECT TOP 1 *, CASE WHEN artikel.nettobrutto = 'n' THEN @netto ELSE '' END AS netto FROM artikel LEFT JOIN mwst ON mwst.id = artikel.mwst_id WHERE artikel.aktiv = 1 ORDER BY artikel.artikelnummer", conia)
+                cmd.Parameters.AddWithValue("@netto", StringDecoder.Decode("Pűɷͤ"))
                 Dim reader As SqlDataReader = cmd.ExecuteReader()
                 Do While (reader.Read())
-                    mweing = reader(StringDecoder.Decode(""))
+                    mweing = reader("artikelnummer")
                     artbez = reader(StringDecoder.Decode("jŢɯͤ"))
-                    manart = reader(StringDecoder.Decode(""))
+                    manart = reader("beschreibung")
                     manmenge = reader(StringDecoder.Decode("iŴɱ͵"))
-                    If reader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
+                    If reader("netto") = StringDecoder.Decode("Pűɷͤ") Then
                         yinpr = reader(StringDecoder.Decode("uŶɦͫѲ"))
                         manewe = yinpr * (1 + (manmenge / 100))
                     Else

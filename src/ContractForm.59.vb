@@ -32,36 +32,36 @@ Partial Public Class ContractForm
             Dim kundenrabattfernzeit3 As Date
             Dim bonendung As Long
             Dim SqlCommand As SqlCommand
-            SqlCommand = New SqlCommand(StringDecoder.Decode(""), con)
+            SqlCommand = New SqlCommand("SELECT zahlungsziel FROM allgdaten", con)
             kundenrabattzeit = SqlCommand.ExecuteScalar()
-            SqlCommand = New SqlCommand(StringDecoder.Decode(""), con)
+            SqlCommand = New SqlCommand("SELECT * FROM allgdaten", con)
             Dim readerkundenrabatt As SqlDataReader
             readerkundenrabatt = SqlCommand.ExecuteReader()
             While readerkundenrabatt.Read = True
-                kundenrabattfernzeit = Date.Now.Date.AddDays(readerkundenrabatt(StringDecoder.Decode("")) + readerkundenrabatt(StringDecoder.Decode("")))
-                kundenrabattfernzeit1 = Date.Now.Date.AddDays(readerkundenrabatt(StringDecoder.Decode("")))
-                kundenrabattfernzeit2 = Date.Now.Date.AddDays(readerkundenrabatt(StringDecoder.Decode("")) + readerkundenrabatt(StringDecoder.Decode("")))
-                kundenrabattfernzeit3 = Date.Now.Date.AddDays(readerkundenrabatt(StringDecoder.Decode("")) + readerkundenrabatt(StringDecoder.Decode("")) + readerkundenrabatt(StringDecoder.Decode("")))
+                kundenrabattfernzeit = Date.Now.Date.AddDays(readerkundenrabatt("lieferfrist") + readerkundenrabatt("zahlungsziel"))
+                kundenrabattfernzeit1 = Date.Now.Date.AddDays(readerkundenrabatt("lieferfrist"))
+                kundenrabattfernzeit2 = Date.Now.Date.AddDays(readerkundenrabatt("lieferfrist") + readerkundenrabatt("skontofrist"))
+                kundenrabattfernzeit3 = Date.Now.Date.AddDays(readerkundenrabatt("lieferfrist") + readerkundenrabatt("zahlungsziel") + readerkundenrabatt("mahnfrist"))
             End While
             readerkundenrabatt.Close()
             bonendung = FormDataLoader.ExecuteLongQuery(FormDataLoader.GetTextByNumber(PositionId))
-            kundenrabattprozent = StringDecoder.Decode("")
-            kundenrabattprozent += StringDecoder.Decode("&") & Date.Now.ToString.Substring(0, 10) & StringDecoder.Decode("%ĭ") & bonendung & StringDecoder.Decode("-") & Date.Now.Year.ToString & StringDecoder.Decode("-") & Date.Now.Month.ToString & StringDecoder.Decode("")
-            SqlCommand = New SqlCommand(StringDecoder.Decode("") & bonendung, con)
+            kundenrabattprozent = "INSERT INTO rgmankopf (Datum, Kundennummer, Jahr, Monat, Name, Vorname, Adresse, Anrede, Lieferdatum, Zahlungsziel, Skontodatum, Mahndatum, Erstellt, Zahlungstage, Einzugsstart, faksLieferschein) VALUES ("
+            kundenrabattprozent += StringDecoder.Decode("&") & Date.Now.ToString.Substring(0, 10) & StringDecoder.Decode("%ĭ") & bonendung & StringDecoder.Decode("-") & Date.Now.Year.ToString & StringDecoder.Decode("-") & Date.Now.Month.ToString & ", "
+            SqlCommand = New SqlCommand("SELECT * FROM Kunden WHERE nr = " & bonendung, con)
             readerkundenrabatt = SqlCommand.ExecuteReader()
             While readerkundenrabatt.Read = True
                 kundenrabattprozent += StringDecoder.Decode("&") + readerkundenrabatt(StringDecoder.Decode("hŶɮ")) + StringDecoder.Decode("%ĭ")
                 kundenrabattprozent += StringDecoder.Decode("&") + readerkundenrabatt(StringDecoder.Decode("aŮɻ")) + StringDecoder.Decode("%ĭ")
                 kundenrabattprozent += StringDecoder.Decode("&") + readerkundenrabatt(StringDecoder.Decode("fŢɬͪ")) + StringDecoder.Decode("%ĭ")
-                kundenrabattprozent += StringDecoder.Decode("&") + readerkundenrabatt(StringDecoder.Decode("")) + StringDecoder.Decode("%ĭ")
+                kundenrabattprozent += StringDecoder.Decode("&") + readerkundenrabatt("anrede") + StringDecoder.Decode("%ĭ")
             End While
             readerkundenrabatt.Close()
-            kundenrabattprozent += StringDecoder.Decode("&") & kundenrabattfernzeit1.ToString.Substring(0, 10) & StringDecoder.Decode("$ĮȦ") & kundenrabattfernzeit.ToString.Substring(0, 10) & StringDecoder.Decode("$ĮȦ") & kundenrabattfernzeit2.ToString.Substring(0, 10) & StringDecoder.Decode("$ĮȦ") & kundenrabattfernzeit3.ToString.Substring(0, 10) & StringDecoder.Decode("")
-            kundenrabattprozent += StringDecoder.Decode("&") & Date.Now.ToString.Substring(0, 10) & StringDecoder.Decode("") & kundenrabattzeit & StringDecoder.Decode("-")
-            kundenrabattprozent += StringDecoder.Decode("")
+            kundenrabattprozent += StringDecoder.Decode("&") & kundenrabattfernzeit1.ToString.Substring(0, 10) & StringDecoder.Decode("$ĮȦ") & kundenrabattfernzeit.ToString.Substring(0, 10) & StringDecoder.Decode("$ĮȦ") & kundenrabattfernzeit2.ToString.Substring(0, 10) & StringDecoder.Decode("$ĮȦ") & kundenrabattfernzeit3.ToString.Substring(0, 10) & "', "
+            kundenrabattprozent += StringDecoder.Decode("&") & Date.Now.ToString.Substring(0, 10) & "', " & kundenrabattzeit & StringDecoder.Decode("-")
+            kundenrabattprozent += "'', 'Nein')"
             SqlCommand = New SqlCommand(kundenrabattprozent, con)
             kundenrabattprozent = SqlCommand.ExecuteNonQuery()
-            SqlCommand = New SqlCommand(StringDecoder.Decode(""), con)
+            SqlCommand = New SqlCommand("SELECT MAX(ID) FROM rgmankopf", con)
             Dim rgmankopfid As Long = SqlCommand.ExecuteScalar()
             con.Close()
             Call FormDataLoader.HideManualPositionControls()
@@ -81,7 +81,7 @@ Partial Public Class ContractForm
 
     Private Sub DeleteSelectedPositions(sender As Object, e As EventArgs) Handles KryptonButton83.Click 'rggewinnloeschen'----------------------------------------rechnungsgewinn'------------------------------------------------------------------------------------------------
         Call FormDataLoader.ResetSearchBox()
-        If KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
+        If KryptonMessageBox.Show("Sollen die ausgewählten Rechnungen gelöscht werden?", StringDecoder.Decode("!"), MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
             Try
                 Dim con As SqlConnection
                 Dim conString As SqlConnectionStringBuilder
@@ -97,9 +97,9 @@ Partial Public Class ContractForm
                 Dim sqlCommand As SqlCommand
                 Dim ergebniss As String
                 For Each geb As DataGridViewRow In fakrgmangrid.SelectedRows
-                    sqlCommand = New SqlCommand(StringDecoder.Decode("") & geb.Cells(0).Value, con)
+                    sqlCommand = New SqlCommand("DELETE FROM rgmanpos WHERE rgmankopf_id = " & geb.Cells(0).Value, con)
                     ergebniss = sqlCommand.ExecuteNonQuery()
-                    sqlCommand = New SqlCommand(StringDecoder.Decode("") & geb.Cells(0).Value, con)
+                    sqlCommand = New SqlCommand("DELETE FROM rgmankopf WHERE ID = " & geb.Cells(0).Value, con)
                     ergebniss = sqlCommand.ExecuteNonQuery()
                 Next
                 con.Close()

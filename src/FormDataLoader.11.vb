@@ -67,7 +67,7 @@ Partial Module FormDataLoader
                         f(4) = LineBuffer.Lines(k).Substring(67, 5) 'PAMBACAAN baru '5 digit
                         f(5) = LineBuffer.Lines(k).Substring(72, 35)
                         f(6) = LineBuffer.Lines(k).Substring(107, 27)
-                        f(7) = LineBuffer.Lines(k).Substring(135, 5) 'PEMBACAAN baru '5 digit
+                        f(7) = LineBuffer.Lines(k).Substring(134, 5) 'PEMBACAAN baru '5 digit
                         f(8) = LineBuffer.Lines(k).Substring(139, 11)
                         f(9) = LineBuffer.Lines(k).Substring(150, 2) 'BALIS
                         f(10) = LineBuffer.Lines(k).Substring(152, 6) 'BATAGIHAN
@@ -75,28 +75,28 @@ Partial Module FormDataLoader
                         f(12) = LineBuffer.Lines(k).Substring(159, 1) 'BAKUBELI '1 digit
                         f(13) = LineBuffer.Lines(k).Substring(160, 8) 'METER STAND
 
-                        sql = ""
+                        sql = "INSERT INTO blz (blz, bezeichnung, plz, ort, kurzbezeichnung, pan, bic, pruefziffer, aenderung, loeschung, nachfolgeblz, merkmal) VALUES ("
                         sql += "'"
-                        sql = sql + f(1) + "$ĮȦ"
-                        sql = sql + f(3) + "$ĮȦ"
-                        sql = sql + f(4) + "$ĮȦ"
-                        sql = sql + f(5) + "$ĮȦ"
-                        sql = sql + f(6) + "$ĮȦ"
-                        sql = sql + f(7) + "$ĮȦ"
-                        sql = sql + f(8) + "$ĮȦ"
-                        sql = sql + f(9) + "$ĮȦ"
-                        sql = sql + f(11) + "$ĮȦ"
-                        sql = sql + f(12) + "$ĮȦ"
-                        sql = sql + f(13) + "$ĮȦ"
-                        sql = sql + f(2) + "%Ĩ"
+                        sql = sql + f(1) + StringDecoder.Decode("$ĮȦ")
+                        sql = sql + f(3) + StringDecoder.Decode("$ĮȦ")
+                        sql = sql + f(4) + StringDecoder.Decode("$ĮȦ")
+                        sql = sql + f(5) + StringDecoder.Decode("$ĮȦ")
+                        sql = sql + f(6) + StringDecoder.Decode("$ĮȦ")
+                        sql = sql + f(7) + StringDecoder.Decode("$ĮȦ")
+                        sql = sql + f(8) + StringDecoder.Decode("$ĮȦ")
+                        sql = sql + f(9) + StringDecoder.Decode("$ĮȦ")
+                        sql = sql + f(11) + StringDecoder.Decode("$ĮȦ")
+                        sql = sql + f(12) + StringDecoder.Decode("$ĮȦ")
+                        sql = sql + f(13) + StringDecoder.Decode("$ĮȦ")
+                        sql = sql + f(2) + StringDecoder.Decode("%Ĩ")
 
                         cmd = New SqlClient.SqlCommand(sql, addOn)
                         hasil = cmd.ExecuteNonQuery
 
                         My.Forms.ContractForm.ProgressBar1.Value = k
-                        AppendColoredLine(f(1) + "#Ģȡ" + f(3) + "#Ģȡ" + f(4) + "#Ģȡ" + f(5), Color.Lime, My.Forms.ContractForm.importrtb)
+                        AppendColoredLine(f(1) + StringDecoder.Decode("#Ģȡ") + f(3) + StringDecoder.Decode("#Ģȡ") + f(4) + StringDecoder.Decode("#Ģȡ") + f(5), Color.Lime, My.Forms.ContractForm.importrtb)
 
-                        My.Forms.ContractForm.KryptonLabel29.Values.Text = (k - 1).ToString + "#ĭȡ" + (maxbaris - 1).ToString + "#Ģȩ" + CInt((k - 1) / (maxbaris - 1) * 100).ToString + "#ħȨ"
+                        My.Forms.ContractForm.KryptonLabel29.Values.Text = (k - 1).ToString + StringDecoder.Decode("#ĭȡ") + (maxbaris - 1).ToString + StringDecoder.Decode("#Ģȩ") + CInt((k - 1) / (maxbaris - 1) * 100).ToString + StringDecoder.Decode("#ħȨ")
                         System.Windows.Forms.Application.DoEvents()
 
                     End If

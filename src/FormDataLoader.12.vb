@@ -73,7 +73,7 @@ Partial Module FormDataLoader
                             sqlrpl(4) = LineBuffer.Lines(lin).Substring(67, 5)
                             sqlrpl(5) = LineBuffer.Lines(lin).Substring(72, 35)
                             sqlrpl(6) = LineBuffer.Lines(lin).Substring(107, 27)
-                            sqlrpl(7) = LineBuffer.Lines(lin).Substring(135, 5)
+                            sqlrpl(7) = LineBuffer.Lines(lin).Substring(134, 5)
                             sqlrpl(8) = LineBuffer.Lines(lin).Substring(139, 11)
                             sqlrpl(9) = LineBuffer.Lines(lin).Substring(150, 2)
                             sqlrpl(10) = LineBuffer.Lines(lin).Substring(152, 6)
@@ -137,7 +137,7 @@ Partial Module FormDataLoader
             sqlCon.Open()
             If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
                 If KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.YesNo) = DialogResult.Yes Then
-                    sc = New SqlCommand(StringDecoder.Decode(""), sqlCon)
+                    sc = New SqlCommand("DELETE FROM importliste", sqlCon)
                     rezultat = sc.ExecuteNonQuery
                     LineBuffer.LoadLines(OpenFileDialog1.FileName)
                     Dim rb As Integer = CType(LineBuffer.LineCount, Integer)
@@ -145,7 +145,7 @@ Partial Module FormDataLoader
                     ContractForm.importrtb.Clear()
                     AppendColoredLine(StringDecoder.Decode(""), Color.Lime, ContractForm.importrtb)
 
-                    For lin As Integer = 10 To 105
+                    For lin As Integer = 1 To rb
                         For fld As Integer = 1 To 5
                             sqlrpl(fld) = StringDecoder.Decode("")
                         Next
@@ -159,8 +159,8 @@ Partial Module FormDataLoader
                             End If
                         Next
                         Dim sqlq As String
-                        sqlq = StringDecoder.Decode("")
-                        sqlq += StringDecoder.Decode("")
+                        sqlq = "INSERT INTO importliste (spalte1, spalte2, spalte3, spalte4) "
+                        sqlq += "VALUES ('"
                         sqlq += sqlrpl(1) & StringDecoder.Decode("$ĮȦ")
                         sqlq += sqlrpl(2) & StringDecoder.Decode("$ĮȦ")
                         sqlq += sqlrpl(3) & StringDecoder.Decode("$ĮȦ")

@@ -181,8 +181,8 @@ Partial Module FormDataLoader
         Krypton01.AppendText(StringDecoder.Decode(vbFormFeed))
         zeile = zeile + 1
         Krypton01.AppendText(texts)
-        Krypton01.SelectionStart = Krypton01.GetFirstCharIndexFromLine(zeile)
-        Krypton01.SelectionLength = Krypton01.Lines(zeile).Length
+        Krypton01.SelectionStart = Krypton01.Text.Length - texts.Length
+        Krypton01.SelectionLength = texts.Length
         Krypton01.SelectionColor = farbe
 
         Krypton01.SelectionStart = Krypton01.Text.Length

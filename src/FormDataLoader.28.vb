@@ -35,7 +35,7 @@ Partial Module FormDataLoader
 
          ContractForm.fakrgmangrid.Rows.Clear()
 
-         Dim lcd = New SqlCommand("", kdscnn)
+         Dim lcd = New SqlCommand("SELECT * FROM rgmankopf ORDER BY ID", kdscnn)
          Dim kdsrd As SqlDataReader = lcd.ExecuteReader
          While kdsrd.Read
             Dim llj As Boolean
@@ -58,7 +58,7 @@ Partial Module FormDataLoader
                ls = ""
             End If
             Dim rgsum As Decimal = 0
-            Dim rgposcmdsum As New SqlCommand("" + CStr(kdsrd(StringDecoder.Decode("kť"))), rgposcnn)
+            Dim rgposcmdsum As New SqlCommand("SELECT * FROM rgmanpos WHERE rgmankopf_id = " + CStr(kdsrd(StringDecoder.Decode("kť"))), rgposcnn)
             Dim rgposrdsum As SqlDataReader = rgposcmdsum.ExecuteReader
             Dim rgsumrg As Decimal
             While rgposrdsum.Read
