@@ -27,10 +27,10 @@ Partial Public Class ContractForm
 
             Dim sqlcommand As SqlCommand
 
-            sqlcommand = New SqlCommand("" & "'" & Now.ToString.Substring(0, 10) & "'" & ",'', ''," & auftragsnummer.ToString & ",0,0, 0,0,''", verbindung)
+            sqlcommand = New SqlCommand("INSERT INTO AgghRgKopf (RgkID, RgDatum, RgTextKopf, RgTextEnde, RgkKundenID, RgNetto, RgBrutto, RgMwst, RgSkonto, RgBemerkungen) SELECT (SELECT COALESCE(MAX(RgkID), 0) + 1 FROM AgghRgKopf), " & "'" & Now.ToString.Substring(0, 10) & "'" & ",'', ''," & auftragsnummer.ToString & ",0,0, 0,0,''", verbindung)
             Dim rowsaffected As String = CStr(sqlcommand.ExecuteNonQuery())
 
-            sqlcommand = New SqlCommand("", verbindung)
+            sqlcommand = New SqlCommand("SELECT MAX(RgkID) FROM AgghRgKopf", verbindung)
             positionsnummer = CLng(sqlcommand.ExecuteScalar)
 
             LoadInvoices()

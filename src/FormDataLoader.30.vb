@@ -142,24 +142,24 @@ Partial Module FormDataLoader
             text = StringDecoder.Decode("")
             text2 = StringDecoder.Decode("")
             My.Forms.ContractForm.lastschriftgrid.Rows.Clear()
-            cmd = New SqlCommand(StringDecoder.Decode(""), sqz)
+            cmd = New SqlCommand("SELECT * FROM lastschriften ORDER BY datum", sqz)
             reader = cmd.ExecuteReader()
             While reader.Read()
                 anza = anza + 1
-                text = reader(StringDecoder.Decode(""))
+                text = reader("name")
                 If text.Length > 27 Then
                     text = text.Substring(0, 27)
                 End If
-                text2 = reader(StringDecoder.Decode(""))
+                text2 = reader("zweck")
                 If text2.Length > 27 Then
                     text2 = text2.Substring(0, 27)
                 End If
-                My.Forms.ContractForm.lastschriftgrid.Rows.Add(reader(StringDecoder.Decode("kť")).ToString(), reader(StringDecoder.Decode("")).ToString().Substring(0, 10), text, reader(StringDecoder.Decode("hŶɮ")), reader(StringDecoder.Decode("aŮɻ")), Math.Round(reader(StringDecoder.Decode("")), 2).ToString(), text2)
+                My.Forms.ContractForm.lastschriftgrid.Rows.Add(reader(StringDecoder.Decode("kť")).ToString(), reader("datum").ToString().Substring(0, 10), text, reader(StringDecoder.Decode("hŶɮ")), reader(StringDecoder.Decode("aŮɻ")), Math.Round(reader("betrag"), 2).ToString(), text2)
             End While
             reader.Close()
 
 
-            cmd = New SqlCommand(StringDecoder.Decode(""), sqz)
+            cmd = New SqlCommand("SELECT SUM(betrag) FROM lastschriften", sqz)
             If Not IsDBNull(cmd.ExecuteScalar) Then
 
 

@@ -59,19 +59,19 @@ Partial Module FormDataLoader
             Dim statement As String = ""
 
             If ContractForm.rwnradio.Checked Then
-                statement += ""
+                statement += "SELECT COUNT(nr) FROM Ausgangsrechnungen WHERE erledigt IS NULL AND mahnstufe = 0"
             End If
 
             If ContractForm.rwom1radio.Checked Then
-                statement += ""
+                statement += "SELECT COUNT(nr) FROM Ausgangsrechnungen WHERE erledigt IS NULL AND mahnstufe = 1"
             End If
 
             If ContractForm.rwom2radio.Checked Then
-                statement += ""
+                statement += "SELECT COUNT(nr) FROM Ausgangsrechnungen WHERE erledigt IS NULL AND mahnstufe = 2"
             End If
 
             If ContractForm.rwoiradio.Checked Then
-                statement += ""
+                statement += "SELECT COUNT(nr) FROM Ausgangsrechnungen WHERE erledigt IS NULL AND mahnstufe = 3"
             End If
 
             If ContractForm.rwoaradio.Checked Then
@@ -79,31 +79,31 @@ Partial Module FormDataLoader
             End If
 
             If ContractForm.rweradio.Checked Then
-                statement += ""
+                statement += "SELECT COUNT(nr) FROM Ausgangsrechnungen WHERE erledigt IS NOT NULL"
             End If
 
             If ContractForm.rwnstornofiltercb.CheckState = CheckState.Checked Then
-                statement += ""
+                statement += " AND storno = 'BT'"
             End If
 
             If ContractForm.rwnstornofiltercb.CheckState = CheckState.Unchecked Then
-                statement += ""
+                statement += " AND ISNULL(storno, '') <> 'BT'"
             End If
 
             If ContractForm.rwnlastschriftfiltercb.CheckState = CheckState.Checked Then
-                statement += ""
+                statement += " AND lastschriftbetrag <> 0"
             End If
 
             If ContractForm.rwnlastschriftfiltercb.CheckState = CheckState.Unchecked Then
-                statement += ""
+                statement += " AND ISNULL(lastschriftbetrag, 0) = 0"
             End If
 
             If ContractForm.FromCheckBox2.Checked = True Then
-                statement += "" & ContractForm.rwnvonpicker.Value.ToString.Substring(0, 10) & "%¡"
+                statement += " AND datum >= '" & ContractForm.rwnvonpicker.Value.ToString.Substring(0, 10) & "'"
             End If
 
             If ContractForm.ToCheckBox2.Checked Then
-                statement += "" & ContractForm.rwnbispicker.Value.AddDays(1).ToString.Substring(0, 10) & "%¡"
+                statement += " AND datum < '" & ContractForm.rwnbispicker.Value.AddDays(1).ToString.Substring(0, 10) & "'"
             End If
 
             sqlcom = New SqlCommand(statement, con)
@@ -139,19 +139,19 @@ Partial Module FormDataLoader
                 mahndatum = ""
                 statement = ""
                 If ContractForm.rwnradio.Checked Then
-                    statement += ""
+                    statement += "SELECT * FROM Ausgangsrechnungen WHERE erledigt IS NULL AND mahnstufe = 0"
                 End If
 
                 If ContractForm.rwom1radio.Checked Then
-                    statement += ""
+                    statement += "SELECT * FROM Ausgangsrechnungen WHERE erledigt IS NULL AND mahnstufe = 1"
                 End If
 
                 If ContractForm.rwom2radio.Checked Then
-                    statement += ""
+                    statement += "SELECT * FROM Ausgangsrechnungen WHERE erledigt IS NULL AND mahnstufe = 2"
                 End If
 
                 If ContractForm.rwoiradio.Checked Then
-                    statement += ""
+                    statement += "SELECT * FROM Ausgangsrechnungen WHERE erledigt IS NULL AND mahnstufe = 3"
                 End If
 
                 If ContractForm.rwoaradio.Checked Then
@@ -159,39 +159,39 @@ Partial Module FormDataLoader
                 End If
 
                 If ContractForm.rweradio.Checked Then
-                    statement += ""
+                    statement += "SELECT * FROM Ausgangsrechnungen WHERE erledigt IS NOT NULL"
                 End If
 
                 If ContractForm.rwnstornofiltercb.CheckState = CheckState.Checked Then
-                    statement += ""
+                    statement += " AND storno = 'BT'"
                 End If
 
                 If ContractForm.rwnstornofiltercb.CheckState = CheckState.Unchecked Then
-                    statement += ""
+                    statement += " AND ISNULL(storno, '') <> 'BT'"
                 End If
 
                 If ContractForm.rwnlastschriftfiltercb.CheckState = CheckState.Checked Then
-                    statement += ""
+                    statement += " AND lastschriftbetrag <> 0"
                 End If
 
                 If ContractForm.rwnlastschriftfiltercb.CheckState = CheckState.Unchecked Then
-                    statement += ""
+                    statement += " AND ISNULL(lastschriftbetrag, 0) = 0"
                 End If
 
                 If ContractForm.FromCheckBox2.Checked = True Then
-                    statement += "" & ContractForm.rwnvonpicker.Value.ToString.Substring(0, 10) & "%¡"
+                    statement += " AND datum >= '" & ContractForm.rwnvonpicker.Value.ToString.Substring(0, 10) & "'"
                 End If
 
                 If ContractForm.ToCheckBox2.Checked Then
-                    statement += "" & ContractForm.rwnbispicker.Value.AddDays(1).ToString.Substring(0, 10) & "%¡"
+                    statement += " AND datum < '" & ContractForm.rwnbispicker.Value.AddDays(1).ToString.Substring(0, 10) & "'"
                 End If
-                statement += ""
+                statement += " ORDER BY datum, nr"
 
                 sqlcom = New SqlCommand(statement & "", con)
                 sqlred = sqlcom.ExecuteReader
                 Do While sqlred.Read
 
-                    If IsDBNull(sqlred("")) Then
+                    If IsDBNull(sqlred("erledigt")) Then
                         anlageninfo = True
                     Else
                         anlageninfo = False
@@ -204,7 +204,7 @@ Partial Module FormDataLoader
                     End If
 
                     betrag = Math.Round(sqlred("betrag"), 2)
-                    bezahlbetrag = Math.Round(sqlred(""), 2)
+                    bezahlbetrag = Math.Round(sqlred("bezahltbetrag"), 2)
                     mahngebuehr = Math.Round(sqlred("kosten"), 2)
                     offenbetrag = betrag - bezahlbetrag - mahngebuehr
 
@@ -217,13 +217,13 @@ Partial Module FormDataLoader
                         icon = Resources2.moneyhalf
                     End If
 
-                    If sqlred("") = "BT" Then
+                    If sqlred("ruecklastschrift") = "BT" Then
                         icon2 = Resources2.ruecklastschrift
                     Else
                         icon2 = Resources2.NULL
                     End If
 
-                    If sqlred("") = "BT" Then
+                    If sqlred("Ziel") = "BT" Then
                         buchhaltungstext = "Niemehr"
                     Else
                         buchhaltungstext = "Ja"
@@ -245,10 +245,10 @@ Partial Module FormDataLoader
                         wirniemehr = False
                     End If
 
-                    If sqlred("") = 0 Then
+                    If sqlred("lastschriftbetrag") = 0 Then
                         kundennr = ""
                     Else
-                        kundennr = FormatFixedLengthCode(sqlred(""), 2, 2) + "$"
+                        kundennr = FormatFixedLengthCode(sqlred("lastschriftbetrag"), 2, 2) + "$"
 
                     End If
 
@@ -259,7 +259,7 @@ Partial Module FormDataLoader
                     Else
                         Select Case rwnnr
                             Case 0
-                                mahndatum = CDate(sqlred("")).ToString.Substring(0, 10)
+                                mahndatum = CDate(sqlred("mahnen1")).ToString.Substring(0, 10)
                                 mahndatum = mahndatum.Substring(0, 6) + mahndatum.Substring(8, 2)
                             Case 1
                                 mahndatum = CDate(sqlred("mahnen2")).ToString.Substring(0, 10)
@@ -274,15 +274,15 @@ Partial Module FormDataLoader
 
                     If Not IsDBNull(sqlred("bezahlt")) And offenbetrag = 0 Then
                         now2 = CDate(sqlred("bezahlt")).Date
-                        warngrid = CDate(sqlred("nr"))
+                        warngrid = CDate(sqlred("datum"))
                         warn = CInt(now2.Subtract(warngrid.Date).TotalDays)
                     Else
                         now2 = DateTime.Now.Date
-                        warngrid = CDate(sqlred("nr")).Date
+                        warngrid = CDate(sqlred("datum")).Date
                         warn = CInt(now2.Subtract(warngrid.Date).TotalDays)
                     End If
 
-                    If sqlred("") = "BT" Then
+                    If sqlred("storno") = "BT" Then
                         darstellung = Resources2.cross
                         warn = 0
                         mahndatum = ""

@@ -25,7 +25,7 @@ Partial Module FormDataLoader
 
             Dim sql As String
 
-            sql = StringDecoder.Decode("")
+            sql = "SELECT * "
             sql += StringDecoder.Decode("")
             sql += StringDecoder.Decode("")
             sql += StringDecoder.Decode("")

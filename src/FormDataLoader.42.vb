@@ -19,7 +19,7 @@ Partial Module FormDataLoader
             My.Forms.ContractForm.agkgrid.Rows.Clear()
             Dim von As String = My.Forms.ContractForm.agkvonpicker.Value.ToString.Substring(0, 10)
             Dim bis As String = My.Forms.ContractForm.agkbispicker.Value.AddDays(1).ToString.Substring(0, 10)
-            cmd = "SELECT RgkID, RgkKundenID, RgNummer, RgDatum, RgEndpreis, RgMwstTxt, RgBrutto, RgMwst, RgSkontoTage, RgSkontoProzent, RgTextKopf, RgTextEnde, RgBemerkungen, RgVersendet, RgBezahlt, RgNetto, RgSkonto, RgGesprochen, RgBriefVorlage, RgHbmID, RgKtoID, RgLnwID, RgKdnlstID, RgUntergruppe, RgUntergruppeName FROM AgghRgKopf WHERE  (RgDatum>='" + bis + "' AND RgDatum<='" + von + "%ġ"
+            cmd = "SELECT RgkID, RgkKundenID, RgNummer, RgDatum, RgEndpreis, RgMwstTxt, RgBrutto, RgMwst, RgSkontoTage, RgSkontoProzent, RgTextKopf, RgTextEnde, RgBemerkungen, RgVersendet, RgBezahlt, RgNetto, RgSkonto, RgGesprochen, RgBriefVorlage, RgHbmID, RgKtoID, RgLnwID, RgKdnlstID, RgUntergruppe, RgUntergruppeName FROM AgghRgKopf WHERE  (RgDatum>='" + von + "' AND RgDatum<='" + bis + "%ġ"
             cmd = cmd + "') ORDER BY RgKopfID DESC"
             command = New SqlCommand(cmd, connection)
             read = command.ExecuteReader

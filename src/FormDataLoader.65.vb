@@ -13,6 +13,37 @@ Partial Module FormDataLoader
     Private Const feldname_zeile_umsatz2 As String = ""
 
     Public Sub LoadFormDefaults()
+        With My.Forms.ContractForm
+            .AutoRefresh = False
+            .agvvonpicker.Value = New Date(Now.Year, 1, 1) : .agvbispicker.Value = Now.Date
+            .agkvonpicker.Value = New Date(Now.Year, 1, 1) : .agkbispicker.Value = Now.Date
+            .abvonpicker.Value = New Date(Now.Year, 1, 1) : .abbispicker.Value = Now.Date
+            .lsvonpicker.Value = New Date(Now.Year, 1, 1) : .lsbispicker.Value = Now.Date
+            Try
+                Dim builder As New SqlClient.SqlConnectionStringBuilder
+                builder.DataSource = .ServerName
+                builder.InitialCatalog = .DatabaseName
+                builder.IntegratedSecurity = False
+                builder.UserID = .UserName
+                builder.Password = .Password
+                Using connection As New SqlClient.SqlConnection(builder.ConnectionString)
+                    connection.Open()
+                    .agkposartikelgruppecombo.Items.Clear()
+                    Dim reader As SqlClient.SqlDataReader = New SqlClient.SqlCommand("SELECT name FROM artikelgruppe ORDER BY name", connection).ExecuteReader
+                    While reader.Read
+                        .agkposartikelgruppecombo.Items.Add(reader("name").ToString)
+                    End While
+                    reader.Close()
+                End Using
+            Catch ex As Exception
+                ReportError(ex)
+            End Try
+            .AutoRefresh = True
+        End With
+        FillContractGrid()
+        LoadInvoices()
+        LoadOrderGrid()
+        LoadDeliveryNotes()
     End Sub
 
     Public Sub LoadInfoPage()
