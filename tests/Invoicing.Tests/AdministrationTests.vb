@@ -6,19 +6,10 @@ Imports Xunit
 <Collection("SqlServer")>
 Public Class AdministrationTests
     Private ReadOnly db As SqlServerFixture
-    Private Shared created As Boolean
 
     Public Sub New(fixture As SqlServerFixture)
         db = fixture
-        If Not created Then
-            InvoiceDatabase.ExecuteScript("127.0.0.1," & db.Port, "verwaltung", "sa", "geheim")
-            InvoiceDatabase.PrepareDatabase()
-            InvoiceDatabase.Initialize()
-            created = True
-        End If
-        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
-        main.ServerName = "127.0.0.1," & db.Port
-        main.DatabaseName = "verwaltung"
+        db.UseProgramDatabase("verwaltung")
     End Sub
 
     ' A click on a button of the main form: its private handler.

@@ -5,16 +5,10 @@ Imports Xunit
 <Collection("SqlServer")>
 Public Class CustomerTests
     Private ReadOnly db As SqlServerFixture
-    Private Shared created As Boolean
 
     Public Sub New(fixture As SqlServerFixture)
         db = fixture
-        If Not created Then
-            InvoiceDatabase.ExecuteScript("127.0.0.1," & db.Port, "kunden", "sa", "geheim")
-            InvoiceDatabase.PrepareDatabase()
-            InvoiceDatabase.Initialize()
-            created = True
-        End If
+        db.UseProgramDatabase("kunden")
         Use("kunden")
         ' The salutation the form's Load (ContractForm.3) puts first; the form is not loaded here.
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
@@ -52,9 +46,7 @@ Public Class CustomerTests
 
     <Fact>
     Public Sub The_customer_panel_opens_on_a_new_database_with_an_empty_form()
-        InvoiceDatabase.ExecuteScript("127.0.0.1," & db.Port, "kundenleer", "sa", "geheim")
-        InvoiceDatabase.PrepareDatabase()
-        InvoiceDatabase.Initialize()
+        db.UseProgramDatabase("kundenleer")
         Use("kundenleer")
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
         Click("ShowCustomerPanel")

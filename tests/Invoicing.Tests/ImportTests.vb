@@ -7,19 +7,10 @@ Imports Xunit
 <Collection("SqlServer")>
 Public Class ImportTests
     Private ReadOnly db As SqlServerFixture
-    Private Shared created As Boolean
 
     Public Sub New(fixture As SqlServerFixture)
         db = fixture
-        If Not created Then
-            InvoiceDatabase.ExecuteScript("127.0.0.1," & db.Port, "import", "sa", "geheim")
-            InvoiceDatabase.PrepareDatabase()
-            InvoiceDatabase.Initialize()
-            created = True
-        End If
-        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
-        main.ServerName = "127.0.0.1," & db.Port
-        main.DatabaseName = "import"
+        db.UseProgramDatabase("import")
     End Sub
 
     Private Function Import(sql As String) As Object

@@ -5,19 +5,11 @@ Imports Xunit
 <Collection("SqlServer")>
 Public Class InvoicingTests
     Private ReadOnly db As SqlServerFixture
-    Private Shared created As Boolean
 
     Public Sub New(fixture As SqlServerFixture)
         db = fixture
-        If Not created Then
-            InvoiceDatabase.ExecuteScript("127.0.0.1," & db.Port, "faktur", "sa", "geheim")
-            InvoiceDatabase.PrepareDatabase()
-            InvoiceDatabase.Initialize()
-            created = True
-        End If
+        db.UseProgramDatabase("faktur")
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
-        main.ServerName = "127.0.0.1," & db.Port
-        main.DatabaseName = "faktur"
         main.HasPendingChanges = False
         ' The salutation the form's Load (ContractForm.3) puts first; the form is not loaded here.
         If main.raanredebox.Items.Count = 0 Then main.raanredebox.Items.Add(StringDecoder.Decode("LŦɰͳ"))

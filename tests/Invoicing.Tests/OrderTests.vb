@@ -6,22 +6,14 @@ Imports Xunit
 <Collection("SqlServer")>
 Public Class OrderTests
     Private ReadOnly db As SqlServerFixture
-    Private Shared created As Boolean
 
     Public Sub New(fixture As SqlServerFixture)
         db = fixture
-        If Not created Then
-            InvoiceDatabase.ExecuteScript("127.0.0.1," & db.Port, "auftrag", "sa", "geheim")
-            InvoiceDatabase.PrepareDatabase()
-            InvoiceDatabase.Initialize()
+        If db.UseProgramDatabase("auftrag") Then
             Using c = db.Open("auftrag"), cmd As New System.Data.SqlClient.SqlCommand("insert into Kunden (nr, name) values (1, 'A'), (2, 'B'), (3, 'C'); insert into artikelgruppe (name) values ('Bücher'), ('Zeitschriften')", c)
                 cmd.ExecuteNonQuery()
             End Using
-            created = True
         End If
-        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
-        main.ServerName = "127.0.0.1," & db.Port
-        main.DatabaseName = "auftrag"
     End Sub
 
     <Fact>

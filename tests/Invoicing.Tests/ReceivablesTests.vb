@@ -5,19 +5,10 @@ Imports Xunit
 <Collection("SqlServer")>
 Public Class ReceivablesTests
     Private ReadOnly db As SqlServerFixture
-    Private Shared created As Boolean
 
     Public Sub New(fixture As SqlServerFixture)
         db = fixture
-        If Not created Then
-            InvoiceDatabase.ExecuteScript("127.0.0.1," & db.Port, "rewe", "sa", "geheim")
-            InvoiceDatabase.PrepareDatabase()
-            InvoiceDatabase.Initialize()
-            created = True
-        End If
-        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
-        main.ServerName = "127.0.0.1," & db.Port
-        main.DatabaseName = "rewe"
+        db.UseProgramDatabase("rewe")
     End Sub
 
     Private Sub AddInvoice(nr As Integer, datum As String, betrag As Decimal, erledigt As Object)

@@ -49,6 +49,23 @@ Public Class SqlServerFixture
         Return c
     End Function
 
+    Private ReadOnly made As New HashSet(Of String)
+
+    ' Points the main form at a database made the way the program's "new database" button makes it
+    ' (ContractForm.TestConnection2: ExecuteScript, PrepareDatabase, Initialize), once per name; True when made now.
+    Public Function UseProgramDatabase(name As String) As Boolean
+        Dim isNew = made.Add(name)
+        If isNew Then
+            InvoiceDatabase.ExecuteScript("127.0.0.1," & Port, name, "sa", "geheim")
+            InvoiceDatabase.PrepareDatabase()
+            InvoiceDatabase.Initialize()
+        End If
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        main.ServerName = "127.0.0.1," & Port
+        main.DatabaseName = name
+        Return isNew
+    End Function
+
     Public Function Execute(database As String, sql As String) As Integer
         Using c = Open(database), cmd As New SqlCommand(sql, c)
             Return cmd.ExecuteNonQuery()

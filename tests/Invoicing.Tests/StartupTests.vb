@@ -7,20 +7,10 @@ Imports Xunit
 <Collection("SqlServer")>
 Public Class StartupTests
     Private ReadOnly db As SqlServerFixture
-    Private Shared created As Boolean
 
     Public Sub New(fixture As SqlServerFixture)
         db = fixture
-        If Not created Then
-            ' What ContractForm.TestConnection2 runs for the "new database" button.
-            InvoiceDatabase.ExecuteScript("127.0.0.1," & db.Port, "neu", "sa", "geheim")
-            InvoiceDatabase.PrepareDatabase()
-            InvoiceDatabase.Initialize()
-            created = True
-        End If
-        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
-        main.ServerName = "127.0.0.1," & db.Port
-        main.DatabaseName = "neu"
+        db.UseProgramDatabase("neu")
     End Sub
 
     ' What the panel's "Speichern" does with the fields typed in, then the grid of configurations.
@@ -50,9 +40,7 @@ Public Class StartupTests
 
     <Fact>
     Public Sub A_database_is_deleted_with_the_master_password()
-        InvoiceDatabase.ExecuteScript("127.0.0.1," & db.Port, "weg", "sa", "geheim")
-        InvoiceDatabase.PrepareDatabase()
-        InvoiceDatabase.Initialize()
+        db.UseProgramDatabase("weg")
         SaveConfiguration("wegcfg", "weg", "127.0.0.1," & db.Port)
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
         For Each row As System.Windows.Forms.DataGridViewRow In main.dbkonfiggrid.Rows
