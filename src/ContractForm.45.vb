@@ -61,23 +61,23 @@ Partial Public Class ContractForm
                         item(t) = item(t).Substring(1, (item(t).Length - 2))
                     Next
 
-                    count = ""
+                    count = "INSERT INTO pdftable (BLOB) VALUES ("
                     If item(20).StartsWith("a") Then
                         item(22) = item(23)
                     End If
                     If item(19) <> "" Then
-                        item(24) += "$" + item(19)
+                        item(24) += StringDecoder.Decode("$") + item(19)
                     End If
-                    count += "&" + item(16) + "$" + item(15) + "$" + item(20) + "$" + item(22) + "!" + item(24) + "$" + item(25) + "$" + item(22) + "%"
+                    count += StringDecoder.Decode("&") + item(16) + StringDecoder.Decode("$") + item(15) + StringDecoder.Decode("$") + item(20) + StringDecoder.Decode("$") + item(22) + StringDecoder.Decode("!") + item(24) + StringDecoder.Decode("$") + item(25) + StringDecoder.Decode("$") + item(22) + StringDecoder.Decode("%")
                     Select Case item(25)
                         Case "", "E"
                             count += ""
                         Case Else
                             count += ""
                     End Select
-                    count += ".§" + item(2) + "&"
+                    count += StringDecoder.Decode(".§") + item(2) + StringDecoder.Decode("&")
 
-                    count += "("
+                    count += StringDecoder.Decode("(")
 
                     Dim pewpew As New SqlCommand(count, connection)
                     count = pewpew.ExecuteScalar()

@@ -31,7 +31,7 @@ Partial Public Class ContractForm
                 builder.Password = Password
                 sqlCon.ConnectionString = builder.ConnectionString
                 sqlCon.Open()
-                Dim newex2command = New SqlCommand("", sqlCon)
+                Dim newex2command = New SqlCommand("SELECT COUNT(*) FROM Rechnungen", sqlCon)
                 recordCount = CInt(newex2command.ExecuteScalar)
                 newex2command = New SqlCommand("SELECT Summe(r.GTotal) as total, r.Elternrechnung, r.Rechnungsmonat FROM Rechnungen r Group by r.Elternrechnung, r.Rechnungsmonat", sqlCon)
 

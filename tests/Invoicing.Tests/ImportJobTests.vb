@@ -1,0 +1,48 @@
+' Breeding import jobs (Z1-Z3) through the program's own code: the breeding panel that the ribbon
+' button "Zuchtimport" opens (shown when ContractMode is not 0) starts cleared, with the buttons of
+' Z2 and Z3 hidden until an import (Z1) has run. Z1 opens a file dialog, Z2 and Z3 a Yes/No box
+' first, and the dispatch panel (X1/X2) reports its loader's failure in a message box: no path
+' without a modal window.
+Imports Xunit
+
+<Collection("SqlServer")>
+Public Class ImportJobTests
+    Private ReadOnly db As SqlServerFixture
+
+    Public Sub New(fixture As SqlServerFixture)
+        db = fixture
+        db.UseProgramDatabase("zucht")
+    End Sub
+
+    Private Shared Sub Click(handler As String)
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        GetType(ContractForm).GetMethod(handler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(main, New Object() {Nothing, EventArgs.Empty})
+    End Sub
+
+    <Fact>
+    Public Sub The_breeding_panel_opens_cleared_with_the_follow_up_buttons_hidden()
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        Dim panel = main.zuchtpanel
+        Dim parent = panel.Parent
+        Using host As New System.Windows.Forms.Form With {.ShowInTaskbar = False, .StartPosition = System.Windows.Forms.FormStartPosition.Manual, .Location = New System.Drawing.Point(-3000, -3000)}
+            host.Controls.Add(panel)
+            host.Show()
+            Try
+                main.zuchtimportrtb.Text = "alt"
+                main.etikettenzuchtbutton.Visible = True
+                main.rechnungzuchtbutton.Visible = True
+                Click("ShowBreedingPanel")
+                Assert.True(panel.Visible)
+                Assert.Equal("", main.zuchtimportrtb.Text)
+                Assert.False(main.etikettenzuchtbutton.Visible)
+                Assert.False(main.rechnungzuchtbutton.Visible)
+                Assert.True(main.importzuchtbutton.Visible)
+                Click("CloseBreedingPanel")
+                Assert.False(panel.Visible)
+            Finally
+                host.Controls.Remove(panel)
+                If parent IsNot Nothing Then parent.Controls.Add(panel)
+            End Try
+        End Using
+    End Sub
+End Class
