@@ -264,7 +264,7 @@ Partial Public Class ContractForm
                 connection.ConnectionString = connectionBuilder.ConnectionString
                 connection.Open()
 
-                command = New SqlClient.SqlCommand("UPDATE k19 SET charlimit = " + diagsrhintergrundlab.BackColor.ToArgb().ToString + "", connection)
+                command = New SqlClient.SqlCommand("UPDATE rechnungsprogramm.dbo.diagstatistik SET hintergrundfarbe = " + diagsrhintergrundlab.BackColor.ToArgb().ToString + "", connection)
                 result = command.ExecuteNonQuery
                 connection.Close()
             Catch ex As Exception
@@ -298,7 +298,7 @@ Partial Public Class ContractForm
                 connection.ConnectionString = connectionBuilder.ConnectionString
                 connection.Open()
 
-                command = New SqlClient.SqlCommand("UPDATE k19 SET diagsr1 = " + diagsrbalken1lab.BackColor.ToArgb().ToString + "", connection)
+                command = New SqlClient.SqlCommand("UPDATE rechnungsprogramm.dbo.diagstatistik SET balkenfarbe1 = " + diagsrbalken1lab.BackColor.ToArgb().ToString + "", connection)
                 result = command.ExecuteNonQuery
                 connection.Close()
             Catch ex As Exception
@@ -332,7 +332,7 @@ Partial Public Class ContractForm
                 connection.ConnectionString = connectionBuilder.ConnectionString
                 connection.Open()
 
-                command = New SqlClient.SqlCommand("UPDATE k19 SET diagsr2 = " + diagsrbalken2lab.BackColor.ToArgb().ToString + "", connection)
+                command = New SqlClient.SqlCommand("UPDATE rechnungsprogramm.dbo.diagstatistik SET balkenfarbe2 = " + diagsrbalken2lab.BackColor.ToArgb().ToString + "", connection)
                 result = command.ExecuteNonQuery
                 connection.Close()
             Catch ex As Exception

@@ -19,7 +19,7 @@ Partial Class ContractForm
                 verbindungsstring.Password = Password
                 verbindung.ConnectionString = verbindungsstring.ConnectionString
                 verbindung.Open()
-                Dim sqlrechnung As New SqlClient.SqlCommand("UPDATE diagramme SET srschriftfarbe = " & "'" & DiagramFontLabel.BackColor.ToArgb.ToString & "'", verbindung)
+                Dim sqlrechnung As New SqlClient.SqlCommand("UPDATE rechnungsprogramm.dbo.diagstatistik SET schriftfarbe = " & DiagramFontLabel.BackColor.ToArgb.ToString, verbindung)
                 Dim dsrechnung As String = CStr(sqlrechnung.ExecuteNonQuery())
                 verbindung.Close()
             Catch ex As Exception

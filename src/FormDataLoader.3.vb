@@ -22,19 +22,19 @@ Partial Module FormDataLoader
             ContractForm.auswertungenlistengrid.Rows.Add(StringDecoder.Decode("3"), StringDecoder.Decode(""))
 
             ContractForm.bdrlagrid.Rows.Clear()
-            cmd = New SqlCommand(StringDecoder.Decode(""), cn)
+            cmd = New SqlCommand("SELECT * FROM artikel", cn)
             Dim reader9 As SqlDataReader
             Dim subst6 As String
             reader9 = cmd.ExecuteReader()
             While reader9.Read
                 subst6 = reader9(StringDecoder.Decode("kť")).ToString
-                ContractForm.bdrlagrid.Rows.Add(subst6, False, reader9(StringDecoder.Decode("")), reader9(StringDecoder.Decode("jŢɯͤ")))
+                ContractForm.bdrlagrid.Rows.Add(subst6, False, reader9("artikelnummer"), reader9(StringDecoder.Decode("jŢɯͤ")))
             End While
             reader9.Close()
 
 
             ContractForm.ArticleGroupGrid.Rows.Clear()
-            cmd = New SqlCommand(StringDecoder.Decode(""), cn)
+            cmd = New SqlCommand("SELECT * FROM artikelgruppe", cn)
             Dim reader10 As SqlDataReader
             Dim subst7 As String
             reader10 = cmd.ExecuteReader()
@@ -46,7 +46,7 @@ Partial Module FormDataLoader
 
             ContractForm.ListSelectionCombo.Items.Clear()
             ContractForm.ListSelectionCombo.Items.Add(StringDecoder.Decode(""))
-            cmd = New SqlCommand(StringDecoder.Decode(""), cn)
+            cmd = New SqlCommand("SELECT * FROM bdrsuche", cn)
             Dim reader11 As SqlDataReader
             reader11 = cmd.ExecuteReader()
             While reader11.Read
@@ -57,19 +57,19 @@ Partial Module FormDataLoader
 
 
             ContractForm.bdklagrid.Rows.Clear()
-            cmd = New SqlCommand(StringDecoder.Decode(""), cn)
+            cmd = New SqlCommand("SELECT * FROM artikel", cn)
             Dim reader12 As SqlDataReader
             Dim subst8 As String
             reader12 = cmd.ExecuteReader()
             While reader12.Read
                 subst8 = reader12(StringDecoder.Decode("kť")).ToString
-                ContractForm.bdklagrid.Rows.Add(subst8, False, reader12(StringDecoder.Decode("")), reader12(StringDecoder.Decode("jŢɯͤ")))
+                ContractForm.bdklagrid.Rows.Add(subst8, False, reader12("artikelnummer"), reader12(StringDecoder.Decode("jŢɯͤ")))
             End While
             reader12.Close()
 
 
             ContractForm.GroupGrid.Rows.Clear()
-            cmd = New SqlCommand(StringDecoder.Decode(""), cn)
+            cmd = New SqlCommand("SELECT * FROM artikelgruppe", cn)
             Dim reader13 As SqlDataReader
             Dim subst9 As String
             reader13 = cmd.ExecuteReader()
@@ -80,7 +80,7 @@ Partial Module FormDataLoader
             reader13.Close()
 
             ContractForm.bdklkundengruppengrid.Rows.Clear()
-            cmd = New SqlCommand(StringDecoder.Decode(""), cn)
+            cmd = New SqlCommand("SELECT * FROM kundengruppe", cn)
             Dim reader14 As SqlDataReader
             Dim subst10 As String
             reader14 = cmd.ExecuteReader()
@@ -93,7 +93,7 @@ Partial Module FormDataLoader
 
             ContractForm.EntryComboBox.Items.Clear()
             ContractForm.EntryComboBox.Items.Add(StringDecoder.Decode(""))
-            cmd = New SqlCommand(StringDecoder.Decode(""), cn)
+            cmd = New SqlCommand("SELECT * FROM kundenlisten", cn)
             Dim reader15 As SqlDataReader
             reader15 = cmd.ExecuteReader()
             While reader15.Read
@@ -122,19 +122,19 @@ Partial Module FormDataLoader
             ContractForm.diagavaartikelnummer2combo.Items.Clear()
             ContractForm.diagavaartikelnummer3combo.Items.Clear()
             ContractForm.diagavaartikelnummer4combo.Items.Clear()
-            cmd = New SqlCommand(StringDecoder.Decode(""), cn)
+            cmd = New SqlCommand("SELECT * FROM artikel", cn)
             Dim reader16 As SqlDataReader
             reader16 = cmd.ExecuteReader()
             While reader16.Read
-                If reader16(StringDecoder.Decode("")) <> StringDecoder.Decode("") Then ContractForm.diagnvartikelnummercombo.Items.Add(reader16(StringDecoder.Decode("")))
-                If reader16(StringDecoder.Decode("")) <> StringDecoder.Decode("") Then ContractForm.diagavartikelnummer1combo.Items.Add(reader16(StringDecoder.Decode("")))
-                If reader16(StringDecoder.Decode("")) <> StringDecoder.Decode("") Then ContractForm.diagavartikelnummer2combo.Items.Add(reader16(StringDecoder.Decode("")))
-                If reader16(StringDecoder.Decode("")) <> StringDecoder.Decode("") Then ContractForm.diagavartikelnummer3combo.Items.Add(reader16(StringDecoder.Decode("")))
-                If reader16(StringDecoder.Decode("")) <> StringDecoder.Decode("") Then ContractForm.diagavartikelnummer4combo.Items.Add(reader16(StringDecoder.Decode("")))
-                If reader16(StringDecoder.Decode("")) <> StringDecoder.Decode("") Then ContractForm.diagavaartikelnummer1combo.Items.Add(reader16(StringDecoder.Decode("")))
-                If reader16(StringDecoder.Decode("")) <> StringDecoder.Decode("") Then ContractForm.diagavaartikelnummer2combo.Items.Add(reader16(StringDecoder.Decode("")))
-                If reader16(StringDecoder.Decode("")) <> StringDecoder.Decode("") Then ContractForm.diagavaartikelnummer3combo.Items.Add(reader16(StringDecoder.Decode("")))
-                If reader16(StringDecoder.Decode("")) <> StringDecoder.Decode("") Then ContractForm.diagavaartikelnummer4combo.Items.Add(reader16(StringDecoder.Decode("")))
+                If reader16("artikelnummer") <> StringDecoder.Decode("") Then ContractForm.diagnvartikelnummercombo.Items.Add(reader16("artikelnummer"))
+                If reader16("artikelnummer") <> StringDecoder.Decode("") Then ContractForm.diagavartikelnummer1combo.Items.Add(reader16("artikelnummer"))
+                If reader16("artikelnummer") <> StringDecoder.Decode("") Then ContractForm.diagavartikelnummer2combo.Items.Add(reader16("artikelnummer"))
+                If reader16("artikelnummer") <> StringDecoder.Decode("") Then ContractForm.diagavartikelnummer3combo.Items.Add(reader16("artikelnummer"))
+                If reader16("artikelnummer") <> StringDecoder.Decode("") Then ContractForm.diagavartikelnummer4combo.Items.Add(reader16("artikelnummer"))
+                If reader16("artikelnummer") <> StringDecoder.Decode("") Then ContractForm.diagavaartikelnummer1combo.Items.Add(reader16("artikelnummer"))
+                If reader16("artikelnummer") <> StringDecoder.Decode("") Then ContractForm.diagavaartikelnummer2combo.Items.Add(reader16("artikelnummer"))
+                If reader16("artikelnummer") <> StringDecoder.Decode("") Then ContractForm.diagavaartikelnummer3combo.Items.Add(reader16("artikelnummer"))
+                If reader16("artikelnummer") <> StringDecoder.Decode("") Then ContractForm.diagavaartikelnummer4combo.Items.Add(reader16("artikelnummer"))
             End While
             reader16.Close()
             If ContractForm.diagnvartikelnummercombo.Items.Count > 0 Then ContractForm.diagnvartikelnummercombo.SelectedIndex = 0

@@ -90,6 +90,14 @@ Partial Module InvoiceDatabase
             cmd.Parameters.AddWithValue("@masterpass", FormDataLoader.MapAndReverse("admin", True))
             sql = cmd.ExecuteNonQuery
 
+            ' The settings of the invoice-sum diagram: white background, blue and orange bars, black writing.
+            cmd = New SqlCommand("INSERT INTO diagstatistik (diagsrmonat, diagsrvertraege, durchschnitt, werte, hintergrundfarbe, balkenfarbe1, balkenfarbe2, schriftfarbe) VALUES ('NEIN', 2, 'NEIN', 'NEIN', @h, @b1, @b2, @s)", cn)
+            cmd.Parameters.AddWithValue("@h", Color.White.ToArgb())
+            cmd.Parameters.AddWithValue("@b1", Color.SteelBlue.ToArgb())
+            cmd.Parameters.AddWithValue("@b2", Color.Orange.ToArgb())
+            cmd.Parameters.AddWithValue("@s", Color.Black.ToArgb())
+            sql = cmd.ExecuteNonQuery
+
             cn.Close()
 
         Catch ex As Exception

@@ -53,11 +53,11 @@ Partial Class PrintForm
 
         Dim graph As Graphics = e.Graphics
         Dim psDef As System.Drawing.Printing.PageSettings = e.PageSettings
-        Dim f8f As New Font(StringDecoder.Decode(""), 8, FontStyle.Bold)
-        Dim f8fr As New Font(StringDecoder.Decode(""), 8, FontStyle.Regular)
-        Dim f9fr As New Font(StringDecoder.Decode(""), 9, FontStyle.Regular)
-        Dim f6fr As New Font(StringDecoder.Decode(""), 6, FontStyle.Regular)
-        Dim f12fb As New Font(StringDecoder.Decode(""), 12, FontStyle.Bold Or FontStyle.Underline)
+        Dim f8f As New Font("Arial", 8, FontStyle.Bold)
+        Dim f8fr As New Font("Arial", 8, FontStyle.Regular)
+        Dim f9fr As New Font("Arial", 9, FontStyle.Regular)
+        Dim f6fr As New Font("Arial", 6, FontStyle.Regular)
+        Dim f12fb As New Font("Arial", 12, FontStyle.Bold Or FontStyle.Underline)
         Dim nn As Integer = 0
         Dim ugw As Decimal
         Dim uum As Decimal
@@ -73,7 +73,7 @@ Partial Class PrintForm
         Dim pwhin3b As New Pen(My.Forms.ContractForm.DiagramFontLabel.BackColor, 0.5)
 
         Dim pwhin2 As New SolidBrush(My.Forms.ContractForm.diagsrbalken2lab.BackColor)
-        Dim f7fr As New Font(StringDecoder.Decode(""), 7, FontStyle.Regular)
+        Dim f7fr As New Font("Arial", 7, FontStyle.Regular)
         Dim pwhin3 As New SolidBrush(My.Forms.ContractForm.diagsrhintergrundlab.BackColor)
         Dim pwhin4 As New SolidBrush(My.Forms.ContractForm.DiagramFontLabel.BackColor)
 
