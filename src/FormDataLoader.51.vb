@@ -155,8 +155,8 @@ Partial Module FormDataLoader
         If recht_breit >= 10 Then
             recht_anzahl = recht_breit.ToString.Length
             string_max = recht_breit.ToString.Substring(0, 1)
-            i_daten = CType(recht_breit.ToString.Substring(1, 1), Integer) + 1
-            string_max = string_max & i_daten.ToString
+            i_daten = CType(recht_breit.ToString.Substring(0, 2), Integer) + 1
+            string_max = i_daten.ToString
             For i_daten = 1 To recht_anzahl - 2
                 string_max += StringDecoder.Decode("1")
             Next

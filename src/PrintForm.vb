@@ -137,8 +137,8 @@ Partial Class PrintForm
         If ausschnitt >= 10 Then
             zz = ausschnitt.ToString.Length
             ausdr = ausschnitt.ToString.Substring(0, 1)
-            bt = CType(ausschnitt.ToString.Substring(1, 1), Integer) + 1
-            ausdr = ausdr + bt.ToString
+            bt = CType(ausschnitt.ToString.Substring(0, 2), Integer) + 1
+            ausdr = bt.ToString
             For monat = 1 To zz - 2
                 ausdr = ausdr + StringDecoder.Decode("1")
 
