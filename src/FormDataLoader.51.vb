@@ -253,7 +253,8 @@ Partial Module FormDataLoader
             verbindung.ConnectionString = builder.ConnectionString
             verbindung.Open()
             If My.Forms.ContractForm.diagsrmonatradio.Checked = True Then
-                befehl = New SqlCommand("UPDATE rechnungsprogramm.dbo.diagstatistik SET diagsrmonat='JA'", verbindung)
+                befehl = New SqlCommand("UPDATE rechnungsprogramm.dbo.diagstatistik SET diagsrmonat=@ja", verbindung)
+                befehl.Parameters.AddWithValue("@ja", StringDecoder.Decode("Pűɷͤ"))
             Else
                 befehl = New SqlCommand("UPDATE rechnungsprogramm.dbo.diagstatistik SET diagsrmonat='NEIN'", verbindung)
             End If
@@ -274,14 +275,16 @@ Partial Module FormDataLoader
             antwort = befehl.ExecuteNonQuery
 
             If My.Forms.ContractForm.DiagramAverageCheckBox2.Checked = True Then
-                befehl = New SqlCommand("UPDATE rechnungsprogramm.dbo.diagstatistik SET durchschnitt='JA'", verbindung)
+                befehl = New SqlCommand("UPDATE rechnungsprogramm.dbo.diagstatistik SET durchschnitt=@ja", verbindung)
+                befehl.Parameters.AddWithValue("@ja", StringDecoder.Decode("Pűɷͤ"))
             Else
                 befehl = New SqlCommand("UPDATE rechnungsprogramm.dbo.diagstatistik SET durchschnitt='NEIN'", verbindung)
             End If
             antwort = befehl.ExecuteNonQuery
 
             If My.Forms.ContractForm.diagsrwertecb.Checked = True Then
-                befehl = New SqlCommand("UPDATE rechnungsprogramm.dbo.diagstatistik SET werte='JA'", verbindung)
+                befehl = New SqlCommand("UPDATE rechnungsprogramm.dbo.diagstatistik SET werte=@ja", verbindung)
+                befehl.Parameters.AddWithValue("@ja", StringDecoder.Decode("Pűɷͤ"))
             Else
                 befehl = New SqlCommand("UPDATE rechnungsprogramm.dbo.diagstatistik SET werte='NEIN'", verbindung)
             End If

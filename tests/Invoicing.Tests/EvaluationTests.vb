@@ -50,6 +50,11 @@ Public Class EvaluationTests
         Assert.Equal(150D, FormDataLoader.GetSumBetweenDates(New Date(2026, 2, 1), New Date(2026, 2, 28)))
         ' The background of the chart is the saved background colour.
         Assert.Equal(Color.White.ToArgb(), CType(main.diagsrdiagbox.Image, Bitmap).GetPixel(2, 2).ToArgb())
+        ' "Monat" is saved and read back when the diagram is shown again.
+        main.diagsrmonatradio.Checked = True
+        OpenDiagram(0)
+        Assert.True(main.diagsrmonatradio.Checked)
+        main.DiagramYearRadio.Checked = True
     End Sub
 
     ' "Drucken" of the invoice-sum diagram: the print form draws the diagram onto the default printer
