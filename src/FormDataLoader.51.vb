@@ -155,8 +155,8 @@ Partial Module FormDataLoader
         If recht_breit >= 10 Then
             recht_anzahl = recht_breit.ToString.Length
             string_max = recht_breit.ToString.Substring(0, 1)
-            i_daten = CType(recht_breit.ToString.Substring(1, 1), Integer) + 1
-            string_max = string_max & i_daten.ToString
+            i_daten = CType(recht_breit.ToString.Substring(0, 2), Integer) + 1
+            string_max = i_daten.ToString
             For i_daten = 1 To recht_anzahl - 2
                 string_max += StringDecoder.Decode("1")
             Next
@@ -253,7 +253,8 @@ Partial Module FormDataLoader
             verbindung.ConnectionString = builder.ConnectionString
             verbindung.Open()
             If My.Forms.ContractForm.diagsrmonatradio.Checked = True Then
-                befehl = New SqlCommand("UPDATE rechnungsprogramm.dbo.diagstatistik SET diagsrmonat='JA'", verbindung)
+                befehl = New SqlCommand("UPDATE rechnungsprogramm.dbo.diagstatistik SET diagsrmonat=@ja", verbindung)
+                befehl.Parameters.AddWithValue("@ja", StringDecoder.Decode("Pűɷͤ"))
             Else
                 befehl = New SqlCommand("UPDATE rechnungsprogramm.dbo.diagstatistik SET diagsrmonat='NEIN'", verbindung)
             End If
@@ -274,14 +275,16 @@ Partial Module FormDataLoader
             antwort = befehl.ExecuteNonQuery
 
             If My.Forms.ContractForm.DiagramAverageCheckBox2.Checked = True Then
-                befehl = New SqlCommand("UPDATE rechnungsprogramm.dbo.diagstatistik SET durchschnitt='JA'", verbindung)
+                befehl = New SqlCommand("UPDATE rechnungsprogramm.dbo.diagstatistik SET durchschnitt=@ja", verbindung)
+                befehl.Parameters.AddWithValue("@ja", StringDecoder.Decode("Pűɷͤ"))
             Else
                 befehl = New SqlCommand("UPDATE rechnungsprogramm.dbo.diagstatistik SET durchschnitt='NEIN'", verbindung)
             End If
             antwort = befehl.ExecuteNonQuery
 
             If My.Forms.ContractForm.diagsrwertecb.Checked = True Then
-                befehl = New SqlCommand("UPDATE rechnungsprogramm.dbo.diagstatistik SET werte='JA'", verbindung)
+                befehl = New SqlCommand("UPDATE rechnungsprogramm.dbo.diagstatistik SET werte=@ja", verbindung)
+                befehl.Parameters.AddWithValue("@ja", StringDecoder.Decode("Pűɷͤ"))
             Else
                 befehl = New SqlCommand("UPDATE rechnungsprogramm.dbo.diagstatistik SET werte='NEIN'", verbindung)
             End If
