@@ -342,14 +342,17 @@ Partial Public Class ContractForm
                 sqlycon.Open()
 
                 For Each gewz As DataGridViewRow In ContractGrid.SelectedRows
-                    sqlycmd = New SqlCommand(StringDecoder.Decode("") & gewz.Cells(0).Value.ToString, sqlycon)
+                    sqlycmd = New SqlCommand("SELECT COUNT(*) FROM Rechnungen WHERE Wiederholung > 0 AND Rechnungnummer = @id", sqlycon)
+                    sqlycmd.Parameters.AddWithValue("@id", gewz.Cells(0).Value.ToString)
                     If sqlycmd.ExecuteScalar > 0 Then
                         antolz = antolz + 1
                     Else
-                        sqlycmd = New SqlCommand(StringDecoder.Decode("") & gewz.Cells(0).Value.ToString, sqlycon)
+                        sqlycmd = New SqlCommand("DELETE FROM Angebot WHERE id = @id", sqlycon)
+                        sqlycmd.Parameters.AddWithValue("@id", gewz.Cells(0).Value.ToString)
                         sqlyrue = sqlycmd.ExecuteNonQuery
 
-                        sqlycmd = New SqlCommand(StringDecoder.Decode("") & gewz.Cells(0).Value.ToString, sqlycon)
+                        sqlycmd = New SqlCommand("DELETE FROM Rechnungen WHERE Rechnungnummer = @id", sqlycon)
+                        sqlycmd.Parameters.AddWithValue("@id", gewz.Cells(0).Value.ToString)
                         sqlyrue = sqlycmd.ExecuteNonQuery
                     End If
                 Next

@@ -101,7 +101,7 @@ Partial Module FormDataLoader
             "Kunde On Rechnungen.KID = Kunde.Kundennummer INNER JOIN Abuarten On " & _
             "Rechnungen.AbuID = Abuarten.AbuID WHERE (date < '" & avbconvbispicker & "' " & _
             "AND date >= '" & avbconvonpicker & StringDecoder.Decode("%ġ")
-            selectcmd &= " ORDER BY date"
+            selectcmd &= ") ORDER BY date"
 
             avbcommand = New SqlCommand(selectcmd, avbverbindung)
             avbreader = avbcommand.ExecuteReader

@@ -28,7 +28,7 @@ Partial Module FormDataLoader
             SqlCon.Open()
 
             ' Artikel suchen und anzeigen:
-            Dim SqlCommand As New SqlCommand("SELECT * FROM Artikelliste WHERE Bezeichnung = '" & Replace(artikel, "'", "''") & "&", SqlCon)
+            Dim SqlCommand As New SqlCommand("SELECT * FROM Artikelliste WHERE Bezeichnung = '" & Replace(artikel, "'", "''") & StringDecoder.Decode("&"), SqlCon)
             Dim SqlReader As SqlDataReader
 
             SqlReader = SqlCommand.ExecuteReader
@@ -48,7 +48,7 @@ Partial Module FormDataLoader
             'artikelrabattsatz
 
             'Artikel suchen und anzeigen:
-            Dim SqlCommandA As New SqlCommand("SELECT * FROM Artikelliste WHERE Bezeichnung = '" & Replace(artikel, "'", "''") & "&", SqlCon)
+            Dim SqlCommandA As New SqlCommand("SELECT * FROM Artikelliste WHERE Bezeichnung = '" & Replace(artikel, "'", "''") & StringDecoder.Decode("&"), SqlCon)
 
             If SqlCommandA.ExecuteScalar() = "Artikel" Then
                 ZwischensummeRabattSatz = QueryDecimalValue(ExecuteScalarLong(ContractForm.agvartikelcombo.SelectedItem))
@@ -160,7 +160,7 @@ Partial Module FormDataLoader
                 ' Artikel suchen und anzeigen:
                 Dim artikel As String = ContractForm.agvartikelcombo.SelectedItem.ToString
 
-                SqlCommand = New SqlCommand("SELECT * FROM Artikelliste WHERE Bezeichnung = '" & Replace(artikel, "'", "''") & "&", SqlCon)
+                SqlCommand = New SqlCommand("SELECT * FROM Artikelliste WHERE Bezeichnung = '" & Replace(artikel, "'", "''") & StringDecoder.Decode("&"), SqlCon)
 
                 ' Vorprüfen ist dies ein normaer Rabattsatz
                 If SqlCommand.ExecuteScalar() = "Artikel" Then
