@@ -846,7 +846,7 @@ Partial Class ContractForm
         'KryptonLabel66
         Me.KryptonLabel66.Location = New System.Drawing.Point(6, 9)
         Me.KryptonLabel66.Name = "KryptonLabel66"
-        Me.KryptonLabel66.Text = "E-Mail"
+        Me.KryptonLabel66.Text = "Internet"
         'KeyValueBox1
         Me.KeyValueBox1.Location = New System.Drawing.Point(318, 6)
         Me.KeyValueBox1.Name = "KeyValueBox1"
@@ -858,7 +858,7 @@ Partial Class ContractForm
         'KryptonLabel65
         Me.KryptonLabel65.Location = New System.Drawing.Point(6, 35)
         Me.KryptonLabel65.Name = "KryptonLabel65"
-        Me.KryptonLabel65.Text = "Internet"
+        Me.KryptonLabel65.Text = "E-Mail"
         'KeyValueBox2
         Me.KeyValueBox2.Location = New System.Drawing.Point(318, 32)
         Me.KeyValueBox2.Name = "KeyValueBox2"
@@ -937,12 +937,12 @@ Partial Class ContractForm
         Me.KryptonButton105.Location = New System.Drawing.Point(6, 84)
         Me.KryptonButton105.Name = "KryptonButton105"
         Me.KryptonButton105.Size = New System.Drawing.Size(80, 26)
-        Me.KryptonButton105.Text = "E-Mail"
+        Me.KryptonButton105.Text = "Webseite"
         'KryptonButton104
         Me.KryptonButton104.Location = New System.Drawing.Point(92, 84)
         Me.KryptonButton104.Name = "KryptonButton104"
         Me.KryptonButton104.Size = New System.Drawing.Size(82, 26)
-        Me.KryptonButton104.Text = "Webseite"
+        Me.KryptonButton104.Text = "E-Mail"
         Me.KryptonGroupBox10.ResumeLayout(False)
         Me.KryptonGroupBox10.PerformLayout()
         Me.KryptonGroupBox9.ResumeLayout(False)

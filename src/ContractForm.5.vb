@@ -172,18 +172,19 @@ Partial Public Class ContractForm
             d.Open()
 
 
-            Dim zusatz As String = "Pűɷͤ"
+            Dim zusatz As String = StringDecoder.Decode("Pűɷͤ")
             Dim geschlecht As String = ""
-            Dim cmd As New System.Data.SqlClient.SqlCommand("", d)
+            Dim cmd As New System.Data.SqlClient.SqlCommand("SELECT CASE WHEN COUNT(*) > 0 THEN 1 ELSE 0 END FROM rechnung WHERE geschaeft = 'Etiketten' AND Kunde = @kunde", d)
+            cmd.Parameters.AddWithValue("@kunde", KryptonLabel34.Text)
             Dim kdnr As Long = cmd.ExecuteScalar
             Select Case kdnr
                 Case 0
-                    geschlecht = "Pűɷͤ"
+                    geschlecht = StringDecoder.Decode("Pűɷͤ")
                     zusatz = ""
                 Case 1
 
                     geschlecht = ""
-                    zusatz = "Pűɷͤ"
+                    zusatz = StringDecoder.Decode("Pűɷͤ")
             End Select
 
             Dim letzterName As String
@@ -193,14 +194,14 @@ Partial Public Class ContractForm
                 Case "LŦɰͳ", "Bűɣʹ", ""
                     letzterName = laanredeBox.SelectedItem.ToString
 
-                    vorNamen = lbox1.Text & ".ġ" & lbox2.Text
+                    vorNamen = lbox1.Text & StringDecoder.Decode(".ġ") & lbox2.Text
                 Case Else
                     letzterName = lbox1.Text
                     vorNamen = lbox2.Text
             End Select
 
             Dim strasse As String = lbox3.Text
-            Dim stadt As String = lbox5.Text & "!" & lbox6.Text
+            Dim stadt As String = lbox5.Text & StringDecoder.Decode("!") & lbox6.Text
             Dim land As String = ""
 
             Select Case lbox4.Text
@@ -236,28 +237,28 @@ Partial Public Class ContractForm
 
             Dim vorwahl As String = lbox5.Text
 
-            Dim q As String = ""
+            Dim q As String = "INSERT INTO rechnung (geschaeft, versandfertig, bezahlt, bezahltebox, name, vorname, strasse, ort, land, inland, plz, Kunde, erstetikett, zusatz) VALUES ('Etiketten', 'false', 0, 'Ne', "
 
 
-            q = q & "&" & letzterName & "%ĭ"
-            q = q & "&" & vorNamen & "%ĭ"
-            q = q & "&" & strasse & "%ĭ"
+            q = q & StringDecoder.Decode("&") & letzterName & StringDecoder.Decode("%ĭ")
+            q = q & StringDecoder.Decode("&") & vorNamen & StringDecoder.Decode("%ĭ")
+            q = q & StringDecoder.Decode("&") & strasse & StringDecoder.Decode("%ĭ")
 
-            q = q & "&" & stadt & "%ĭ"
+            q = q & StringDecoder.Decode("&") & stadt & StringDecoder.Decode("%ĭ")
 
-            q = q & "&" & land & ""
+            q = q & StringDecoder.Decode("&") & land & "', "
 
             If zuchrneu = True Then
-                q = q & ""
+                q = q & "0, "
             Else
-                q = q & ""
+                q = q & "1, "
             End If
 
-            q = q & "&" & vorwahl & "$ĮȦ" & KryptonLabel34.Text & "$ĮȦ" & geschlecht & "$ĮȦ" & zusatz & "%Ĩ"
+            q = q & StringDecoder.Decode("&") & vorwahl & StringDecoder.Decode("$ĮȦ") & KryptonLabel34.Text & StringDecoder.Decode("$ĮȦ") & geschlecht & StringDecoder.Decode("$ĮȦ") & zusatz & StringDecoder.Decode("%Ĩ")
 
             cmd = New System.Data.SqlClient.SqlCommand(q, d)
             q = cmd.ExecuteNonQuery()
-            KryptonMessageBox.Show("", "", MessageBoxButtons.OK)
+            KryptonMessageBox.Show("Das Etikett steht im Druckstapel.", "Etikett", MessageBoxButtons.OK)
             FormDataLoader.RefreshRibbonCounts()
 
             lbox1.Select()
@@ -273,7 +274,7 @@ Partial Public Class ContractForm
         FormDataLoader.ResetSearchBox()
         Try
             If lbox4.Text <> "E" And lbox4.Text <> "" Then
-                KryptonMessageBox.Show("", "", MessageBoxButtons.OK)
+                KryptonMessageBox.Show("Bundzettel-Etiketten gibt es nur für Anschriften im Inland.", "Etikett", MessageBoxButtons.OK)
             Else
                 Dim d As New System.Data.SqlClient.SqlConnection, scsb As New System.Data.SqlClient.SqlConnectionStringBuilder
                 scsb.DataSource = ServerName
@@ -291,14 +292,14 @@ Partial Public Class ContractForm
                     Case "LŦɰͳ", "Bűɣʹ", ""
                         letzterName = laanredeBox.SelectedItem.ToString
 
-                        vorNamen = lbox1.Text & ".ġ" & lbox2.Text
+                        vorNamen = lbox1.Text & StringDecoder.Decode(".ġ") & lbox2.Text
                     Case Else
                         letzterName = lbox1.Text
                         vorNamen = lbox2.Text
                 End Select
 
                 Dim strasse As String = lbox3.Text
-                Dim stadt As String = lbox5.Text & "!" & lbox6.Text
+                Dim stadt As String = lbox5.Text & StringDecoder.Decode("!") & lbox6.Text
                 Dim land As String = ""
 
                 Select Case lbox4.Text
@@ -334,22 +335,22 @@ Partial Public Class ContractForm
 
                 Dim vorwahl As String = lbox5.Text
 
-                Dim q As String = ""
+                Dim q As String = "INSERT INTO rechnung (geschaeft, versandfertig, bezahlt, bezahltebox, name, vorname, strasse, ort, land, plz, Kunde) VALUES ('Bundzettel', 'false', 0, 'Ne', "
 
 
-                q = q & "&" & letzterName & "%ĭ"
-                q = q & "&" & vorNamen & "%ĭ"
-                q = q & "&" & strasse & "%ĭ"
+                q = q & StringDecoder.Decode("&") & letzterName & StringDecoder.Decode("%ĭ")
+                q = q & StringDecoder.Decode("&") & vorNamen & StringDecoder.Decode("%ĭ")
+                q = q & StringDecoder.Decode("&") & strasse & StringDecoder.Decode("%ĭ")
 
-                q = q & "&" & stadt & "%ĭ"
+                q = q & StringDecoder.Decode("&") & stadt & StringDecoder.Decode("%ĭ")
 
-                q = q & "&" & land & ""
+                q = q & StringDecoder.Decode("&") & land & "', "
 
-                q = q & "&" & vorwahl & "$ĮȦ" & KryptonLabel34.Text & ""
+                q = q & StringDecoder.Decode("&") & vorwahl & StringDecoder.Decode("$ĮȦ") & KryptonLabel34.Text & "')"
 
                 Dim cmd As New System.Data.SqlClient.SqlCommand(q, d)
                 q = cmd.ExecuteNonQuery()
-                KryptonMessageBox.Show("", "", MessageBoxButtons.OK)
+                KryptonMessageBox.Show("Das Bundzettel-Etikett steht im Druckstapel.", "Etikett", MessageBoxButtons.OK)
                 FormDataLoader.RefreshRibbonCounts()
 
                 lbox1.Select()

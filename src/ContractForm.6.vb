@@ -132,13 +132,13 @@ Partial Public Class ContractForm
                 If rgtextkopie.EndsWith(StringDecoder.Decode("-")) Then rgtextkopie = rgtextkopie.Substring(0, rgtextkopie.Length - 1)
             End If
 
-            sqlrg = New SqlCommand("insert into üŶɮp values ('" + bbox2.Text.Replace("'", "''") + StringDecoder.Decode("&"), scrg)
+            sqlrg = New SqlCommand("SELECT COUNT(*) FROM blz WHERE blz = '" + bbox2.Text.Replace("'", "''") + StringDecoder.Decode("&"), scrg)
             If sqlrg.ExecuteScalar = 0 Then
-                KryptonMessageBox.Show("", StringDecoder.Decode("!"), MessageBoxButtons.OK)
+                KryptonMessageBox.Show("Die Bankleitzahl ist nicht bekannt.", StringDecoder.Decode("!"), MessageBoxButtons.OK)
             Else
-                sqlrg = New SqlCommand("insert into üŉąɵ values ('" + Date.Now.ToString.Substring(0, 10) + StringDecoder.Decode("$ĮȦ") + bbox1.Text.Replace("'", "''") + StringDecoder.Decode("$ĮȦ") + bbox2.Text.Replace("'", "''") + StringDecoder.Decode("$ĮȦ") + rgtextkopie.Replace("'", "''") + "')", scrg)
+                sqlrg = New SqlCommand("insert into lastschriften (zweck, datum, kto, blz, name) values ('', '" + Date.Now.ToString.Substring(0, 10) + StringDecoder.Decode("$ĮȦ") + bbox1.Text.Replace("'", "''") + StringDecoder.Decode("$ĮȦ") + bbox2.Text.Replace("'", "''") + StringDecoder.Decode("$ĮȦ") + rgtextkopie.Replace("'", "''") + "')", scrg)
                 rgtext = sqlrg.ExecuteNonQuery
-                sqlrg = New SqlCommand("select max (id) from üŉąɵ", scrg)
+                sqlrg = New SqlCommand("select max (id) from lastschriften", scrg)
                 Dim maxrg As Long
                 maxrg = sqlrg.ExecuteScalar
                 kundenpanel.Visible = False
@@ -167,17 +167,17 @@ Partial Public Class ContractForm
 
     Private Sub OpenWebsite(ByVal sender As Object, ByVal e As EventArgs) Handles KryptonButton104.Click
         FormDataLoader.ResetSearchBox()
-        Process.Start("" + KeyValueBox5.Text)
+        Process.Start("xdg-open", "mailto:" + KeyValueBox5.Text)
     End Sub
 
     Private Sub OpenEmail(ByVal sender As Object, ByVal e As EventArgs) Handles KryptonButton105.Click
         FormDataLoader.ResetSearchBox()
         Dim teststring As String
         teststring = KeyValueBox6.Text
-        If teststring.StartsWith("") = False Then
-            teststring = "" + teststring
+        If teststring.StartsWith("http") = False Then
+            teststring = "http://" + teststring
         End If
-        Process.Start(teststring)
+        Process.Start("xdg-open", teststring)
     End Sub
 
     Private Sub SelectCustomer(ByVal sender As Object, ByVal e As MouseEventArgs) Handles kdrggrid.MouseDoubleClick

@@ -117,9 +117,9 @@ Partial Public Class ContractForm
             word.Visible = True
             agb = word.Documents.Open(bu.ExecuteScalar)
 
-            If agb.Bookmarks.Exists("") Then
+            If agb.Bookmarks.Exists("%absender") Then
 
-                agb.Bookmarks("").Range.Text = ausdruck
+                agb.Bookmarks("%absender").Range.Text = ausdruck
 
             End If
 
@@ -166,25 +166,25 @@ Partial Public Class ContractForm
 
                     If agb.Bookmarks.Exists("%anrede") Then
 
-                        agb.Bookmarks("%anrede").Range.Text = "" + rbox1.Text + "-"
+                        agb.Bookmarks("%anrede").Range.Text = "Sehr geehrte " + rbox1.Text + StringDecoder.Decode("-")
 
                     End If
                 Case "Frau"
                     If agb.Bookmarks.Exists("%anrede") Then
 
-                        agb.Bookmarks("%anrede").Range.Text = "" + rbox1.Text + "-"
+                        agb.Bookmarks("%anrede").Range.Text = "Sehr geehrte " + rbox1.Text + StringDecoder.Decode("-")
 
                     End If
                 Case ""
                     If agb.Bookmarks.Exists("%anrede") Then
 
-                        agb.Bookmarks("%anrede").Range.Text = "" + rbox1.Text + "-"
+                        agb.Bookmarks("%anrede").Range.Text = "Sehr geehrte " + rbox1.Text + StringDecoder.Decode("-")
 
                     End If
                 Case Else
                     If agb.Bookmarks.Exists("%anrede") Then
 
-                        agb.Bookmarks("%anrede").Range.Text = ""
+                        agb.Bookmarks("%anrede").Range.Text = "Sehr geehrte Damen und Herren,"
 
 
                     End If

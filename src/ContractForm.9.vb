@@ -42,7 +42,7 @@ Partial Public Class ContractForm
                 con.ConnectionString = conString.ConnectionString
                 con.Open()
 
-                read_command = New SqlCommand(StringDecoder.Decode("") & bbox2.Text.Replace("'", "''") & StringDecoder.Decode("&"), con)
+                read_command = New SqlCommand("SELECT bezeichnung FROM blz WHERE blz = '" & bbox2.Text.Replace("'", "''") & StringDecoder.Decode("&"), con)
                 If Not IsNothing(read_command.ExecuteScalar()) Then
                     bbox3.Text = read_command.ExecuteScalar()
 

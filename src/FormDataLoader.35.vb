@@ -82,6 +82,10 @@ Partial Module FormDataLoader
                 statement += "SELECT COUNT(nr) FROM Ausgangsrechnungen WHERE erledigt IS NOT NULL"
             End If
 
+            If ContractForm.rwaradio.Checked Then
+                statement += "SELECT COUNT(nr) FROM Ausgangsrechnungen WHERE nr IS NOT NULL"
+            End If
+
             If ContractForm.rwnstornofiltercb.CheckState = CheckState.Checked Then
                 statement += " AND storno = 'BT'"
             End If
@@ -160,6 +164,10 @@ Partial Module FormDataLoader
 
                 If ContractForm.rweradio.Checked Then
                     statement += "SELECT * FROM Ausgangsrechnungen WHERE erledigt IS NOT NULL"
+                End If
+
+                If ContractForm.rwaradio.Checked Then
+                    statement += "SELECT * FROM Ausgangsrechnungen WHERE nr IS NOT NULL"
                 End If
 
                 If ContractForm.rwnstornofiltercb.CheckState = CheckState.Checked Then
