@@ -328,6 +328,7 @@ Partial Class ContractForm
         Me.lsegalradio.AutoSize = False
         Me.lsegalradio.Size = New System.Drawing.Size(56, 22)
         Me.lsegalradio.Text = "egal"
+        Me.lsegalradio.Checked = True
         'lskombiradio
         Me.lskombiradio.Location = New System.Drawing.Point(688, 38)
         Me.lskombiradio.Name = "lskombiradio"

@@ -139,7 +139,7 @@ Partial Public Class ContractForm
     Private Sub ContractListMouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles vertragsrggrid.MouseDoubleClick
         If e.Y > vertragsrggrid.ColumnHeadersHeight And vertragsrggrid.RowCount > 0 And FormDataLoader.IsFeatureBitSet(BatchId, 15) Then
             If kundenpanel.ValuesPrimary.Heading.EndsWith("") Then
-                Dim result As DialogResult = KryptonMessageBox.Show("", "!", MessageBoxButtons.YesNo)
+                Dim result As DialogResult = KryptonMessageBox.Show("Zur Rechnung im Rechnungswesen wechseln?", "!", MessageBoxButtons.YesNo)
                 If result = Windows.Forms.DialogResult.Yes Then
                     kundenpanel.Visible = False
                     EnableRibbon()

@@ -599,7 +599,7 @@ Partial Class ContractForm
         Me.KryptonLabel39.Name = "KryptonLabel39"
         Me.KryptonLabel39.Text = "Konto-Nr."
         'bbox1
-        Me.bbox1.Location = New System.Drawing.Point(318, 32)
+        Me.bbox1.Location = New System.Drawing.Point(79, 6)
         Me.bbox1.Name = "bbox1"
         Me.bbox1.Size = New System.Drawing.Size(160, 20)
         'KryptonLabel40
@@ -623,7 +623,7 @@ Partial Class ContractForm
         Me.KryptonLabel44.Name = "KryptonLabel44"
         Me.KryptonLabel44.Text = "Inhaber"
         'bbox4
-        Me.bbox4.Location = New System.Drawing.Point(79, 6)
+        Me.bbox4.Location = New System.Drawing.Point(318, 32)
         Me.bbox4.Name = "bbox4"
         Me.bbox4.Size = New System.Drawing.Size(160, 20)
         'KryptonTextBox40

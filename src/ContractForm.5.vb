@@ -237,7 +237,7 @@ Partial Public Class ContractForm
 
             Dim vorwahl As String = lbox5.Text
 
-            Dim q As String = "INSERT INTO rechnung (geschaeft, versandfertig, bezahlt, bezahltebox, name, vorname, strasse, ort, land, inland, plz, Kunde, erstetikett, zusatz) VALUES ('Etiketten', 'false', 0, 'Ne', "
+            Dim q As String = "INSERT INTO rechnung (geschaeft, versandfertig, bezahlt, bezahltebox, rechnungsnummer, rechnungsjahr, ps, telefon, name, vorname, strasse, ort, land, inland, plz, Kunde, erstetikett, zusatz) VALUES ('Etiketten', 'false', 0, 'Ne', '', '', '', '', "
 
 
             q = q & StringDecoder.Decode("&") & letzterName & StringDecoder.Decode("%ĭ")
@@ -335,7 +335,7 @@ Partial Public Class ContractForm
 
                 Dim vorwahl As String = lbox5.Text
 
-                Dim q As String = "INSERT INTO rechnung (geschaeft, versandfertig, bezahlt, bezahltebox, name, vorname, strasse, ort, land, plz, Kunde) VALUES ('Bundzettel', 'false', 0, 'Ne', "
+                Dim q As String = "INSERT INTO rechnung (geschaeft, versandfertig, bezahlt, bezahltebox, rechnungsnummer, rechnungsjahr, ps, telefon, name, vorname, strasse, ort, land, plz, Kunde) VALUES ('Bundzettel', 'false', 0, 'Ne', '', '', '', '', "
 
 
                 q = q & StringDecoder.Decode("&") & letzterName & StringDecoder.Decode("%ĭ")

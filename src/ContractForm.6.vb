@@ -183,7 +183,7 @@ Partial Public Class ContractForm
     Private Sub SelectCustomer(ByVal sender As Object, ByVal e As MouseEventArgs) Handles kdrggrid.MouseDoubleClick
         If e.Y > kdrggrid.ColumnHeadersHeight And kdrggrid.RowCount > 0 And FormDataLoader.IsFeatureBitSet(BatchId, 15) Then
             If kundenpanel.ValuesPrimary.Heading.EndsWith("") Then
-                If KryptonMessageBox.Show("", StringDecoder.Decode("!"), MessageBoxButtons.YesNo) = DialogResult.Yes Then
+                If KryptonMessageBox.Show("Zur Rechnung im Rechnungswesen wechseln?", StringDecoder.Decode("!"), MessageBoxButtons.YesNo) = DialogResult.Yes Then
                     kundenpanel.Visible = False
                     EnableRibbon()
                     FormDataLoader.LoadInvoiceView(CLng(kdrggrid.SelectedCells(0).Value))

@@ -42,8 +42,6 @@ Partial Public Class ContractForm
             conn.Open()
 
             bu = New SqlCommand("SELECT MAX (idlieferschein) from lieferschein where idkunde = " & idkunde.ToString & "", conn)
-            idkunde = bu.ExecuteScalar
-
             Dim auftragid As Int64 = idkunde
 
             bu = New SqlCommand("INSERT INTO lieferschein (abgelegt, idkunde) VALUES ('" & DateTime.Now.ToString.Substring(0, 10) & "', " & auftragid.ToString & ")", conn)
@@ -155,7 +153,7 @@ Partial Public Class ContractForm
             End If
             If agb.Bookmarks.Exists("%plzort") Then
 
-                agb.Bookmarks("%plzort").Range.Text = rbox4.Text & "," & rbox5.Text & "!" & rbox6.Text
+                agb.Bookmarks("%plzort").Range.Text = rbox4.Text & "," & rbox5.Text & StringDecoder.Decode("!") & rbox6.Text
 
             End If
 

@@ -15,43 +15,43 @@ Partial Module FormDataLoader
             verbindung.ConnectionString = builder.ConnectionString
             verbindung.Open()
             My.Forms.ContractForm.lieferscheingrid.Rows.Clear()
-            anfrage = StringDecoder.Decode("") & My.Forms.ContractForm.lsbispicker.Value.AddDays(1).ToString().Substring(0, 10) & StringDecoder.Decode("") & My.Forms.ContractForm.lsvonpicker.Value.ToString().Substring(0, 10) & StringDecoder.Decode("%ġ")
+            anfrage = "SELECT lieferschein.idlieferschein AS id, lieferschein.*, KUNDEN.* FROM lieferschein INNER JOIN KUNDEN ON KUNDEN.nr = lieferschein.idkunde WHERE lieferschein.abgelegt < '" & My.Forms.ContractForm.lsbispicker.Value.AddDays(1).ToString().Substring(0, 10) & "' AND lieferschein.abgelegt >= '" & My.Forms.ContractForm.lsvonpicker.Value.ToString().Substring(0, 10) & StringDecoder.Decode("%ġ")
             Select Case My.Forms.ContractForm.PrintedCheckBox.CheckState
                 Case CheckState.Checked
-                    anfrage = anfrage & StringDecoder.Decode("")
+                    anfrage = anfrage & " AND lieferschein.gedruckt = 'True'"
                 Case CheckState.Unchecked
-                    anfrage = anfrage & StringDecoder.Decode("")
+                    anfrage = anfrage & " AND lieferschein.gedruckt <> 'True'"
             End Select
             Select Case My.Forms.ContractForm.lsgesperrtcb.CheckState
                 Case CheckState.Checked
-                    anfrage = anfrage & StringDecoder.Decode("")
+                    anfrage = anfrage & " AND lieferschein.gesperrt = 'True'"
                 Case CheckState.Unchecked
-                    anfrage = anfrage & StringDecoder.Decode("")
+                    anfrage = anfrage & " AND lieferschein.gesperrt <> 'True'"
             End Select
             Dim bild_ls As Image = App.Resources.Resources2.NULL
             Dim bild_rechnung As Image = App.Resources.Resources2.NULL
-            anfrage = anfrage & StringDecoder.Decode("")
+            anfrage = anfrage & " ORDER BY lieferschein.idlieferschein DESC"
             Dim befehl As New SqlClient.SqlCommand(anfrage, verbindung)
             Dim leser As SqlClient.SqlDataReader = befehl.ExecuteReader
             While leser.Read
                 lieferschein_typ = GetDocumentType(leser(StringDecoder.Decode("kť")))
                 If lieferschein_typ = StringDecoder.Decode("CŃ") And My.Forms.ContractForm.lsauftragradio.Checked = True Or lieferschein_typ = StringDecoder.Decode("Cņ") And My.Forms.ContractForm.lsangebotradio.Checked = True Or lieferschein_typ = StringDecoder.Decode("W") And My.Forms.ContractForm.lsvertragradio.Checked = True Or lieferschein_typ = StringDecoder.Decode("S") And My.Forms.ContractForm.lsrechnungradio.Checked = True Or lieferschein_typ = StringDecoder.Decode("L") And My.Forms.ContractForm.lsmanuellradio.Checked = True Or lieferschein_typ = StringDecoder.Decode("J") And My.Forms.ContractForm.lskombiradio.Checked = True Or My.Forms.ContractForm.lsegalradio.Checked = True Then
 
-                    If leser(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
+                    If leser("gesperrt") = StringDecoder.Decode("Pűɷͤ") Then
                         bild_ls = App.Resources.Resources2.lock_small
                     Else
                         bild_ls = App.Resources.Resources2.NULL
                     End If
 
-                    If leser(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
+                    If leser("gedruckt") = StringDecoder.Decode("Pűɷͤ") Then
                         bild_rechnung = App.Resources.Resources2.printer
                     Else
                         bild_rechnung = App.Resources.Resources2.NULL
                     End If
 
-                    bearbeitungszustand_fakt = leser(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode("-") + leser(StringDecoder.Decode("")) + StringDecoder.Decode("-") + leser(StringDecoder.Decode("")) + StringDecoder.Decode("-") + leser(StringDecoder.Decode("oũɻ")) + StringDecoder.Decode(",") + leser(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + leser(StringDecoder.Decode("lŰɵ"))
+                    bearbeitungszustand_fakt = leser(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode("-") + leser("NAME2") + StringDecoder.Decode("-") + leser("strasse") + StringDecoder.Decode("-") + leser(StringDecoder.Decode("oũɻ")) + StringDecoder.Decode(",") + leser(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + leser(StringDecoder.Decode("lŰɵ"))
 
-                    My.Forms.ContractForm.lieferscheingrid.Rows.Add(leser(StringDecoder.Decode("kť")).ToString, bild_ls, bild_rechnung, lieferschein_typ, CDbl(leser(StringDecoder.Decode("kť"))), leser(StringDecoder.Decode("")), bearbeitungszustand_fakt)
+                    My.Forms.ContractForm.lieferscheingrid.Rows.Add(leser(StringDecoder.Decode("kť")).ToString, bild_ls, bild_rechnung, lieferschein_typ, CDbl(leser(StringDecoder.Decode("kť"))), leser("abgelegt"), bearbeitungszustand_fakt)
                 End If
             End While
             leser.Close()

@@ -885,6 +885,8 @@ Partial Module InvoiceDatabase
             CreateTable("lieferschein",
                 "[idlieferschein] int IDENTITY(1,1) PRIMARY KEY",
                 "[idkunde] int NULL",
+                "[gedruckt] nvarchar(255) NULL DEFAULT 'False'",
+                "[gesperrt] nvarchar(255) NULL DEFAULT 'False'",
                 "[abgelegt] datetime NULL"),
             CreateTable("Lieferscheinarchiv",
                 "[lieferscheinnummer] nvarchar(255) NULL",

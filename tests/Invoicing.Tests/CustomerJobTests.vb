@@ -1,5 +1,5 @@
 ' Customer panel jobs through the program's own code against the SQL Server stand-in: the Word letter (K8),
-' website and e-mail (K9), a direct debit for the customer (K12) and the jump from a customer invoice to
+' website and e-mail (K9), a delivery note for the customer (K10), a direct debit for the customer (K12) and the jump from a customer invoice to
 ' accounts receivable (K16).
 Imports Xunit
 
@@ -67,8 +67,19 @@ Public Class CustomerJobTests
     End Sub
 
     <Fact>
+    Public Sub A_delivery_note_is_started_for_the_customer_and_shown_in_order_processing()
+        Run("INSERT INTO KUNDEN (nr, name, NAME2, strasse, plz, ort, lkz) VALUES (20001, 'Zimmerei Holz', 'Paul Holz', 'Balkenstr. 9', '54321', 'Waldheim', 'D')")
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        main.KryptonLabel34.Text = "20001"
+        Click("SaveDeliveryNoteClick")
+        Dim id = CInt(Run("SELECT MAX(idlieferschein) FROM lieferschein WHERE idkunde = 20001"))
+        Dim row = main.lieferscheingrid.Rows.Cast(Of System.Windows.Forms.DataGridViewRow).Single(Function(r) r.Selected)
+        Assert.Equal(id.ToString, CStr(row.Cells(0).Value))
+        Assert.StartsWith("Zimmerei Holz", CStr(row.Cells(6).Value))
+    End Sub
+
+    <Fact>
     Public Sub A_direct_debit_is_made_from_the_customers_bank_details()
-        FormDataLoader.ImportFromText(2)
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
         main.AutoRefresh = False
         main.rbox1.Text = "Bäckerei Korn"
