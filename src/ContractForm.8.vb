@@ -42,8 +42,6 @@ Partial Public Class ContractForm
             conn.Open()
 
             bu = New SqlCommand("SELECT MAX (idlieferschein) from lieferschein where idkunde = " & idkunde.ToString & "", conn)
-            idkunde = bu.ExecuteScalar
-
             Dim auftragid As Int64 = idkunde
 
             bu = New SqlCommand("INSERT INTO lieferschein (abgelegt, idkunde) VALUES ('" & DateTime.Now.ToString.Substring(0, 10) & "', " & auftragid.ToString & ")", conn)
@@ -117,9 +115,9 @@ Partial Public Class ContractForm
             word.Visible = True
             agb = word.Documents.Open(bu.ExecuteScalar)
 
-            If agb.Bookmarks.Exists("") Then
+            If agb.Bookmarks.Exists("%absender") Then
 
-                agb.Bookmarks("").Range.Text = ausdruck
+                agb.Bookmarks("%absender").Range.Text = ausdruck
 
             End If
 
@@ -155,7 +153,7 @@ Partial Public Class ContractForm
             End If
             If agb.Bookmarks.Exists("%plzort") Then
 
-                agb.Bookmarks("%plzort").Range.Text = rbox4.Text & "," & rbox5.Text & "!" & rbox6.Text
+                agb.Bookmarks("%plzort").Range.Text = rbox4.Text & "," & rbox5.Text & StringDecoder.Decode("!") & rbox6.Text
 
             End If
 
@@ -166,25 +164,25 @@ Partial Public Class ContractForm
 
                     If agb.Bookmarks.Exists("%anrede") Then
 
-                        agb.Bookmarks("%anrede").Range.Text = "" + rbox1.Text + "-"
+                        agb.Bookmarks("%anrede").Range.Text = "Sehr geehrte " + rbox1.Text + StringDecoder.Decode("-")
 
                     End If
                 Case "Frau"
                     If agb.Bookmarks.Exists("%anrede") Then
 
-                        agb.Bookmarks("%anrede").Range.Text = "" + rbox1.Text + "-"
+                        agb.Bookmarks("%anrede").Range.Text = "Sehr geehrte " + rbox1.Text + StringDecoder.Decode("-")
 
                     End If
                 Case ""
                     If agb.Bookmarks.Exists("%anrede") Then
 
-                        agb.Bookmarks("%anrede").Range.Text = "" + rbox1.Text + "-"
+                        agb.Bookmarks("%anrede").Range.Text = "Sehr geehrte " + rbox1.Text + StringDecoder.Decode("-")
 
                     End If
                 Case Else
                     If agb.Bookmarks.Exists("%anrede") Then
 
-                        agb.Bookmarks("%anrede").Range.Text = ""
+                        agb.Bookmarks("%anrede").Range.Text = "Sehr geehrte Damen und Herren,"
 
 
                     End If
