@@ -16,25 +16,25 @@ Public NotInheritable Class c
 End Class
 
 Public NotInheritable Class impex
-    Public Shared aa As String = ""
-    Public Shared ao As String = ""
-    Public Shared ar As String = ""
-    Public Shared at As String = ""
-    Public Shared av As String = ""
-    Public Shared ax As String = ""
-    Public Shared bd As String = ""
-    Public Shared be As String = ""
-    Public Shared bs As String = ""
-    Public Shared c As String = ""
-    Public Shared d As String = ""
-    Public Shared f As String = ""
-    Public Shared g As String = ""
-    Public Shared h As String = ""
-    Public Shared i As String = ""
-    Public Shared z As String = ""
+    Public Shared aa As String = "skontotage"
+    Public Shared ao As String = "preis"
+    Public Shared ar As String = "rabatt1"
+    Public Shared at As String = "rabatt2"
+    Public Shared av As String = "rabatt3"
+    Public Shared ax As String = "mwst"
+    Public Shared bd As String = "SELECT COUNT(*) FROM zefa_anfragetext WHERE lsnr IS NOT NULL AND anr = "
+    Public Shared be As String = "SELECT COUNT(*) FROM zefa_anfragetext WHERE rgnr IS NOT NULL AND anr = "
+    Public Shared bs As String = "SELECT * FROM Kunden WHERE kundennummer = '"
+    Public Shared c As String = "SELECT * FROM zefa_auftragsicht WHERE anr = "
+    Public Shared d As String = "nr"
+    Public Shared f As String = "VORNAME"
+    Public Shared g As String = "strasse"
+    Public Shared h As String = "abtim"
+    Public Shared i As String = "bemerkung"
+    Public Shared z As String = "skontoprozent"
 End Class
 
 Public NotInheritable Class App2
-    Public Shared dateinummer As String = ""
-    Public Shared dateiartikelgruppe As String = ""
+    Public Shared dateinummer As String = "artikelnummer"
+    Public Shared dateiartikelgruppe As String = "artikelgruppe"
 End Class

@@ -30,15 +30,15 @@ Partial Public Class ContractForm
             If abposgrid.Rows.Count >= 200 Then
                 KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.OK)
             Else
-                Dim cmd As New SqlClient.SqlCommand(StringDecoder.Decode(""), con)
+                Dim cmd As New SqlClient.SqlCommand("SELECT * FROM artikel", con)
                 Dim reader As SqlClient.SqlDataReader = cmd.ExecuteReader()
                 While reader.Read()
-                    artikelnummer = CStr(reader(StringDecoder.Decode("")))
+                    artikelnummer = CStr(reader("artikelnummer"))
                     positionstext = CStr(reader(StringDecoder.Decode("jŢɯͤ")))
-                    einheit = CStr(reader(StringDecoder.Decode("")))
+                    einheit = CStr(reader("beschreibung"))
                     steuer = CDec(reader(StringDecoder.Decode("iŴɱ͵")))
                     ' Entweder Brutto oder Netto eingegeben
-                    If reader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
+                    If reader("nettobrutto") = StringDecoder.Decode("Pűɷͤ") Then
                         netto = CDec(reader(StringDecoder.Decode("uŶɦͫѲ")))
                         brutto = netto * (1 + (steuer / 100))
                     Else

@@ -24,24 +24,24 @@ Partial Public Class ContractForm
 
             con2.ConnectionString = consb.ConnectionString
             con2.Open()
-            sql1 = StringDecoder.Decode("")
-            sql1 = sql1 + StringDecoder.Decode("") + FormDataLoader.ExecuteLongQuery(abkundennummerlab.Text).ToString
-            sql1 = sql1 + StringDecoder.Decode("") + abdatumpicker.Value.ToString.Substring(0, 10) + StringDecoder.Decode("&")
-            sql1 = sql1 + StringDecoder.Decode("") + abtexttb.Text + StringDecoder.Decode("&")
-            sql1 = sql1 + StringDecoder.Decode("") + abbemerkungentb.Text + StringDecoder.Decode("&")
+            sql1 = "UPDATE zefa_anfragekopf SET"
+            sql1 = sql1 + " nr = " + FormDataLoader.ExecuteLongQuery(abkundennummerlab.Text).ToString
+            sql1 = sql1 + ", abtim = '" + abdatumpicker.Value.ToString.Substring(0, 10) + StringDecoder.Decode("&")
+            sql1 = sql1 + ", text = '" + abtexttb.Text + StringDecoder.Decode("&")
+            sql1 = sql1 + ", bemerkung = '" + abbemerkungentb.Text + StringDecoder.Decode("&")
 
 
             If abkeinskontoradio.Checked = True Then
-                sql1 = sql1 + StringDecoder.Decode("")
+                sql1 = sql1 + ", skontoprozent = 0, skontotage = 0"
             Else
-                sql1 = sql1 + StringDecoder.Decode("") + FormDataLoader.ReplaceDashesWithSlash(abskontoprozenttb.Text) + StringDecoder.Decode("") + abskontotagetb.Text
+                sql1 = sql1 + ", skontoprozent = " + FormDataLoader.ReplaceDashesWithSlash(abskontoprozenttb.Text) + ", skontotage = " + abskontotagetb.Text
             End If
 
-            sql1 = sql1 + StringDecoder.Decode("") + cid.ToString
+            sql1 = sql1 + " WHERE anr = " + cid.ToString
             sqlcmd1 = New SqlCommand(sql1, con1)
             sql1 = sqlcmd1.ExecuteNonQuery.ToString
 
-            sqlcmd2 = New SqlCommand(StringDecoder.Decode("") & cid, con1)
+            sqlcmd2 = New SqlCommand("SELECT * FROM zefa_anfragetext WHERE anr = " & cid, con1)
             Dim dtr As SqlDataReader = sqlcmd2.ExecuteReader
             While dtr.Read = True
 
@@ -54,7 +54,7 @@ Partial Public Class ContractForm
                     End If
                 Next
                 If gefunden = False Then
-                    Dim sqlcmd3 As SqlCommand = New SqlCommand(StringDecoder.Decode("") + dtr(StringDecoder.Decode("kť")).ToString, con2)
+                    Dim sqlcmd3 As SqlCommand = New SqlCommand("DELETE FROM zefa_anfragetext WHERE id = " + dtr(StringDecoder.Decode("kť")).ToString, con2)
                     sql1 = sqlcmd3.ExecuteNonQuery.ToString
                 End If
             End While
@@ -65,17 +65,17 @@ Partial Public Class ContractForm
             For Each row As DataGridViewRow In abposgrid.Rows
                 Dim rowid As Long = row.Cells(0).Value
                 If rowid > 0 Then
-                    sql1 = StringDecoder.Decode("")
-                    sql1 = sql1 + StringDecoder.Decode("") + FormDataLoader.ReplaceDashesWithSlash(row.Cells(1).Value.ToString)
-                    sql1 = sql1 + StringDecoder.Decode("") + row.Cells(2).Value.ToString + StringDecoder.Decode("&")
-                    sql1 = sql1 + StringDecoder.Decode("") + row.Cells(3).Value.ToString + StringDecoder.Decode("&")
-                    sql1 = sql1 + StringDecoder.Decode("") + row.Cells(7).Value.ToString + StringDecoder.Decode("&")
-                    sql1 = sql1 + StringDecoder.Decode("") + FormDataLoader.ReplaceDashesWithSlash(row.Cells(8).Value.ToString)
-                    sql1 = sql1 + StringDecoder.Decode("") + FormDataLoader.ReplaceDashesWithSlash(row.Cells(9).Value.ToString)
-                    sql1 = sql1 + StringDecoder.Decode("") + FormDataLoader.ReplaceDashesWithSlash(row.Cells(10).Value.ToString)
-                    sql1 = sql1 + StringDecoder.Decode("") + FormDataLoader.ReplaceDashesWithSlash(row.Cells(11).Value.ToString)
-                    sql1 = sql1 + StringDecoder.Decode("") + FormDataLoader.ReplaceDashesWithSlash(row.Cells(12).Value.ToString)
-                    sql1 = sql1 + StringDecoder.Decode("") + rowid.ToString
+                    sql1 = "UPDATE zefa_anfragetext SET"
+                    sql1 = sql1 + " menge = " + FormDataLoader.ReplaceDashesWithSlash(row.Cells(1).Value.ToString)
+                    sql1 = sql1 + ", artikelnummer = '" + row.Cells(2).Value.ToString + StringDecoder.Decode("&")
+                    sql1 = sql1 + ", name = '" + row.Cells(3).Value.ToString + StringDecoder.Decode("&")
+                    sql1 = sql1 + ", beschreibung = '" + row.Cells(7).Value.ToString + StringDecoder.Decode("&")
+                    sql1 = sql1 + ", mwst = " + FormDataLoader.ReplaceDashesWithSlash(row.Cells(8).Value.ToString)
+                    sql1 = sql1 + ", rabatt3 = " + FormDataLoader.ReplaceDashesWithSlash(row.Cells(9).Value.ToString)
+                    sql1 = sql1 + ", rabatt1 = " + FormDataLoader.ReplaceDashesWithSlash(row.Cells(10).Value.ToString)
+                    sql1 = sql1 + ", rabatt2 = " + FormDataLoader.ReplaceDashesWithSlash(row.Cells(11).Value.ToString)
+                    sql1 = sql1 + ", preis = " + FormDataLoader.ReplaceDashesWithSlash(row.Cells(12).Value.ToString)
+                    sql1 = sql1 + " WHERE id = " + rowid.ToString
 
                     sqlcmd1 = New SqlCommand(sql1, con1)
                     sql1 = sqlcmd1.ExecuteNonQuery.ToString
@@ -87,7 +87,7 @@ Partial Public Class ContractForm
                 Dim rowid As Long = row.Cells(0).Value
                 If rowid < 0 Then
 
-                    sql1 = StringDecoder.Decode("")
+                    sql1 = "INSERT INTO zefa_anfragetext (menge, artikelnummer, name, beschreibung, mwst, rabatt3, rabatt1, rabatt2, preis, anr) VALUES ("
                     sql1 = sql1 + FormDataLoader.ReplaceDashesWithSlash(row.Cells(1).Value.ToString)
                     sql1 = sql1 + StringDecoder.Decode(".Ħ") + row.Cells(2).Value.ToString + StringDecoder.Decode("&")
                     sql1 = sql1 + StringDecoder.Decode(".Ħ") + row.Cells(3).Value.ToString + StringDecoder.Decode("&")

@@ -184,13 +184,13 @@ Partial Public Class ContractForm
             myConnection.Open()
 
 
-            sqlcommand = New SqlCommand("" + agkposartikelgruppecombo.SelectedItem + "", myConnection)
+            sqlcommand = New SqlCommand("SELECT artikelnummer FROM artikel WHERE gruppe_id = (SELECT id FROM artikelgruppe WHERE name = '" + agkposartikelgruppecombo.SelectedItem + "')", myConnection)
             sqlreader = sqlcommand.ExecuteReader
 
             agkposartikelnummercombo.Items.Clear()
 
             While sqlreader.Read
-                agkposartikelnummercombo.Items.Add(sqlreader.Item(""))
+                agkposartikelnummercombo.Items.Add(sqlreader.Item("artikelnummer"))
             End While
 
             sqlreader.Close()
@@ -264,12 +264,12 @@ Partial Public Class ContractForm
                 gesamtpreis = Round(gesamtpreis, 2)
                 NetTotalTextBox.Text = FormatCodeWithComma(CStr(gesamtpreis), 5, 2)
 
-                sqlcommand = New SqlCommand("" & PositionGrid.SelectedCells.Item(2).Value.ToString & "&", myConnection)
+                sqlcommand = New SqlCommand("SELECT (SELECT name FROM artikelgruppe WHERE id = gruppe_id) FROM artikel WHERE artikelnummer = '" & PositionGrid.SelectedCells.Item(2).Value.ToString & "'", myConnection)
                 agkposartikelgruppecombo.SelectedItem = sqlcommand.ExecuteScalar
 
                 agkposartikelnummercombo.SelectedItem = PositionGrid.SelectedCells.Item(2).Value.ToString
 
-                sqlcommand = New SqlCommand("" + agkposartikelnummercombo.SelectedItem + "&", myConnection)
+                sqlcommand = New SqlCommand("SELECT bild FROM artikel WHERE artikelnummer = '" + agkposartikelnummercombo.SelectedItem + "'", myConnection)
                 If IsDBNull(sqlcommand.ExecuteScalar) = False Then
                     Try
                         Dim byteBLOBData As Byte() = CType(sqlcommand.ExecuteScalar, Byte())
@@ -314,7 +314,7 @@ Partial Public Class ContractForm
                 myConnection.ConnectionString = connectString.ConnectionString
                 myConnection.Open()
 
-                sqlcommand = New SqlCommand("" + agkposartikelnummercombo.SelectedItem + "&", myConnection)
+                sqlcommand = New SqlCommand("SELECT bild FROM artikel WHERE artikelnummer = '" + agkposartikelnummercombo.SelectedItem + "'", myConnection)
                 If IsDBNull(sqlcommand.ExecuteScalar) = False Then
                     Try
                         Dim byteBLOBData As Byte() = CType(sqlcommand.ExecuteScalar, Byte())
@@ -331,14 +331,14 @@ Partial Public Class ContractForm
                 Dim lieferscheinrabattp As Decimal = CDec(PositionGrid.SelectedCells.Item(11).Value) / 100
                 Dim siTotalMwst As Decimal = CDec(PositionGrid.SelectedCells.Item(9).Value) / 100
 
-                sqlcommand = New SqlCommand("" + agkposartikelnummercombo.SelectedItem + "&", myConnection)
+                sqlcommand = New SqlCommand("SELECT *, preis AS vk, name AS kurzbeschreibung FROM artikel WHERE artikelnummer = '" + agkposartikelnummercombo.SelectedItem + "'", myConnection)
 
                 sqlreader = sqlcommand.ExecuteReader
 
                 While sqlreader.Read
                     Dim artikelmwst As Decimal = CDec(sqlreader.Item("mwst"))
                     Dim vk As Decimal
-                    If sqlreader.Item("") = "0" Then
+                    If sqlreader.Item("nettobrutto") = "0" Then
                         vk = CDec(sqlreader.Item("vk"))
                     Else
                         Dim vkvv As Decimal = CDec(sqlreader.Item("vk"))

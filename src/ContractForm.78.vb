@@ -44,11 +44,11 @@ Partial Public Class ContractForm
                 Dim referencev As Decimal
 
                 Do While reader5.Read
-                    art1 = reader5("")
+                    art1 = reader5("artikelnummer")
                     art2 = reader5(StringDecoder.Decode("jŢɯͤ"))
-                    art3 = reader5("")
+                    art3 = reader5("beschreibung")
                     art4 = reader5(StringDecoder.Decode("iŴɱ͵"))
-                    If reader5("") = StringDecoder.Decode("Pűɷͤ") Then
+                    If reader5("nettobrutto") = StringDecoder.Decode("Pűɷͤ") Then
                         referencev = reader5(StringDecoder.Decode("uŶɦͫѲ"))
                         references = referencev * (1 + art4 / 100)
                     Else
@@ -264,22 +264,22 @@ Partial Public Class ContractForm
 
             Dim sqlstring As String = ""
 
-            sqlstring += "" & FormDataLoader.ExecuteLongQuery(agkkundennummerlab.Text).ToString
-            sqlstring += "" & agkdatumpicker.Value.ToString.Substring(0, 10) & StringDecoder.Decode("&")
+            sqlstring += "UPDATE AgghRgKopf SET RgkKundenID = " & FormDataLoader.ExecuteLongQuery(agkkundennummerlab.Text).ToString
+            sqlstring += ", RgDatum = '" & agkdatumpicker.Value.ToString.Substring(0, 10) & StringDecoder.Decode("&")
 
-            sqlstring += "" & AccountTextBox.Text & StringDecoder.Decode("&")
-            sqlstring += "" & agkbemerkungentb.Text & StringDecoder.Decode("&")
+            sqlstring += ", RgTextKopf = '" & AccountTextBox.Text & StringDecoder.Decode("&")
+            sqlstring += ", RgBemerkungen = '" & agkbemerkungentb.Text & StringDecoder.Decode("&")
             If agkkeinskontoradio.Checked = True Then
-                sqlstring += ""
+                sqlstring += ", RgSkontoProzent = 0, RgSkontoTage = 0"
             Else
-                sqlstring += "" & FormDataLoader.ReplaceDashesWithSlash(agkskontoprozenttb.Text) & "" & agkskontotagetb.Text
+                sqlstring += ", RgSkontoProzent = " & FormDataLoader.ReplaceDashesWithSlash(agkskontoprozenttb.Text) & ", RgSkontoTage = " & agkskontotagetb.Text
             End If
 
-            sqlstring += "" & position.ToString
+            sqlstring += " WHERE RgkID = " & position.ToString
             Dim sqlcom As New SqlCommand(sqlstring, dbcon)
             sqlstring = sqlcom.ExecuteNonQuery
 
-            Dim sqlcom7v As New SqlCommand("" & position, dbcon)
+            Dim sqlcom7v As New SqlCommand("SELECT * FROM AgghRgPos WHERE AhPostRgkID = " & position, dbcon)
             Dim reader1v As SqlDataReader = sqlcom7v.ExecuteReader()
 
             Dim vorhanden As Boolean
@@ -295,7 +295,7 @@ Partial Public Class ContractForm
                     End If
                 Next
                 If vorhanden = False Then
-                    Dim sqlcom16w As New SqlCommand("" & reader1v(StringDecoder.Decode("kť")).ToString, dbconv)
+                    Dim sqlcom16w As New SqlCommand("DELETE FROM AgghRgPos WHERE id = " & reader1v(StringDecoder.Decode("kť")).ToString, dbconv)
                     sqlstring = sqlcom16w.ExecuteNonQuery
                 End If
 
@@ -311,16 +311,16 @@ Partial Public Class ContractForm
 
 
                     sqlstring = ""
-                    sqlstring += "" & FormDataLoader.ReplaceDashesWithSlash(row1.Cells(1).Value.ToString)
-                    sqlstring += "" & row1.Cells(2).Value.ToString & StringDecoder.Decode("&")
-                    sqlstring += "" & row1.Cells(3).Value.ToString & StringDecoder.Decode("&")
-                    sqlstring += "" & row1.Cells(7).Value.ToString & StringDecoder.Decode("&")
-                    sqlstring += "" & FormDataLoader.ReplaceDashesWithSlash(row1.Cells(8).Value.ToString)
-                    sqlstring += "" & FormDataLoader.ReplaceDashesWithSlash(row1.Cells(9).Value.ToString)
-                    sqlstring += "" & FormDataLoader.ReplaceDashesWithSlash(row1.Cells(10).Value.ToString)
-                    sqlstring += "" & FormDataLoader.ReplaceDashesWithSlash(row1.Cells(11).Value.ToString)
-                    sqlstring += "" & FormDataLoader.ReplaceDashesWithSlash(row1.Cells(12).Value.ToString)
-                    sqlstring += "" & PositionsNummerDG.ToString
+                    sqlstring += "UPDATE AgghRgPos SET AhPostPreisProZaehler = " & FormDataLoader.ReplaceDashesWithSlash(row1.Cells(1).Value.ToString)
+                    sqlstring += ", AhPostRabattPosProzent = '" & row1.Cells(2).Value.ToString & StringDecoder.Decode("&")
+                    sqlstring += ", KunNachname = '" & row1.Cells(3).Value.ToString & StringDecoder.Decode("&")
+                    sqlstring += ", Gebäudenummer = '" & row1.Cells(7).Value.ToString & StringDecoder.Decode("&")
+                    sqlstring += ", AhPostSteuerSatz = " & FormDataLoader.ReplaceDashesWithSlash(row1.Cells(8).Value.ToString)
+                    sqlstring += ", AhPostRabatt3Prozent = " & FormDataLoader.ReplaceDashesWithSlash(row1.Cells(9).Value.ToString)
+                    sqlstring += ", AhPostRabatt1Prozent = " & FormDataLoader.ReplaceDashesWithSlash(row1.Cells(10).Value.ToString)
+                    sqlstring += ", AhPostRabatt2Prozent = " & FormDataLoader.ReplaceDashesWithSlash(row1.Cells(11).Value.ToString)
+                    sqlstring += ", AhPostFaktor = " & FormDataLoader.ReplaceDashesWithSlash(row1.Cells(12).Value.ToString)
+                    sqlstring += " WHERE id = " & PositionsNummerDG.ToString
 
                     Dim sqlcom19 As New SqlCommand(sqlstring, dbcon)
                     sqlstring = sqlcom19.ExecuteNonQuery
@@ -333,7 +333,7 @@ Partial Public Class ContractForm
                 If PositionsNummerDG < 0 Then
 
 
-                    sqlstring = ""
+                    sqlstring = "INSERT INTO AgghRgPos (AhPostPreisProZaehler, AhPostRabattPosProzent, KunNachname, Gebäudenummer, AhPostSteuerSatz, AhPostRabatt3Prozent, AhPostRabatt1Prozent, AhPostRabatt2Prozent, AhPostFaktor, AhPostRgkID) VALUES ("
                     sqlstring += FormDataLoader.ReplaceDashesWithSlash(row1.Cells(1).Value.ToString)
                     sqlstring += StringDecoder.Decode(".Ħ") & row1.Cells(2).Value.ToString & StringDecoder.Decode("&")
                     sqlstring += StringDecoder.Decode(".Ħ") & row1.Cells(3).Value.ToString & StringDecoder.Decode("&")

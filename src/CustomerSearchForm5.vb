@@ -45,15 +45,15 @@ Public Class CustomerSearchForm5
                     End If
                     I += 1
                 End While
-                PStringData = PStringData & "'Ħ"
+                PStringData = PStringData & "%'"
 
                 Dim test1 As String
-                test1 = "Select Count (*) From Kunden WHERE X1 like '%" & PStringData
+                test1 = "Select Count (*) From Kunden WHERE CONCAT(kundennummer, Nachname, Vorname, Adresse, Ort) like '%" & PStringData
                 Dim CommandAnzahlZeilen As New SqlCommand(test1, Connection1)
                 KryptonLabel1.Values.Text = CommandAnzahlZeilen.ExecuteScalar.ToString
 
                 Dim test As String
-                test = "Select * From Kunden WHERE X1 like '%" & PStringData
+                test = "Select * From Kunden WHERE CONCAT(kundennummer, Nachname, Vorname, Adresse, Ort) like '%" & PStringData
                 Dim Command1 As New SqlCommand(test, Connection1)
                 Dim Reader1 As SqlDataReader = Command1.ExecuteReader
 

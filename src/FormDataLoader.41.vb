@@ -94,24 +94,24 @@ Partial Module FormDataLoader
             builder.Password = ContractForm.Password
             connection.ConnectionString = builder.ConnectionString
             connection.Open()
-            Dim command As New SqlClient.SqlCommand(StringDecoder.Decode("") & orderId & StringDecoder.Decode(""), connection)
+            Dim command As New SqlClient.SqlCommand("SELECT * FROM zefa_anfragetext WHERE anr = " & orderId & " ORDER BY id", connection)
             Dim reader As SqlClient.SqlDataReader = command.ExecuteReader
             ContractForm.abposgrid.Rows.Clear()
             While reader.Read
-                discountText = StringDecoder.Decode("")
-                If Not IsDBNull(reader(StringDecoder.Decode(""))) Then discountText = StringDecoder.Decode("@") & reader(StringDecoder.Decode("")).ToString
-                amount = reader(StringDecoder.Decode("hšɭͥѤ")) * reader(StringDecoder.Decode(""))
-                amount -= (amount / 100) * reader(StringDecoder.Decode(""))
-                amount -= (amount / 100) * reader(StringDecoder.Decode(""))
-                amount -= (amount / 100) * reader(StringDecoder.Decode(""))
+                discountText = ""
+                If Not IsDBNull(reader("lsnr")) Then discountText = StringDecoder.Decode("@") & reader("lsnr").ToString
+                amount = reader(StringDecoder.Decode("hšɭͥѤ")) * reader("preis")
+                amount -= (amount / 100) * reader("rabatt1")
+                amount -= (amount / 100) * reader("rabatt2")
+                amount -= (amount / 100) * reader("rabatt3")
                 netAmount = amount
-                amount *= 1 + reader(StringDecoder.Decode("")) / 100
+                amount *= 1 + reader("mwst") / 100
                 grossAmount = amount
                 quantityText = FormatCodeWithComma(CStr(reader(StringDecoder.Decode("hšɭͥѤ"))), 4, 3)
                 If CDec(quantityText) = CDec(quantityText.Substring(0, quantityText.Length - 1)) Then quantityText = quantityText.Substring(0, quantityText.Length - 1)
                 If CDec(quantityText) = CDec(quantityText.Substring(0, quantityText.Length - 1)) Then quantityText = quantityText.Substring(0, quantityText.Length - 1)
                 If CInt(quantityText) = CDec(quantityText) Then quantityText = quantityText.Substring(0, quantityText.Length - 2)
-                ContractForm.abposgrid.Rows.Add(New Object() {CStr(reader(StringDecoder.Decode("kť"))), quantityText, reader(StringDecoder.Decode("")), reader(StringDecoder.Decode("jŢɯͤ")), FormatCodeWithComma(CStr(Math.Round(netAmount, 2)), 6, 2), FormatCodeWithComma(CStr(Math.Round(grossAmount, 2)), 6, 2), discountText, reader(StringDecoder.Decode("")), reader(StringDecoder.Decode("")).ToString, reader(StringDecoder.Decode("")).ToString, reader(StringDecoder.Decode("")).ToString, reader(StringDecoder.Decode("")).ToString, reader(StringDecoder.Decode("")).ToString})
+                ContractForm.abposgrid.Rows.Add(New Object() {CStr(reader(StringDecoder.Decode("kť"))), quantityText, reader("artikelnummer"), reader(StringDecoder.Decode("jŢɯͤ")), FormatCodeWithComma(CStr(Math.Round(netAmount, 2)), 6, 2), FormatCodeWithComma(CStr(Math.Round(grossAmount, 2)), 6, 2), discountText, reader("beschreibung"), reader("mwst").ToString, reader("rabatt3").ToString, reader("rabatt1").ToString, reader("rabatt2").ToString, reader("preis").ToString})
             End While
             reader.Close()
             connection.Close()

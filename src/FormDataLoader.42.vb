@@ -19,7 +19,7 @@ Partial Module FormDataLoader
             My.Forms.ContractForm.agkgrid.Rows.Clear()
             Dim von As String = My.Forms.ContractForm.agkvonpicker.Value.ToString.Substring(0, 10)
             Dim bis As String = My.Forms.ContractForm.agkbispicker.Value.AddDays(1).ToString.Substring(0, 10)
-            cmd = "SELECT RgkID, RgkKundenID, RgNummer, RgDatum, RgEndpreis, RgMwstTxt, RgBrutto, RgMwst, RgSkontoTage, RgSkontoProzent, RgTextKopf, RgTextEnde, RgBemerkungen, RgVersendet, RgBezahlt, RgNetto, RgSkonto, RgGesprochen, RgBriefVorlage, RgHbmID, RgKtoID, RgLnwID, RgKdnlstID, RgUntergruppe, RgUntergruppeName FROM AgghRgKopf WHERE  (RgDatum>='" + von + "' AND RgDatum<='" + bis + "%ġ"
+            cmd = "SELECT RgkID, RgkKundenID, RgNummer, RgDatum, RgEndpreis, RgMwstTxt, RgBrutto, RgMwst, RgSkontoTage, RgSkontoProzent, RgTextKopf, RgTextEnde, RgBemerkungen, RgVersendet, RgBezahlt, RgNetto, RgSkonto, RgGesprochen, RgBriefVorlage, RgHbmID, RgKtoID, RgLnwID, RgKdnlstID, RgUntergruppe, RgUntergruppeName, ISNULL(RgNachwort, '') AS RgNachwort, ISNULL(RgKopfzahlen, '') AS RgKopfzahlen, KunNachname, KunPLZ, KunOrt, KunLand FROM AgghRgKopf LEFT JOIN KunKunden ON KunID = RgkID WHERE  (RgDatum>='" + von + "' AND RgDatum<='" + bis
             cmd = cmd + "') ORDER BY RgKopfID DESC"
             command = New SqlCommand(cmd, connection)
             read = command.ExecuteReader
@@ -68,17 +68,17 @@ Partial Module FormDataLoader
             verbindung.Open()
 
 
-            commando = New SqlCommand("" + CStr(elf), verbindung)
+            commando = New SqlCommand("SELECT COUNT(*) FROM zefa_anfragekopf WHERE agknr = " + CStr(elf), verbindung)
             If commando.ExecuteScalar > 0 Then
                 erg = erg + "C"
             End If
 
-            commando = New SqlCommand("" + CStr(elf), verbindung)
+            commando = New SqlCommand("SELECT COUNT(*) FROM zefa_anfragetext WHERE lsnr IS NOT NULL AND anr IN (SELECT anr FROM zefa_anfragekopf WHERE agknr = " + CStr(elf) + ")", verbindung)
             If commando.ExecuteScalar > 0 Then
                 erg = erg + "M"
             End If
 
-            commando = New SqlCommand("" + CStr(elf), verbindung)
+            commando = New SqlCommand("SELECT COUNT(*) FROM zefa_anfragetext WHERE rgnr IS NOT NULL AND anr IN (SELECT anr FROM zefa_anfragekopf WHERE agknr = " + CStr(elf) + ")", verbindung)
             If commando.ExecuteScalar > 0 Then
                 erg = erg + "S"
             End If
@@ -107,7 +107,7 @@ Partial Module FormDataLoader
             verbindung.Open()
 
 
-            commando = New SqlCommand("" + CStr(elf), verbindung)
+            commando = New SqlCommand("SELECT * FROM AgghRgPos WHERE AhPostRgkID = " + CStr(elf), verbindung)
             read = commando.ExecuteReader
 
             Dim gesamt As Decimal
@@ -152,7 +152,7 @@ Partial Module FormDataLoader
             verbindungString.Password = My.Forms.ContractForm.Password
             verbindung.ConnectionString = verbindungString.ConnectionString
             verbindung.Open()
-            cmd = "SELECT * FROM KunKunden WHERE KunID='" + elf.ToString
+            cmd = "SELECT * FROM KunKunden WHERE KunID='" + elf.ToString + "'"
             commando = New SqlCommand(cmd, verbindung)
             read = commando.ExecuteReader
             Do While read.Read()
@@ -217,7 +217,7 @@ Partial Module FormDataLoader
             verbindung.ConnectionString = verbindungString.ConnectionString
             verbindung.Open()
 
-            commando = New SqlCommand("" + CStr(nummer) + "%ġ", verbindung)
+            commando = New SqlCommand("SELECT *, id AS RgkID, AhPostSteuerSatz AS Kostenstelle, AhPostRabatt3Prozent AS Personen, AhPostRabatt1Prozent AS Wohneinheit, AhPostRabatt2Prozent AS Velegart, AhPostFaktor AS Heizungsart FROM AgghRgPos WHERE AhPostRgkID = " + CStr(nummer) + " ORDER BY id", verbindung)
             read = commando.ExecuteReader
 
 

@@ -14,7 +14,7 @@ Partial Module FormDataLoader
             conmsb.Password = ContractForm.Password
             conn.ConnectionString = conmsb.ConnectionString
             conn.Open()
-            Dim befehl As New SqlCommand("" & artnr & "&", conn)
+            Dim befehl As New SqlCommand("SELECT nr AS Id, ISNULL(Nachname, '') AS Name1, ISNULL(Vorname, '') AS Name2, ISNULL(strasse, '') AS Strasse, ISNULL(plz, '') AS Plz, ISNULL(ort, '') AS Ort, ISNULL(lkz, '') AS Staat FROM Kunden WHERE kundennummer = '" & artnr & "'", conn)
             Dim reader As SqlDataReader = befehl.ExecuteReader
 
             While reader.Read
@@ -26,7 +26,7 @@ Partial Module FormDataLoader
                 ContractForm.agkortlab.Text = reader.Item("Plz") + "," + reader.Item("Ort") + "!" + reader.Item("Staat")
             End While
             reader.Close()
-            Dim befehl2 As New SqlCommand("" & artnr & "&", conn)
+            Dim befehl2 As New SqlCommand("SELECT ISNULL(spezial, '') FROM Kunden WHERE kundennummer = '" & artnr & "'", conn)
             If befehl2.ExecuteScalar = "Netto" Then
                 For Each row As DataGridViewRow In ContractForm.PositionGrid.Rows
                     neuerpreis = QueryDecimalValue(ExecuteScalarLong(row.Cells(2).Value.ToString))

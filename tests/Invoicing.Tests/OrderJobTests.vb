@@ -1,0 +1,78 @@
+' Order-processing jobs (issue 10) through the program's own code against the SQL Server stand-in:
+' quotes (AGK), order confirmations (AB), delivery notes (LS) and contract offers (AGV).
+Imports System.Windows.Forms
+Imports Xunit
+
+<Collection("SqlServer")>
+Public Class OrderJobTests
+    Private ReadOnly db As SqlServerFixture
+
+    Public Sub New(fixture As SqlServerFixture)
+        db = fixture
+        If db.UseProgramDatabase("auftragjobs") Then
+            db.Execute("auftragjobs", "INSERT INTO Kunden (nr, kundennummer, Nachname, Vorname, strasse, plz, ort, lkz) VALUES (1, '1001', 'Meyer', 'Anna', 'Hauptstr. 1', '10115', 'Berlin', 'D'), (2, '1002', 'Schulz', 'Bernd', 'Ring 2', '20095', 'Hamburg', 'D')")
+            db.Execute("auftragjobs", "INSERT INTO artikel (artikelnummer, name, beschreibung, preis, nettobrutto) VALUES ('A-1', 'Heft', 'Heft A5', 10, '0')")
+        End If
+    End Sub
+
+    Private Shared Sub Invoke(name As String)
+        GetType(ContractForm).GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Global.Invoicing.My.MyProject.Forms.ContractForm, New Object() {Nothing, EventArgs.Empty})
+    End Sub
+
+    ' A6: a new quote gets a customer from the search (suche8) and a position, and is saved.
+    <Fact>
+    Public Sub A6_a_quote_gets_a_customer_and_a_position_and_is_saved()
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        FormDataLoader.LoadFormDefaults()
+        Invoke("InsertAndSelectRow")
+        Dim quote = CLng(main.agkgrid.SelectedRows(0).Cells(0).Value)
+        FormDataLoader.FillCustomerDetails("1002")
+        Invoke("AddPositionRow")
+        Invoke("SaveInvoice")
+        Using c = db.Open("auftragjobs"), cmd As New System.Data.SqlClient.SqlCommand("SELECT COUNT(*) FROM AgghRgPos WHERE AhPostRgkID = @q", c)
+            cmd.Parameters.AddWithValue("@q", quote)
+            Assert.Equal(1, CInt(cmd.ExecuteScalar()))
+        End Using
+        Dim row = main.agkgrid.Rows.Cast(Of DataGridViewRow).First(Function(r) CLng(r.Cells(0).Value) = quote)
+        Assert.StartsWith("Schulz", row.Cells(4).Value.ToString)
+        Assert.True(CDbl(row.Cells(5).Value) > 0)
+        Assert.Equal(1, main.PositionGrid.RowCount)
+    End Sub
+
+    ' A11: the order list shows an order confirmation with its customer and total; its positions load.
+    <Fact>
+    Public Sub A11_an_order_is_listed_with_its_positions()
+        db.Execute("auftragjobs", "INSERT INTO zefa_anfragekopf (anr, id, ebene0, abtim, nr, name, name2, ort, plz, lkz, lnummer) VALUES (501, 501, 'Pű', '10.12.2026', 1, 'Meyer', '', 'Berlin', '10115', 'D', 'AB-501')")
+        db.Execute("auftragjobs", "INSERT INTO zefa_anfragetext (anr, menge, artikelnummer, name, beschreibung, preis, mwst) VALUES (501, 1, 'A-1', 'Heft', 'Heft A5', 10, 19)")
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        main.abvonpicker.Value = New Date(2026, 12, 1)
+        main.abegalradio.Checked = True
+        FormDataLoader.LoadOrderGrid()
+        Dim row = main.auftragsgrid.Rows.Cast(Of DataGridViewRow).First(Function(r) CLng(r.Cells(0).Value) = 501)
+        Assert.StartsWith("Meyer", row.Cells(5).Value.ToString)
+        FormDataLoader.LoadCustomerDetails(501)
+        Assert.Equal("Meyer", main.abnamelab.Text)
+        Assert.Equal(11.9, CDbl(row.Cells(6).Value))
+    End Sub
+
+    ' A11: a position added to an order confirmation is saved with it.
+    <Fact>
+    Public Sub A11_an_order_gets_a_position_and_is_saved()
+        db.Execute("auftragjobs", "INSERT INTO zefa_anfragekopf (anr, id, ebene0, abtim, nr, name, name2, ort, plz, lkz, lnummer) VALUES (601, 601, 'Pű', '11.12.2026', 2, 'Schulz', '', 'Hamburg', '20095', 'D', 'AB-601')")
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        main.abvonpicker.Value = New Date(2026, 12, 1)
+        main.abegalradio.Checked = True
+        FormDataLoader.LoadOrderGrid()
+        For Each r As DataGridViewRow In main.auftragsgrid.Rows
+            r.Selected = CLng(r.Cells(0).Value) = 601
+        Next
+        main.abbemerkungentb.Text = "eilt"
+        Invoke("AddPosition")
+        Invoke("SaveOrder")
+        Using c = db.Open("auftragjobs"), cmd As New System.Data.SqlClient.SqlCommand("SELECT COUNT(*) FROM zefa_anfragetext WHERE anr = 601 AND artikelnummer = 'A-1'", c)
+            Assert.Equal(1, CInt(cmd.ExecuteScalar()))
+        End Using
+        Assert.Equal(1, main.abposgrid.RowCount)
+        Assert.Equal("eilt", main.abbemerkungentb.Text)
+    End Sub
+End Class
