@@ -36,7 +36,7 @@ Partial Class ContractForm
 
                     nummer = row.Cells(0).Value
 
-                    Dim query1 As New SqlClient.SqlCommand(StringDecoder.Decode("") & nummer.ToString, connection_us1)
+                    Dim query1 As New SqlClient.SqlCommand("SELECT *, ISNULL(RgkKundenID, 0) AS kunde, ISNULL(RgSkontoProzent, 0) AS skonto, ISNULL(RgSkontoTage, 0) AS tage FROM AgghRgKopf WHERE RgkID = " & nummer.ToString, connection_us1)
                     Dim dataread As SqlClient.SqlDataReader
                     dataread = query1.ExecuteReader
 
@@ -45,15 +45,15 @@ Partial Class ContractForm
 
                     While dataread.Read = True
 
-                        versicherungid = dataread(StringDecoder.Decode(""))
+                        versicherungid = dataread("kunde")
 
-                        Dim userquery As String = ""
-                        userquery = userquery & StringDecoder.Decode("&") & Date.Now.ToString.Substring(0, 10) & StringDecoder.Decode("%ĭ") & versicherungid & StringDecoder.Decode("") & nummer.ToString & StringDecoder.Decode("") & FormDataLoader.ReplaceDashesWithSlash(CStr(dataread(StringDecoder.Decode("")))) & StringDecoder.Decode("-") & CStr(dataread(StringDecoder.Decode(""))) & StringDecoder.Decode("(")
+                        Dim userquery As String = "INSERT INTO zefa_anfragekopf (anr, id, ebene0, lnummer, name2, abtim, nr, agknr, skontoprozent, skontotage) VALUES ((SELECT ISNULL(MAX(anr), 0) + 1 FROM zefa_anfragekopf), (SELECT ISNULL(MAX(anr), 0) + 1 FROM zefa_anfragekopf), 'Pű', '', '', "
+                        userquery = userquery & StringDecoder.Decode("&") & Date.Now.ToString.Substring(0, 10) & StringDecoder.Decode("%ĭ") & versicherungid & ", " & nummer.ToString & ", " & FormDataLoader.ReplaceDashesWithSlash(CStr(dataread("skonto"))) & StringDecoder.Decode("-") & CStr(dataread("tage")) & StringDecoder.Decode("(")
 
                         Dim sqlcommand As SqlClient.SqlCommand = New SqlClient.SqlCommand(userquery, connection_us2)
                         Dim count As String = sqlcommand.ExecuteNonQuery()
 
-                        Dim query121 As New SqlClient.SqlCommand(StringDecoder.Decode(""), connection_us2)
+                        Dim query121 As New SqlClient.SqlCommand("UPDATE zefa_anfragekopf SET lnummer = anr, name = ISNULL((SELECT Nachname FROM Kunden WHERE Kunden.nr = zefa_anfragekopf.nr), ''), VORNAME = ISNULL((SELECT Vorname FROM Kunden WHERE Kunden.nr = zefa_anfragekopf.nr), ''), strasse = ISNULL((SELECT strasse FROM Kunden WHERE Kunden.nr = zefa_anfragekopf.nr), ''), plz = ISNULL((SELECT plz FROM Kunden WHERE Kunden.nr = zefa_anfragekopf.nr), ''), ort = ISNULL((SELECT ort FROM Kunden WHERE Kunden.nr = zefa_anfragekopf.nr), ''), lkz = ISNULL((SELECT lkz FROM Kunden WHERE Kunden.nr = zefa_anfragekopf.nr), '') WHERE anr = (SELECT MAX(anr) FROM zefa_anfragekopf); SELECT MAX(anr) FROM zefa_anfragekopf", connection_us2)
                         nummer2 = query121.ExecuteScalar
 
 
@@ -61,7 +61,7 @@ Partial Class ContractForm
                     dataread.Close()
 
 
-                    query1 = New SqlClient.SqlCommand(StringDecoder.Decode("") & nummer.ToString, connection_us1)
+                    query1 = New SqlClient.SqlCommand("SELECT *, AhPostPreisProZaehler AS menge, KunNachname AS name FROM AgghRgPos WHERE AhPostRgkID = " & nummer.ToString, connection_us1)
                     dataread = query1.ExecuteReader
 
                     Dim finalstring As String
@@ -69,12 +69,12 @@ Partial Class ContractForm
 
                     While dataread.Read = True
 
-                        finalstring = StringDecoder.Decode("")
-                        finalstring += FormDataLoader.ReplaceDashesWithSlash(dataread(StringDecoder.Decode("hšɭͥѤ")).ToString) + StringDecoder.Decode(".Ħ") + dataread(StringDecoder.Decode("")) + StringDecoder.Decode("$ĮȦ") + dataread(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode("$ĮȦ") + dataread(StringDecoder.Decode("")) + StringDecoder.Decode("%ĭ")
+                        finalstring = "INSERT INTO zefa_anfragetext (menge, artikelnummer, name, beschreibung, mwst, rabatt3, rabatt1, rabatt2, preis, agknr, anr) VALUES ("
+                        finalstring += FormDataLoader.ReplaceDashesWithSlash(dataread(StringDecoder.Decode("hšɭͥѤ")).ToString) + StringDecoder.Decode(".Ħ") + dataread("AhPostRabattPosProzent") + StringDecoder.Decode("$ĮȦ") + dataread(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode("$ĮȦ") + dataread("Gebäudenummer") + StringDecoder.Decode("%ĭ")
 
-                        finalstring &= FormDataLoader.ReplaceDashesWithSlash(dataread(StringDecoder.Decode("")).ToString) & StringDecoder.Decode("-") & FormDataLoader.ReplaceDashesWithSlash(dataread(StringDecoder.Decode("")).ToString) & StringDecoder.Decode("-") & FormDataLoader.ReplaceDashesWithSlash(dataread(StringDecoder.Decode("")).ToString) & StringDecoder.Decode("-")
+                        finalstring &= FormDataLoader.ReplaceDashesWithSlash(dataread("AhPostSteuerSatz").ToString) & StringDecoder.Decode("-") & FormDataLoader.ReplaceDashesWithSlash(dataread("AhPostRabatt3Prozent").ToString) & StringDecoder.Decode("-") & FormDataLoader.ReplaceDashesWithSlash(dataread("AhPostRabatt1Prozent").ToString) & StringDecoder.Decode("-")
 
-                        finalstring &= FormDataLoader.ReplaceDashesWithSlash(dataread(StringDecoder.Decode("")).ToString) & StringDecoder.Decode("-") & FormDataLoader.ReplaceDashesWithSlash(dataread(StringDecoder.Decode("")).ToString) & StringDecoder.Decode("-") & nummer.ToString & StringDecoder.Decode("-") & nummer2.ToString & StringDecoder.Decode("(")
+                        finalstring &= FormDataLoader.ReplaceDashesWithSlash(dataread("AhPostRabatt2Prozent").ToString) & StringDecoder.Decode("-") & FormDataLoader.ReplaceDashesWithSlash(dataread("AhPostFaktor").ToString) & StringDecoder.Decode("-") & nummer.ToString & StringDecoder.Decode("-") & nummer2.ToString & StringDecoder.Decode("(")
 
                         Dim sqlcommand As SqlClient.SqlCommand = New SqlClient.SqlCommand(finalstring, connection_us2)
 

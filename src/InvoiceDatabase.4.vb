@@ -576,6 +576,7 @@ Partial Module InvoiceDatabase
                 "[rabatt3] decimal(18,2) NULL DEFAULT 0",
                 "[mwst] decimal(18,2) NULL DEFAULT 0",
                 "[menge] decimal(18,3) NULL DEFAULT 0",
+                "[agknr] bigint NULL",
                 "[amenge01] decimal(18,2) NULL",
                 "[amenge02] decimal(18,2) NULL",
                 "[amenge03] decimal(18,2) NULL",
