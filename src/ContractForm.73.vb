@@ -157,16 +157,16 @@ Partial Public Class ContractForm
                 con.ConnectionString = constr.ConnectionString
                 con.Open()
                 For Each row As DataGridViewRow In auftragsgrid.SelectedRows
-                    Dim cmdupd As New SqlClient.SqlCommand(StringDecoder.Decode("") & row.Cells(0).Value.ToString, con)
-                    Dim cmd11 As New SqlClient.SqlCommand(StringDecoder.Decode("") & row.Cells(0).Value.ToString, con)
+                    Dim cmdupd As New SqlClient.SqlCommand("SELECT COUNT(*) FROM zefa_anfragetext WHERE rgnr IS NOT NULL AND anr = " & row.Cells(0).Value.ToString, con)
+                    Dim cmd11 As New SqlClient.SqlCommand("SELECT COUNT(*) FROM zefa_anfragetext WHERE lsnr IS NOT NULL AND anr = " & row.Cells(0).Value.ToString, con)
                     If cmdupd.ExecuteScalar + cmd11.ExecuteScalar > 0 Then
                         loeschanzahl = loeschanzahl + 1
                     Else
-                        cmdupd = New SqlClient.SqlCommand(StringDecoder.Decode("") & row.Cells(0).Value.ToString, con)
+                        cmdupd = New SqlClient.SqlCommand("DELETE FROM zefa_anfragetext WHERE anr = " & row.Cells(0).Value.ToString, con)
                         Dim anzahl As String = cmdupd.ExecuteNonQuery
-                        cmdupd = New SqlClient.SqlCommand(StringDecoder.Decode("") & row.Cells(0).Value.ToString, con)
+                        cmdupd = New SqlClient.SqlCommand("DELETE FROM Druckstapel WHERE art <> 'AGK' AND nummer = " & row.Cells(0).Value.ToString, con)
                         anzahl = cmdupd.ExecuteNonQuery
-                        cmdupd = New SqlClient.SqlCommand(StringDecoder.Decode("") & row.Cells(0).Value.ToString, con)
+                        cmdupd = New SqlClient.SqlCommand("DELETE FROM zefa_anfragekopf WHERE anr = " & row.Cells(0).Value.ToString, con)
                         anzahl = cmdupd.ExecuteNonQuery
                     End If
                 Next
