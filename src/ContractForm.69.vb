@@ -32,12 +32,12 @@ Partial Public Class ContractForm
             If lsposgrid.Rows.Count >= 200 Then
                 ComponentFactory.Krypton.Toolkit.KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.OK)
             Else
-                Dim anzcmd As SqlCommand = New SqlCommand(StringDecoder.Decode(""), con)
+                Dim anzcmd As SqlCommand = New SqlCommand("SELECT * FROM artikel", con)
                 l = anzcmd.ExecuteReader
                 While l.Read
-                    bname = CStr(l.Item(StringDecoder.Decode("")))
+                    bname = CStr(l.Item("artikelnummer"))
                     bnr = CStr(l.Item(StringDecoder.Decode("jŢɯͤ")))
-                    eans = CStr(l.Item(StringDecoder.Decode("")))
+                    eans = CStr(l.Item("beschreibung"))
                 End While
                 l.Close()
                 lsposgrid.Rows.Add(StringDecoder.Decode("/İ"), StringDecoder.Decode("0"), bname, bnr, StringDecoder.Decode(""), eans)
@@ -87,9 +87,9 @@ Partial Public Class ContractForm
             con.Open()
             For Each x As DataGridViewRow In lieferscheingrid.SelectedRows
                 lsinsertedn += 1
-                Dim schreibcmd As New SqlCommand(StringDecoder.Decode("") + Date.Now.ToString.Substring(0, 10) + StringDecoder.Decode("#įȱ̭") + x.Cells(0).Value.ToString + StringDecoder.Decode("("), con)
+                Dim schreibcmd As New SqlCommand("INSERT INTO Druckstapel (datum, art, nummer) VALUES ('" + Date.Now.ToString.Substring(0, 10) + StringDecoder.Decode("#įȱ̭") + x.Cells(0).Value.ToString + StringDecoder.Decode("("), con)
                 j = schreibcmd.ExecuteNonQuery()
-                schreibcmd = New SqlCommand(StringDecoder.Decode("") + x.Cells(0).Value.ToString, con)
+                schreibcmd = New SqlCommand("UPDATE zefa_anfragekopf SET gedruckt = 1 WHERE anr = " + x.Cells(0).Value.ToString, con)
                 j = schreibcmd.ExecuteNonQuery()
             Next
 
@@ -115,12 +115,12 @@ Partial Public Class ContractForm
             con.ConnectionString = builder.ConnectionString
             con.Open()
             For Each x As DataGridViewRow In lieferscheingrid.SelectedRows
-                Dim anzcmd As New SqlCommand(StringDecoder.Decode("") + x.Cells(0).Value.ToString, con)
+                Dim anzcmd As New SqlCommand("SELECT gesperrt FROM zefa_anfragekopf WHERE anr = " + x.Cells(0).Value.ToString, con)
                 Dim schreibcmd As SqlCommand
                 If anzcmd.ExecuteScalar = StringDecoder.Decode("Pűɷͤ") Then
-                    schreibcmd = New SqlCommand(StringDecoder.Decode("") + x.Cells(0).Value.ToString, con)
+                    schreibcmd = New SqlCommand("UPDATE zefa_anfragekopf SET gesperrt = 0 WHERE anr = " + x.Cells(0).Value.ToString, con)
                 Else
-                    schreibcmd = New SqlCommand(StringDecoder.Decode("") + x.Cells(0).Value.ToString, con)
+                    schreibcmd = New SqlCommand("UPDATE zefa_anfragekopf SET gesperrt = 1 WHERE anr = " + x.Cells(0).Value.ToString, con)
                 End If
                 j = schreibcmd.ExecuteNonQuery()
             Next
@@ -147,15 +147,15 @@ Partial Public Class ContractForm
                 con.ConnectionString = builder.ConnectionString
                 con.Open()
                 For Each x As DataGridViewRow In lieferscheingrid.SelectedRows
-                    Dim anzcmd As New SqlCommand(StringDecoder.Decode("") + x.Cells(0).Value.ToString, con)
+                    Dim anzcmd As New SqlCommand("SELECT gesperrt FROM zefa_anfragekopf WHERE anr = " + x.Cells(0).Value.ToString, con)
                     If anzcmd.ExecuteScalar = StringDecoder.Decode("Pűɷͤ") Then
                         lsdeletedn += 1
                     Else
-                        Dim schreibcmd As New SqlCommand(StringDecoder.Decode("") + x.Cells(0).Value.ToString, con)
+                        Dim schreibcmd As New SqlCommand("UPDATE zefa_anfragetext SET lsnr = NULL WHERE lsnr = " + x.Cells(0).Value.ToString, con)
                         j = schreibcmd.ExecuteNonQuery()
-                        schreibcmd = New SqlCommand(StringDecoder.Decode("") + x.Cells(0).Value.ToString, con)
+                        schreibcmd = New SqlCommand("DELETE FROM zefa_anfragetext WHERE anr = " + x.Cells(0).Value.ToString, con)
                         j = schreibcmd.ExecuteNonQuery()
-                        schreibcmd = New SqlCommand(StringDecoder.Decode("") + x.Cells(0).Value.ToString, con)
+                        schreibcmd = New SqlCommand("DELETE FROM zefa_anfragekopf WHERE anr = " + x.Cells(0).Value.ToString, con)
                         j = schreibcmd.ExecuteNonQuery()
                     End If
                 Next
@@ -197,15 +197,15 @@ Partial Public Class ContractForm
             con2.Open()
 
             Dim sql As String = StringDecoder.Decode("")
-            sql = sql + StringDecoder.Decode("") + FormDataLoader.QueryLongFromText(lskundennummerlab.Text).ToString
-            sql = sql + StringDecoder.Decode("") + lsdatumpicker.Value.ToString.Substring(0, 10) + StringDecoder.Decode("&")
-            sql = sql + StringDecoder.Decode("") + lstexttb.Text.Replace("'", "''") + StringDecoder.Decode("&")
-            sql = sql + StringDecoder.Decode("") + lsbemerkungentb.Text.Replace("'", "''") + StringDecoder.Decode("&")
-            sql = sql + StringDecoder.Decode("") + lsneu.ToString()
+            sql = sql + "UPDATE zefa_anfragekopf SET nr = " + FormDataLoader.QueryLongFromText(lskundennummerlab.Text).ToString
+            sql = sql + ", abtim = '" + lsdatumpicker.Value.ToString.Substring(0, 10) + StringDecoder.Decode("&")
+            sql = sql + ", text = '" + lstexttb.Text.Replace("'", "''") + StringDecoder.Decode("&")
+            sql = sql + ", bemerkung = '" + lsbemerkungentb.Text.Replace("'", "''") + StringDecoder.Decode("&")
+            sql = sql + " WHERE anr = " + lsneu.ToString()
             Dim cmd = New SqlCommand(sql, con)
             j = cmd.ExecuteNonQuery()
 
-            cmd = New SqlCommand(StringDecoder.Decode("") + lsneu.ToString(), con)
+            cmd = New SqlCommand("SELECT * FROM zefa_anfragetext WHERE anr = " + lsneu.ToString(), con)
             Dim dr = cmd.ExecuteReader
             Dim lsposinlist As Boolean
             While dr.Read()
@@ -216,7 +216,7 @@ Partial Public Class ContractForm
                     End If
                 Next
                 If lsposinlist = False Then
-                    Dim delcmd As New SqlCommand(StringDecoder.Decode("") + dr(StringDecoder.Decode("kť")).ToString, con2)
+                    Dim delcmd As New SqlCommand("DELETE FROM zefa_anfragetext WHERE id = " + dr(StringDecoder.Decode("kť")).ToString, con2)
                     j = delcmd.ExecuteNonQuery()
                 End If
             End While
@@ -227,11 +227,11 @@ Partial Public Class ContractForm
                 idli = CLng(x.Cells(0).Value)
                 If idli > 0 Then
                     sql = StringDecoder.Decode("")
-                    sql = sql + StringDecoder.Decode("") + FormDataLoader.ReplaceDashesWithSlash(x.Cells(1).Value.ToString)
-                    sql = sql + StringDecoder.Decode("") + x.Cells(2).Value.ToString.Replace("'", "''") + StringDecoder.Decode("&")
-                    sql = sql + StringDecoder.Decode("") + x.Cells(3).Value.ToString.Replace("'", "''") + StringDecoder.Decode("&")
-                    sql = sql + StringDecoder.Decode("") + x.Cells(5).Value.ToString.Replace("'", "''") + StringDecoder.Decode("&")
-                    sql = sql + StringDecoder.Decode("") + idli.ToString
+                    sql = sql + "UPDATE zefa_anfragetext SET menge = " + FormDataLoader.ReplaceDashesWithSlash(x.Cells(1).Value.ToString)
+                    sql = sql + ", artikelnummer = '" + x.Cells(2).Value.ToString.Replace("'", "''") + StringDecoder.Decode("&")
+                    sql = sql + ", name = '" + x.Cells(3).Value.ToString.Replace("'", "''") + StringDecoder.Decode("&")
+                    sql = sql + ", beschreibung = '" + x.Cells(5).Value.ToString.Replace("'", "''") + StringDecoder.Decode("&")
+                    sql = sql + " WHERE id = " + idli.ToString
                     cmd = New SqlCommand(sql, con)
                     j = cmd.ExecuteNonQuery()
                 End If
@@ -241,7 +241,7 @@ Partial Public Class ContractForm
                 Dim idli As Long
                 idli = CLng(x.Cells(0).Value)
                 If idli < 0 Then
-                    sql = StringDecoder.Decode("")
+                    sql = "INSERT INTO zefa_anfragetext (menge, artikelnummer, name, beschreibung, anr) VALUES ("
                     sql += FormDataLoader.ReplaceDashesWithSlash(x.Cells(1).Value.ToString)
                     sql = sql + StringDecoder.Decode(".Ħ") + x.Cells(2).Value.ToString.Replace("'", "''") + StringDecoder.Decode("&")
                     sql = sql + StringDecoder.Decode(".Ħ") + x.Cells(3).Value.ToString.Replace("'", "''") + StringDecoder.Decode("&")

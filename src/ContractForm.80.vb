@@ -132,7 +132,7 @@ Partial Class ContractForm
                 connection_us2.ConnectionString = sqlconnstringbuild.ConnectionString
                 connection_us2.Open()
 
-                Dim query12 As New SqlClient.SqlCommand(StringDecoder.Decode(""), connection_us1)
+                Dim query12 As New SqlClient.SqlCommand("SELECT 0", connection_us1)
                 Dim nummer2 As Long = query12.ExecuteScalar
 
 
@@ -144,33 +144,33 @@ Partial Class ContractForm
 
                     nummer = row.Cells(0).Value
 
-                    Dim query1 As New SqlClient.SqlCommand(StringDecoder.Decode("") & nummer.ToString, connection_us1)
+                    Dim query1 As New SqlClient.SqlCommand("SELECT *, ISNULL(RgkKundenID, 0) AS kunde FROM AgghRgKopf WHERE RgkID = " & nummer.ToString, connection_us1)
                     Dim dataread As SqlClient.SqlDataReader
                     dataread = query1.ExecuteReader
 
 
                     While dataread.Read = True
 
-                        Dim query As New SqlClient.SqlCommand(StringDecoder.Decode("") & dataread(StringDecoder.Decode("")).ToString & StringDecoder.Decode(""), connection_us2)
+                        Dim query As New SqlClient.SqlCommand("SELECT nr FROM Kunden WHERE nr = " & dataread("kunde").ToString & "", connection_us2)
                         Dim maxnummer As Long
                         maxnummer = query.ExecuteScalar
 
-                        Dim useroarty As String = ""
-                        useroarty = useroarty & StringDecoder.Decode("&") & Date.Now.ToString.Substring(0, 10) & StringDecoder.Decode("""ĨȤ̥Э") & maxnummer & StringDecoder.Decode("")
+                        Dim useroarty As String = "INSERT INTO zefa_anfragekopf (anr, id, ebene0, lnummer, name2, abtim, stufe, nr) VALUES ((SELECT ISNULL(MAX(anr), 0) + 1 FROM zefa_anfragekopf), (SELECT ISNULL(MAX(anr), 0) + 1 FROM zefa_anfragekopf), 'LS', '', '', "
+                        useroarty = useroarty & StringDecoder.Decode("&") & Date.Now.ToString.Substring(0, 10) & StringDecoder.Decode("""ĨȤ̥Э") & maxnummer & ")"
                         Dim sqlcommand As SqlClient.SqlCommand = New SqlClient.SqlCommand(useroarty, connection_us2)
                         Dim count As String = sqlcommand.ExecuteNonQuery()
 
-                        Dim query11 As New SqlClient.SqlCommand(StringDecoder.Decode(""), connection_us2)
+                        Dim query11 As New SqlClient.SqlCommand("UPDATE zefa_anfragekopf SET lnummer = anr, name = ISNULL((SELECT Nachname FROM Kunden WHERE Kunden.nr = zefa_anfragekopf.nr), ''), VORNAME = ISNULL((SELECT Vorname FROM Kunden WHERE Kunden.nr = zefa_anfragekopf.nr), ''), strasse = ISNULL((SELECT strasse FROM Kunden WHERE Kunden.nr = zefa_anfragekopf.nr), ''), plz = ISNULL((SELECT plz FROM Kunden WHERE Kunden.nr = zefa_anfragekopf.nr), ''), ort = ISNULL((SELECT ort FROM Kunden WHERE Kunden.nr = zefa_anfragekopf.nr), ''), lkz = ISNULL((SELECT lkz FROM Kunden WHERE Kunden.nr = zefa_anfragekopf.nr), '') WHERE anr = (SELECT MAX(anr) FROM zefa_anfragekopf); SELECT MAX(anr) FROM zefa_anfragekopf", connection_us2)
                         nummer21 = query11.ExecuteScalar
 
 
                         If nummer2 = 2 Then
-                            useroarty = StringDecoder.Decode("") & Date.Now.ToString.Substring(0, 10) & StringDecoder.Decode("#įȱ̭") & nummer21.ToString & StringDecoder.Decode("(")
+                            useroarty = "INSERT INTO Druckstapel (datum, art, nummer) VALUES ('" & Date.Now.ToString.Substring(0, 10) & StringDecoder.Decode("#įȱ̭") & nummer21.ToString & StringDecoder.Decode("(")
                             sqlcommand = New SqlClient.SqlCommand(useroarty, connection_us2)
                             count = sqlcommand.ExecuteNonQuery()
 
 
-                            sqlcommand = New SqlClient.SqlCommand(StringDecoder.Decode("") & nummer21.ToString, connection_us2)
+                            sqlcommand = New SqlClient.SqlCommand("UPDATE zefa_anfragekopf SET gedruckt = 1 WHERE anr = " & nummer21.ToString, connection_us2)
                             count = sqlcommand.ExecuteNonQuery()
 
 
@@ -181,7 +181,7 @@ Partial Class ContractForm
                     dataread.Close()
 
 
-                    query1 = New SqlClient.SqlCommand(StringDecoder.Decode("") & nummer.ToString, connection_us1)
+                    query1 = New SqlClient.SqlCommand("SELECT *, AhPostPreisProZaehler AS menge, KunNachname AS name FROM AgghRgPos WHERE AhPostRgkID = " & nummer.ToString, connection_us1)
                     dataread = query1.ExecuteReader
 
 
@@ -190,7 +190,7 @@ Partial Class ContractForm
                     While dataread.Read = True
 
 
-                        finalstring = StringDecoder.Decode("") + FormDataLoader.ReplaceDashesWithSlash(dataread(StringDecoder.Decode("hšɭͥѤ")).ToString) + StringDecoder.Decode(".Ħ") + dataread(StringDecoder.Decode("")) + StringDecoder.Decode("$ĮȦ") + dataread(StringDecoder.Decode("")) + StringDecoder.Decode("$ĮȦ") + dataread(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode("%ĭ") + CStr(nummer) + StringDecoder.Decode("-") + CStr(nummer21) + StringDecoder.Decode("(")
+                        finalstring = "INSERT INTO zefa_anfragetext (menge, artikelnummer, beschreibung, name, amenge03, anr) VALUES (" + FormDataLoader.ReplaceDashesWithSlash(dataread(StringDecoder.Decode("hšɭͥѤ")).ToString) + StringDecoder.Decode(".Ħ") + dataread("AhPostRabattPosProzent") + StringDecoder.Decode("$ĮȦ") + dataread("Gebäudenummer") + StringDecoder.Decode("$ĮȦ") + dataread(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode("%ĭ") + CStr(nummer) + StringDecoder.Decode("-") + CStr(nummer21) + StringDecoder.Decode("(")
 
                         Dim sqlcommand As SqlClient.SqlCommand = New SqlClient.SqlCommand(finalstring, connection_us2)
                         Dim count As String = sqlcommand.ExecuteNonQuery()

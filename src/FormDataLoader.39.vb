@@ -15,43 +15,43 @@ Partial Module FormDataLoader
             verbindung.ConnectionString = builder.ConnectionString
             verbindung.Open()
             My.Forms.ContractForm.lieferscheingrid.Rows.Clear()
-            anfrage = StringDecoder.Decode("") & My.Forms.ContractForm.lsbispicker.Value.AddDays(1).ToString().Substring(0, 10) & StringDecoder.Decode("") & My.Forms.ContractForm.lsvonpicker.Value.ToString().Substring(0, 10) & StringDecoder.Decode("%ġ")
+            anfrage = "SELECT * FROM zefa_anfragekopf WHERE ebene0 = 'LS' AND abtim<='" & My.Forms.ContractForm.lsbispicker.Value.AddDays(1).ToString().Substring(0, 10) & "' AND abtim>='" & My.Forms.ContractForm.lsvonpicker.Value.ToString().Substring(0, 10) & StringDecoder.Decode("%ġ")
             Select Case My.Forms.ContractForm.PrintedCheckBox.CheckState
                 Case CheckState.Checked
-                    anfrage = anfrage & StringDecoder.Decode("")
+                    anfrage = anfrage & " AND gedruckt = 1"
                 Case CheckState.Unchecked
-                    anfrage = anfrage & StringDecoder.Decode("")
+                    anfrage = anfrage & " AND (gedruckt = 0 OR gedruckt IS NULL)"
             End Select
             Select Case My.Forms.ContractForm.lsgesperrtcb.CheckState
                 Case CheckState.Checked
-                    anfrage = anfrage & StringDecoder.Decode("")
+                    anfrage = anfrage & " AND gesperrt = 1"
                 Case CheckState.Unchecked
-                    anfrage = anfrage & StringDecoder.Decode("")
+                    anfrage = anfrage & " AND (gesperrt = 0 OR gesperrt IS NULL)"
             End Select
             Dim bild_ls As Image = App.Resources.Resources2.NULL
             Dim bild_rechnung As Image = App.Resources.Resources2.NULL
-            anfrage = anfrage & StringDecoder.Decode("")
+            anfrage = anfrage & " ORDER BY anr DESC"
             Dim befehl As New SqlClient.SqlCommand(anfrage, verbindung)
             Dim leser As SqlClient.SqlDataReader = befehl.ExecuteReader
             While leser.Read
                 lieferschein_typ = GetDocumentType(leser(StringDecoder.Decode("kť")))
                 If lieferschein_typ = StringDecoder.Decode("CŃ") And My.Forms.ContractForm.lsauftragradio.Checked = True Or lieferschein_typ = StringDecoder.Decode("Cņ") And My.Forms.ContractForm.lsangebotradio.Checked = True Or lieferschein_typ = StringDecoder.Decode("W") And My.Forms.ContractForm.lsvertragradio.Checked = True Or lieferschein_typ = StringDecoder.Decode("S") And My.Forms.ContractForm.lsrechnungradio.Checked = True Or lieferschein_typ = StringDecoder.Decode("L") And My.Forms.ContractForm.lsmanuellradio.Checked = True Or lieferschein_typ = StringDecoder.Decode("J") And My.Forms.ContractForm.lskombiradio.Checked = True Or My.Forms.ContractForm.lsegalradio.Checked = True Then
 
-                    If leser(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
+                    If leser("gesperrt") = StringDecoder.Decode("Pűɷͤ") Then
                         bild_ls = App.Resources.Resources2.lock_small
                     Else
                         bild_ls = App.Resources.Resources2.NULL
                     End If
 
-                    If leser(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
+                    If leser("gedruckt") = StringDecoder.Decode("Pűɷͤ") Then
                         bild_rechnung = App.Resources.Resources2.printer
                     Else
                         bild_rechnung = App.Resources.Resources2.NULL
                     End If
 
-                    bearbeitungszustand_fakt = leser(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode("-") + leser(StringDecoder.Decode("")) + StringDecoder.Decode("-") + leser(StringDecoder.Decode("")) + StringDecoder.Decode("-") + leser(StringDecoder.Decode("oũɻ")) + StringDecoder.Decode(",") + leser(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + leser(StringDecoder.Decode("lŰɵ"))
+                    bearbeitungszustand_fakt = leser(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode("-") + leser("VORNAME") + StringDecoder.Decode("-") + leser("strasse") + StringDecoder.Decode("-") + leser(StringDecoder.Decode("oũɻ")) + StringDecoder.Decode(",") + leser(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + leser(StringDecoder.Decode("lŰɵ"))
 
-                    My.Forms.ContractForm.lieferscheingrid.Rows.Add(leser(StringDecoder.Decode("kť")).ToString, bild_ls, bild_rechnung, lieferschein_typ, CDbl(leser(StringDecoder.Decode("kť"))), leser(StringDecoder.Decode("")), bearbeitungszustand_fakt)
+                    My.Forms.ContractForm.lieferscheingrid.Rows.Add(leser(StringDecoder.Decode("kť")).ToString, bild_ls, bild_rechnung, lieferschein_typ, CDbl(leser(StringDecoder.Decode("kť"))), leser("lnummer"), bearbeitungszustand_fakt)
                 End If
             End While
             leser.Close()
@@ -76,11 +76,11 @@ Partial Module FormDataLoader
             builder.Password = My.Forms.ContractForm.Password
             verbindung.ConnectionString = builder.ConnectionString
             verbindung.Open()
-            anfrage = StringDecoder.Decode("") & mfk_nummer.ToString
+            anfrage = "SELECT * FROM zefa_anfragekopf WHERE anr = " & mfk_nummer.ToString
             Dim befehl As New SqlClient.SqlCommand(anfrage, verbindung)
             Dim leser As SqlClient.SqlDataReader = befehl.ExecuteReader
             While leser.Read
-                If leser(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
+                If leser("gesperrt") = StringDecoder.Decode("Pűɷͤ") Then
                     My.Forms.ContractForm.lsanschriftaendernbutton.Visible = False
                     My.Forms.ContractForm.lsbemerkungentb.ReadOnly = True
                     My.Forms.ContractForm.lstexttb.ReadOnly = True
@@ -91,13 +91,13 @@ Partial Module FormDataLoader
                     My.Forms.ContractForm.lstexttb.ReadOnly = False
                     My.Forms.ContractForm.lsdatumpicker.Enabled = True
                 End If
-                My.Forms.ContractForm.lskundennummerlab.Text = leser(StringDecoder.Decode("")) + StringDecoder.Decode("#ĭȡ") + leser(StringDecoder.Decode("lų")).ToString
+                My.Forms.ContractForm.lskundennummerlab.Text = leser("lnummer") + StringDecoder.Decode("#ĭȡ") + leser(StringDecoder.Decode("lų")).ToString
                 My.Forms.ContractForm.lsnamelab.Text = leser(StringDecoder.Decode("jŢɯͤ"))
-                My.Forms.ContractForm.lsvornamelab.Text = leser(StringDecoder.Decode(""))
-                My.Forms.ContractForm.lsanschriftlab.Text = leser(StringDecoder.Decode(""))
+                My.Forms.ContractForm.lsvornamelab.Text = leser("VORNAME")
+                My.Forms.ContractForm.lsanschriftlab.Text = leser("strasse")
                 My.Forms.ContractForm.lsortlab.Text = leser(StringDecoder.Decode("oũɻ")) + StringDecoder.Decode(",") + leser(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + leser(StringDecoder.Decode("lŰɵ"))
-                My.Forms.ContractForm.lsdatumpicker.Value = leser(StringDecoder.Decode(""))
-                My.Forms.ContractForm.lsbemerkungentb.Text = leser(StringDecoder.Decode(""))
+                My.Forms.ContractForm.lsdatumpicker.Value = leser("abtim")
+                My.Forms.ContractForm.lsbemerkungentb.Text = leser("bemerkung")
                 My.Forms.ContractForm.lstexttb.Text = leser(StringDecoder.Decode("pŦɺ͵"))
             End While
             leser.Close()
@@ -137,7 +137,7 @@ Partial Module FormDataLoader
             verbindung.Open()
             verbindung2.ConnectionString = builder.ConnectionString
             verbindung2.Open()
-            Dim befehl As New SqlClient.SqlCommand(StringDecoder.Decode("") & fak_nummer & StringDecoder.Decode(""), verbindung)
+            Dim befehl As New SqlClient.SqlCommand("SELECT * FROM zefa_anfragetext WHERE anr = " & fak_nummer & " ORDER BY id", verbindung)
             Dim leser As SqlClient.SqlDataReader = befehl.ExecuteReader
             My.Forms.ContractForm.lsposgrid.Rows.Clear()
             Dim menge_mpm As String
@@ -148,20 +148,20 @@ Partial Module FormDataLoader
                 referenznummer = StringDecoder.Decode("")
                 position = StringDecoder.Decode("")
                 aufstreck_mpm = StringDecoder.Decode("")
-                If Information.IsDBNull(leser(StringDecoder.Decode(""))) = False Then
-                    referenznummer = StringDecoder.Decode("W") & leser(StringDecoder.Decode("")).ToString
+                If Information.IsDBNull(leser("amenge01")) = False Then
+                    referenznummer = StringDecoder.Decode("W") & leser("amenge01").ToString
                 End If
-                If Information.IsDBNull(leser(StringDecoder.Decode(""))) = False Then
-                    referenznummer = StringDecoder.Decode("CŃ") & leser(StringDecoder.Decode("")).ToString
+                If Information.IsDBNull(leser("amenge02")) = False Then
+                    referenznummer = StringDecoder.Decode("CŃ") & leser("amenge02").ToString
                 End If
-                If Information.IsDBNull(leser(StringDecoder.Decode(""))) = False Then
-                    referenznummer = StringDecoder.Decode("Cņ") & leser(StringDecoder.Decode("")).ToString
+                If Information.IsDBNull(leser("amenge03")) = False Then
+                    referenznummer = StringDecoder.Decode("Cņ") & leser("amenge03").ToString
                 End If
-                If Information.IsDBNull(leser(StringDecoder.Decode(""))) = False Then
-                    Dim befehl2 As New SqlClient.SqlCommand(StringDecoder.Decode("") & leser(StringDecoder.Decode("")).ToString, verbindung2)
+                If Information.IsDBNull(leser("amenge04")) = False Then
+                    Dim befehl2 As New SqlClient.SqlCommand("SELECT * FROM Rechnungen WHERE ID = " & leser("amenge04").ToString, verbindung2)
                     Dim leser2_2 As SqlClient.SqlDataReader = befehl2.ExecuteReader()
                     Do While leser2_2.Read()
-                        aufstreck_mpm = leser2_2(StringDecoder.Decode("")).ToString
+                        aufstreck_mpm = leser2_2("Nummer").ToString
                         Do While aufstreck_mpm.Length < 5
                             aufstreck_mpm = StringDecoder.Decode("1") & aufstreck_mpm
                         Loop
@@ -183,7 +183,7 @@ Partial Module FormDataLoader
                 If CDec(CInt(menge_mpm)) = CDec(menge_mpm) Then
                     menge_mpm = menge_mpm.Substring(0, menge_mpm.Length - 2)
                 End If
-                My.Forms.ContractForm.lsposgrid.Rows.Add(CStr(leser(StringDecoder.Decode("kť"))), menge_mpm, leser(StringDecoder.Decode("")), leser(StringDecoder.Decode("jŢɯͤ")), referenznummer, leser(StringDecoder.Decode("")))
+                My.Forms.ContractForm.lsposgrid.Rows.Add(CStr(leser(StringDecoder.Decode("kť"))), menge_mpm, leser("artikelnummer"), leser(StringDecoder.Decode("jŢɯͤ")), referenznummer, leser("beschreibung"))
             End While
             leser.Close()
             verbindung2.Close()

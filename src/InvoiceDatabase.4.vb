@@ -557,6 +557,8 @@ Partial Module InvoiceDatabase
                 "[skontoprozent] decimal(18,2) NULL DEFAULT 0",
                 "[skontotage] int NULL DEFAULT 0",
                 "[text] nvarchar(max) NULL DEFAULT ''",
+                "[gedruckt] bit NULL DEFAULT 0",
+                "[gesperrt] bit NULL DEFAULT 0",
                 "[ebene0] nvarchar(255) NULL",
                 "[rgnr] nvarchar(255) NULL",
                 "[stufe] int NULL",
