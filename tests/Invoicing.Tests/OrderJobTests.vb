@@ -75,4 +75,25 @@ Public Class OrderJobTests
         Assert.Equal(1, main.abposgrid.RowCount)
         Assert.Equal("eilt", main.abbemerkungentb.Text)
     End Sub
+
+    ' A15/A16: a delivery note is listed with its customer and positions, and "Sperren" locks it.
+    <Fact>
+    Public Sub A15_A16_a_delivery_note_is_listed_and_locked()
+        db.Execute("auftragjobs", "INSERT INTO zefa_anfragekopf (anr, id, ebene0, abtim, nr, name, VORNAME, strasse, plz, ort, lkz, lnummer) VALUES (701, 701, 'LS', '12.12.2026', 1, 'Meyer', 'Anna', 'Hauptstr. 1', '10115', 'Berlin', 'D', '701')")
+        db.Execute("auftragjobs", "INSERT INTO zefa_anfragetext (anr, menge, artikelnummer, name, beschreibung, amenge03) VALUES (701, 2, 'A-1', 'Heft', 'Heft A5', 1)")
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        main.lsvonpicker.Value = New Date(2026, 12, 1)
+        main.lsegalradio.Checked = True
+        FormDataLoader.LoadDeliveryNotes()
+        For Each r As DataGridViewRow In main.lieferscheingrid.Rows
+            r.Selected = CLng(r.Cells(0).Value) = 701
+        Next
+        Assert.Equal("Meyer", main.lsnamelab.Text)
+        Assert.Equal("A-1", main.lsposgrid.Rows(0).Cells(2).Value.ToString)
+        Invoke("UpdateSelectedDeliveryNotes")
+        Using c = db.Open("auftragjobs"), cmd As New System.Data.SqlClient.SqlCommand("SELECT COUNT(*) FROM zefa_anfragekopf WHERE anr = 701 AND gesperrt = 1", c)
+            Assert.Equal(1, CInt(cmd.ExecuteScalar()))
+        End Using
+        Assert.DoesNotContain(main.lieferscheingrid.Rows.Cast(Of DataGridViewRow), Function(r) CLng(r.Cells(0).Value) = 701)
+    End Sub
 End Class
