@@ -30,15 +30,15 @@ Partial Public Class ContractForm
             If abposgrid.Rows.Count >= 200 Then
                 KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.OK)
             Else
-                Dim cmd As New SqlClient.SqlCommand(StringDecoder.Decode(""), con)
+                Dim cmd As New SqlClient.SqlCommand("SELECT * FROM artikel", con)
                 Dim reader As SqlClient.SqlDataReader = cmd.ExecuteReader()
                 While reader.Read()
-                    artikelnummer = CStr(reader(StringDecoder.Decode("")))
+                    artikelnummer = CStr(reader("artikelnummer"))
                     positionstext = CStr(reader(StringDecoder.Decode("jŢɯͤ")))
-                    einheit = CStr(reader(StringDecoder.Decode("")))
+                    einheit = CStr(reader("beschreibung"))
                     steuer = CDec(reader(StringDecoder.Decode("iŴɱ͵")))
                     ' Entweder Brutto oder Netto eingegeben
-                    If reader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
+                    If reader("nettobrutto") = StringDecoder.Decode("Pűɷͤ") Then
                         netto = CDec(reader(StringDecoder.Decode("uŶɦͫѲ")))
                         brutto = netto * (1 + (steuer / 100))
                     Else
@@ -157,16 +157,16 @@ Partial Public Class ContractForm
                 con.ConnectionString = constr.ConnectionString
                 con.Open()
                 For Each row As DataGridViewRow In auftragsgrid.SelectedRows
-                    Dim cmdupd As New SqlClient.SqlCommand(StringDecoder.Decode("") & row.Cells(0).Value.ToString, con)
-                    Dim cmd11 As New SqlClient.SqlCommand(StringDecoder.Decode("") & row.Cells(0).Value.ToString, con)
+                    Dim cmdupd As New SqlClient.SqlCommand("SELECT COUNT(*) FROM zefa_anfragetext WHERE rgnr IS NOT NULL AND anr = " & row.Cells(0).Value.ToString, con)
+                    Dim cmd11 As New SqlClient.SqlCommand("SELECT COUNT(*) FROM zefa_anfragetext WHERE lsnr IS NOT NULL AND anr = " & row.Cells(0).Value.ToString, con)
                     If cmdupd.ExecuteScalar + cmd11.ExecuteScalar > 0 Then
                         loeschanzahl = loeschanzahl + 1
                     Else
-                        cmdupd = New SqlClient.SqlCommand(StringDecoder.Decode("") & row.Cells(0).Value.ToString, con)
+                        cmdupd = New SqlClient.SqlCommand("DELETE FROM zefa_anfragetext WHERE anr = " & row.Cells(0).Value.ToString, con)
                         Dim anzahl As String = cmdupd.ExecuteNonQuery
-                        cmdupd = New SqlClient.SqlCommand(StringDecoder.Decode("") & row.Cells(0).Value.ToString, con)
+                        cmdupd = New SqlClient.SqlCommand("DELETE FROM Druckstapel WHERE art <> 'AGK' AND nummer = " & row.Cells(0).Value.ToString, con)
                         anzahl = cmdupd.ExecuteNonQuery
-                        cmdupd = New SqlClient.SqlCommand(StringDecoder.Decode("") & row.Cells(0).Value.ToString, con)
+                        cmdupd = New SqlClient.SqlCommand("DELETE FROM zefa_anfragekopf WHERE anr = " & row.Cells(0).Value.ToString, con)
                         anzahl = cmdupd.ExecuteNonQuery
                     End If
                 Next

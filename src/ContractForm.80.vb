@@ -36,7 +36,7 @@ Partial Class ContractForm
 
                     nummer = row.Cells(0).Value
 
-                    Dim query1 As New SqlClient.SqlCommand(StringDecoder.Decode("") & nummer.ToString, connection_us1)
+                    Dim query1 As New SqlClient.SqlCommand("SELECT *, ISNULL(RgkKundenID, 0) AS kunde, ISNULL(RgSkontoProzent, 0) AS skonto, ISNULL(RgSkontoTage, 0) AS tage FROM AgghRgKopf WHERE RgkID = " & nummer.ToString, connection_us1)
                     Dim dataread As SqlClient.SqlDataReader
                     dataread = query1.ExecuteReader
 
@@ -45,15 +45,15 @@ Partial Class ContractForm
 
                     While dataread.Read = True
 
-                        versicherungid = dataread(StringDecoder.Decode(""))
+                        versicherungid = dataread("kunde")
 
-                        Dim userquery As String = ""
-                        userquery = userquery & StringDecoder.Decode("&") & Date.Now.ToString.Substring(0, 10) & StringDecoder.Decode("%ĭ") & versicherungid & StringDecoder.Decode("") & nummer.ToString & StringDecoder.Decode("") & FormDataLoader.ReplaceDashesWithSlash(CStr(dataread(StringDecoder.Decode("")))) & StringDecoder.Decode("-") & CStr(dataread(StringDecoder.Decode(""))) & StringDecoder.Decode("(")
+                        Dim userquery As String = "INSERT INTO zefa_anfragekopf (anr, id, ebene0, lnummer, name2, abtim, nr, agknr, skontoprozent, skontotage) VALUES ((SELECT ISNULL(MAX(anr), 0) + 1 FROM zefa_anfragekopf), (SELECT ISNULL(MAX(anr), 0) + 1 FROM zefa_anfragekopf), 'Pű', '', '', "
+                        userquery = userquery & StringDecoder.Decode("&") & Date.Now.ToString.Substring(0, 10) & StringDecoder.Decode("%ĭ") & versicherungid & ", " & nummer.ToString & ", " & FormDataLoader.ReplaceDashesWithSlash(CStr(dataread("skonto"))) & StringDecoder.Decode("-") & CStr(dataread("tage")) & StringDecoder.Decode("(")
 
                         Dim sqlcommand As SqlClient.SqlCommand = New SqlClient.SqlCommand(userquery, connection_us2)
                         Dim count As String = sqlcommand.ExecuteNonQuery()
 
-                        Dim query121 As New SqlClient.SqlCommand(StringDecoder.Decode(""), connection_us2)
+                        Dim query121 As New SqlClient.SqlCommand("UPDATE zefa_anfragekopf SET lnummer = anr, name = ISNULL((SELECT Nachname FROM Kunden WHERE Kunden.nr = zefa_anfragekopf.nr), ''), VORNAME = ISNULL((SELECT Vorname FROM Kunden WHERE Kunden.nr = zefa_anfragekopf.nr), ''), strasse = ISNULL((SELECT strasse FROM Kunden WHERE Kunden.nr = zefa_anfragekopf.nr), ''), plz = ISNULL((SELECT plz FROM Kunden WHERE Kunden.nr = zefa_anfragekopf.nr), ''), ort = ISNULL((SELECT ort FROM Kunden WHERE Kunden.nr = zefa_anfragekopf.nr), ''), lkz = ISNULL((SELECT lkz FROM Kunden WHERE Kunden.nr = zefa_anfragekopf.nr), '') WHERE anr = (SELECT MAX(anr) FROM zefa_anfragekopf); SELECT MAX(anr) FROM zefa_anfragekopf", connection_us2)
                         nummer2 = query121.ExecuteScalar
 
 
@@ -61,7 +61,7 @@ Partial Class ContractForm
                     dataread.Close()
 
 
-                    query1 = New SqlClient.SqlCommand(StringDecoder.Decode("") & nummer.ToString, connection_us1)
+                    query1 = New SqlClient.SqlCommand("SELECT *, AhPostPreisProZaehler AS menge, KunNachname AS name FROM AgghRgPos WHERE AhPostRgkID = " & nummer.ToString, connection_us1)
                     dataread = query1.ExecuteReader
 
                     Dim finalstring As String
@@ -69,12 +69,12 @@ Partial Class ContractForm
 
                     While dataread.Read = True
 
-                        finalstring = StringDecoder.Decode("")
-                        finalstring += FormDataLoader.ReplaceDashesWithSlash(dataread(StringDecoder.Decode("hšɭͥѤ")).ToString) + StringDecoder.Decode(".Ħ") + dataread(StringDecoder.Decode("")) + StringDecoder.Decode("$ĮȦ") + dataread(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode("$ĮȦ") + dataread(StringDecoder.Decode("")) + StringDecoder.Decode("%ĭ")
+                        finalstring = "INSERT INTO zefa_anfragetext (menge, artikelnummer, name, beschreibung, mwst, rabatt3, rabatt1, rabatt2, preis, agknr, anr) VALUES ("
+                        finalstring += FormDataLoader.ReplaceDashesWithSlash(dataread(StringDecoder.Decode("hšɭͥѤ")).ToString) + StringDecoder.Decode(".Ħ") + dataread("AhPostRabattPosProzent") + StringDecoder.Decode("$ĮȦ") + dataread(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode("$ĮȦ") + dataread("Gebäudenummer") + StringDecoder.Decode("%ĭ")
 
-                        finalstring &= FormDataLoader.ReplaceDashesWithSlash(dataread(StringDecoder.Decode("")).ToString) & StringDecoder.Decode("-") & FormDataLoader.ReplaceDashesWithSlash(dataread(StringDecoder.Decode("")).ToString) & StringDecoder.Decode("-") & FormDataLoader.ReplaceDashesWithSlash(dataread(StringDecoder.Decode("")).ToString) & StringDecoder.Decode("-")
+                        finalstring &= FormDataLoader.ReplaceDashesWithSlash(dataread("AhPostSteuerSatz").ToString) & StringDecoder.Decode("-") & FormDataLoader.ReplaceDashesWithSlash(dataread("AhPostRabatt3Prozent").ToString) & StringDecoder.Decode("-") & FormDataLoader.ReplaceDashesWithSlash(dataread("AhPostRabatt1Prozent").ToString) & StringDecoder.Decode("-")
 
-                        finalstring &= FormDataLoader.ReplaceDashesWithSlash(dataread(StringDecoder.Decode("")).ToString) & StringDecoder.Decode("-") & FormDataLoader.ReplaceDashesWithSlash(dataread(StringDecoder.Decode("")).ToString) & StringDecoder.Decode("-") & nummer.ToString & StringDecoder.Decode("-") & nummer2.ToString & StringDecoder.Decode("(")
+                        finalstring &= FormDataLoader.ReplaceDashesWithSlash(dataread("AhPostRabatt2Prozent").ToString) & StringDecoder.Decode("-") & FormDataLoader.ReplaceDashesWithSlash(dataread("AhPostFaktor").ToString) & StringDecoder.Decode("-") & nummer.ToString & StringDecoder.Decode("-") & nummer2.ToString & StringDecoder.Decode("(")
 
                         Dim sqlcommand As SqlClient.SqlCommand = New SqlClient.SqlCommand(finalstring, connection_us2)
 
@@ -132,7 +132,7 @@ Partial Class ContractForm
                 connection_us2.ConnectionString = sqlconnstringbuild.ConnectionString
                 connection_us2.Open()
 
-                Dim query12 As New SqlClient.SqlCommand(StringDecoder.Decode(""), connection_us1)
+                Dim query12 As New SqlClient.SqlCommand("SELECT 0", connection_us1)
                 Dim nummer2 As Long = query12.ExecuteScalar
 
 
@@ -144,33 +144,33 @@ Partial Class ContractForm
 
                     nummer = row.Cells(0).Value
 
-                    Dim query1 As New SqlClient.SqlCommand(StringDecoder.Decode("") & nummer.ToString, connection_us1)
+                    Dim query1 As New SqlClient.SqlCommand("SELECT *, ISNULL(RgkKundenID, 0) AS kunde FROM AgghRgKopf WHERE RgkID = " & nummer.ToString, connection_us1)
                     Dim dataread As SqlClient.SqlDataReader
                     dataread = query1.ExecuteReader
 
 
                     While dataread.Read = True
 
-                        Dim query As New SqlClient.SqlCommand(StringDecoder.Decode("") & dataread(StringDecoder.Decode("")).ToString & StringDecoder.Decode(""), connection_us2)
+                        Dim query As New SqlClient.SqlCommand("SELECT nr FROM Kunden WHERE nr = " & dataread("kunde").ToString & "", connection_us2)
                         Dim maxnummer As Long
                         maxnummer = query.ExecuteScalar
 
-                        Dim useroarty As String = ""
-                        useroarty = useroarty & StringDecoder.Decode("&") & Date.Now.ToString.Substring(0, 10) & StringDecoder.Decode("""ĨȤ̥Э") & maxnummer & StringDecoder.Decode("")
+                        Dim useroarty As String = "INSERT INTO zefa_anfragekopf (anr, id, ebene0, lnummer, name2, abtim, stufe, nr) VALUES ((SELECT ISNULL(MAX(anr), 0) + 1 FROM zefa_anfragekopf), (SELECT ISNULL(MAX(anr), 0) + 1 FROM zefa_anfragekopf), 'LS', '', '', "
+                        useroarty = useroarty & StringDecoder.Decode("&") & Date.Now.ToString.Substring(0, 10) & StringDecoder.Decode("""ĨȤ̥Э") & maxnummer & ")"
                         Dim sqlcommand As SqlClient.SqlCommand = New SqlClient.SqlCommand(useroarty, connection_us2)
                         Dim count As String = sqlcommand.ExecuteNonQuery()
 
-                        Dim query11 As New SqlClient.SqlCommand(StringDecoder.Decode(""), connection_us2)
+                        Dim query11 As New SqlClient.SqlCommand("UPDATE zefa_anfragekopf SET lnummer = anr, name = ISNULL((SELECT Nachname FROM Kunden WHERE Kunden.nr = zefa_anfragekopf.nr), ''), VORNAME = ISNULL((SELECT Vorname FROM Kunden WHERE Kunden.nr = zefa_anfragekopf.nr), ''), strasse = ISNULL((SELECT strasse FROM Kunden WHERE Kunden.nr = zefa_anfragekopf.nr), ''), plz = ISNULL((SELECT plz FROM Kunden WHERE Kunden.nr = zefa_anfragekopf.nr), ''), ort = ISNULL((SELECT ort FROM Kunden WHERE Kunden.nr = zefa_anfragekopf.nr), ''), lkz = ISNULL((SELECT lkz FROM Kunden WHERE Kunden.nr = zefa_anfragekopf.nr), '') WHERE anr = (SELECT MAX(anr) FROM zefa_anfragekopf); SELECT MAX(anr) FROM zefa_anfragekopf", connection_us2)
                         nummer21 = query11.ExecuteScalar
 
 
                         If nummer2 = 2 Then
-                            useroarty = StringDecoder.Decode("") & Date.Now.ToString.Substring(0, 10) & StringDecoder.Decode("#įȱ̭") & nummer21.ToString & StringDecoder.Decode("(")
+                            useroarty = "INSERT INTO Druckstapel (datum, art, nummer) VALUES ('" & Date.Now.ToString.Substring(0, 10) & StringDecoder.Decode("#įȱ̭") & nummer21.ToString & StringDecoder.Decode("(")
                             sqlcommand = New SqlClient.SqlCommand(useroarty, connection_us2)
                             count = sqlcommand.ExecuteNonQuery()
 
 
-                            sqlcommand = New SqlClient.SqlCommand(StringDecoder.Decode("") & nummer21.ToString, connection_us2)
+                            sqlcommand = New SqlClient.SqlCommand("UPDATE zefa_anfragekopf SET gedruckt = 1 WHERE anr = " & nummer21.ToString, connection_us2)
                             count = sqlcommand.ExecuteNonQuery()
 
 
@@ -181,7 +181,7 @@ Partial Class ContractForm
                     dataread.Close()
 
 
-                    query1 = New SqlClient.SqlCommand(StringDecoder.Decode("") & nummer.ToString, connection_us1)
+                    query1 = New SqlClient.SqlCommand("SELECT *, AhPostPreisProZaehler AS menge, KunNachname AS name FROM AgghRgPos WHERE AhPostRgkID = " & nummer.ToString, connection_us1)
                     dataread = query1.ExecuteReader
 
 
@@ -190,7 +190,7 @@ Partial Class ContractForm
                     While dataread.Read = True
 
 
-                        finalstring = StringDecoder.Decode("") + FormDataLoader.ReplaceDashesWithSlash(dataread(StringDecoder.Decode("hšɭͥѤ")).ToString) + StringDecoder.Decode(".Ħ") + dataread(StringDecoder.Decode("")) + StringDecoder.Decode("$ĮȦ") + dataread(StringDecoder.Decode("")) + StringDecoder.Decode("$ĮȦ") + dataread(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode("%ĭ") + CStr(nummer) + StringDecoder.Decode("-") + CStr(nummer21) + StringDecoder.Decode("(")
+                        finalstring = "INSERT INTO zefa_anfragetext (menge, artikelnummer, beschreibung, name, amenge03, anr) VALUES (" + FormDataLoader.ReplaceDashesWithSlash(dataread(StringDecoder.Decode("hšɭͥѤ")).ToString) + StringDecoder.Decode(".Ħ") + dataread("AhPostRabattPosProzent") + StringDecoder.Decode("$ĮȦ") + dataread("Gebäudenummer") + StringDecoder.Decode("$ĮȦ") + dataread(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode("%ĭ") + CStr(nummer) + StringDecoder.Decode("-") + CStr(nummer21) + StringDecoder.Decode("(")
 
                         Dim sqlcommand As SqlClient.SqlCommand = New SqlClient.SqlCommand(finalstring, connection_us2)
                         Dim count As String = sqlcommand.ExecuteNonQuery()
