@@ -80,14 +80,14 @@ Partial Public Class ContractForm
                 einzelversandverbindung.Open()
                 For Each einzelversandzeile As DataGridViewRow In versandlistengrid.SelectedRows
                     Dim einzelversandbefehl As SqlCommand
-                    einzelversandbefehl = New SqlCommand(StringDecoder.Decode("") & einzelversandzeile.Cells(0).Value, einzelversandverbindung)
+                    einzelversandbefehl = New SqlCommand("UPDATE rechnung SET versandfertig = 'true' WHERE Kunde = " & einzelversandzeile.Cells(0).Value, einzelversandverbindung)
                     Dim einzelversandergebniss As String
                     einzelversandergebniss = einzelversandbefehl.ExecuteNonQuery
                 Next
                 Dim einzelversandfilterbefehl As SqlCommand
-                einzelversandfilterbefehl = New SqlCommand(StringDecoder.Decode(""), einzelversandverbindung)
+                einzelversandfilterbefehl = New SqlCommand("SELECT count(*) FROM rechnung WHERE versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne'", einzelversandverbindung)
                 If einzelversandfilterbefehl.ExecuteScalar = 0 Then
-                    einzelversandfilterbefehl = New SqlCommand(StringDecoder.Decode(""), einzelversandverbindung)
+                    einzelversandfilterbefehl = New SqlCommand("UPDATE versandliste SET versandstatus = 'fertig versandt' WHERE status = 'fertig versandt'", einzelversandverbindung)
                     Dim einzelversandfilterergebniss As String
                     einzelversandfilterergebniss = einzelversandfilterbefehl.ExecuteNonQuery
                 End If
@@ -115,14 +115,14 @@ Partial Public Class ContractForm
                 einzelversandverbindung.Open()
                 For Each versandmengezeile As DataGridViewRow In versandlistengrid.Rows
                     Dim versandmengebefehl As SqlCommand
-                    versandmengebefehl = New SqlCommand(StringDecoder.Decode("") & versandmengezeile.Cells(0).Value, einzelversandverbindung)
+                    versandmengebefehl = New SqlCommand("UPDATE rechnung SET versandfertig = 'true' WHERE Kunde = " & versandmengezeile.Cells(0).Value, einzelversandverbindung)
                     Dim versandmengeergebniss As String
                     versandmengeergebniss = versandmengebefehl.ExecuteNonQuery
                 Next
                 Dim einzelversandfilterbefehl As SqlCommand
-                einzelversandfilterbefehl = New SqlCommand(StringDecoder.Decode(""), einzelversandverbindung)
+                einzelversandfilterbefehl = New SqlCommand("SELECT count(*) FROM rechnung WHERE versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne'", einzelversandverbindung)
                 If einzelversandfilterbefehl.ExecuteScalar = 0 Then
-                    einzelversandfilterbefehl = New SqlCommand(StringDecoder.Decode(""), einzelversandverbindung)
+                    einzelversandfilterbefehl = New SqlCommand("UPDATE versandliste SET versandstatus = 'fertig versandt' WHERE status = 'fertig versandt'", einzelversandverbindung)
                     Dim einzelversandfilterergebniss As String
                     einzelversandfilterergebniss = einzelversandfilterbefehl.ExecuteNonQuery
                 End If
@@ -150,7 +150,7 @@ Partial Public Class ContractForm
                 versandfreigabeverbindung.ConnectionString = versandfreigabeverbindungsstring.ConnectionString
                 versandfreigabeverbindung.Open()
                 Dim einzelversandfilterbefehl As SqlCommand
-                einzelversandfilterbefehl = New SqlCommand(StringDecoder.Decode(""), versandfreigabeverbindung)
+                einzelversandfilterbefehl = New SqlCommand("UPDATE rechnung SET versandfertig = 'true' WHERE versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne'", versandfreigabeverbindung)
                 Dim einzelversandfilterergebniss As String
                 einzelversandfilterergebniss = einzelversandfilterbefehl.ExecuteNonQuery
                 versandfreigabeverbindung.Close()
@@ -177,15 +177,15 @@ Partial Public Class ContractForm
                 bundzettelverbindung.Open()
                 For Each bundzettelliste As DataGridViewRow In bundzettelgrid.SelectedRows
                     Dim bundzettelbefehl As SqlCommand
-                    bundzettelbefehl = New SqlCommand(StringDecoder.Decode("") & bundzettelliste.Cells(0).Value, bundzettelverbindung)
+                    bundzettelbefehl = New SqlCommand("UPDATE rechnung SET versandfertig = 'true' WHERE Kunde = " & bundzettelliste.Cells(0).Value, bundzettelverbindung)
                     Dim bundzettelergebniss As String
                     bundzettelergebniss = bundzettelbefehl.ExecuteNonQuery
                 Next
                 Dim neubefehl As SqlCommand
-                neubefehl = New SqlCommand(StringDecoder.Decode(""), bundzettelverbindung)
+                neubefehl = New SqlCommand("SELECT count(*) FROM rechnung WHERE versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne' and geschaeft = 'Bundzettel'", bundzettelverbindung)
                 If neubefehl.ExecuteScalar = 0 Then
                     Dim easy As SqlCommand
-                    easy = New SqlCommand(StringDecoder.Decode(""), bundzettelverbindung)
+                    easy = New SqlCommand("DELETE FROM [1]", bundzettelverbindung)
                     Dim yeah As String
                     yeah = easy.ExecuteNonQuery
                 End If
@@ -213,15 +213,15 @@ Partial Public Class ContractForm
                 bundzettelverbindung.Open()
                 For Each dokumentenzeile As DataGridViewRow In bundzettelgrid.Rows
                     Dim bundzettelbefehl As SqlCommand
-                    bundzettelbefehl = New SqlCommand(StringDecoder.Decode("") & dokumentenzeile.Cells(0).Value, bundzettelverbindung)
+                    bundzettelbefehl = New SqlCommand("UPDATE rechnung SET versandfertig = 'true' WHERE Kunde = " & dokumentenzeile.Cells(0).Value, bundzettelverbindung)
                     Dim bundzettelergebniss As String
                     bundzettelergebniss = bundzettelbefehl.ExecuteNonQuery
                 Next
                 Dim neubefehl As SqlCommand
-                neubefehl = New SqlCommand(StringDecoder.Decode(""), bundzettelverbindung)
+                neubefehl = New SqlCommand("SELECT count(*) FROM rechnung WHERE versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne' and geschaeft = 'Bundzettel'", bundzettelverbindung)
                 If neubefehl.ExecuteScalar = 0 Then
                     Dim easy As SqlCommand
-                    easy = New SqlCommand(StringDecoder.Decode(""), bundzettelverbindung)
+                    easy = New SqlCommand("DELETE FROM [1]", bundzettelverbindung)
                     Dim yeah As String
                     yeah = easy.ExecuteNonQuery
                 End If
@@ -248,7 +248,7 @@ Partial Public Class ContractForm
             bundzettelverbindung.Open()
             For Each bundzettelliste As DataGridViewRow In bundzettelgrid.SelectedRows
                 Dim bundzettelbefehl As SqlCommand
-                bundzettelbefehl = New SqlCommand(StringDecoder.Decode("") & bundzettelliste.Cells(0).Value, bundzettelverbindung)
+                bundzettelbefehl = New SqlCommand("DELETE FROM [2] WHERE aExemplarID = " & bundzettelliste.Cells(0).Value, bundzettelverbindung)
                 Dim bundzettelergebniss As String
                 bundzettelergebniss = bundzettelbefehl.ExecuteNonQuery
             Next
@@ -277,7 +277,7 @@ Partial Public Class ContractForm
             bxkverbindung.ConnectionString = bxkverbindungsstring.ConnectionString
             bxkverbindung.Open()
             Dim bxkbefehl2 As SqlCommand
-            bxkbefehl2 = New SqlCommand(StringDecoder.Decode("") + bundexemplarebox.Text, bxkverbindung)
+            bxkbefehl2 = New SqlCommand("SELECT count(*) FROM [1] WHERE oBundwert >= " + bundexemplarebox.Text, bxkverbindung)
             Dim bxkergebniss2 As String
             bxkergebniss2 = bxkbefehl2.ExecuteScalar
             bxkverbindung.Close()

@@ -29,7 +29,7 @@ Partial Public Class ContractForm
                             Dim Command As SqlCommand
                             Dim Result As String
 
-                            Command = New SqlCommand(StringDecoder.Decode("") & "@RowId", Connection)
+                            Command = New SqlCommand("UPDATE versandliste SET status = 'mahnung drucken' WHERE Rechnungsnummer = " & "@RowId", Connection)
                             Command.Parameters.AddWithValue("@RowId", CStr(ROW.Cells(0).Value))
                             Result = CStr(Command.ExecuteNonQuery())
                         Next
@@ -72,7 +72,7 @@ Partial Public Class ContractForm
                             Dim Command As SqlCommand
                             Dim Result As String
 
-                            Command = New SqlCommand(StringDecoder.Decode("") & "@RowId", Connection)
+                            Command = New SqlCommand("UPDATE versandliste SET status = 'lieferschein drucken' WHERE Rechnungsnummer = " & "@RowId", Connection)
                             Command.Parameters.AddWithValue("@RowId", CStr(ROW.Cells(0).Value))
                             Result = CStr(Command.ExecuteNonQuery())
                         Next
@@ -115,7 +115,7 @@ Partial Public Class ContractForm
                             Dim Command As SqlCommand
                             Dim Result As String
 
-                            Command = New SqlCommand(StringDecoder.Decode("") & "@RowId", Connection)
+                            Command = New SqlCommand("UPDATE versandliste SET status = 'lieferschein drucken' WHERE Rechnungsnummer = " & "@RowId", Connection)
                             Command.Parameters.AddWithValue("@RowId", CStr(ROW.Cells(0).Value))
                             Result = CStr(Command.ExecuteNonQuery())
                         Next
@@ -148,7 +148,7 @@ Partial Public Class ContractForm
                     Connection.Open()
                     For Each Row As DataGridViewRow In lieferscheindruckgrid.SelectedRows
                         Dim Command As SqlCommand
-                        Command = New SqlCommand(StringDecoder.Decode("") & "@RowId", Connection)
+                        Command = New SqlCommand("UPDATE versandliste SET status = 'lieferschein fertig' WHERE Rechnungsnummer = " & "@RowId", Connection)
                         Command.Parameters.AddWithValue("@RowId", CStr(Row.Cells(0).Value))
                         Result = CStr(Command.ExecuteNonQuery())
                     Next
@@ -181,7 +181,7 @@ Partial Public Class ContractForm
                     Connection.Open()
 
                     Dim Command As SqlCommand
-                    Command = New SqlCommand(StringDecoder.Decode(""), Connection)
+                    Command = New SqlCommand("UPDATE versandliste SET status = 'lieferschein fertig' WHERE status = 'lieferschein drucken'", Connection)
                     Result = CStr(Command.ExecuteNonQuery())
 
                     Connection.Close()
@@ -212,7 +212,7 @@ Partial Public Class ContractForm
                     Connection.Open()
                     For Each Row As DataGridViewRow In auftragsdruckgrid.SelectedRows
                         Dim Command As SqlCommand
-                        Command = New SqlCommand(StringDecoder.Decode("") & "@RowId", Connection)
+                        Command = New SqlCommand("UPDATE versandliste SET status = 'auftrag fertig' WHERE Rechnungsnummer = " & "@RowId", Connection)
                         Command.Parameters.AddWithValue("@RowId", CStr(Row.Cells(0).Value))
                         Result = CStr(Command.ExecuteNonQuery())
                     Next
@@ -244,7 +244,7 @@ Partial Public Class ContractForm
                     Connection.Open()
                     For Each Row As DataGridViewRow In auftragsdruckgrid.Rows
                         Dim Command As SqlCommand
-                        Command = New SqlCommand(StringDecoder.Decode("") & "@RowId", Connection)
+                        Command = New SqlCommand("UPDATE versandliste SET status = 'auftrag fertig' WHERE Rechnungsnummer = " & "@RowId", Connection)
                         Command.Parameters.AddWithValue("@RowId", CStr(Row.Cells(0).Value))
                         Result = CStr(Command.ExecuteNonQuery())
                     Next
@@ -286,7 +286,7 @@ Partial Public Class ContractForm
                             Dim Command As SqlCommand
                             Dim Result As String
 
-                            Command = New SqlCommand(StringDecoder.Decode("") & "@RowId", Connection)
+                            Command = New SqlCommand("UPDATE versandliste SET status = 'auftrag drucken' WHERE Rechnungsnummer = " & "@RowId", Connection)
                             Command.Parameters.AddWithValue("@RowId", CStr(ROW.Cells(0).Value))
                             Result = CStr(Command.ExecuteNonQuery())
                         Next
@@ -329,7 +329,7 @@ Partial Public Class ContractForm
                             Dim Command As SqlCommand
                             Dim Result As String
 
-                            Command = New SqlCommand(StringDecoder.Decode("") & "@RowId", Connection)
+                            Command = New SqlCommand("UPDATE versandliste SET status = 'auftrag drucken' WHERE Rechnungsnummer = " & "@RowId", Connection)
                             Command.Parameters.AddWithValue("@RowId", CStr(ROW.Cells(0).Value))
                             Result = CStr(Command.ExecuteNonQuery())
                         Next

@@ -107,12 +107,12 @@ Partial Friend Module FormDataLoader
                 End If
                 rechnungsnummer = CStr(reader("rechnungsjahr")) + rechnungsnummer
                 rechnungsdatum = CStr(reader("tag") + (".ġ") + reader("monat") + (".ġ") + reader("jahr") + (".ġ") + reader("oũɻ") + (",") + reader("stunden") + ("!") + reader("minuten"))
-                My.Forms.ContractForm.mahnungsdruckgrid.Rows.Add(reader("Kunde").ToString, rechnungsnummer, reader("ps"), rechnungsdatum, CDbl(Round(CalculateBalance(CLng(reader("Kunde"))), 2)), CDbl(reader("")))
+                My.Forms.ContractForm.mahnungsdruckgrid.Rows.Add(reader("Kunde").ToString, rechnungsnummer, reader("ps"), rechnungsdatum, CDbl(Round(CalculateBalance(CLng(reader("Kunde"))), 2)), CDbl(reader("mahnstufe")))
             End While
             reader.Close()
             For Each row As DataGridViewRow In My.Forms.ContractForm.mahnungsdruckgrid.Rows.Cast(Of DataGridViewRow)().ToList()
                 If CInt(row.Cells(5).Value) = 0 Or CInt(row.Cells(5).Value) = 3 Then
-                    command = New SqlCommand("" + row.Cells(0).Value.ToString, cnStr)
+                    command = New SqlCommand("UPDATE versandliste SET versandstatus = 'fertig versandt' WHERE Rechnungsnummer = " + row.Cells(0).Value.ToString, cnStr)
                     Dim res As String = CStr(command.ExecuteNonQuery())
                     My.Forms.ContractForm.mahnungsdruckgrid.Rows.Remove(row)
                 End If

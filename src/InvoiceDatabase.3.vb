@@ -78,10 +78,19 @@ Partial Module InvoiceDatabase
             sql = cmd.ExecuteNonQuery
             cmd = New SqlCommand("INSERT INTO versandgruppe (name, beschreibung, bundzettel) VALUES ('Standard', '', 0)", cn)
             sql = cmd.ExecuteNonQuery
+            ' The layout of the address-label sheet (millimetres) that the print queue's label print reads.
+            cmd = New SqlCommand("INSERT INTO tblAutoPrint (fldRecordName, fldDeadlineName, fldDeadlineMerk, fldAutoX, fldAutoY, fldAutoW, fldAutoH, fldPrintX, fldPrintY, fldPrintXBraket, fldPrintYBraket) VALUES ('AutoDeadline', '', '', 10, 10, 0, 0, 38, 70, '', '')", cn)
+            sql = cmd.ExecuteNonQuery
 
             ' The one row of company and dunning data that the master-data panel shows and saves.
             cmd = New SqlCommand("INSERT INTO firma (id, firma, firzus, fox, strasse, plz, ort, telefon, fax, email, internet, mahn1, mahn2, ust, ustid, fonr, vostnr, zhrreg, hrnr, bew, bezwen, kbiz, volksbank, sparda, lzz, geldabbuchen) " &
                                  "VALUES (1, '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '19', '0', '0', 0, 0)", cn)
+            sql = cmd.ExecuteNonQuery
+
+            ' The print layouts of delivery notes (firma) and order confirmations (kuerzel): positions from the column defaults, every part shown.
+            cmd = New SqlCommand("UPDATE firma SET b1 = @an, b2 = @an, b3 = @an, b4 = @an, b5 = @an, b6 = @an, b7 = @an, b8 = @an, b9 = @an; " &
+                                 "INSERT INTO kuerzel (b1, b2, b3, b4, b5, b6, b7, b8) VALUES (@an, @an, @an, @an, @an, @an, @an, @an)", cn)
+            cmd.Parameters.AddWithValue("@an", StringDecoder.Decode("Pűɷͤ"))
             sql = cmd.ExecuteNonQuery
 
             ' The master password (updating or deleting the database): admin.

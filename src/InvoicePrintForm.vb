@@ -193,18 +193,18 @@ Public Class InvoicePrintForm
 
             Dim zee As New SqlConnection(builder.ConnectionString)
             zee.Open()
-            Dim zoo As New SqlCommand(StringDecoder.Decode(""), zee)
+            Dim zoo As New SqlCommand("SELECT * FROM firma", zee)
             Dim mu As SqlDataReader = zoo.ExecuteReader
             While mu.Read()
-                muname = mu(StringDecoder.Decode(""))
-                mualamat = mu(StringDecoder.Decode(""))
+                muname = mu("firma")
+                mualamat = mu("strasse")
             End While
             mu.Close()
 
             Dim datapasien(1000, 6) As String
             Dim xpas As Long = 0
             For Each row As DataGridViewRow In My.Forms.ContractForm.zebugrid.Rows
-                If row.Cells(3).Value <> StringDecoder.Decode("") Then
+                If row.Cells(3).Value <> "0" Then
                     For i = 1 To CInt(row.Cells(3).Value) - 1
                         xpas = xpas + 1
                         datapasien(xpas, 1) = row.Cells(4).Value.ToString()

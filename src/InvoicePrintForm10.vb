@@ -516,10 +516,10 @@ Public Class InvoicePrintForm10
             conn = New SqlConnection(builder.ConnectionString)
             conn.Open()
 
-            cmd = New SqlCommand(StringDecoder.Decode(""), conn)
+            cmd = New SqlCommand("SELECT variblwert3 FROM Variable WHERE variblname1 = 'vertragsangebot'", conn)
             lsp = CStr(cmd.ExecuteScalar())
 
-            cmd = New SqlCommand(StringDecoder.Decode(""), conn)
+            cmd = New SqlCommand("SELECT * FROM firma", conn)
             reader = cmd.ExecuteReader()
             While reader.Read()
                 lüd1 = CDec(reader(StringDecoder.Decode("fİ")))
@@ -562,7 +562,7 @@ Public Class InvoicePrintForm10
             End While
             reader.Close()
 
-            cmd = New SqlCommand(StringDecoder.Decode(""), conn)
+            cmd = New SqlCommand("SELECT * FROM tarife", conn)
             reader = cmd.ExecuteReader()
             While reader.Read()
                 texts(CInt(reader(StringDecoder.Decode("kť")))) = CStr(reader(StringDecoder.Decode("pŦɺ͵")))
@@ -572,10 +572,10 @@ Public Class InvoicePrintForm10
             For i = 1 To PageCount
                 id = ids(i)
 
-                cmd = New SqlCommand(StringDecoder.Decode("") & id, conn)
+                cmd = New SqlCommand("SELECT ISNULL(k.zusatz, '') AS zusatz, ISNULL(k.anrede, '') AS anrede, * FROM rechnung r INNER JOIN Kunden k ON k.nr = r.Kunde WHERE r.Kunde = " & id, conn)
                 reader = cmd.ExecuteReader()
                 While reader.Read()
-                    Select Case reader(StringDecoder.Decode(""))
+                    Select Case reader("anrede")
                         Case StringDecoder.Decode("@")
                             lmsgws(i, 1) = StringDecoder.Decode("")
                             lbr(i) = StringDecoder.Decode("") + reader(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode("-")
@@ -590,14 +590,14 @@ Public Class InvoicePrintForm10
                             lbr(i) = StringDecoder.Decode("")
                     End Select
                     lmsgws(i, 2) = reader(StringDecoder.Decode("jŢɯͤ"))
-                    lmsgws(i, 3) = reader(StringDecoder.Decode(""))
+                    lmsgws(i, 3) = reader("zusatz")
                     If lmsgws(i, 1) = StringDecoder.Decode("Bűɣʹ") Or lmsgws(i, 1) = StringDecoder.Decode("LŦɰͳ") Then
                         lmsgws(i, 1) = lmsgws(i, 2)
                         lmsgws(i, 2) = lmsgws(i, 3)
                         lmsgws(i, 3) = lmsgws(i, 1)
                         lmsgws(i, 1) = StringDecoder.Decode("")
                     End If
-                    lmsgws(i, 4) = reader(StringDecoder.Decode(""))
+                    lmsgws(i, 4) = reader("strasse")
                     lmsgws(i, 5) = reader(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + reader(StringDecoder.Decode("lŰɵ"))
                     Select Case reader(StringDecoder.Decode("oũɻ"))
                         Case StringDecoder.Decode(""), StringDecoder.Decode("E")
@@ -627,30 +627,30 @@ Public Class InvoicePrintForm10
                         Case Else
                             lmsgws(i, 6) = reader(StringDecoder.Decode("oũɻ"))
                     End Select
-                    lbn(i) = reader(StringDecoder.Decode(""))
+                    lbn(i) = reader("Kunde")
                     lbp(i) = reader(StringDecoder.Decode("kť")).ToString()
                     While lbp(i).Length < 11
                         lbp(i) = StringDecoder.Decode("1") & lbp(i)
                     End While
                     lbp(i) = StringDecoder.Decode("Cŗ") & lbp(i)
-                    lbd(i) = reader(StringDecoder.Decode("")).ToString().Substring(0, 10)
+                    lbd(i) = reader("Datum").ToString().Substring(0, 10)
                     lbu(i) = reader(StringDecoder.Decode("pŦɺ͵"))
                     lbù(i) = texts(10)
                 End While
                 reader.Close()
 
                 ldgesamt = 0
-                cmd = New SqlCommand(StringDecoder.Decode(""), conn)
+                cmd = New SqlCommand("SELECT MAX(mwst) FROM mwst", conn)
                 taxRate = CDec(cmd.ExecuteScalar())
 
-                cmd = New SqlCommand(StringDecoder.Decode("") & id, conn)
+                cmd = New SqlCommand("SELECT * FROM Positionen WHERE Kunde = " & id, conn)
                 reader = cmd.ExecuteReader()
                 While reader.Read()
-                    quantity = CDec(reader(StringDecoder.Decode("")))
+                    quantity = CDec(reader("menge"))
                     lb(i, 3, 1) = FormDataLoader.FormatCodeTrimmed(quantity.ToString(), 7, 3)
-                    lb(i, 3, 2) = reader(StringDecoder.Decode(""))
+                    lb(i, 3, 2) = reader("Artikel")
                     vat = CDec(reader(StringDecoder.Decode("iŴɱ͵")))
-                    If reader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
+                    If reader("brutto") = StringDecoder.Decode("Pűɷͤ") Then
                         price = CDec(reader(StringDecoder.Decode("uŶɦͫѲ")))
                     Else
                         price = CDec(reader(StringDecoder.Decode("uŶɦͫѲ")) / (1 + vat / 100))
@@ -658,62 +658,62 @@ Public Class InvoicePrintForm10
                     lb(i, 3, 3) = FormDataLoader.FormatFixedLengthCode(price.ToString(), 7, 2) & StringDecoder.Decode("")
 
                     count = 0
-                    If reader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
+                    If reader("m1") = StringDecoder.Decode("Pűɷͤ") Then
                         months(1) = True
                     Else
                         months(1) = False
                     End If
-                    If reader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
+                    If reader("m2") = StringDecoder.Decode("Pűɷͤ") Then
                         months(2) = True
                     Else
                         months(2) = False
                     End If
-                    If reader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
+                    If reader("m3") = StringDecoder.Decode("Pűɷͤ") Then
                         months(3) = True
                     Else
                         months(3) = False
                     End If
-                    If reader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
+                    If reader("m4") = StringDecoder.Decode("Pűɷͤ") Then
                         months(4) = True
                     Else
                         months(4) = False
                     End If
-                    If reader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
+                    If reader("m5") = StringDecoder.Decode("Pűɷͤ") Then
                         months(5) = True
                     Else
                         months(5) = False
                     End If
-                    If reader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
+                    If reader("m6") = StringDecoder.Decode("Pűɷͤ") Then
                         months(6) = True
                     Else
                         months(6) = False
                     End If
-                    If reader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
+                    If reader("m7") = StringDecoder.Decode("Pűɷͤ") Then
                         months(7) = True
                     Else
                         months(7) = False
                     End If
-                    If reader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
+                    If reader("m8") = StringDecoder.Decode("Pűɷͤ") Then
                         months(8) = True
                     Else
                         months(8) = False
                     End If
-                    If reader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
+                    If reader("m9") = StringDecoder.Decode("Pűɷͤ") Then
                         months(9) = True
                     Else
                         months(9) = False
                     End If
-                    If reader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
+                    If reader("m10") = StringDecoder.Decode("Pűɷͤ") Then
                         months(10) = True
                     Else
                         months(10) = False
                     End If
-                    If reader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
+                    If reader("m11") = StringDecoder.Decode("Pűɷͤ") Then
                         months(11) = True
                     Else
                         months(11) = False
                     End If
-                    If reader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
+                    If reader("m12") = StringDecoder.Decode("Pűɷͤ") Then
                         months(12) = True
                     Else
                         months(12) = False
@@ -722,19 +722,19 @@ Public Class InvoicePrintForm10
                         If months(mon) Then count = count + 1
                     Next
 
-                    fee = CDec(reader(StringDecoder.Decode("")))
+                    fee = CDec(reader("gebuehr"))
                     If fee > 0 Then
                         lb(i, 4, 1) = FormDataLoader.FormatFixedLengthCode(fee.ToString(), 7, 2) & StringDecoder.Decode("") & count.ToString() & StringDecoder.Decode("zĨ")
                     Else
                         lb(i, 4, 1) = StringDecoder.Decode("")
                     End If
-                    lb(i, 1, 1) = reader(StringDecoder.Decode(""))
-                    lb(i, 2, 1) = reader(StringDecoder.Decode(""))
+                    lb(i, 1, 1) = reader("Artikel")
+                    lb(i, 2, 1) = reader("Zusatztext")
 
-                    startMonth = CInt(reader(StringDecoder.Decode("")))
-                    endMonth = CInt(reader(StringDecoder.Decode("")))
-                    startYear = CInt(reader(StringDecoder.Decode("")))
-                    endYear = CInt(reader(StringDecoder.Decode("")))
+                    startMonth = CInt(reader("vonmonat"))
+                    endMonth = CInt(reader("bismonat"))
+                    startYear = CInt(reader("vonjahr"))
+                    endYear = CInt(reader("bisjahr"))
 
                     txt = startMonth.ToString()
                     If txt.Length = 1 Then txt = StringDecoder.Decode("1") & txt
@@ -761,15 +761,15 @@ Public Class InvoicePrintForm10
                     txt = lb(i, 6, 1)
                     lb(i, 6, 1) = txt.Substring(0, txt.Length - 2)
 
-                    If reader(StringDecoder.Decode("")) = StringDecoder.Decode("") And reader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
+                    If reader("zahlungsart") = StringDecoder.Decode("") And reader("lastschrift") = StringDecoder.Decode("Pűɷͤ") Then
                         lb(i, 7, 1) = StringDecoder.Decode("Hŀ")
                     Else
                         lb(i, 7, 1) = StringDecoder.Decode("Jņɋ" & ChrW(&H34F))
                     End If
 
-                    disc1 = CDec(reader(StringDecoder.Decode("")))
-                    disc2 = CDec(reader(StringDecoder.Decode("")))
-                    disc3 = CDec(reader(StringDecoder.Decode("")))
+                    disc1 = CDec(reader("Rabatt1"))
+                    disc2 = CDec(reader("Rabatt2"))
+                    disc3 = CDec(reader("Rabatt3"))
                     lb(i, 8, 1) = StringDecoder.Decode("")
                     lb(i, 8, 2) = StringDecoder.Decode("")
                     lb(i, 8, 3) = StringDecoder.Decode("")
@@ -777,7 +777,7 @@ Public Class InvoicePrintForm10
                     If disc2 > 0 Then lb(i, 8, 2) = FormDataLoader.FormatFixedLengthCode(disc2.ToString(), 3, 2) & StringDecoder.Decode("$")
                     If disc3 > 0 Then lb(i, 8, 3) = FormDataLoader.FormatFixedLengthCode(disc3.ToString(), 3, 2) & StringDecoder.Decode("$")
 
-                    divisor = CInt(reader(StringDecoder.Decode("")))
+                    divisor = CInt(reader("intervall"))
                     fee = fee / (1 + taxRate / 100)
                     net = price * quantity * count / divisor
                     net = net - net * disc1 / 100
@@ -789,7 +789,7 @@ Public Class InvoicePrintForm10
                     gross = Math.Round(gross, 2)
                     lb(i, 10, 1) = FormDataLoader.FormatFixedLengthCode(gross.ToString(), 7, 2) & StringDecoder.Decode("")
 
-                    Select Case reader(StringDecoder.Decode(""))
+                    Select Case reader("abrechnung")
                         Case 1
                             lb(i, 11, 1) = StringDecoder.Decode("")
                         Case 2
@@ -806,11 +806,11 @@ Public Class InvoicePrintForm10
                             lb(i, 11, 1) = lb(i, 6, 1) & StringDecoder.Decode("") & txt & StringDecoder.Decode("")
                     End Select
 
-                    If reader(StringDecoder.Decode("")) = StringDecoder.Decode("") Then
+                    If reader("zusatzbezeichnung") = StringDecoder.Decode("") Then
                         lb(i, 12, 1) = StringDecoder.Decode("")
                     Else
                         lb(i, 12, 1) = StringDecoder.Decode("")
-                        extra = CDec(reader(StringDecoder.Decode("")))
+                        extra = CDec(reader("zusatzkosten"))
                         If extra > 0 Then
                             lb(i, 12, 1) &= StringDecoder.Decode("""ĩ") & FormDataLoader.FormatFixedLengthCode(extra.ToString(), 7, 2) & StringDecoder.Decode("")
                         End If

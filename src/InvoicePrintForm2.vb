@@ -353,7 +353,7 @@ Public Class InvoicePrintForm2
             While zeitungenreader.Read
                 'read values into string before closing the object. After closing connection it's not accessible.
                 recordText1 = CStr(zeitungenreader("ZS_Objektnummer"))
-                recordText2 = CStr(zeitungenreader(""))
+                recordText2 = CStr(zeitungenreader("ZS_Ausgabedatum"))
             End While
             'Close the SQL-Reader after reading the values. MUST BE DONE!
             zeitungenreader.Close()
@@ -371,8 +371,8 @@ Public Class InvoicePrintForm2
             Next
 
             'ANZEIGENTOTAL
-            _summaryData(0, 1) = "auto"
-            _summaryData(0, 2) = "auto"
+            _summaryData(0, 1) = "0"
+            _summaryData(0, 2) = "0"
             For i As Integer = 1 To row
                 _totalRows = _totalRows + 1
 

@@ -191,24 +191,24 @@ Public Class InvoicePrintForm4
 
             _rowCount = 0
 
-            sqlstr = StringDecoder.Decode("")
+            sqlstr = "SELECT ISNULL(k.anrede, '') AS anrede, ISNULL(k.name, '') AS name, ISNULL(k.NAME2, '') AS NAME2, r.strasse, r.plz, r.ort, r.telefon FROM rechnung r INNER JOIN Kunden k ON k.nr = r.Kunde WHERE r.versandfertig = 'false' and r.bezahlt = '0' and r.bezahltebox = 'Ne'"
             cd = New SqlCommand(sqlstr, c)
             dr = cd.ExecuteReader()
 
             Do While dr.Read()
                 _rowCount = _rowCount + 1
 
-                Select Case dr(StringDecoder.Decode(""))
+                Select Case dr("anrede")
                     Case StringDecoder.Decode("LŦɰͳ"), StringDecoder.Decode("Bűɣʹ"), StringDecoder.Decode("")
-                        _rowTexts(_rowCount, 1) = dr(StringDecoder.Decode("")) + StringDecoder.Decode("!") + dr(StringDecoder.Decode(""))
+                        _rowTexts(_rowCount, 1) = dr("name") + StringDecoder.Decode("!") + dr("NAME2")
                     Case Else
-                        _rowTexts(_rowCount, 1) = dr(StringDecoder.Decode("")) + StringDecoder.Decode(".ġ") + dr(StringDecoder.Decode(""))
+                        _rowTexts(_rowCount, 1) = dr("anrede") + StringDecoder.Decode(".ġ") + dr("name")
                 End Select
 
-                _rowTexts(_rowCount, 2) = dr(StringDecoder.Decode(""))
-                _rowTexts(_rowCount, 3) = dr(StringDecoder.Decode(""))
-                _rowTexts(_rowCount, 4) = dr(StringDecoder.Decode(""))
-                _rowTexts(_rowCount, 5) = dr(StringDecoder.Decode(""))
+                _rowTexts(_rowCount, 2) = dr("strasse")
+                _rowTexts(_rowCount, 3) = dr("plz")
+                _rowTexts(_rowCount, 4) = dr("ort")
+                _rowTexts(_rowCount, 5) = dr("telefon")
 
             Loop
 

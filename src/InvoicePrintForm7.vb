@@ -574,9 +574,9 @@ Public Class InvoicePrintForm7
             dbs.Open()
             Dim PREISEINGABE_INDETAIL As String
 
-            sqlc = New SqlClient.SqlCommand(StringDecoder.Decode(""), dbs)
+            sqlc = New SqlClient.SqlCommand("SELECT variblwert3 FROM Variable WHERE variblname1 = 'preiseingabe_indetail'", dbs)
             PREISEINGABE_INDETAIL = sqlc.ExecuteScalar
-            sqlc = New SqlClient.SqlCommand(StringDecoder.Decode(""), dbs)
+            sqlc = New SqlClient.SqlCommand("SELECT * FROM firma", dbs)
             drs = sqlc.ExecuteReader
             Do While drs.Read = True
                 text1um1 = drs(StringDecoder.Decode("fİ"))
@@ -639,7 +639,7 @@ Public Class InvoicePrintForm7
                 End If
             Loop
             drs.Close()
-            sqlc = New SqlClient.SqlCommand(StringDecoder.Decode(""), dbs)
+            sqlc = New SqlClient.SqlCommand("SELECT * FROM tarife", dbs)
             drs = sqlc.ExecuteReader
             Do While drs.Read = True
                 wi(drs(StringDecoder.Decode("kť"))) = drs(StringDecoder.Decode("pŦɺ͵"))
@@ -648,13 +648,13 @@ Public Class InvoicePrintForm7
 
             For c = 1 To _pageCount
                 Dim ada As Long = abzugn(c)
-                sqlc = New SqlClient.SqlCommand(StringDecoder.Decode("") + CStr(ada), dbs)
+                sqlc = New SqlClient.SqlCommand("SELECT ISNULL(k.zusatz, '') AS zusatz, ISNULL(k.anrede, '') AS anrede, * FROM rechnung r INNER JOIN Kunden k ON k.nr = r.Kunde WHERE r.Kunde = " + CStr(ada), dbs)
                 drs = sqlc.ExecuteReader
                 Do While drs.Read = True
-                    skonto = drs(StringDecoder.Decode(""))
+                    skonto = drs("skonto")
                     addressLines(c, 2) = drs(StringDecoder.Decode("jŢɯͤ"))
-                    addressLines(c, 3) = drs(StringDecoder.Decode(""))
-                    Select Case drs(StringDecoder.Decode(""))
+                    addressLines(c, 3) = drs("zusatz")
+                    Select Case drs("anrede")
                         Case StringDecoder.Decode("@")
                             addressLines(c, 1) = StringDecoder.Decode("")
                             salutations(c) = StringDecoder.Decode("") + drs(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode("-")
@@ -689,7 +689,7 @@ Public Class InvoicePrintForm7
                         addressLines(c, 2) = StringDecoder.Decode("") + addressLines(c, 2)
                     End If
 
-                    addressLines(c, 4) = drs(StringDecoder.Decode(""))
+                    addressLines(c, 4) = drs("strasse")
                     addressLines(c, 5) = drs(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + drs(StringDecoder.Decode("lŰɵ"))
                     If addressLines(c, 3) = StringDecoder.Decode("") Then
                         addressLines(c, 3) = addressLines(c, 2)
@@ -728,8 +728,8 @@ Public Class InvoicePrintForm7
                         Case Else
                             addressLines(c, 6) = drs(StringDecoder.Decode("oũɻ"))
                     End Select
-                    customerNumbers(c) = drs(StringDecoder.Decode(""))
-                    invoiceNumbers(c) = drs(StringDecoder.Decode("")).ToString
+                    customerNumbers(c) = drs("Kunde")
+                    invoiceNumbers(c) = drs("rechnungsnummer").ToString
                     Do While invoiceNumbers(c).Length < 5
                         invoiceNumbers(c) = StringDecoder.Decode("1") + invoiceNumbers(c)
                     Loop
@@ -739,18 +739,18 @@ Public Class InvoicePrintForm7
                     End If
                     invoiceNumbers(c) = drs(StringDecoder.Decode("nŢɪͳ")).ToString + invoiceNumbers(c)
                     invoiceNumbers(c) = StringDecoder.Decode("Pņ") + invoiceNumbers(c)
-                    invoiceDates(c) = drs(StringDecoder.Decode("")).ToString.Substring(0, 10)
-                    deliveryDates(c) = drs(StringDecoder.Decode("")).ToString.Substring(0, 10)
-                    notes(c) = drs(StringDecoder.Decode(""))
+                    invoiceDates(c) = drs("Datum").ToString.Substring(0, 10)
+                    deliveryDates(c) = drs("lieferdatum").ToString.Substring(0, 10)
+                    notes(c) = drs("bemerkung")
                     If skonto > 0 Then
-                        footerTexts(c) = StringDecoder.Decode("") + drs(StringDecoder.Decode("")).ToString + StringDecoder.Decode("") + skonto.ToString + StringDecoder.Decode("'ġ")
+                        footerTexts(c) = StringDecoder.Decode("") + drs("skontotage").ToString + StringDecoder.Decode("") + skonto.ToString + StringDecoder.Decode("'ġ")
                     Else
                         footerTexts(c) = StringDecoder.Decode("")
                     End If
-                    If drs(StringDecoder.Decode("")) = StringDecoder.Decode("") Then
+                    If drs("rechnungsart") = StringDecoder.Decode("") Then
                         introTexts(c) = wi(1)
                         closingTexts(c) = wi(2)
-                    ElseIf drs(StringDecoder.Decode("")) = StringDecoder.Decode("") Then
+                    ElseIf drs("rechnungsart") = StringDecoder.Decode("") Then
                         introTexts(c) = wi(3)
                         closingTexts(c) = wi(4)
 
@@ -774,7 +774,7 @@ Public Class InvoicePrintForm7
                                     found = True
                                 End If
                             Loop
-                            closingTexts(c) = closingTexts(c).Substring(0, pos) + drs(StringDecoder.Decode("")).ToString + closingTexts(c).Substring(pos + 5, closingTexts(c).Length - 5 - pos)
+                            closingTexts(c) = closingTexts(c).Substring(0, pos) + drs("Datum").ToString + closingTexts(c).Substring(pos + 5, closingTexts(c).Length - 5 - pos)
                         End If
                         If closingTexts(c).Contains(StringDecoder.Decode("")) = True Then
                             pos = -1
@@ -803,21 +803,21 @@ Public Class InvoicePrintForm7
                 taxTotals(c) = 0
                 netTotals(c) = 0
                 roundedNetTotal = 0
-                sqlc = New SqlClient.SqlCommand(StringDecoder.Decode("") + CStr(ada), dbs)
+                sqlc = New SqlClient.SqlCommand("SELECT * FROM Positionen WHERE ISNULL(Gruppe, '') <> 'Gebühr' AND Kunde = " + CStr(ada), dbs)
                 drs = sqlc.ExecuteReader
                 Do While drs.Read = True
-                    price = drs(StringDecoder.Decode(""))
+                    price = drs("Preis")
                     unitPrice = price
-                    taxRate = drs(StringDecoder.Decode(""))
+                    taxRate = drs("MwSt")
                     _lineCounts(c) = _lineCounts(c) + 1
-                    discount1 = drs(StringDecoder.Decode(""))
-                    discount3 = drs(StringDecoder.Decode(""))
-                    discount2 = drs(StringDecoder.Decode(""))
+                    discount1 = drs("Rabatt1")
+                    discount3 = drs("Rabatt3")
+                    discount2 = drs("Rabatt2")
                     _lineData(c, _lineCounts(c), 1) = CStr(_lineCounts(c))
-                    _lineData(c, _lineCounts(c), 2) = drs(StringDecoder.Decode(""))
+                    _lineData(c, _lineCounts(c), 2) = drs("Artikel")
                     _lineData(c, _lineCounts(c), 3) = drs(StringDecoder.Decode("jŢɯͤ"))
-                    If drs(StringDecoder.Decode("")) <> StringDecoder.Decode("") Then
-                        _lineData(c, _lineCounts(c), 4) = drs(StringDecoder.Decode(""))
+                    If drs("Zusatztext") <> StringDecoder.Decode("") Then
+                        _lineData(c, _lineCounts(c), 4) = drs("Zusatztext")
                     Else
                         _lineData(c, _lineCounts(c), 4) = StringDecoder.Decode("")
                     End If
@@ -903,20 +903,20 @@ Public Class InvoicePrintForm7
                     taxTotals(c) = taxTotals(c) + (netAmount * taxRate / 100)
                 Loop
                 drs.Close()
-                sqlc = New SqlClient.SqlCommand(StringDecoder.Decode("") + CStr(ada) + StringDecoder.Decode(""), dbs)
+                sqlc = New SqlClient.SqlCommand("SELECT * FROM Positionen WHERE Gruppe = 'Gebühr' AND Kunde = " + CStr(ada) + " ORDER BY PosNr", dbs)
                 drs = sqlc.ExecuteReader
                 Do While drs.Read = True
-                    price = drs(StringDecoder.Decode(""))
-                    taxRate = drs(StringDecoder.Decode(""))
+                    price = drs("Preis")
+                    taxRate = drs("MwSt")
                     _lineCounts(c) = _lineCounts(c) + 1
-                    discount1 = drs(StringDecoder.Decode(""))
-                    discount3 = drs(StringDecoder.Decode(""))
-                    discount2 = drs(StringDecoder.Decode(""))
+                    discount1 = drs("Rabatt1")
+                    discount3 = drs("Rabatt3")
+                    discount2 = drs("Rabatt2")
                     _lineData(c, _lineCounts(c), 1) = CStr(_lineCounts(c))
-                    _lineData(c, _lineCounts(c), 2) = drs(StringDecoder.Decode(""))
+                    _lineData(c, _lineCounts(c), 2) = drs("Artikel")
                     _lineData(c, _lineCounts(c), 3) = drs(StringDecoder.Decode("jŢɯͤ"))
-                    If drs(StringDecoder.Decode("")) <> StringDecoder.Decode("") Then
-                        _lineData(c, _lineCounts(c), 4) = drs(StringDecoder.Decode(""))
+                    If drs("Zusatztext") <> StringDecoder.Decode("") Then
+                        _lineData(c, _lineCounts(c), 4) = drs("Zusatztext")
                     Else
                         _lineData(c, _lineCounts(c), 4) = StringDecoder.Decode("")
                     End If

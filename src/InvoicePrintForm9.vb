@@ -568,10 +568,10 @@ Public Class InvoicePrintForm9
             ' Connection öffnen
             objConnection.Open()
             ' Query
-            Dim objCmd As New SqlCommand(StringDecoder.Decode(""), objConnection)
+            Dim objCmd As New SqlCommand("SELECT count(*) FROM firma", objConnection)
             Dim intCount As String = objCmd.ExecuteScalar()
 
-            objCmd = New SqlCommand(StringDecoder.Decode(""), objConnection)
+            objCmd = New SqlCommand("SELECT * FROM firma", objConnection)
             Dim objReader As SqlDataReader = objCmd.ExecuteReader()
 
             While objReader.Read()
@@ -638,7 +638,7 @@ Public Class InvoicePrintForm9
             End While
             objReader.Close()
 
-            objCmd = New SqlCommand(StringDecoder.Decode(""), objConnection)
+            objCmd = New SqlCommand("SELECT * FROM tarife", objConnection)
             objReader = objCmd.ExecuteReader()
             While objReader.Read()
                 articleCountArray(CInt(objReader(StringDecoder.Decode("kť")))) = objReader(StringDecoder.Decode("pŦɺ͵"))
@@ -647,14 +647,14 @@ Public Class InvoicePrintForm9
 
             For gdh = 1 To _pageCount
                 cont = rowcountarray(gdh)
-                objCmd = New SqlCommand(StringDecoder.Decode("") & cont, objConnection)
+                objCmd = New SqlCommand("SELECT ISNULL(k.zusatz, '') AS zusatz, ISNULL(k.anrede, '') AS anrede, * FROM rechnung r INNER JOIN Kunden k ON k.nr = r.Kunde WHERE r.Kunde = " & cont, objConnection)
                 objReader = objCmd.ExecuteReader()
                 While objReader.Read()
-                    gesamtrabatt = objReader(StringDecoder.Decode(""))
+                    gesamtrabatt = objReader("skonto")
                     desc(gdh, 2) = objReader(StringDecoder.Decode("jŢɯͤ"))
-                    desc(gdh, 3) = objReader(StringDecoder.Decode(""))
+                    desc(gdh, 3) = objReader("zusatz")
 
-                    Select Case objReader(StringDecoder.Decode(""))
+                    Select Case objReader("anrede")
 
                         Case StringDecoder.Decode("@")
                             desc(gdh, 1) = StringDecoder.Decode("")
@@ -697,7 +697,7 @@ Public Class InvoicePrintForm9
                         End If
                     End If
 
-                    desc(gdh, 4) = objReader(StringDecoder.Decode(""))
+                    desc(gdh, 4) = objReader("strasse")
 
                     desc(gdh, 5) = objReader(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + objReader(StringDecoder.Decode("lŰɵ"))
 
@@ -741,17 +741,17 @@ Public Class InvoicePrintForm9
                         desc(gdh, 6) = objReader(StringDecoder.Decode("oũɻ"))
                     End If
 
-                    vertreter(gdh) = objReader(StringDecoder.Decode(""))
+                    vertreter(gdh) = objReader("vertreter")
                     rechnung(gdh) = objReader(StringDecoder.Decode("kť")).ToString()
                     Do While rechnung(gdh).Length < 11
                         rechnung(gdh) = StringDecoder.Decode("1") & rechnung(gdh)
                     Loop
                     rechnung(gdh) = StringDecoder.Decode("Cņ") & rechnung(gdh)
-                    kuz(gdh) = objReader(StringDecoder.Decode("")).ToString().Substring(0, 10)
+                    kuz(gdh) = objReader("Datum").ToString().Substring(0, 10)
                     bemerkung(gdh) = objReader(StringDecoder.Decode("pŦɺ͵"))
 
                     If gesamtrabatt > 0 Then
-                        rabatttext(gdh) = StringDecoder.Decode("") & objReader(StringDecoder.Decode("")).ToString() & StringDecoder.Decode("") & gesamtrabatt.ToString() & StringDecoder.Decode("'ġ")
+                        rabatttext(gdh) = StringDecoder.Decode("") & objReader("skontotage").ToString() & StringDecoder.Decode("") & gesamtrabatt.ToString() & StringDecoder.Decode("'ġ")
                     Else
                         rabatttext(gdh) = StringDecoder.Decode("")
                     End If
@@ -767,25 +767,25 @@ Public Class InvoicePrintForm9
                 summenetto(gdh) = 0
                 nettosumme = 0
 
-                objCmd = New SqlCommand(StringDecoder.Decode("") & cont, objConnection)
+                objCmd = New SqlCommand("SELECT * FROM Positionen WHERE ISNULL(Gruppe, '') <> 'Gebühr' AND Kunde = " & cont, objConnection)
                 objReader = objCmd.ExecuteReader()
 
                 While objReader.Read()
-                    ar = objReader(StringDecoder.Decode(""))
-                    ekpos = objReader(StringDecoder.Decode(""))
+                    ar = objReader("Preis")
+                    ekpos = objReader("MwSt")
 
                     _lineCounts(gdh) += 1
-                    rabatt1 = objReader(StringDecoder.Decode(""))
-                    rabatt2 = objReader(StringDecoder.Decode(""))
-                    rabatt3 = objReader(StringDecoder.Decode(""))
+                    rabatt1 = objReader("Rabatt1")
+                    rabatt2 = objReader("Rabatt2")
+                    rabatt3 = objReader("Rabatt3")
 
                     'Daten definieren
                     _invoiceLines(gdh, _lineCounts(gdh), 1) = _lineCounts(gdh)
-                    _invoiceLines(gdh, _lineCounts(gdh), 2) = objReader(StringDecoder.Decode(""))
+                    _invoiceLines(gdh, _lineCounts(gdh), 2) = objReader("Artikel")
                     _invoiceLines(gdh, _lineCounts(gdh), 3) = objReader(StringDecoder.Decode("jŢɯͤ"))
 
-                    If objReader(StringDecoder.Decode("")) <> StringDecoder.Decode("") Then
-                        _invoiceLines(gdh, _lineCounts(gdh), 4) = objReader(StringDecoder.Decode(""))
+                    If objReader("Zusatztext") <> StringDecoder.Decode("") Then
+                        _invoiceLines(gdh, _lineCounts(gdh), 4) = objReader("Zusatztext")
                     Else
                         _invoiceLines(gdh, _lineCounts(gdh), 4) = StringDecoder.Decode("")
                     End If
@@ -841,25 +841,25 @@ Public Class InvoicePrintForm9
                 End While
                 objReader.Close()
 
-                objCmd = New SqlCommand(StringDecoder.Decode("") & cont & StringDecoder.Decode(""), objConnection)
+                objCmd = New SqlCommand("SELECT * FROM Positionen WHERE Gruppe = 'Gebühr' AND Kunde = " & cont & " ORDER BY PosNr", objConnection)
                 objReader = objCmd.ExecuteReader()
 
                 While objReader.Read()
-                    ar = objReader(StringDecoder.Decode(""))
-                    ekpos = objReader(StringDecoder.Decode(""))
+                    ar = objReader("Preis")
+                    ekpos = objReader("MwSt")
 
                     _lineCounts(gdh) += 1
-                    rabatt1 = objReader(StringDecoder.Decode(""))
-                    rabatt2 = objReader(StringDecoder.Decode(""))
-                    rabatt3 = objReader(StringDecoder.Decode(""))
+                    rabatt1 = objReader("Rabatt1")
+                    rabatt2 = objReader("Rabatt2")
+                    rabatt3 = objReader("Rabatt3")
 
                     'Daten definieren
                     _invoiceLines(gdh, _lineCounts(gdh), 1) = _lineCounts(gdh)
-                    _invoiceLines(gdh, _lineCounts(gdh), 2) = objReader(StringDecoder.Decode(""))
+                    _invoiceLines(gdh, _lineCounts(gdh), 2) = objReader("Artikel")
                     _invoiceLines(gdh, _lineCounts(gdh), 3) = objReader(StringDecoder.Decode("jŢɯͤ"))
 
-                    If objReader(StringDecoder.Decode("")) <> StringDecoder.Decode("") Then
-                        _invoiceLines(gdh, _lineCounts(gdh), 4) = objReader(StringDecoder.Decode(""))
+                    If objReader("Zusatztext") <> StringDecoder.Decode("") Then
+                        _invoiceLines(gdh, _lineCounts(gdh), 4) = objReader("Zusatztext")
                     Else
                         _invoiceLines(gdh, _lineCounts(gdh), 4) = StringDecoder.Decode("")
                     End If

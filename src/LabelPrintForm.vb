@@ -308,23 +308,21 @@ Public Class LabelPrintForm
             oConnection1 = New SqlConnection(oSB1.ConnectionString)
             oConnection1.Open()
 
-            Dim sqlr As SqlCommand = New SqlCommand(StringDecoder.Decode("" + _
-                                                           ""), oConnection1)
+            Dim sqlr As SqlCommand = New SqlCommand("SELECT * FROM firma", oConnection1)
 
 
             Dim seiten As SqlDataReader = sqlr.ExecuteReader
             While seiten.Read
-                aus1 = seiten.Item(StringDecoder.Decode(""))
-                strasse = seiten.Item(StringDecoder.Decode("")) + StringDecoder.Decode(".ġ") + seiten.Item(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + seiten.Item(StringDecoder.Decode("lŰɵ"))
-                plz = StringDecoder.Decode("") + seiten.Item(StringDecoder.Decode(""))
+                aus1 = seiten.Item("firma")
+                strasse = seiten.Item("strasse") + StringDecoder.Decode(".ġ") + seiten.Item(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + seiten.Item(StringDecoder.Decode("lŰɵ"))
+                plz = StringDecoder.Decode("") + seiten.Item("telefon")
             End While
             seiten.Close()
 
             LabelCount = 0
 
             For Each datenReihe As DataGridViewRow In ContractForm.zebugrid.Rows
-                sqlr = New SqlCommand(StringDecoder.Decode("" + _
-                                             "") + datenReihe.Cells(0).Value.ToString().Substring(0, 2) + StringDecoder.Decode("&"), oConnection1)
+                sqlr = New SqlCommand("SELECT count(*) FROM rechnung WHERE geschaeft = 'Bundzettel' AND LEFT(artikelnummer, 2) = '" + datenReihe.Cells(0).Value.ToString().Substring(0, 2) + StringDecoder.Decode("&"), oConnection1)
                 If sqlr.ExecuteScalar > 0 Then
                     positionsnummer = 1
                     Dim auszaehler As Int64 = 0

@@ -680,12 +680,12 @@ Public Class OrderPrintForm
                 datrea = sqlbef.ExecuteReader
 
                 Do While datrea.Read
-                    discountPercent = datrea.Item("")
+                    discountPercent = datrea.Item("skonto")
 
                     _addressLines(orderIndex, 2) = datrea.Item(StringDecoder.Decode("jŢɯͤ"))
-                    _addressLines(orderIndex, 3) = datrea.Item("")
+                    _addressLines(orderIndex, 3) = datrea.Item("zusatz")
 
-                    Select Case datrea.Item("")
+                    Select Case datrea.Item("anrede")
                         Case StringDecoder.Decode("@")
                             _addressLines(orderIndex, 1) = ""
                             _salutations(orderIndex) = "" + datrea.Item(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode("-")
@@ -720,7 +720,7 @@ Public Class OrderPrintForm
                         _addressLines(orderIndex, 2) = "" & _addressLines(orderIndex, 2)
                     End If
 
-                    _addressLines(orderIndex, 4) = datrea.Item("")
+                    _addressLines(orderIndex, 4) = datrea.Item("strasse")
                     _addressLines(orderIndex, 5) = datrea.Item(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + datrea.Item(StringDecoder.Decode("lŰɵ"))
                     If _addressLines(orderIndex, 3) = "" Then
                         _addressLines(orderIndex, 3) = _addressLines(orderIndex, 2)
@@ -766,7 +766,7 @@ Public Class OrderPrintForm
                             _addressLines(orderIndex, 6) = datrea.Item(StringDecoder.Decode("oũɻ"))
                     End Select
 
-                    _customerOrderNumbers(orderIndex) = datrea.Item("")
+                    _customerOrderNumbers(orderIndex) = datrea.Item("bestellnummer")
 
                     _orderNumbers(orderIndex) = datrea.Item(StringDecoder.Decode("kť")).ToString
 
@@ -775,12 +775,12 @@ Public Class OrderPrintForm
                     Loop
                     _orderNumbers(orderIndex) = StringDecoder.Decode("CŃ") & _orderNumbers(orderIndex)
 
-                    _clerkTexts(orderIndex) = datrea.Item("").ToString.Substring(0, 10)
+                    _clerkTexts(orderIndex) = datrea.Item("datum").ToString.Substring(0, 10)
 
                     _footerTexts(orderIndex) = datrea.Item(StringDecoder.Decode("pŦɺ͵"))
 
                     If discountPercent > 0 Then
-                        _discountTexts(orderIndex) = "" & datrea.Item("").ToString & "" & discountPercent.ToString & StringDecoder.Decode("'ġ")
+                        _discountTexts(orderIndex) = "" & datrea.Item("skontotage").ToString & "" & discountPercent.ToString & StringDecoder.Decode("'ġ")
                     Else
                         _discountTexts(orderIndex) = ""
                     End If
@@ -807,18 +807,18 @@ Public Class OrderPrintForm
 
                 Do While datrea.Read
 
-                    price = datrea.Item("")
-                    taxRate = datrea.Item("")
+                    price = datrea.Item("aufstpbpreis")
+                    taxRate = datrea.Item("aufstpbmwst")
                     _lineCounts(orderIndex) += 1
-                    discount1 = datrea.Item("")
-                    discount3 = datrea.Item("")
-                    discount2 = datrea.Item("")
+                    discount1 = datrea.Item("aufstpbprzrabatt1")
+                    discount3 = datrea.Item("aufstpbprzrabatt3")
+                    discount2 = datrea.Item("aufstpbprzrabatt2")
 
                     _orderLines(orderIndex, _lineCounts(orderIndex), 1) = _lineCounts(orderIndex)
-                    _orderLines(orderIndex, _lineCounts(orderIndex), 2) = datrea.Item("")
+                    _orderLines(orderIndex, _lineCounts(orderIndex), 2) = datrea.Item("aufstpbordernummer")
                     _orderLines(orderIndex, _lineCounts(orderIndex), 3) = datrea.Item(StringDecoder.Decode("jŢɯͤ"))
-                    If datrea.Item("") <> "" Then
-                        _orderLines(orderIndex, _lineCounts(orderIndex), 4) = datrea.Item("")
+                    If datrea.Item("aufstpbordernummerextra") <> "" Then
+                        _orderLines(orderIndex, _lineCounts(orderIndex), 4) = datrea.Item("aufstpbordernummerextra")
                     Else
                         _orderLines(orderIndex, _lineCounts(orderIndex), 4) = ""
                     End If
@@ -879,18 +879,18 @@ Public Class OrderPrintForm
 
                 Do While datrea.Read
 
-                    price = datrea.Item("")
-                    taxRate = datrea.Item("")
+                    price = datrea.Item("aufstpbpreis")
+                    taxRate = datrea.Item("aufstpbmwst")
                     _lineCounts(orderIndex) += 1
-                    discount1 = datrea.Item("")
-                    discount3 = datrea.Item("")
-                    discount2 = datrea.Item("")
+                    discount1 = datrea.Item("aufstpbprzrabatt1")
+                    discount3 = datrea.Item("aufstpbprzrabatt3")
+                    discount2 = datrea.Item("aufstpbprzrabatt2")
 
                     _orderLines(orderIndex, _lineCounts(orderIndex), 1) = _lineCounts(orderIndex)
-                    _orderLines(orderIndex, _lineCounts(orderIndex), 2) = datrea.Item("")
+                    _orderLines(orderIndex, _lineCounts(orderIndex), 2) = datrea.Item("aufstpbordernummer")
                     _orderLines(orderIndex, _lineCounts(orderIndex), 3) = datrea.Item(StringDecoder.Decode("jŢɯͤ"))
-                    If datrea.Item("") <> "" Then
-                        _orderLines(orderIndex, _lineCounts(orderIndex), 4) = datrea.Item("")
+                    If datrea.Item("aufstpbordernummerextra") <> "" Then
+                        _orderLines(orderIndex, _lineCounts(orderIndex), 4) = datrea.Item("aufstpbordernummerextra")
                     Else
                         _orderLines(orderIndex, _lineCounts(orderIndex), 4) = ""
                     End If

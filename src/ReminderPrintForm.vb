@@ -317,7 +317,7 @@ Public Class ReminderPrintForm
             Dim connection As New SqlClient.SqlConnection(builder.ConnectionString)
             connection.Open()
 
-            Dim cmd As New SqlCommand(StringDecoder.Decode("") _
+            Dim cmd As New SqlCommand("SELECT * FROM firma" _
                                       , connection)
             Dim reader As SqlDataReader = cmd.ExecuteReader()
             Do While reader.Read()
@@ -345,23 +345,23 @@ Public Class ReminderPrintForm
 
             Dim firstReminderText As String = StringDecoder.Decode("")
             Dim furtherReminderText As String = StringDecoder.Decode("")
-            cmd = New SqlCommand(StringDecoder.Decode(""), connection)
+            cmd = New SqlCommand("SELECT mahn1, mahn2 FROM firma", connection)
             reader = cmd.ExecuteReader()
             Do While reader.Read()
-                firstReminderText = reader(StringDecoder.Decode(""))
-                furtherReminderText = reader(StringDecoder.Decode(""))
+                firstReminderText = reader("mahn1")
+                furtherReminderText = reader("mahn2")
             Loop
             reader.Close()
 
             Dim reminderId As Long
             For index = 1 To _pageCount
                 reminderId = reminderIds(index)
-                cmd = New SqlCommand(StringDecoder.Decode("") & reminderId, connection)
+                cmd = New SqlCommand("SELECT ISNULL(k.zusatz, '') AS zusatz, ISNULL(k.anrede, '') AS anrede, * FROM rechnung r INNER JOIN Kunden k ON k.nr = r.Kunde WHERE r.Kunde = " & reminderId, connection)
                 reader = cmd.ExecuteReader()
                 Do While reader.Read()
                     _addressLines(index, 2) = reader(StringDecoder.Decode("jŢɯͤ"))
-                    _addressLines(index, 3) = reader(StringDecoder.Decode(""))
-                    Select Case reader(StringDecoder.Decode(""))
+                    _addressLines(index, 3) = reader("zusatz")
+                    Select Case reader("anrede")
                         Case StringDecoder.Decode("@")
                             _addressLines(index, 1) = StringDecoder.Decode("")
                             _subjectLines(index) = StringDecoder.Decode("") + reader(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode("-")
@@ -397,7 +397,7 @@ Public Class ReminderPrintForm
                             _addressLines(index, 2) = StringDecoder.Decode("") + _addressLines(index, 2)
                         End If
                     End If
-                    _addressLines(index, 4) = reader(StringDecoder.Decode(""))
+                    _addressLines(index, 4) = reader("strasse")
                     _addressLines(index, 5) = reader(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + reader(StringDecoder.Decode("lŰɵ"))
 
                     If _addressLines(index, 3) = StringDecoder.Decode("") Then
@@ -439,10 +439,10 @@ Public Class ReminderPrintForm
                         _addressLines(index, 6) = reader(StringDecoder.Decode("oũɻ"))
                     End If
 
-                    _reminderFees(index) = reader(StringDecoder.Decode(""))
-                    _paidAmounts(index) = reader(StringDecoder.Decode(""))
-                    _documentNumbers(index) = reader(StringDecoder.Decode(""))
-                    _paymentReferences(index) = reader(StringDecoder.Decode("")).ToString
+                    _reminderFees(index) = reader("mahngebuehr")
+                    _paidAmounts(index) = reader("bezahltbetrag")
+                    _documentNumbers(index) = reader("Kunde")
+                    _paymentReferences(index) = reader("rechnungsnummer").ToString
                     Do While _paymentReferences(index).Length < 5
                         _paymentReferences(index) = StringDecoder.Decode("1") + _paymentReferences(index)
                     Loop
@@ -453,9 +453,9 @@ Public Class ReminderPrintForm
                     _paymentReferences(index) = reader(StringDecoder.Decode("nŢɪͳ")).ToString + _paymentReferences(index)
                     _paymentReferences(index) = StringDecoder.Decode("Pņ") + _paymentReferences(index)
 
-                    _invoiceDates(index) = reader(StringDecoder.Decode("")).ToString.Substring(0, 10)
-                    _dueDates(index) = reader(StringDecoder.Decode("")).ToString.Substring(0, 10)
-                    If reader(StringDecoder.Decode("")) = 1 Then
+                    _invoiceDates(index) = reader("Datum").ToString.Substring(0, 10)
+                    _dueDates(index) = reader("faellig").ToString.Substring(0, 10)
+                    If reader("mahnstufe") = 1 Then
                         _reminderTitles(index) = StringDecoder.Decode("")
                         _reminderTexts(index) = firstReminderText
                     Else
@@ -480,7 +480,7 @@ Public Class ReminderPrintForm
                             End If
                         Next
                         If found Then
-                            _reminderTexts(index) = _reminderTexts(index).Substring(0, _markerPosition) + reader(StringDecoder.Decode("")).ToString.Substring(0, 10) + _reminderTexts(index).Substring(_markerPosition + 7, _reminderTexts(index).Length - _markerPosition - 7)
+                            _reminderTexts(index) = _reminderTexts(index).Substring(0, _markerPosition) + reader("faellig").ToString.Substring(0, 10) + _reminderTexts(index).Substring(_markerPosition + 7, _reminderTexts(index).Length - _markerPosition - 7)
                         End If
 
                     End If
@@ -488,14 +488,14 @@ Public Class ReminderPrintForm
                 reader.Close()
 
                 _invoiceTotals(index) = 0
-                cmd = New SqlCommand(StringDecoder.Decode("") & reminderId, connection)
+                cmd = New SqlCommand("SELECT * FROM Positionen WHERE Kunde = " & reminderId, connection)
                 reader = cmd.ExecuteReader()
                 Do While reader.Read()
-                    Dim price As Decimal = reader(StringDecoder.Decode(""))
-                    Dim taxRate As Decimal = reader(StringDecoder.Decode(""))
-                    Dim discount1 As Decimal = reader(StringDecoder.Decode(""))
-                    Dim discount3 As Decimal = reader(StringDecoder.Decode(""))
-                    Dim discount2 As Decimal = reader(StringDecoder.Decode(""))
+                    Dim price As Decimal = reader("Preis")
+                    Dim taxRate As Decimal = reader("MwSt")
+                    Dim discount1 As Decimal = reader("Rabatt1")
+                    Dim discount3 As Decimal = reader("Rabatt3")
+                    Dim discount2 As Decimal = reader("Rabatt2")
                     Dim quantity As Decimal = reader(StringDecoder.Decode("hšɭͥѤ"))
                     If Not discount1 = 0 Then
                         price -= price * discount1 / 100

@@ -1,0 +1,211 @@
+' The print queue (Druckstapel, issue 13: D1-D13) through the program's own code against the SQL Server stand-in.
+' The queue rows (rechnung, versandliste and the rows each print form reads) are written here by SQL; the jobs that
+' fill the queue in the program belong to other issues. Printing goes to the default CUPS printer (cups-pdf, started by
+' .ci/run); the print dialog that each print form opens is answered with its OK button.
+Imports System.Data.SqlClient
+Imports System.Reflection
+Imports Xunit
+
+<Collection("SqlServer")>
+Public Class PrintQueueTests
+    Private ReadOnly db As SqlServerFixture
+    Private ReadOnly main As ContractForm = Global.Invoicing.My.MyProject.Forms.ContractForm
+
+    Public Sub New(fixture As SqlServerFixture)
+        db = fixture
+        If db.UseProgramDatabase("druckstapel") Then
+            Sql("INSERT INTO rechnung (id, Kunde, Datum, lieferdatum, faellig, rechnungsnummer, rechnungsjahr, artikelnummer, gesamtpreis, versandfertig, bezahlt, bezahltebox, geschaeft, strasse, plz, ort, telefon, ps, tag, monat, jahr, [oũɻ], stunden, minuten, mahnstufe, mahngebuehr) VALUES " &
+                "(1, 1001, '15.12.2026', '15.12.2026', '29.12.2026', '42', '2026', '1234', 119.00, 0, 0, 'Ne', 'Etiketten', 'Hauptstr. 1', '10115', 'Berlin', '030 123', '1', '15', '12', '2026', 'DE', '10', '30', 1, 5), " &
+                "(2, 1002, '15.12.2026', '15.12.2026', '29.12.2026', '43', '2026', '2345', 59.50, 0, 0, 'Ne', 'Bundzettel', 'Nebenweg 2', '80331', 'München', '089 456', '1', '15', '12', '2026', 'DE', '11', '05', 2, 5), " &
+                "(3, 1003, '15.12.2026', '15.12.2026', '29.12.2026', '44', '2026', '3456', 10.00, 0, 0, 'Ne', 'Laufzettel', 'Ring 3', '50667', 'Köln', '0221 789', '1', '15', '12', '2026', 'DE', '12', '00', 0, 0)")
+            Sql("INSERT INTO versandliste (Rechnungsnummer, status, versandstatus) VALUES (1001, 'offline', ''), (1002, 'mahnung', ''), (1003, 'offline', '')")
+            Sql("INSERT INTO Kunden (nr, name, anrede, plz, ort, lkz) VALUES (1001, 'Mustermann GmbH', 'Firma', '10115', 'Berlin', ''), (1002, 'Schulze', 'Frau', '80331', 'München', ''), (1003, 'Weber', 'Herr', '50667', 'Köln', '')")
+            ' One position (100 at 19 %) for the first customer, billed in January and February (the month flags take the
+            ' program's own "yes" value, as stored for the active first user).
+            Sql("INSERT INTO Positionen (Gruppe, PosNr, Artikel, Kunde, Preis, MwSt, name, menge) VALUES ('', 1, '1234', 1001, 100, 19, 'Ordner A4', 1)")
+            Sql("UPDATE Positionen SET m1 = (SELECT TOP 1 aktiv FROM tblbediener), m2 = (SELECT TOP 1 aktiv FROM tblbediener)")
+            Sql("INSERT INTO [1] (aExemplarID, oSortiment, oBundwert, pBundwert) VALUES ('2300', 'Bund A', 10, 5)")
+            Sql("INSERT INTO eaddresse (Allecouchtableid_E, Anrede, Straße, Anschrift, Datum, name, plz, ort, id, text) VALUES ('1001', 'Herr', 'Hauptstr. 1', 'Max Mustermann', '15.12.2026', 'Mustermann GmbH', '10115', 'Berlin', '1001', 'Bitte klingeln')")
+            Sql("INSERT INTO Lieferscheinarchiv (lieferscheinnummer, artikelnummer, Bereich, name, menge) VALUES ('1001', '1234', 'Lager', 'Ordner A4', 3)")
+            Sql("INSERT INTO auftrag (auftragnummer, name, strasse, plz, ort, bestellnummer, id, datum, text) VALUES ('1001', 'Mustermann GmbH', 'Hauptstr. 1', '10115', 'Berlin', 'B-77', 1001, '15.12.2026', '')")
+            Sql("INSERT INTO tblInvoiceSearchDeadline (fldInvoiceNo, fldNAME, fldINV_FOR, fldADDR1, fldCITY, fldPOST) VALUES ('1001', 'Firma', 'Erika Musterfrau', 'Hauptstr. 1', 'Berlin', '10115')")
+        End If
+        FormDataLoader.LoadDocumentGrids()
+    End Sub
+
+    Private Sub Sql(text As String)
+        db.Execute("druckstapel", text)
+    End Sub
+
+    Private Function Scalar(text As String) As Object
+        Using c = db.Open("druckstapel"), cmd As New SqlCommand(text, c)
+            Return cmd.ExecuteScalar()
+        End Using
+    End Function
+
+    ' Runs a print path of the program; the print dialog it opens is answered with OK (printer: the default, cups-pdf).
+    Private Shared Sub AnsweringPrintDialog(print As Action)
+        Dim t As New Windows.Forms.Timer With {.Interval = 300}
+        AddHandler t.Tick, Sub()
+                               For Each f As Windows.Forms.Form In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form).ToList()
+                                   If f.Modal Then
+                                       Dim ok = FindOk(f)
+                                       If ok IsNot Nothing Then ok.PerformClick()
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            print()
+        Finally
+            t.Stop()
+            t.Dispose()
+        End Try
+    End Sub
+
+    Private Shared Function FindOk(c As Windows.Forms.Control) As Windows.Forms.Button
+        For Each child As Windows.Forms.Control In c.Controls
+            If TypeOf child Is Windows.Forms.Button AndAlso child.Text = "OK" Then Return CType(child, Windows.Forms.Button)
+            Dim found = FindOk(child)
+            If found IsNot Nothing Then Return found
+        Next
+        Return Nothing
+    End Function
+
+    Private Shared Function Field(o As Object, name As String) As Object
+        Return o.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(o)
+    End Function
+
+    Private Sub SelectOnly(grid As Windows.Forms.DataGridView, kunde As String)
+        grid.ClearSelection()
+        For Each r As Windows.Forms.DataGridViewRow In grid.Rows
+            If r.Cells(0).Value.ToString() = kunde Then r.Selected = True
+        Next
+    End Sub
+
+    ' D13: the label print of the queue prints the address of the selected queued label.
+    <Fact>
+    Public Sub D13_the_address_labels_print()
+        SelectOnly(main.etikettengrid, "1001")
+        Dim f As New PrintableInvoiceForm()
+        AnsweringPrintDialog(Sub() f.PrintAndClose(1))
+        Dim items = CType(Field(f, "_lineItems"), String(,))
+        Assert.Equal("Firma, Erika Musterfrau", items(1, 1))
+        Assert.Equal("Berlin", items(1, 3))
+    End Sub
+    ' D5: the delivery notes of the queue print with the customer of each note.
+    <Fact>
+    Public Sub D5_the_delivery_notes_print()
+        SelectOnly(main.lieferscheindruckgrid, "1001")
+        Dim f As New PrintReportForm()
+        AnsweringPrintDialog(Sub() f.PrintAndClose(1))
+        Assert.Equal("Max Mustermann", CType(Field(f, "kundenname"), String())(1))
+    End Sub
+
+    ' D7: the order confirmations of the queue print with the address of each order.
+    <Fact>
+    Public Sub D7_the_order_confirmations_print()
+        SelectOnly(main.auftragsdruckgrid, "1001")
+        Dim f As New OrderPrintForm()
+        AnsweringPrintDialog(Sub() f.PrintAndClose(1))
+        Assert.Equal("Mustermann GmbH", CType(Field(f, "_addressLines"), String(,))(1, 3))
+    End Sub
+    ' D11: the single-shipment list prints the queued shipments with their addresses.
+    <Fact>
+    Public Sub D11_the_single_shipment_list_prints()
+        Dim f As New InvoicePrintForm4()
+        AnsweringPrintDialog(Sub() f.Show())
+        Assert.Equal(3, f._rowCount)
+        Assert.Contains("Mustermann GmbH", f._rowTexts(1, 1))
+        Assert.Equal("Hauptstr. 1", f._rowTexts(1, 2))
+    End Sub
+
+    ' D12: the bundle slips and the slip list print one slip per bundle of the queued bundle deliveries.
+    <Fact>
+    Public Sub D12_the_bundle_slips_print()
+        Assert.Equal("1", main.bundexemplarebox.Text)
+        Dim slips As New InvoicePrintForm()
+        AnsweringPrintDialog(Sub() slips.Show())
+        Assert.Equal(1, slips._pageCount)
+        Dim list As New InvoicePrintForm2()
+        AnsweringPrintDialog(Sub() list.Show())
+        Assert.Equal(1, list._totalRows)
+    End Sub
+
+    Private Shared Function Shows(lines As String(,), row As Integer, text As String) As Boolean
+        Return Enumerable.Range(1, lines.GetLength(1) - 1).Any(Function(k) lines(row, k) = text)
+    End Function
+
+    ' D1: the invoices of the print run print with address, number and positions.
+    <Fact>
+    Public Sub D1_the_invoices_of_the_run_print()
+        SelectOnly(main.rechnungsdruckgrid, "1001")
+        Dim f As New InvoicePrintForm7()
+        AnsweringPrintDialog(Sub() f.PrintAndClose(1))
+        Assert.True(Shows(CType(Field(f, "addressLines"), String(,)), 1, "Mustermann GmbH"))
+        Assert.Contains("42", CType(Field(f, "invoiceNumbers"), String())(1))
+        Assert.Equal(1L, f._lineCounts(1))
+    End Sub
+
+    ' D2: marking invoices as sent needs a selection; without one the run stays as it is.
+    <Fact>
+    Public Sub D2_marking_invoices_sent_needs_a_selection()
+        Assert.Equal(3, main.rechnungsdruckgrid.Rows.Count)
+        main.rechnungsdruckgrid.ClearSelection()
+        GetType(ContractForm).GetMethod("ProcessSelectedInvoices", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, New Object() {Nothing, EventArgs.Empty})
+        Assert.Equal("offline", Scalar("SELECT status FROM versandliste WHERE Rechnungsnummer = 1001"))
+    End Sub
+
+    ' D3: the reminders print with the open amount (positions with tax, plus the fee).
+    <Fact>
+    Public Sub D3_the_reminders_print()
+        SelectOnly(main.mahnungsdruckgrid, "1001")
+        Dim f As New ReminderPrintForm()
+        AnsweringPrintDialog(Sub() f.PrintReminders(1))
+        Assert.True(Shows(CType(Field(f, "_addressLines"), String(,)), 1, "Mustermann GmbH"))
+        Assert.Equal(124D, CType(Field(f, "_openAmounts"), Decimal())(1))
+    End Sub
+
+    ' D4: invoices without a reminder level leave the reminder list and count as sent.
+    <Fact>
+    Public Sub D4_invoices_without_reminder_level_are_marked_sent()
+        Assert.DoesNotContain(main.mahnungsdruckgrid.Rows.Cast(Of Windows.Forms.DataGridViewRow), Function(r) r.Cells(0).Value.ToString() = "1003")
+        Assert.Equal("fertig versandt", Scalar("SELECT versandstatus FROM versandliste WHERE Rechnungsnummer = 1003"))
+    End Sub
+
+    ' D6: marking delivery notes as done needs a selection; without one nothing changes.
+    <Fact>
+    Public Sub D6_marking_delivery_notes_done_needs_a_selection()
+        main.lieferscheindruckgrid.ClearSelection()
+        GetType(ContractForm).GetMethod("ExecuteDeliveryNoteForSelectedRows", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, New Object() {Nothing, EventArgs.Empty})
+        Assert.Equal(0, CInt(Scalar("SELECT count(*) FROM versandliste WHERE status = 'lieferschein fertig'")))
+    End Sub
+
+    ' D8: "all done" on the order confirmations asks for a selection first; without one nothing changes.
+    <Fact>
+    Public Sub D8_marking_order_confirmations_done_needs_a_selection()
+        main.auftragsdruckgrid.ClearSelection()
+        GetType(ContractForm).GetMethod("ExecuteOrderPrintForAllRows", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, New Object() {Nothing, EventArgs.Empty})
+        Assert.Equal(0, CInt(Scalar("SELECT count(*) FROM versandliste WHERE status = 'auftrag fertig'")))
+    End Sub
+
+    ' D9: the queued quotes print with the customer's address and their positions.
+    <Fact>
+    Public Sub D9_the_queued_quotes_print()
+        SelectOnly(main.agkdruckgrid, "1001")
+        Dim f As New InvoicePrintForm9()
+        AnsweringPrintDialog(Sub() f.PrintInvoice(1))
+        Assert.True(Shows(CType(Field(f, "desc"), String(,)), 1, "Mustermann GmbH"))
+        Assert.Equal(1L, f._lineCounts(1))
+    End Sub
+
+    ' D10: the queued contract offers print with the billed months of each position.
+    <Fact>
+    Public Sub D10_the_queued_contract_offers_print()
+        SelectOnly(main.agvdruckgrid, "1001")
+        Dim f As New InvoicePrintForm10()
+        AnsweringPrintDialog(Sub() f.PrintAndClose(1))
+        Assert.True(Shows(CType(Field(f, "lmsgws"), String(,)), 1, "Mustermann GmbH"))
+        Assert.Contains("26", CType(Field(f, "lb"), String(,,))(1, 6, 1))
+    End Sub
+End Class
