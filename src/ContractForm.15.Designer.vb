@@ -319,7 +319,7 @@ Partial Class ContractForm
         Me.KryptonButton85.Location = New System.Drawing.Point(157, 6)
         Me.KryptonButton85.Name = "KryptonButton85"
         Me.KryptonButton85.Size = New System.Drawing.Size(110, 26)
-        Me.KryptonButton85.Text = "Zurücksetzen"
+        Me.KryptonButton85.Text = "DTAUS-Datei"
         'KryptonButton80
         Me.KryptonButton80.Location = New System.Drawing.Point(273, 6)
         Me.KryptonButton80.Name = "KryptonButton80"

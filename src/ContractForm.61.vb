@@ -336,7 +336,7 @@ Partial Class ContractForm
                 bsb1.Password = Password
                 sqlConnection1.ConnectionString = bsb1.ConnectionString
                 sqlConnection1.Open()
-                Dim sqlCommand = New SqlClient.SqlCommand(StringDecoder.Decode("") & CLng(rwngrid.SelectedCells.Item(0).Value), sqlConnection1)
+                Dim sqlCommand = New SqlClient.SqlCommand("SELECT nr FROM Kunden WHERE nr = " & CLng(rwngrid.SelectedCells.Item(0).Value), sqlConnection1)
                 Dim idd As Long = FormDataLoader.FindNumberByKey(FormDataLoader.ExecuteStringQuery(sqlCommand.ExecuteScalar))
                 If idd = -1 Then
                     HasPendingChanges = False

@@ -57,7 +57,7 @@ Partial Public Class ContractForm
                             FormDataLoader.InsertLogEntry("Fakturanr = " & FormDataLoader.GenerateDocumentNumber(ival))
                         Else
                             str = "update invoice set text = '" & DateTime.Now.ToString.Substring(0, 10) & "&"
-                            str = str & "" & ival
+                            str = str & "' WHERE recordno = " & ival
                             sqlcomm = New SqlClient.SqlCommand(str, add)
                             str = sqlcomm.ExecuteNonQuery
                             FormDataLoader.AppendDatedNote(ival, "NOTER UDSTEDT")
@@ -85,7 +85,7 @@ Partial Public Class ContractForm
                         If Not IsDBNull(sqlcomm.ExecuteScalar) Then exists = True Else exists = False
                         If exists = False Then
                             str = "update invoice set text = '" & DateTime.Now.ToString.Substring(0, 10) & "&"
-                            str = str & "" & ival
+                            str = str & "' WHERE recordno = " & ival
                             sqlcomm = New SqlClient.SqlCommand(str, add)
                             str = sqlcomm.ExecuteNonQuery
                             FormDataLoader.AppendDatedNote(ival, "FAKTURA UDSTEDT")
@@ -126,7 +126,7 @@ Partial Public Class ContractForm
 
                     If exists = False And extend = True Then
                         str = "update invoice set text = '" & DateTime.Now.ToString.Substring(0, 10) & "&"
-                        str = str & "" & ival
+                        str = str & "' WHERE recordno = " & ival
                         sqlcomm = New SqlClient.SqlCommand(str, add)
                         str = sqlcomm.ExecuteNonQuery
                         FormDataLoader.AppendDatedNote(ival, "SLETTET")
@@ -161,7 +161,7 @@ Partial Public Class ContractForm
 
                     Dim payed As String = FormDataLoader.ReplaceDashesWithSlash(CStr(r.Cells(10).Value))
                     str = "update invoice set payed = @payed,text = '" & DateTime.Now.ToString.Substring(0, 10) & "&"
-                    str = str & "" & ival
+                    str = str & "' WHERE recordno = " & ival
                     sqlcomm = New SqlClient.SqlCommand(str, add)
                     sqlcomm.Parameters.AddWithValue("@payed", payed)
                     str = sqlcomm.ExecuteNonQuery
@@ -169,7 +169,7 @@ Partial Public Class ContractForm
 
                     If exists = False And extend = True Then
                         str = "update invoice set text = '" & DateTime.Now.ToString.Substring(0, 10) & "&"
-                        str = str & "" & ival
+                        str = str & "' WHERE recordno = " & ival
                         sqlcomm = New SqlClient.SqlCommand(str, add)
                         str = sqlcomm.ExecuteNonQuery
                         FormDataLoader.AppendDatedNote(ival, "SLETTET")

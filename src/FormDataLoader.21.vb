@@ -298,7 +298,7 @@ Partial Module FormDataLoader
             verbindungs_generator.Password = ContractForm.Password
             verbindung.ConnectionString = verbindungs_generator.ConnectionString
             verbindung.Open()
-            Dim myScoutCommand As New SqlCommand(StringDecoder.Decode("") & eingabe%, verbindung)
+            Dim myScoutCommand As New SqlCommand("SELECT nr FROM Kunden WHERE nr = " & eingabe%, verbindung)
             ExecuteStringQuery$ = myScoutCommand.ExecuteScalar
             verbindung.Close()
         Catch ex As Exception

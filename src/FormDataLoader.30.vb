@@ -220,7 +220,7 @@ Partial Module FormDataLoader
                     My.Forms.ContractForm.PurposeBox.Text = My.Forms.ContractForm.PurposeBox.Text.Substring(0, 27)
                 End If
 
-                cmd = New SqlCommand(StringDecoder.Decode("") + Replace(My.Forms.ContractForm.BankCodeBox2.Text, "'", "''") + StringDecoder.Decode("&"), sqz)
+                cmd = New SqlCommand("SELECT bezeichnung FROM blz WHERE blz = '" + Replace(My.Forms.ContractForm.BankCodeBox2.Text, "'", "''") + StringDecoder.Decode("&"), sqz)
                 If Not IsNothing(cmd.ExecuteScalar()) Then
                     My.Forms.ContractForm.lsbanklab.Text = cmd.ExecuteScalar().ToString()
                 Else
@@ -228,13 +228,13 @@ Partial Module FormDataLoader
                 End If
 
 
-                text = StringDecoder.Decode("") + StringDecoder.Decode("") + My.Forms.ContractForm.lspicker.Value.ToString().Substring(0, 10) + StringDecoder.Decode("&")
-                text = text + StringDecoder.Decode("") + Replace(My.Forms.ContractForm.BankCodeBox2.Text, "'", "''") + StringDecoder.Decode("&")
+                text = "UPDATE lastschriften SET " + "datum = '" + My.Forms.ContractForm.lspicker.Value.ToString().Substring(0, 10) + StringDecoder.Decode("&")
+                text = text + ", blz = '" + Replace(My.Forms.ContractForm.BankCodeBox2.Text, "'", "''") + StringDecoder.Decode("&")
                 text = text + StringDecoder.Decode("*ŮɰͬпԦ") + Replace(My.Forms.ContractForm.AccountNumberBox2.Text, "'", "''") + StringDecoder.Decode("&")
-                text = text + StringDecoder.Decode("") + Replace(My.Forms.ContractForm.lsinhaberbox.Text, "'", "''") + StringDecoder.Decode("&")
-                text = text + StringDecoder.Decode("") + Replace(My.Forms.ContractForm.PurposeBox.Text, "'", "''") + StringDecoder.Decode("&")
-                text = text + StringDecoder.Decode("") + Replace(ReplaceDashesWithSlash(My.Forms.ContractForm.lsbetragbox.Text), "'", "''")
-                text = text + StringDecoder.Decode("") + CStr(My.Forms.ContractForm.lastschriftgrid.SelectedCells(0).Value)
+                text = text + ", name = '" + Replace(My.Forms.ContractForm.lsinhaberbox.Text, "'", "''") + StringDecoder.Decode("&")
+                text = text + ", zweck = '" + Replace(My.Forms.ContractForm.PurposeBox.Text, "'", "''") + StringDecoder.Decode("&")
+                text = text + ", betrag = " + Replace(ReplaceDashesWithSlash(My.Forms.ContractForm.lsbetragbox.Text), "'", "''")
+                text = text + " WHERE id = " + CStr(My.Forms.ContractForm.lastschriftgrid.SelectedCells(0).Value)
                 cmd = New SqlCommand(text, sqz)
                 text = cmd.ExecuteNonQuery()
                 My.Forms.ContractForm.lastschriftgrid.SelectedCells(1).Value = My.Forms.ContractForm.lspicker.Value.ToString().Substring(0, 10)
@@ -243,7 +243,7 @@ Partial Module FormDataLoader
                 My.Forms.ContractForm.lastschriftgrid.SelectedCells(4).Value = My.Forms.ContractForm.BankCodeBox2.Text
                 My.Forms.ContractForm.lastschriftgrid.SelectedCells(5).Value = My.Forms.ContractForm.lsbetragbox.Text
                 My.Forms.ContractForm.lastschriftgrid.SelectedCells(6).Value = My.Forms.ContractForm.PurposeBox.Text
-                cmd = New SqlCommand(StringDecoder.Decode(""), sqz)
+                cmd = New SqlCommand("SELECT SUM(betrag) FROM lastschriften", sqz)
 
                 If Not IsDBNull(cmd.ExecuteScalar) Then
 

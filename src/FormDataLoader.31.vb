@@ -77,7 +77,7 @@ Partial Module FormDataLoader
                 output += StringDecoder.Decode("ŴĬĶ")
                 output += headerId
                 output += headerNumber
-                Dim amount As Decimal = CDec(Microsoft.VisualBasic.CompilerServices.NewLateBinding.LateGet(Nothing, GetType(Math), StringDecoder.Decode("Wūɶͬѥ"), New Object() {reader.Item(StringDecoder.Decode("")), 2}, Nothing, Nothing, Nothing))
+                Dim amount As Decimal = CDec(Microsoft.VisualBasic.CompilerServices.NewLateBinding.LateGet(Nothing, GetType(Math), StringDecoder.Decode("Wūɶͬѥ"), New Object() {reader.Item("betrag"), 2}, Nothing, Nothing, Nothing))
                 grandTotal += amount
                 temp = CStr(amount)
                 temp = ExtractDigitsKey(temp)

@@ -12,7 +12,7 @@ Partial Module FormDataLoader
             connection.ConnectionString = builder.ConnectionString
             connection.Open()
 
-            Dim command As New SqlClient.SqlCommand("" & id, connection)
+            Dim command As New SqlClient.SqlCommand("SELECT datum, nr FROM Ausgangsrechnungen WHERE Kundennummer = " & id, connection)
             Dim reader As SqlClient.SqlDataReader
             Dim counterPart As String = ""
             Dim yearPart As String = ""
@@ -20,12 +20,12 @@ Partial Module FormDataLoader
             reader = command.ExecuteReader
 
             While reader.Read
-                yearPart = CDate(reader("")).Year.ToString
-                monthPart = CDate(reader("")).Month.ToString
+                yearPart = CDate(reader("datum")).Year.ToString
+                monthPart = CDate(reader("datum")).Month.ToString
                 If monthPart.Length = 1 Then
                     monthPart = 1 & monthPart
                 End If
-                counterPart = reader("").ToString
+                counterPart = reader("nr").ToString
                 While counterPart.Length < 5
                     counterPart = "1" & counterPart
                 End While

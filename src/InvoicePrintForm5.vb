@@ -77,18 +77,18 @@ Public Class InvoicePrintForm5
 
         Dim pageSetup As Printing.PageSettings = e.PageSettings
 
-        Dim fontHeading As New Font("", 12, FontStyle.Bold)
-        Dim fontHeadingTabelle As New Font("", 8, FontStyle.Bold)
-        Dim fontTablePositions As New Font("", 8, FontStyle.Regular)
-        Dim fontLieferadressen As New Font("", 9, FontStyle.Regular)
-        Dim fontSeitenzahl As New Font("", 6, FontStyle.Regular)
-        Dim fontUnderline As New Font("", 8, FontStyle.Bold Or FontStyle.Underline)
+        Dim fontHeading As New Font("Arial", 12, FontStyle.Bold)
+        Dim fontHeadingTabelle As New Font("Arial", 8, FontStyle.Bold)
+        Dim fontTablePositions As New Font("Arial", 8, FontStyle.Regular)
+        Dim fontLieferadressen As New Font("Arial", 9, FontStyle.Regular)
+        Dim fontSeitenzahl As New Font("Arial", 6, FontStyle.Regular)
+        Dim fontUnderline As New Font("Arial", 8, FontStyle.Bold Or FontStyle.Underline)
 
         Dim brushGrey As New System.Drawing.SolidBrush(System.Drawing.Color.LightGray)
 
         'Kopfmitteilungen
         Dim rec0 As New Rectangle(13, 30, 1100, 30)
-        g.DrawString("", fontHeading, Brushes.Black, rec0, New StringFormat With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center})
+        g.DrawString("Rechnungsliste", fontHeading, Brushes.Black, rec0, New StringFormat With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center})
         g.DrawRectangle(Pens.Transparent, rec0)
 
         'Links die Filtermeldungen vom Formular
@@ -330,13 +330,13 @@ Public Class InvoicePrintForm5
                     Else
                         _reportRows(_totalRows, 8) = row.Cells(11).Value.ToString
                     End If
-                    dbCmd = New SqlCommand("" & "@id", dbConn)
+                    dbCmd = New SqlCommand("SELECT mahnen1, bezahlt FROM Ausgangsrechnungen WHERE Kundennummer = " & "@id", dbConn)
                     dbCmd.Parameters.AddWithValue("@id", row.Cells(0).Value.ToString)
                     dbReader1 = dbCmd.ExecuteReader
                     While dbReader1.Read
-                        _reportRows(_totalRows, 7) = CStr(dbReader1("")).Substring(0, 10)
-                        If IsDBNull(dbReader1("")) = False Then
-                            _reportRows(_totalRows, 9) = CStr(dbReader1("")).Substring(0, 10)
+                        _reportRows(_totalRows, 7) = CStr(dbReader1("mahnen1")).Substring(0, 10)
+                        If IsDBNull(dbReader1("bezahlt")) = False Then
+                            _reportRows(_totalRows, 9) = CStr(dbReader1("bezahlt")).Substring(0, 10)
                         Else
                             _reportRows(_totalRows, 9) = ""
 

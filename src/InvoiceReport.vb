@@ -550,7 +550,7 @@ Module InvoiceReport
         End While
         Try
             Dim fileName As String
-            fileName = My.Forms.ContractForm.fka & "" & invoiceNumber & "_"
+            fileName = My.Forms.ContractForm.fka & "Rechnung" & invoiceNumber & "_"
 
             document.Save(fileName)
             Process.Start(fileName)
