@@ -100,9 +100,9 @@ Partial Public Class ContractForm
 
                 If intRowAnzahlVorher > 0 Then
                     If intRowAnzahlVorher = 1 Then
-                        KryptonMessageBox.Show("", StringDecoder.Decode("!"), MessageBoxButtons.OK)
+                        KryptonMessageBox.Show("Eine Buchung wurde nicht erfasst: keine passende Rechnungsart.", StringDecoder.Decode("!"), MessageBoxButtons.OK)
                     Else
-                        KryptonMessageBox.Show(intRowAnzahlVorher.ToString + "", StringDecoder.Decode("!"), MessageBoxButtons.OK)
+                        KryptonMessageBox.Show(intRowAnzahlVorher.ToString + " Buchungen wurden nicht erfasst: keine passende Rechnungsart.", StringDecoder.Decode("!"), MessageBoxButtons.OK)
                     End If
                 End If
 

@@ -10,7 +10,7 @@ Partial Public Class ContractForm
 
         Dim result As DialogResult
 
-        result = KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.YesNo)
+        result = KryptonMessageBox.Show("Sollen Kopien der markierten Rechnungen zum Druck vorgemerkt werden?", StringDecoder.Decode("!"), MessageBoxButtons.YesNo)
         If result = DialogResult.Yes Then
 
             Try
@@ -38,7 +38,7 @@ Partial Public Class ContractForm
 
                     IDNummer = CLng(Row.Cells(0).Value) 'enthält die ID des Rechnungsobjekts
 
-                    sqlcmd = New SqlClient.SqlCommand(StringDecoder.Decode("") &
+                    sqlcmd = New SqlClient.SqlCommand("INSERT INTO rechnungsdruck (datum, art, nr) VALUES ('" &
                                                                Date.Now.Date.ToString.Substring(0, 10) &
                                                                StringDecoder.Decode("#įȳ̭") &
                                                                IDNummer & StringDecoder.Decode("("), conn)
@@ -51,11 +51,11 @@ Partial Public Class ContractForm
                 Next
 
                 If rwngrid.SelectedRows.Count = 1 Then
-                    KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.OK)
+                    KryptonMessageBox.Show("Eine Rechnungskopie wurde zum Druck vorgemerkt.", StringDecoder.Decode("!"), MessageBoxButtons.OK)
                 Else
                     Dim counter As Integer
                     counter = CInt(rwngrid.SelectedRows.Count)
-                    KryptonMessageBox.Show(counter.ToString & StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.OK)
+                    KryptonMessageBox.Show(counter.ToString & " Rechnungskopien wurden zum Druck vorgemerkt.", StringDecoder.Decode("!"), MessageBoxButtons.OK)
 
                 End If
 
