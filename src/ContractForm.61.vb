@@ -103,10 +103,10 @@ Partial Class ContractForm
             bsb1.Password = Password
             sqlConnection1.ConnectionString = bsb1.ConnectionString
             sqlConnection1.Open()
-            Dim sqlCommand = New SqlClient.SqlCommand(StringDecoder.Decode("") & CLng(rwngrid.SelectedCells.Item(0).Value), sqlConnection1)
+            Dim sqlCommand = New SqlClient.SqlCommand("SELECT * FROM Kunden WHERE nr = " & CLng(rwngrid.SelectedCells.Item(0).Value), sqlConnection1)
             Dim reader As SqlClient.SqlDataReader = sqlCommand.ExecuteReader()
             While reader.Read()
-                rwninhaberbox.Text = reader(StringDecoder.Decode(""))
+                rwninhaberbox.Text = reader("kdinhaber")
                 AccountNoBox.Text = reader(StringDecoder.Decode("hŶɮ"))
                 BankCodeBox3.Text = reader(StringDecoder.Decode("aŮɻ"))
                 rwnbanklab.Text = reader(StringDecoder.Decode("fŢɬͪ"))
@@ -146,7 +146,7 @@ Partial Class ContractForm
                 bsb1.Password = Password
                 sqlConnection1.ConnectionString = bsb1.ConnectionString
                 sqlConnection1.Open()
-                Dim sqlCommand = New SqlClient.SqlCommand(StringDecoder.Decode("") & BankCodeBox3.Text.Replace("'", "''") & StringDecoder.Decode("&"), sqlConnection1)
+                Dim sqlCommand = New SqlClient.SqlCommand("SELECT bezeichnung FROM blz WHERE blz = '" & BankCodeBox3.Text.Replace("'", "''") & StringDecoder.Decode("&"), sqlConnection1)
                 If Not IsNothing(sqlCommand.ExecuteScalar) Then
                     rwnbanklab.Text = sqlCommand.ExecuteScalar
                 Else

@@ -12,7 +12,7 @@ Public Class ReceivablesJobTests
     Public Sub New(fixture As SqlServerFixture)
         db = fixture
         If db.UseProgramDatabase("rwjobs") Then
-            Run("INSERT INTO Kunden (nr, kundennummer, name, VORNAME) VALUES (20001, '20001', 'Meier GmbH', 'Hans')")
+            Run("INSERT INTO Kunden (nr, kundennummer, name, VORNAME, kdinhaber, kto, blz, bank) VALUES (20001, '20001', 'Meier GmbH', 'Hans', 'Hans Meier', '555666777', '99910003', 'Probe-Volksbank Suedtal')")
             Run("INSERT INTO Kunden (nr, kundennummer, name, VORNAME) VALUES (20002, '20002', 'Albrecht KG', 'Eva')")
             Run("INSERT INTO Ausgangsrechnungen (nr, Kundennummer, datum, jahr, jahres, betrag, mahnstufe, mahnen1) VALUES (7, '20001', '03.12.2026', '12', '2026', 119, 0, '17.12.2026')")
             Run("INSERT INTO Ausgangsrechnungen (nr, Kundennummer, datum, jahr, jahres, betrag, mahnstufe, mahnen1) VALUES (8, '20002', '04.12.2026', '12', '2026', 59.5, 0, '18.12.2026')")
@@ -48,6 +48,22 @@ Public Class ReceivablesJobTests
         Next
         Return main
     End Function
+
+    <Fact>
+    Public Sub W2_the_bank_data_come_from_the_customer_and_a_bank_code_shows_its_bank()
+        Dim main = OpenInvoice(7)
+        Click("LoadBankDetails")
+        Assert.Equal("Hans Meier", main.rwninhaberbox.Text)
+        Assert.Equal("555666777", main.AccountNoBox.Text)
+        Assert.Equal("99910003", main.BankCodeBox3.Text)
+        main.BankCodeBox3.Text = "12345678"
+        main.IsPinned = True
+        Click("LookupBankName")
+        Assert.Equal("", main.rwnbanklab.Text)
+        main.BankCodeBox3.Text = "99910002"
+        Click("LookupBankName")
+        Assert.Equal("Musterkasse Ostfeld", main.rwnbanklab.Text.Trim())
+    End Sub
 
     <Fact>
     Public Sub W3_the_document_number_of_the_log_is_built_from_the_invoice_date_and_number()
