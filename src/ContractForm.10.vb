@@ -38,7 +38,7 @@ Partial Public Class ContractForm
                 LineBuffer.Lines(zaehler) = (CDate(reader4(StringDecoder.Decode("eXlYvȧʑ̀͹Ѥ"))).ToString & StringDecoder.Decode(":")) + reader4(StringDecoder.Decode("`Ųɦͬѵ"))
             End While
             reader4.Close()
-            dilog.FileName = StringDecoder.Decode("")
+            dilog.FileName = "ereignisprotokoll.txt"
             dilog.Filter = StringDecoder.Decode("NŊ̣Ѽѵѱѿ")
             If (dilog.ShowDialog() = Windows.Forms.DialogResult.OK) Then
                 LineBuffer.LineCount = zaehler
@@ -227,20 +227,20 @@ Partial Public Class ContractForm
 
             Try
 
-                backupfilename = StringDecoder.Decode("")
+                backupfilename = DatabaseName & "_"
                 backupfilename = backupfilename & Now.ToString.Substring(0, 10)
                 backupfilename = backupfilename & Now.ToString.Substring(11, 2) & StringDecoder.Decode(",")
                 backupfilename = backupfilename & Now.ToString.Substring(14, 2) & StringDecoder.Decode(",")
                 backupfilename = backupfilename & Now.ToString.Substring(17, 2) & StringDecoder.Decode("*šɣͪ")
                 ergebnis = BackupPathTextBox.Text & StringDecoder.Decode("]") & backupfilename
-                Dim cmd4 As New SqlClient.SqlCommand(StringDecoder.Decode("") + DatabaseName + StringDecoder.Decode("") + ergebnis.Replace("'", "''") + StringDecoder.Decode("&"), connection)
+                Dim cmd4 As New SqlClient.SqlCommand("BACKUP DATABASE [" + DatabaseName + "] TO DISK = '" + ergebnis.Replace("'", "''") + StringDecoder.Decode("&"), connection)
                 ergebnis = cmd4.ExecuteNonQuery
                 If File.Exists(PathTextBox.Text & StringDecoder.Decode("]") & backupfilename) Then
                     Try
                         File.Delete(PathTextBox.Text & StringDecoder.Decode("]") & backupfilename)
                         Try
                             connection.Close()
-                            builder.InitialCatalog = StringDecoder.Decode("")
+                            builder.InitialCatalog = "master"
                             connection.ConnectionString = builder.ConnectionString
                             connection.Open()
 

@@ -206,9 +206,11 @@ Partial Public Class ContractForm
             myConnection.ConnectionString = sqlConB.ConnectionString
             myConnection.Open()
             If (KryptonMessageBox.Show("", "!", MessageBoxButtons.YesNo) = DialogResult.Yes) Then
-                sqlcom = New SqlCommand("" & kggrid.SelectedCells.Item(0).Value.ToString, myConnection)
+                sqlcom = New SqlCommand("DELETE FROM kundengruppe WHERE id = @id", myConnection)
+                sqlcom.Parameters.AddWithValue("@id", kggrid.SelectedCells.Item(0).Value.ToString)
                 str = sqlcom.ExecuteNonQuery
-                sqlcom = New SqlCommand("" & kggrid.SelectedCells.Item(0).Value.ToString, myConnection)
+                sqlcom = New SqlCommand("UPDATE Kunden SET kundengruppe = NULL WHERE kundengruppe = @id", myConnection)
+                sqlcom.Parameters.AddWithValue("@id", kggrid.SelectedCells.Item(0).Value.ToString)
                 str = sqlcom.ExecuteNonQuery
                 LoadCustomerGrid()
             End If
@@ -272,7 +274,7 @@ Partial Public Class ContractForm
             sqlConB.Password = Password
             myConnection.ConnectionString = sqlConB.ConnectionString
             myConnection.Open()
-            sqlcom = New SqlCommand("" & CustomerNameTextBox.Text & "&", myConnection)
+            sqlcom = New SqlCommand("SELECT COUNT(*) FROM kundengruppe WHERE name = '" & CustomerNameTextBox.Text & StringDecoder.Decode("&"), myConnection)
             If sqlcom.ExecuteScalar > 0 Then
                 KryptonMessageBox.Show("", "!", MessageBoxButtons.OK)
             Else
@@ -284,7 +286,7 @@ Partial Public Class ContractForm
                     sqlcom = New SqlCommand("" & CustomerNameTextBox.Text & "%ĭ" & sqlcom.ExecuteScalar.ToString & "(", myConnection)
                     str = sqlcom.ExecuteNonQuery
                 Else
-                    sqlcom = New SqlCommand("" & CustomerNameTextBox.Text & "%Ĩ", myConnection)
+                    sqlcom = New SqlCommand("INSERT INTO kundengruppe (name) VALUES ('" & CustomerNameTextBox.Text & StringDecoder.Decode("%Ĩ"), myConnection)
                     str = sqlcom.ExecuteNonQuery
                 End If
             End If
@@ -316,7 +318,9 @@ Partial Public Class ContractForm
             sqlConB.Password = Password
             myConnection.ConnectionString = sqlConB.ConnectionString
             myConnection.Open()
-            sqlcom = New SqlCommand("" & CustomerNameTextBox.Text & "" & CNRGRID.ToString, myConnection)
+            sqlcom = New SqlCommand("SELECT COUNT(*) FROM kundengruppe WHERE name = @name AND id <> @id", myConnection)
+            sqlcom.Parameters.AddWithValue("@name", CustomerNameTextBox.Text)
+            sqlcom.Parameters.AddWithValue("@id", CNRGRID)
             If sqlcom.ExecuteScalar > 0 Then
                 KryptonMessageBox.Show("", "!", MessageBoxButtons.OK)
             Else
@@ -325,7 +329,9 @@ Partial Public Class ContractForm
                     sqlcom = New SqlCommand("" & CustomerNameTextBox.Text & "" & sqlcom.ExecuteScalar.ToString & "" & CNRGRID.ToString, myConnection)
                     str = sqlcom.ExecuteNonQuery
                 Else
-                    sqlcom = New SqlCommand("" & CustomerNameTextBox.Text & "" & CNRGRID.ToString, myConnection)
+                    sqlcom = New SqlCommand("UPDATE kundengruppe SET name = @name, abwerbender = '' WHERE id = @id", myConnection)
+                    sqlcom.Parameters.AddWithValue("@name", CustomerNameTextBox.Text)
+                    sqlcom.Parameters.AddWithValue("@id", CNRGRID)
                     str = sqlcom.ExecuteNonQuery
                 End If
             End If

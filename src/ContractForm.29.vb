@@ -159,14 +159,14 @@ Partial Public Class ContractForm
                     Dim meldung As String
                     If iselikeornot = True Then
                         update = $"UPDATE altlaufzeitartikel SET name = @name,"
-                        update = update & $" dauer = '" & artikelaltlaufzeitdauerbox.SelectedIndex + 1 & $"-"
+                        update = update & $" dauer = '" & artikelaltlaufzeitdauerbox.SelectedIndex + 1 & $"', verlaengerung = "
                         iselikeornot = artikelaltlaufzeitautocb.Checked
                         If iselikeornot = True Then
-                            update = update & $" " & CInt(artikelaltlaufzeitpausetb.Text)
+                            update = update & $"1, pause = " & CInt(artikelaltlaufzeitpausetb.Text)
                         Else
-                            update = update & $"" '---- unbefristet Hochkommas nicht vergessen
+                            update = update & $"0" '---- unbefristet Hochkommas nicht vergessen
                         End If
-                        update = update & $"' WHERE ID = @id"
+                        update = update & $" WHERE ID = @id"
 
                         command = New SqlCommand(update, con)
                         command.Parameters.AddWithValue($"@name", artikelaltlaufzeitnametb.Text)
@@ -180,14 +180,14 @@ Partial Public Class ContractForm
                     Dim update As String
                     Dim meldung As String
                     update = $"UPDATE altlaufzeitartikel SET name = @name,"
-                    update = update & $" dauer = '" & artikelaltlaufzeitdauerbox.SelectedIndex + 1 & $"-"
+                    update = update & $" dauer = '" & artikelaltlaufzeitdauerbox.SelectedIndex + 1 & $"', verlaengerung = "
                     iselikeornot = artikelaltlaufzeitautocb.Checked
                     If iselikeornot = True Then
-                        update = update & $" " & CInt(artikelaltlaufzeitpausetb.Text)
+                        update = update & $"1, pause = " & CInt(artikelaltlaufzeitpausetb.Text)
                     Else
-                        update = update & $"" '---- unbefristet Hochkommas nicht vergessen
+                        update = update & $"0" '---- unbefristet Hochkommas nicht vergessen
                     End If
-                    update = update & $"' WHERE ID = @id"
+                    update = update & $" WHERE ID = @id"
 
                     command = New SqlCommand(update, con)
                     command.Parameters.AddWithValue($"@name", artikelaltlaufzeitnametb.Text)
@@ -213,14 +213,14 @@ Partial Public Class ContractForm
                 Dim update As String
                 Dim meldung As String
 
-                update = $"INSERT INTO altlaufzeitartikel (name, dauer) VALUES(@name, '"
+                update = $"INSERT INTO altlaufzeitartikel (name, dauer, verlaengerung, pause) VALUES(@name, '"
                 update = update & CStr(artikelaltlaufzeitdauerbox.SelectedIndex + 1)
                 Dim iselikeornot As Boolean
                 iselikeornot = artikelaltlaufzeitautocb.Checked
                 If iselikeornot = True Then
-                    update = update & $"- " & CInt(artikelaltlaufzeitpausetb.Text) & $"')"
+                    update = update & $"', 1, " & CInt(artikelaltlaufzeitpausetb.Text) & $")"
                 Else
-                    update = update & $"-')"
+                    update = update & $"', 0, 0)"
                 End If
 
                 Dim command As New SqlCommand(update, con)

@@ -58,7 +58,7 @@ Partial Public Class ContractForm
             Amount = CType(objCommand.ExecuteScalar, Decimal)
             objConnection.Close()
             Try
-                RegKey8 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("")
+                RegKey8 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(hivepath)
                 If RegKey8.GetValue("dŠɮͫѯ").ToString = "" Then
                     IsPublic = True
                     ribbastelhilfe.Visible = True

@@ -65,7 +65,7 @@ Partial Public Class ContractForm
     Public MailUser As String = ""
     Public MailPassword As String = ""
     Public MailSender As String = ""
-    Public SupportMailAddress As String = ""
+    Public SupportMailAddress As String = "support@localhost"
 
     Public InstanceName As String = ""
     Public PublisherName As String = ""

@@ -893,19 +893,19 @@ Partial Public Class ContractForm
             con.ConnectionString = conString.ConnectionString
             con.Open()
 
-            Dim read_command As New SqlCommand(StringDecoder.Decode(""), con)
+            Dim read_command As New SqlCommand("SELECT * FROM payment WHERE (Paystatus = 2 OR Paystatus = 5) AND (NOT (shorttext LIKE 'kontotrans%')) AND (NOT (shorttext LIKE 'storno%')) AND (NOT (shorttext LIKE 'gutschrift%')) AND (NOT (shorttext LIKE 'rückerstatte%'))", con)
             Dim reader As SqlDataReader = read_command.ExecuteReader()
 
             While reader.Read()
 
                 zeile += 1
-                LineBuffer.Lines(zeile) = StringDecoder.Decode("") & CDate(reader(StringDecoder.Decode(""))).ToString
+                LineBuffer.Lines(zeile) = "Datum: " & CDate(reader("datum")).ToString
                 zeile += 1
-                LineBuffer.Lines(zeile) = StringDecoder.Decode("") & reader(StringDecoder.Decode("")).ToString
+                LineBuffer.Lines(zeile) = "Paynr: " & reader("Paynr").ToString
                 zeile += 1
-                LineBuffer.Lines(zeile) = StringDecoder.Decode("") & reader(StringDecoder.Decode("")).ToString
+                LineBuffer.Lines(zeile) = "RservationNr: " & reader("RservationNr").ToString
                 zeile += 1
-                LineBuffer.Lines(zeile) = StringDecoder.Decode("") & reader(StringDecoder.Decode("")).ToString
+                LineBuffer.Lines(zeile) = "rechnung_email: " & reader("rechnung_email").ToString
                 zeile += 1
                 LineBuffer.Lines(zeile) = StringDecoder.Decode("cŽȵ̣иԡ") & reader(StringDecoder.Decode("fźȰ")).ToString
                 zeile += 1
@@ -917,8 +917,8 @@ Partial Public Class ContractForm
 
             reader.Close()
 
-            saveDialog.FileName = StringDecoder.Decode("")
-            saveDialog.Filter = StringDecoder.Decode("")
+            saveDialog.FileName = "fehlerliste.txt"
+            saveDialog.Filter = "Textdateien (*.txt)|*.txt"
 
             If saveDialog.ShowDialog() = DialogResult.OK Then
 
@@ -929,7 +929,7 @@ Partial Public Class ContractForm
                 End If
 
                 LineBuffer.SaveLines(saveDialog.FileName)
-                FormDataLoader.InsertLogEntry(StringDecoder.Decode(""))
+                FormDataLoader.InsertLogEntry("Fehlerliste exportiert")
                 FormDataLoader.LoadErrorAndEventGrids()
 
             End If
@@ -964,7 +964,7 @@ Partial Public Class ContractForm
                 con.ConnectionString = conString.ConnectionString
                 con.Open()
 
-                Dim delete_command As New SqlCommand(StringDecoder.Decode(""), con)
+                Dim delete_command As New SqlCommand("DELETE FROM payment WHERE (Paystatus = 2 OR Paystatus = 5) AND (NOT (shorttext LIKE 'kontotrans%')) AND (NOT (shorttext LIKE 'storno%')) AND (NOT (shorttext LIKE 'gutschrift%')) AND (NOT (shorttext LIKE 'rückerstatte%'))", con)
                 Dim ergebnis As String = delete_command.ExecuteNonQuery()
 
                 KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode(""), MessageBoxButtons.OK)

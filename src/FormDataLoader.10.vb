@@ -97,13 +97,13 @@ Partial Module FormDataLoader
                 Dim aufzeit As Integer = datenreader(StringDecoder.Decode("aťɶͧѳ")) '5.4.07
                 If datenreader("verlaengerung") = StringDecoder.Decode("Pűɷͤ") Then '15.1.07
                     If aufzeit = 1 Then
-                        My.Forms.ContractForm.artikelaltlaufzeitgrid.Rows.Add(New Object() {datenreader(StringDecoder.Decode("jŢɯͤ")).ToString, StringDecoder.Decode(""), StringDecoder.Decode(""), datenreader("pause"), datenreader(StringDecoder.Decode("kť")).ToString}) '23.10.10
+                        My.Forms.ContractForm.artikelaltlaufzeitgrid.Rows.Add(New Object() {datenreader(StringDecoder.Decode("jŢɯͤ")).ToString, " 1 Monat", "automatisch", datenreader("pause"), datenreader(StringDecoder.Decode("kť")).ToString}) '23.10.10
                     Else
-                        My.Forms.ContractForm.artikelaltlaufzeitgrid.Rows.Add(New Object() {datenreader(StringDecoder.Decode("jŢɯͤ")).ToString, StringDecoder.Decode(")") + aufzeit.ToString + StringDecoder.Decode("%ũɬͬШ"), StringDecoder.Decode(""), datenreader("pause"), datenreader(StringDecoder.Decode("kť")).ToString}) '23.10.10
+                        My.Forms.ContractForm.artikelaltlaufzeitgrid.Rows.Add(New Object() {datenreader(StringDecoder.Decode("jŢɯͤ")).ToString, StringDecoder.Decode(")") + aufzeit.ToString + StringDecoder.Decode("%ũɬͬШ"), "automatisch", datenreader("pause"), datenreader(StringDecoder.Decode("kť")).ToString}) '23.10.10
                     End If
                 Else
                     If aufzeit = 1 Then
-                        My.Forms.ContractForm.artikelaltlaufzeitgrid.Rows.Add(New Object() {datenreader(StringDecoder.Decode("jŢɯͤ")).ToString, StringDecoder.Decode(""), StringDecoder.Decode(""), datenreader("pause"), datenreader(StringDecoder.Decode("kť")).ToString}) '23.10.10
+                        My.Forms.ContractForm.artikelaltlaufzeitgrid.Rows.Add(New Object() {datenreader(StringDecoder.Decode("jŢɯͤ")).ToString, " 1 Monat", StringDecoder.Decode(""), datenreader("pause"), datenreader(StringDecoder.Decode("kť")).ToString}) '23.10.10
                     Else
                         My.Forms.ContractForm.artikelaltlaufzeitgrid.Rows.Add(New Object() {datenreader(StringDecoder.Decode("jŢɯͤ")).ToString, StringDecoder.Decode(")") + aufzeit.ToString + StringDecoder.Decode("%ũɬͬШ"), StringDecoder.Decode(""), datenreader("pause"), datenreader(StringDecoder.Decode("kť")).ToString}) '23.10.10
                     End If

@@ -208,142 +208,142 @@ Partial Module FormDataLoader
 
 
             Dim tabelle As String
-            tabelle = StringDecoder.Decode("")
+            tabelle = "UPDATE allgdaten SET"
 
-            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.ContractForm.KryptonTextBox41.Text
-            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.ContractForm.KryptonTextBox42.Text
+            tabelle = tabelle + " wert41 = " + My.Forms.ContractForm.KryptonTextBox41.Text
+            tabelle = tabelle + ", wert42 = " + My.Forms.ContractForm.KryptonTextBox42.Text
 
             If My.Forms.ContractForm.via01cb.Checked = False Then
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", via01 = '" + StringDecoder.Decode("Pűɷͤ") + "'"
             Else
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", via01 = ''"
             End If
 
             If My.Forms.ContractForm.via02cb.Checked = False Then
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", via02 = '" + StringDecoder.Decode("Pűɷͤ") + "'"
             Else
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", via02 = ''"
             End If
             If My.Forms.ContractForm.via03cb.Checked = False Then
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", via03 = '" + StringDecoder.Decode("Pűɷͤ") + "'"
             Else
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", via03 = ''"
             End If
 
             If My.Forms.ContractForm.KryptonCheckBox30.Checked = True Then
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", option30 = '" + StringDecoder.Decode("Pűɷͤ") + "'"
             Else
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", option30 = ''"
             End If
             If My.Forms.ContractForm.KryptonCheckBox28.Checked = True Then
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", option28 = '" + StringDecoder.Decode("Pűɷͤ") + "'"
             Else
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", option28 = ''"
             End If
             If My.Forms.ContractForm.KryptonCheckBox29.Checked = True Then
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", option29 = '" + StringDecoder.Decode("Pűɷͤ") + "'"
             Else
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", option29 = ''"
             End If
 
             If My.Forms.ContractForm.KryptonCheckBox31.Checked = True Then
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", option31 = '" + StringDecoder.Decode("Pűɷͤ") + "'"
             Else
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", option31 = ''"
             End If
             If My.Forms.ContractForm.KryptonCheckBox32.Checked = True Then
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", option32 = '" + StringDecoder.Decode("Pűɷͤ") + "'"
             Else
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", option32 = ''"
             End If
             If My.Forms.ContractForm.KryptonCheckBox36.Checked = True Then
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", option36 = '" + StringDecoder.Decode("Pűɷͤ") + "'"
             Else
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", option36 = ''"
             End If
 
             If My.Forms.ContractForm.ItemCheckBox01.Checked = False Then
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", artikel01 = '" + StringDecoder.Decode("Pűɷͤ") + "'"
             Else
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", artikel01 = ''"
             End If
             If My.Forms.ContractForm.ItemCheckBox02.Checked = False Then
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", artikel02 = '" + StringDecoder.Decode("Pűɷͤ") + "'"
             Else
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", artikel02 = ''"
             End If
             If My.Forms.ContractForm.ItemCheckBox03.Checked = False Then
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", artikel03 = '" + StringDecoder.Decode("Pűɷͤ") + "'"
             Else
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", artikel03 = ''"
             End If
 
             If My.Forms.ContractForm.ItemCheckBox04.Checked = True Then
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", artikel04 = '" + StringDecoder.Decode("Pűɷͤ") + "'"
             Else
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", artikel04 = ''"
             End If
 
             If My.Forms.ContractForm.ContractCheckBox01.Checked = False Then
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", vertrag01 = '" + StringDecoder.Decode("Pűɷͤ") + "'"
             Else
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", vertrag01 = ''"
             End If
             If My.Forms.ContractForm.ContractCheckBox02.Checked = False Then
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", vertrag02 = '" + StringDecoder.Decode("Pűɷͤ") + "'"
             Else
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", vertrag02 = ''"
             End If
 
             If My.Forms.ContractForm.LsOptionRadioFirst.Checked = True Then
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", lsoption = '" + StringDecoder.Decode("Pűɷͤ") + "'"
             Else
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", lsoption = ''"
             End If
             If My.Forms.ContractForm.ArticleCheckBox.Checked = True Then
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", " + StringDecoder.Decode("hŵɣͪ") + " = '" + StringDecoder.Decode("Pűɷͤ") + "'"
             Else
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", " + StringDecoder.Decode("hŵɣͪ") + " = ''"
             End If
             If My.Forms.ContractForm.ProcessingCheckBox.Checked = True Then
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", " + StringDecoder.Decode("hŵɣ͠") + " = '" + StringDecoder.Decode("Pűɷͤ") + "'"
             Else
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", " + StringDecoder.Decode("hŵɣ͠") + " = ''"
             End If
             If My.Forms.ContractForm.SurchargeCheckBox.Checked = True Then
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", " + StringDecoder.Decode("hŵɷͪ") + " = '" + StringDecoder.Decode("Pűɷͤ") + "'"
             Else
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", " + StringDecoder.Decode("hŵɷͪ") + " = ''"
             End If
-            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.ContractForm.aggueltigkeittb.Text
-            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.ContractForm.MaxRangeTextBox.Text
-            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.ContractForm.PathTextBox.Text + StringDecoder.Decode("&")
-            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.ContractForm.BackupPathTextBox.Text + StringDecoder.Decode("&")
-            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.ContractForm.cwordvorlagetb.Text + StringDecoder.Decode("&")
-            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.ContractForm.cmailservertb.Text + StringDecoder.Decode("&")
-            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.ContractForm.cmailusertb.Text + StringDecoder.Decode("&")
-            tabelle = tabelle + StringDecoder.Decode("") + MapAndReverse(My.Forms.ContractForm.cmailpasswordtb.Text, True) + StringDecoder.Decode("&")
-            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.ContractForm.cmailsendertb.Text + StringDecoder.Decode("&")
-            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.ContractForm.standardversandcombo.SelectedIndex.ToString
+            tabelle = tabelle + ", aggueltigkeit = " + My.Forms.ContractForm.aggueltigkeittb.Text
+            tabelle = tabelle + ", maxbereich = " + My.Forms.ContractForm.MaxRangeTextBox.Text
+            tabelle = tabelle + ", doku_pfad = '" + My.Forms.ContractForm.PathTextBox.Text + StringDecoder.Decode("&")
+            tabelle = tabelle + ", sicherungspfad = '" + My.Forms.ContractForm.BackupPathTextBox.Text + StringDecoder.Decode("&")
+            tabelle = tabelle + ", wordvorlage = '" + My.Forms.ContractForm.cwordvorlagetb.Text + StringDecoder.Decode("&")
+            tabelle = tabelle + ", mailserver = '" + My.Forms.ContractForm.cmailservertb.Text + StringDecoder.Decode("&")
+            tabelle = tabelle + ", mailbenutzer = '" + My.Forms.ContractForm.cmailusertb.Text + StringDecoder.Decode("&")
+            tabelle = tabelle + ", mailpasswort = '" + MapAndReverse(My.Forms.ContractForm.cmailpasswordtb.Text, True) + StringDecoder.Decode("&")
+            tabelle = tabelle + ", mailabsender = '" + My.Forms.ContractForm.cmailsendertb.Text + StringDecoder.Decode("&")
+            tabelle = tabelle + ", standardversand = " + My.Forms.ContractForm.standardversandcombo.SelectedIndex.ToString
 
             If My.Forms.ContractForm.ChoiceRadio0.Checked = True Then
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", auswahl = 0"
             End If
             If My.Forms.ContractForm.ChoiceRadio1.Checked = True Then
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", auswahl = 1"
             End If
             If My.Forms.ContractForm.ChoiceRadio2.Checked = True Then
-                tabelle = tabelle + StringDecoder.Decode("")
+                tabelle = tabelle + ", auswahl = 2"
             End If
 
-            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.ContractForm.srkundetb.Text + StringDecoder.Decode("&")
-            tabelle = tabelle + StringDecoder.Decode("") + My.Forms.ContractForm.srrabatttb.Text + StringDecoder.Decode("&")
+            tabelle = tabelle + ", srkunde = '" + My.Forms.ContractForm.srkundetb.Text + StringDecoder.Decode("&")
+            tabelle = tabelle + ", srrabatt = '" + My.Forms.ContractForm.srrabatttb.Text + StringDecoder.Decode("&")
 
             kalk = New SqlCommand(tabelle, objConnExists)
 
             tabelle = CType(kalk.ExecuteNonQuery, String)
 
-            kalk = New SqlCommand(StringDecoder.Decode("") + My.Forms.ContractForm.ctempdirtb.Text + StringDecoder.Decode("&"), objConnExists)
+            kalk = New SqlCommand("UPDATE allgdaten SET tempverzeichnis = '" + My.Forms.ContractForm.ctempdirtb.Text + StringDecoder.Decode("&"), objConnExists)
             tabelle = CType(kalk.ExecuteNonQuery, String)
 
             My.Forms.ContractForm.TempDirectory = My.Forms.ContractForm.ctempdirtb.Text
@@ -357,7 +357,7 @@ Partial Module FormDataLoader
             objConnExists.Close()
 
 
-            InsertLogEntry(StringDecoder.Decode(""))
+            InsertLogEntry("Optionen gespeichert")
 
             'spezialkunden und gruppen bearbeitung
             My.Forms.ContractForm.spezialkundenbox.Text = My.Forms.ContractForm.srkundetb.Text

@@ -145,38 +145,51 @@ Partial Module FormDataLoader
             Dim insertquery As String
 
             'sindere BemerkungsTexte erfassen
-
-            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & ContractForm.rgneutextobenrtb.Text & ")", mydbconnection)
+            mydbcommand = New SqlCommand("delete from bemerkung", mydbconnection)
             insertquery = mydbcommand.ExecuteNonQuery
 
-            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & ContractForm.rgneutextuntenrtb.Text & ")", mydbconnection)
+            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (1, @text, 1)", mydbconnection)
+            mydbcommand.Parameters.AddWithValue("@text", ContractForm.rgneutextobenrtb.Text)
             insertquery = mydbcommand.ExecuteNonQuery
 
-            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & ContractForm.rglstextobenrtb.Text & ")", mydbconnection)
+            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (2, @text, 1)", mydbconnection)
+            mydbcommand.Parameters.AddWithValue("@text", ContractForm.rgneutextuntenrtb.Text)
             insertquery = mydbcommand.ExecuteNonQuery
 
-            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & ContractForm.rglstextuntenrtb.Text & ")", mydbconnection)
+            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (3, @text, 1)", mydbconnection)
+            mydbcommand.Parameters.AddWithValue("@text", ContractForm.rglstextobenrtb.Text)
             insertquery = mydbcommand.ExecuteNonQuery
 
-            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & ContractForm.ListRbTopRichBox.Text & ")", mydbconnection)
+            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (4, @text, 1)", mydbconnection)
+            mydbcommand.Parameters.AddWithValue("@text", ContractForm.rglstextuntenrtb.Text)
             insertquery = mydbcommand.ExecuteNonQuery
 
-            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & ContractForm.ListRbBottomRichBox.Text & ")", mydbconnection)
+            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (5, @text, 1)", mydbconnection)
+            mydbcommand.Parameters.AddWithValue("@text", ContractForm.ListRbTopRichBox.Text)
             insertquery = mydbcommand.ExecuteNonQuery
 
-            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & ContractForm.TopNoteTextBox.Text & ")", mydbconnection)
+            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (6, @text, 1)", mydbconnection)
+            mydbcommand.Parameters.AddWithValue("@text", ContractForm.ListRbBottomRichBox.Text)
             insertquery = mydbcommand.ExecuteNonQuery
 
-            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & ContractForm.BottomNoteTextBox.Text & ")", mydbconnection)
+            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (7, @text, 1)", mydbconnection)
+            mydbcommand.Parameters.AddWithValue("@text", ContractForm.TopNoteTextBox.Text)
             insertquery = mydbcommand.ExecuteNonQuery
 
-            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & ContractForm.sdlstextuntentb.Text & ")", mydbconnection)
+            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (8, @text, 1)", mydbconnection)
+            mydbcommand.Parameters.AddWithValue("@text", ContractForm.BottomNoteTextBox.Text)
             insertquery = mydbcommand.ExecuteNonQuery
 
-            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & ContractForm.sdagtextobentb.Text & ")", mydbconnection)
+            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (9, @text, 1)", mydbconnection)
+            mydbcommand.Parameters.AddWithValue("@text", ContractForm.sdlstextuntentb.Text)
             insertquery = mydbcommand.ExecuteNonQuery
 
-            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (NULL, " & ContractForm.sdabtextobentb.Text & ")", mydbconnection)
+            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (10, @text, 1)", mydbconnection)
+            mydbcommand.Parameters.AddWithValue("@text", ContractForm.sdagtextobentb.Text)
+            insertquery = mydbcommand.ExecuteNonQuery
+
+            mydbcommand = New SqlCommand("insert into bemerkung (bemerkungenId,bemerkungenText,bemerkungenFirma)" & " values (11, @text, 1)", mydbconnection)
+            mydbcommand.Parameters.AddWithValue("@text", ContractForm.sdabtextobentb.Text)
             insertquery = mydbcommand.ExecuteNonQuery
 
             mydbconnection.Close()
@@ -218,15 +231,14 @@ Partial Module FormDataLoader
             End If
 
 
-            insertquery = ""
-            insertquery = insertquery & "" & ReplaceDashesWithSlash(ContractForm.KryptonTextBox44.Text) 'standardkontoInhaber
-            insertquery = insertquery & " ," & ReplaceDashesWithSlash(ContractForm.KryptonTextBox67.Text) 'standardkontoBank
-            insertquery = insertquery & " ," & ReplaceDashesWithSlash(ContractForm.KryptonTextBox60.Text) 'standardkontoIBAN
-            insertquery = insertquery & " ," & ReplaceDashesWithSlash(ContractForm.KryptonTextBox46.Text) 'standardkontoBIC
-            insertquery = insertquery & " ," & ReplaceDashesWithSlash(ContractForm.KryptonTextBox45.Text) 'standardkontoCreditorId
+            insertquery = "UPDATE konten SET kontonr = @kontonr"
+            insertquery = insertquery & ", iban1 = @iban1" 'standardkontoBank
+            insertquery = insertquery & ", iban2 = @iban2" 'standardkontoIBAN
+            insertquery = insertquery & ", bic = @bic" 'standardkontoBIC
+            insertquery = insertquery & ", ktoinh = @ktoinh" 'standardkontoCreditorId
 
-            insertquery = insertquery & " ," & ReplaceDashesWithSlash(ContractForm.stammskontoprozenttb.Text) 'standardkontoProzent
-            insertquery = insertquery & " ," & ContractForm.stammskontotagetb.Text 'standardkontoTage
+            insertquery = insertquery & ", pzt = @pzt" 'standardkontoProzent
+            insertquery = insertquery & ", tzv = @tzv" 'standardkontoTage
 
             If ContractForm.DatabaseMode = 1 Then
                 insertquery = insertquery & " where standardkontoStandard = " & ReplaceDashesWithSlash(ContractForm.KryptonTextBox68.Text) 'standardkontoStandard
@@ -234,6 +246,13 @@ Partial Module FormDataLoader
             End If
 
             mydbcommand = New SqlCommand(insertquery, mydbconnection)
+            mydbcommand.Parameters.AddWithValue("@kontonr", ReplaceDashesWithSlash(ContractForm.KryptonTextBox44.Text))
+            mydbcommand.Parameters.AddWithValue("@iban1", ReplaceDashesWithSlash(ContractForm.KryptonTextBox67.Text))
+            mydbcommand.Parameters.AddWithValue("@iban2", ReplaceDashesWithSlash(ContractForm.KryptonTextBox60.Text))
+            mydbcommand.Parameters.AddWithValue("@bic", ReplaceDashesWithSlash(ContractForm.KryptonTextBox46.Text))
+            mydbcommand.Parameters.AddWithValue("@ktoinh", ReplaceDashesWithSlash(ContractForm.KryptonTextBox45.Text))
+            mydbcommand.Parameters.AddWithValue("@pzt", ReplaceDashesWithSlash(ContractForm.stammskontoprozenttb.Text))
+            mydbcommand.Parameters.AddWithValue("@tzv", ContractForm.stammskontotagetb.Text)
             insertquery = mydbcommand.ExecuteNonQuery()
 
             mydbconnection.Close()

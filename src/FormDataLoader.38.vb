@@ -223,7 +223,7 @@ Partial Module FormDataLoader
             connection.ConnectionString = builder.ConnectionString
             connection.Open()
             My.Forms.ContractForm.kggrid.Rows.Clear()
-            Dim command As New SqlClient.SqlCommand("", connection)
+            Dim command As New SqlClient.SqlCommand("SELECT id, name, abwerbender FROM kundengruppe ORDER BY name", connection)
             Dim reader As SqlClient.SqlDataReader
 
             reader = command.ExecuteReader

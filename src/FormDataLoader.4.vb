@@ -98,7 +98,7 @@ Partial Module FormDataLoader
                 breader.Close()
             End If
 
-            bcmd = New SqlCommand("SELECT * FROM firma", bcon)
+            bcmd = New SqlCommand("SELECT bemerkungenId AS geldabbuchen, bemerkungenText AS text FROM bemerkung", bcon)
             breader = bcmd.ExecuteReader
             While breader.Read
                 Select Case breader.Item("geldabbuchen")

@@ -17,85 +17,85 @@ Partial Module FormDataLoader
             builder.Password = ContractForm.Password
             connection.ConnectionString = builder.ConnectionString
             connection.Open()
-            Dim command As New SqlCommand("", connection)
+            Dim command As New SqlCommand("SELECT * FROM allgdaten", connection)
             Dim reader As SqlDataReader = command.ExecuteReader
             Do While reader.Read
-                ContractForm.Slots(1) = reader("").ToString
+                ContractForm.Slots(1) = reader("wert41").ToString
                 ContractForm.KryptonTextBox41.Text = ContractForm.Slots(1)
-                ContractForm.Slots(2) = reader("").ToString
+                ContractForm.Slots(2) = reader("wert42").ToString
                 ContractForm.KryptonTextBox42.Text = ContractForm.Slots(2)
 
-                If reader("") = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("via01") = StringDecoder.Decode("Pűɷͤ") Then
                     ContractForm.via01cb.Checked = False
                 Else
                     ContractForm.via01cb.Checked = True
                 End If
-                If reader("") = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("via02") = StringDecoder.Decode("Pűɷͤ") Then
                     ContractForm.via02cb.Checked = False
                 Else
                     ContractForm.via02cb.Checked = True
                 End If
-                If reader("") = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("via03") = StringDecoder.Decode("Pűɷͤ") Then
                     ContractForm.via03cb.Checked = False
                 Else
                     ContractForm.via03cb.Checked = True
                 End If
-                If reader("") = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("option30") = StringDecoder.Decode("Pűɷͤ") Then
                     ContractForm.KryptonCheckBox30.Checked = True
                 Else
                     ContractForm.KryptonCheckBox30.Checked = False
                 End If
-                If reader("") = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("option28") = StringDecoder.Decode("Pűɷͤ") Then
                     ContractForm.KryptonCheckBox28.Checked = True
                 Else
                     ContractForm.KryptonCheckBox28.Checked = False
                 End If
-                If reader("") = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("option29") = StringDecoder.Decode("Pűɷͤ") Then
                     ContractForm.KryptonCheckBox29.Checked = True
                 Else
                     ContractForm.KryptonCheckBox29.Checked = False
                 End If
-                If reader("") = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("option31") = StringDecoder.Decode("Pűɷͤ") Then
                     ContractForm.KryptonCheckBox31.Checked = True
                 Else
                     ContractForm.KryptonCheckBox31.Checked = False
                 End If
-                If reader("") = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("option32") = StringDecoder.Decode("Pűɷͤ") Then
                     ContractForm.KryptonCheckBox32.Checked = True
                 Else
                     ContractForm.KryptonCheckBox32.Checked = False
                 End If
-                If reader("") = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("option36") = StringDecoder.Decode("Pűɷͤ") Then
                     ContractForm.KryptonCheckBox36.Checked = True
                 Else
                     ContractForm.KryptonCheckBox36.Checked = False
                 End If
-                If reader("") = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("artikel01") = StringDecoder.Decode("Pűɷͤ") Then
                     ContractForm.ItemCheckBox01.Checked = False
                 Else
                     ContractForm.ItemCheckBox01.Checked = True
                 End If
-                If reader("") = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("artikel02") = StringDecoder.Decode("Pűɷͤ") Then
                     ContractForm.ItemCheckBox02.Checked = False
                 Else
                     ContractForm.ItemCheckBox02.Checked = True
                 End If
-                If reader("") = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("artikel03") = StringDecoder.Decode("Pűɷͤ") Then
                     ContractForm.ItemCheckBox03.Checked = False
                 Else
                     ContractForm.ItemCheckBox03.Checked = True
                 End If
-                If reader("") = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("artikel04") = StringDecoder.Decode("Pűɷͤ") Then
                     ContractForm.ItemCheckBox04.Checked = True
                 Else
                     ContractForm.ItemCheckBox04.Checked = False
                 End If
-                If reader("") = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("vertrag01") = StringDecoder.Decode("Pűɷͤ") Then
                     ContractForm.ContractCheckBox01.Checked = False
                 Else
                     ContractForm.ContractCheckBox01.Checked = True
                 End If
-                If reader("") = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("vertrag02") = StringDecoder.Decode("Pűɷͤ") Then
                     ContractForm.ContractCheckBox02.Checked = False
                 Else
                     ContractForm.ContractCheckBox02.Checked = True
@@ -116,28 +116,28 @@ Partial Module FormDataLoader
                     ContractForm.SurchargeCheckBox.Checked = False
                 End If
 
-                ContractForm.PathTextBox.Text = CStr(reader(""))
-                ContractForm.BackupPathTextBox.Text = CStr(reader(""))
-                ContractForm.cwordvorlagetb.Text = CStr(reader(""))
-                ContractForm.srkundetb.Text = CStr(reader(""))
-                ContractForm.srrabatttb.Text = CStr(reader(""))
-                ContractForm.cwordvorlagetb.Text = CStr(reader(""))
-                ContractForm.cmailservertb.Text = CStr(reader(""))
-                ContractForm.cmailusertb.Text = CStr(reader(""))
-                ContractForm.cmailpasswordtb.Text = MapAndReverse(CStr(reader("")), False)
-                ContractForm.cmailsendertb.Text = CStr(reader(""))
+                ContractForm.PathTextBox.Text = CStr(reader("doku_pfad"))
+                ContractForm.BackupPathTextBox.Text = CStr(reader("sicherungspfad"))
+                ContractForm.cwordvorlagetb.Text = CStr(reader("wordvorlage"))
+                ContractForm.srkundetb.Text = CStr(reader("srkunde"))
+                ContractForm.srrabatttb.Text = CStr(reader("srrabatt"))
+                ContractForm.cwordvorlagetb.Text = CStr(reader("wordvorlage"))
+                ContractForm.cmailservertb.Text = CStr(reader("mailserver"))
+                ContractForm.cmailusertb.Text = CStr(reader("mailbenutzer"))
+                ContractForm.cmailpasswordtb.Text = MapAndReverse(CStr(reader("mailpasswort")), False)
+                ContractForm.cmailsendertb.Text = CStr(reader("mailabsender"))
 
-                If reader("") = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("lsoption") = StringDecoder.Decode("Pűɷͤ") Then
                     ContractForm.LsOptionRadioFirst.Checked = True
                 Else
                     ContractForm.LsOptionRadioSecond.Checked = True
                 End If
 
-                ContractForm.aggueltigkeittb.Text = reader("").ToString
-                ContractForm.MaxRangeTextBox.Text = reader("").ToString
-                ContractForm.standardversandcombo.SelectedIndex = CInt(reader(""))
+                ContractForm.aggueltigkeittb.Text = reader("aggueltigkeit").ToString
+                ContractForm.MaxRangeTextBox.Text = reader("maxbereich").ToString
+                ContractForm.standardversandcombo.SelectedIndex = CInt(reader("standardversand"))
 
-                Select Case reader("")
+                Select Case reader("auswahl")
                     Case 0
                         ContractForm.ChoiceRadio0.Checked = True
                     Case 1

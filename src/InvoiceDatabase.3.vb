@@ -84,6 +84,10 @@ Partial Module InvoiceDatabase
                                  "VALUES (1, '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '19', '0', '0', 0, 0)", cn)
             sql = cmd.ExecuteNonQuery
 
+            ' The one row of account and discount data that the master-data panel shows and saves.
+            cmd = New SqlCommand("INSERT INTO konten (kontonr, iban1, iban2, bic, ktoinh, pzt, tzv) VALUES (0, 0, 0, 0, 0, 0, 0)", cn)
+            sql = cmd.ExecuteNonQuery
+
             ' The master password (updating or deleting the database): admin.
             cmd = New SqlCommand("INSERT INTO mastertbl (dbversion, masterpass) VALUES (@version, @masterpass)", cn)
             cmd.Parameters.AddWithValue("@version", CInt(My.Settings.supporteddbversion))

@@ -1,0 +1,80 @@
+' Administration jobs through the program's own code against the SQL Server stand-in: the program
+' options (O1), the default temporary folder (O2) and the developer console's link list (H1).
+Imports Xunit
+
+<Collection("SqlServer")>
+Public Class AdministrationJobTests
+    Private ReadOnly db As SqlServerFixture
+
+    Public Sub New(fixture As SqlServerFixture)
+        db = fixture
+        db.UseProgramDatabase("verwaltungjobs")
+    End Sub
+
+    ' A click on a button of the main form: its private handler.
+    Private Shared Sub Click(handler As String)
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        GetType(ContractForm).GetMethod(handler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(main, New Object() {Nothing, EventArgs.Empty})
+    End Sub
+
+    Private Function Verwaltung(sql As String) As Object
+        Using c = db.Open("verwaltungjobs"), cmd As New System.Data.SqlClient.SqlCommand(sql, c)
+            Return cmd.ExecuteScalar()
+        End Using
+    End Function
+
+    ' Extras -> Einstellungen: paths, mail account, a number above its limit, two options, "Speichern"; read back on the next visit.
+    <Fact>
+    Public Sub O1_the_program_options_are_saved_and_read_back()
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        main.ResetSettingsPage()
+        main.KryptonTextBox41.Text = "500"
+        main.PathTextBox.Text = "/tmp/kopien"
+        main.BackupPathTextBox.Text = "/tmp/sicherungen"
+        main.cmailservertb.Text = "127.0.0.1"
+        main.cmailsendertb.Text = "verlag@localhost"
+        main.cmailpasswordtb.Text = "geheim"
+        main.KryptonCheckBox30.Checked = True
+        main.via02cb.Checked = False
+        main.ChoiceRadio2.Checked = True
+        Click("SaveOptionsAndHideButton")
+        Assert.Equal("/tmp/kopien", CStr(Verwaltung("SELECT doku_pfad FROM allgdaten")))
+        Assert.Equal("127.0.0.1", main.MailServer)
+        main.PathTextBox.Text = ""
+        main.cmailpasswordtb.Text = ""
+        main.KryptonCheckBox30.Checked = False
+        main.via02cb.Checked = True
+        main.ChoiceRadio0.Checked = True
+        main.ResetSettingsPage()
+        Assert.InRange(CInt(main.KryptonTextBox41.Text), 1, 120)
+        Assert.Equal("/tmp/kopien", main.PathTextBox.Text)
+        Assert.Equal("/tmp/sicherungen", main.BackupPathTextBox.Text)
+        Assert.Equal("geheim", main.cmailpasswordtb.Text)
+        Assert.True(main.KryptonCheckBox30.Checked)
+        Assert.False(main.via02cb.Checked)
+        Assert.True(main.ChoiceRadio2.Checked)
+    End Sub
+
+    ' Extras -> Einstellungen -> temporary folder "Anlegen": the system's temporary folder.
+    <Fact>
+    Public Sub O2_the_default_temporary_folder_is_offered()
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        main.ctempdirtb.Text = ""
+        Click("InitTempDirectory")
+        Assert.Equal(System.IO.Path.GetTempPath().TrimEnd("\"c), main.ctempdirtb.Text)
+    End Sub
+
+    ' Extras -> Bastelhilfe (console) -> "Lieferschein" -> "Links generieren": a mail link per delivery-note entry.
+    <Fact>
+    Public Sub H1_the_console_lists_a_mail_link_per_delivery_note_entry()
+        Using c = db.Open("verwaltungjobs"), cmd As New System.Data.SqlClient.SqlCommand("insert into Firmen (Firmennummer) values ('F1'); insert into Vorgangsdatei (a, B, Datum, email, name1, name2, nn, vz) values ('L', 'F1', '01.12.2026', 'kunde1@example.org', 'Lieferung 1', 'Text 1', 'Meier', 'Hans'), ('L', 'F1', '02.12.2026', 'kunde2@example.org', NULL, 'Text 2', 'Schulz', NULL), ('R', 'F1', '03.12.2026', 'rechnung@example.org', 'x', 'x', 'x', 'x')", c)
+            cmd.ExecuteNonQuery()
+        End Using
+        Using console As New ImportForm()
+            GetType(ImportForm).GetMethod("Button3_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(console, New Object() {Nothing, EventArgs.Empty})
+            Assert.StartsWith("mailto:kunde1@example.org&subject=Lieferung 1&body=Text 1&", console.SqlBox.Text)
+            Assert.Contains("mailto:kunde2@example.org", console.SqlBox.Text)
+            Assert.DoesNotContain("rechnung@example.org", console.SqlBox.Text)
+        End Using
+    End Sub
+End Class
