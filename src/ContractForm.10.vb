@@ -277,17 +277,17 @@ Partial Public Class ContractForm
 
     Private Sub CleanUpTempFile(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonButton102.Click
         Try
-            File.Delete(ctempdirtb.Text & StringDecoder.Decode(""))
+            File.Delete(ctempdirtb.Text & "\pruefung.tmp")
         Catch ex As Exception
 
         End Try
         Try
-            LineBuffer.Lines(1) = StringDecoder.Decode("")
+            LineBuffer.Lines(1) = "Test"
             LineBuffer.LineCount = 1
-            LineBuffer.SaveLines(ctempdirtb.Text & StringDecoder.Decode(""))
+            LineBuffer.SaveLines(ctempdirtb.Text & "\pruefung.tmp")
 
-            LineBuffer.LoadLines(ctempdirtb.Text & StringDecoder.Decode(""))
-            File.Delete(ctempdirtb.Text & StringDecoder.Decode(""))
+            LineBuffer.LoadLines(ctempdirtb.Text & "\pruefung.tmp")
+            File.Delete(ctempdirtb.Text & "\pruefung.tmp")
 
             KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), Windows.Forms.MessageBoxButtons.OK)
         Catch ex As Exception

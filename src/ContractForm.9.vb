@@ -969,7 +969,7 @@ Partial Public Class ContractForm
 
                 KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode(""), MessageBoxButtons.OK)
 
-                FormDataLoader.InsertLogEntry(StringDecoder.Decode(""))
+                FormDataLoader.InsertLogEntry("Fehlerliste gelöscht")
                 FormDataLoader.LoadErrorAndEventGrids()
 
                 con.Close()
