@@ -159,14 +159,14 @@ Partial Public Class ContractForm
                     ConfirmationCheckBox.Checked = False
                 Else
                     ConfirmationCheckBox.Checked = True
-                    Dim sqlcom As New SqlCommand("" & kggrid.SelectedCells.Item(2).Value.ToString & "&", myConnection)
+                    Dim sqlcom As New SqlCommand("SELECT * FROM Kunden WHERE HAUPTNUMMER = '" & kggrid.SelectedCells.Item(2).Value.ToString & StringDecoder.Decode("&"), myConnection)
                     reading = sqlcom.ExecuteReader
                     While reading.Read
-                        kgname1lab.Text = reading("jŢɯͤ").ToString
-                        kgname2lab.Text = reading("").ToString
-                        kgadr1lab.Text = reading("").ToString
-                        kgadr2lab.Text = reading("oũɻ").ToString & "#įȡ" & reading("sŮɻ").ToString & "!" & reading("lŰɵ").ToString
-                        CustomerNumberLabel.Text = reading("").ToString
+                        kgname1lab.Text = reading(StringDecoder.Decode("jŢɯͤ")).ToString
+                        kgname2lab.Text = reading("VORNAME").ToString
+                        kgadr1lab.Text = reading("strasse").ToString
+                        kgadr2lab.Text = reading(StringDecoder.Decode("oũɻ")).ToString & StringDecoder.Decode("#įȡ") & reading(StringDecoder.Decode("sŮɻ")).ToString & StringDecoder.Decode("!") & reading(StringDecoder.Decode("lŰɵ")).ToString
+                        CustomerNumberLabel.Text = reading("HAUPTNUMMER").ToString
                     End While
                     reading.Close()
                     If CustomerNumberLabel.Text = "" Then
@@ -282,8 +282,8 @@ Partial Public Class ContractForm
                     ConfirmationCheckBox.Checked = False
                 End If
                 If ConfirmationCheckBox.Checked = True Then
-                    sqlcom = New SqlCommand("" & CustomerNumberLabel.Text & "&", myConnection)
-                    sqlcom = New SqlCommand("" & CustomerNameTextBox.Text & "%ĭ" & sqlcom.ExecuteScalar.ToString & "(", myConnection)
+                    sqlcom = New SqlCommand("SELECT HAUPTNUMMER FROM Kunden WHERE HAUPTNUMMER = '" & CustomerNumberLabel.Text & StringDecoder.Decode("&"), myConnection)
+                    sqlcom = New SqlCommand("INSERT INTO kundengruppe (name, abwerbender) VALUES ('" & CustomerNameTextBox.Text & StringDecoder.Decode("%ĭ") & sqlcom.ExecuteScalar.ToString & StringDecoder.Decode("("), myConnection)
                     str = sqlcom.ExecuteNonQuery
                 Else
                     sqlcom = New SqlCommand("INSERT INTO kundengruppe (name) VALUES ('" & CustomerNameTextBox.Text & StringDecoder.Decode("%Ĩ"), myConnection)
@@ -325,8 +325,12 @@ Partial Public Class ContractForm
                 KryptonMessageBox.Show("", "!", MessageBoxButtons.OK)
             Else
                 If ConfirmationCheckBox.Checked = True Then
-                    sqlcom = New SqlCommand("" & CustomerNumberLabel.Text & "&", myConnection)
-                    sqlcom = New SqlCommand("" & CustomerNameTextBox.Text & "" & sqlcom.ExecuteScalar.ToString & "" & CNRGRID.ToString, myConnection)
+                    sqlcom = New SqlCommand("SELECT HAUPTNUMMER FROM Kunden WHERE HAUPTNUMMER = '" & CustomerNumberLabel.Text & StringDecoder.Decode("&"), myConnection)
+                    Dim abwerbender As String = sqlcom.ExecuteScalar.ToString
+                    sqlcom = New SqlCommand("UPDATE kundengruppe SET name = @name, abwerbender = @abwerbender WHERE id = @id", myConnection)
+                    sqlcom.Parameters.AddWithValue("@name", CustomerNameTextBox.Text)
+                    sqlcom.Parameters.AddWithValue("@abwerbender", abwerbender)
+                    sqlcom.Parameters.AddWithValue("@id", CNRGRID)
                     str = sqlcom.ExecuteNonQuery
                 Else
                     sqlcom = New SqlCommand("UPDATE kundengruppe SET name = @name, abwerbender = '' WHERE id = @id", myConnection)

@@ -35,7 +35,7 @@ Public Class CustomerSearchForm3
                 kdgv1.Rows.Clear()
 
                 SQLString1 = KryptonTextBox1.Text
-                Dim SQLString2 As String = ""
+                Dim SQLString2 As String = " WHERE v1.name LIKE '%"
 
                 While i < SQLString1.Length
                     If SQLString1.Substring(i, 1) = "!" Then
@@ -46,7 +46,7 @@ Public Class CustomerSearchForm3
                     i = i + 1
                 End While
 
-                SQLString2 = SQLString2 & "'Ħ"
+                SQLString2 = SQLString2 & StringDecoder.Decode("'Ħ")
 
                 SQLString = "set nocount on select count(*) from Kunden v1" & SQLString2
                 SQLCommand = New SqlCommand(SQLString, SQLConn)
@@ -62,7 +62,7 @@ Public Class CustomerSearchForm3
 
                 While SQLReader.Read
 
-                    kdgv1.Rows.Add(SQLReader.Item("HAUPTNUMMER").ToString, SQLReader.Item("jŢɯͤ"), SQLReader.Item("VORNAME"), SQLReader.Item("NAME2"), SQLReader.Item("sŮɻ"), SQLReader.Item("lŰɵ"), SQLReader.Item("`ũɢͫѭ"), SQLReader.Item("NOTIZ"))
+                    kdgv1.Rows.Add(SQLReader.Item("HAUPTNUMMER").ToString, SQLReader.Item(StringDecoder.Decode("jŢɯͤ")), SQLReader.Item("VORNAME"), SQLReader.Item("NAME2"), SQLReader.Item(StringDecoder.Decode("sŮɻ")), SQLReader.Item(StringDecoder.Decode("lŰɵ")), SQLReader.Item(StringDecoder.Decode("`ũɢͫѭ")), SQLReader.Item("NOTIZ"))
 
                 End While
 

@@ -235,14 +235,14 @@ Partial Module FormDataLoader
             fapreissqlcstr.Password = My.Forms.ContractForm.Password
             fapreissql.ConnectionString = fapreissqlcstr.ConnectionString
             fapreissql.Open()
-            Dim faptcommand As New SqlClient.SqlCommand(StringDecoder.Decode("") & Byval_fakrabattnr & StringDecoder.Decode("&"), fapreissql)
+            Dim faptcommand As New SqlClient.SqlCommand("SELECT * FROM Kunden WHERE HAUPTNUMMER = '" & Byval_fakrabattnr & StringDecoder.Decode("&"), fapreissql)
             Dim faptreader As SqlClient.SqlDataReader = faptcommand.ExecuteReader
             While (faptreader.Read = True)
 
-                My.Forms.ContractForm.CustomerNumberLabel.Text = faptreader(StringDecoder.Decode(""))
+                My.Forms.ContractForm.CustomerNumberLabel.Text = faptreader("HAUPTNUMMER")
                 My.Forms.ContractForm.kgname1lab.Text = faptreader(StringDecoder.Decode("jŢɯͤ"))
-                My.Forms.ContractForm.kgname2lab.Text = faptreader(StringDecoder.Decode(""))
-                My.Forms.ContractForm.kgadr1lab.Text = faptreader(StringDecoder.Decode(""))
+                My.Forms.ContractForm.kgname2lab.Text = faptreader("VORNAME")
+                My.Forms.ContractForm.kgadr1lab.Text = faptreader("strasse")
                 My.Forms.ContractForm.kgadr2lab.Text = faptreader(StringDecoder.Decode("oũɻ")) + StringDecoder.Decode(",") + faptreader(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + faptreader(StringDecoder.Decode("lŰɵ"))
 
             End While

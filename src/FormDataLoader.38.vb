@@ -245,17 +245,17 @@ Partial Module FormDataLoader
                     My.Forms.ContractForm.ConfirmationCheckBox.Checked = False
                 Else
                     My.Forms.ContractForm.ConfirmationCheckBox.Checked = True
-                    Dim customerCommand As New SqlClient.SqlCommand("select * from kunde where id=@id", connection)
+                    Dim customerCommand As New SqlClient.SqlCommand("select * from Kunden where HAUPTNUMMER=@id", connection)
                     customerCommand.Parameters.AddWithValue("@id", My.Forms.ContractForm.kggrid.SelectedCells(2).Value.ToString)
                     Dim customerReader As SqlClient.SqlDataReader
 
                     customerReader = customerCommand.ExecuteReader
                     While customerReader.Read
                         My.Forms.ContractForm.kgname1lab.Text = customerReader("name").ToString
-                        My.Forms.ContractForm.kgname2lab.Text = customerReader("").ToString
-                        My.Forms.ContractForm.kgadr1lab.Text = customerReader("").ToString
-                        My.Forms.ContractForm.kgadr2lab.Text = customerReader("").ToString & " " & customerReader("").ToString & "  " & customerReader("").ToString
-                        My.Forms.ContractForm.CustomerNumberLabel.Text = customerReader("").ToString
+                        My.Forms.ContractForm.kgname2lab.Text = customerReader("VORNAME").ToString
+                        My.Forms.ContractForm.kgadr1lab.Text = customerReader("strasse").ToString
+                        My.Forms.ContractForm.kgadr2lab.Text = customerReader("plz").ToString & " " & customerReader("ort").ToString & "  " & customerReader("lkz").ToString
+                        My.Forms.ContractForm.CustomerNumberLabel.Text = customerReader("HAUPTNUMMER").ToString
                     End While
                     customerReader.Close()
                 End If
