@@ -88,6 +88,14 @@ Partial Module InvoiceDatabase
             cmd = New SqlCommand("INSERT INTO konten (kontonr, iban1, iban2, bic, ktoinh, pzt, tzv) VALUES (0, 0, 0, 0, 0, 0, 0)", cn)
             sql = cmd.ExecuteNonQuery
 
+            ' The print-template layouts (positions in mm, parts shown) that the options' print-template pages show.
+            cmd = New SqlCommand("INSERT INTO Rechnungsgestaltung_ag (Kennwort, o, x, y, θ, ι, ια, ιβ, ιγ, ιδ, ιε, μ, ξ, ψ) VALUES ('kopf', '20', '20', '30', '40', 'ja', 'ja', 'ja', 'ja', 'ja', 'ja', '40', '100', '30')", cn)
+            sql = cmd.ExecuteNonQuery
+            cmd = New SqlCommand("INSERT INTO Rechnungsgestaltung_gast (Kennwort, o, x, y, θ, μ, ν, ξ, ρ1, ρ2, ρ3, ρ4, ς, ψ, ι, ια, ιβ, ιγ, ιδ, ιε, ιι) VALUES ('kopf', '20', '20', '30', '40', '40', '50', '100', '60', '70', '80', '90', '250', '30', 'ja', 'ja', 'ja', 'ja', 'ja', 'ja', 'ja')", cn)
+            sql = cmd.ExecuteNonQuery
+            cmd = New SqlCommand("INSERT INTO Rechnungsgestaltung_mensch (Kennwort, x, y, θ, ξ, ι, ια, ιε) VALUES ('kopf', '20', '30', '40', '100', 'ja', 'ja', 'ja')", cn)
+            sql = cmd.ExecuteNonQuery
+
             ' The master password (updating or deleting the database): admin.
             cmd = New SqlCommand("INSERT INTO mastertbl (dbversion, masterpass) VALUES (@version, @masterpass)", cn)
             cmd.Parameters.AddWithValue("@version", CInt(My.Settings.supporteddbversion))

@@ -1,5 +1,6 @@
 ' Administration jobs through the program's own code against the SQL Server stand-in: the program
-' options (O1), the default temporary folder (O2) and the developer console's link list (H1).
+' options (O1), the default temporary folder (O2), the print-template pages (O5) and the developer console's
+' link list (H1).
 Imports Xunit
 
 <Collection("SqlServer")>
@@ -62,6 +63,19 @@ Public Class AdministrationJobTests
         main.ctempdirtb.Text = ""
         Click("InitTempDirectory")
         Assert.Equal(System.IO.Path.GetTempPath().TrimEnd("\"c), main.ctempdirtb.Text)
+    End Sub
+
+    ' Extras -> Einstellungen -> Druckvorlagen: the contract-offer and reminder templates show their stored layout.
+    <Fact>
+    Public Sub O5_the_print_template_pages_show_the_stored_layout()
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        FormDataLoader.LoadDvagvFromDatabase()
+        Assert.Equal("100", main.AverageTextBox7.Text)
+        Assert.True(main.AverageCheckBox1.Checked)
+        Assert.NotNull(main.AverageSeries1Picture.Image)
+        FormDataLoader.LoadDvmFromDatabase()
+        Assert.Equal("20", main.MeasureTextBox1.Text)
+        Assert.True(main.MeasureCheckBox6.Checked)
     End Sub
 
     ' Extras -> Bastelhilfe (console) -> "Lieferschein" -> "Links generieren": a mail link per delivery-note entry.
