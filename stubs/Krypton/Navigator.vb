@@ -53,7 +53,7 @@ Namespace ComponentFactory.Krypton.Navigator
 
         ''' <summary>Makes the tabs the visible pages in Pages order, keeping the selection where it can.</summary>
         Friend Sub SyncTabs()
-            Dim selected = SelectedTab
+            Dim selected = If(SelectedIndex >= 0 AndAlso SelectedIndex < TabPages.Count, SelectedTab, Nothing) ' Mono keeps an index past the removed tabs
             Dim wanted = Pages.Where(Function(p) p.Visible).ToList()
             For i = TabPages.Count - 1 To 0 Step -1
                 If Not wanted.Contains(TryCast(TabPages(i), KryptonPage)) Then TabPages.RemoveAt(i)
