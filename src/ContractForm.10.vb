@@ -38,7 +38,7 @@ Partial Public Class ContractForm
                 LineBuffer.Lines(zaehler) = (CDate(reader4(StringDecoder.Decode("eXlYvȧʑ̀͹Ѥ"))).ToString & StringDecoder.Decode(":")) + reader4(StringDecoder.Decode("`Ųɦͬѵ"))
             End While
             reader4.Close()
-            dilog.FileName = StringDecoder.Decode("")
+            dilog.FileName = "ereignisprotokoll.txt"
             dilog.Filter = StringDecoder.Decode("NŊ̣Ѽѵѱѿ")
             If (dilog.ShowDialog() = Windows.Forms.DialogResult.OK) Then
                 LineBuffer.LineCount = zaehler
@@ -227,20 +227,20 @@ Partial Public Class ContractForm
 
             Try
 
-                backupfilename = StringDecoder.Decode("")
+                backupfilename = DatabaseName & "_"
                 backupfilename = backupfilename & Now.ToString.Substring(0, 10)
                 backupfilename = backupfilename & Now.ToString.Substring(11, 2) & StringDecoder.Decode(",")
                 backupfilename = backupfilename & Now.ToString.Substring(14, 2) & StringDecoder.Decode(",")
                 backupfilename = backupfilename & Now.ToString.Substring(17, 2) & StringDecoder.Decode("*šɣͪ")
                 ergebnis = BackupPathTextBox.Text & StringDecoder.Decode("]") & backupfilename
-                Dim cmd4 As New SqlClient.SqlCommand(StringDecoder.Decode("") + DatabaseName + StringDecoder.Decode("") + ergebnis.Replace("'", "''") + StringDecoder.Decode("&"), connection)
+                Dim cmd4 As New SqlClient.SqlCommand("BACKUP DATABASE [" + DatabaseName + "] TO DISK = '" + ergebnis.Replace("'", "''") + StringDecoder.Decode("&"), connection)
                 ergebnis = cmd4.ExecuteNonQuery
                 If File.Exists(PathTextBox.Text & StringDecoder.Decode("]") & backupfilename) Then
                     Try
                         File.Delete(PathTextBox.Text & StringDecoder.Decode("]") & backupfilename)
                         Try
                             connection.Close()
-                            builder.InitialCatalog = StringDecoder.Decode("")
+                            builder.InitialCatalog = "master"
                             connection.ConnectionString = builder.ConnectionString
                             connection.Open()
 
@@ -277,17 +277,17 @@ Partial Public Class ContractForm
 
     Private Sub CleanUpTempFile(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonButton102.Click
         Try
-            File.Delete(ctempdirtb.Text & StringDecoder.Decode(""))
+            File.Delete(ctempdirtb.Text & "\pruefung.tmp")
         Catch ex As Exception
 
         End Try
         Try
-            LineBuffer.Lines(1) = StringDecoder.Decode("")
+            LineBuffer.Lines(1) = "Test"
             LineBuffer.LineCount = 1
-            LineBuffer.SaveLines(ctempdirtb.Text & StringDecoder.Decode(""))
+            LineBuffer.SaveLines(ctempdirtb.Text & "\pruefung.tmp")
 
-            LineBuffer.LoadLines(ctempdirtb.Text & StringDecoder.Decode(""))
-            File.Delete(ctempdirtb.Text & StringDecoder.Decode(""))
+            LineBuffer.LoadLines(ctempdirtb.Text & "\pruefung.tmp")
+            File.Delete(ctempdirtb.Text & "\pruefung.tmp")
 
             KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), Windows.Forms.MessageBoxButtons.OK)
         Catch ex As Exception
