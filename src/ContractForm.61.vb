@@ -87,7 +87,7 @@ Partial Class ContractForm
     End Sub
 
     Private Sub OpenEmailLink(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rwnemaillab.LinkClicked
-        System.Diagnostics.Process.Start(StringDecoder.Decode("") & rwnemaillab.Text)
+        System.Diagnostics.Process.Start("xdg-open", "mailto:" & rwnemaillab.Text)
     End Sub
 
     Private Sub LoadBankDetails(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rwnbankbutton.Click

@@ -45,7 +45,7 @@ Partial Public Class ContractForm
     Private Sub OpenHelpLink(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KryptonLinkLabel1.LinkClicked
         Dim url As String = KryptonLinkLabel1.Text
         url = "http://calvito.support.ch"
-        System.Diagnostics.Process.Start(url)
+        System.Diagnostics.Process.Start("xdg-open", url)
     End Sub
 
     Private Sub HideInfoPanel(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSpecHeaderGroup13.Click
@@ -56,7 +56,7 @@ Partial Public Class ContractForm
     Private Sub OpenHelpLinkWithPrefix(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KryptonLinkLabel2.LinkClicked
         Dim url As String = KryptonLinkLabel1.Text
         url = "" & url
-        System.Diagnostics.Process.Start(url)
+        System.Diagnostics.Process.Start("xdg-open", url)
     End Sub
 
     Private Sub ImportLicenseFile(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles infoimportlicbutton.Click

@@ -91,4 +91,20 @@ Public Class AdministrationJobTests
             Assert.DoesNotContain("rechnung@example.org", console.SqlBox.Text)
         End Using
     End Sub
+    ' Info -> the support link: opened by the desktop's browser (BROWSER points xdg-open at a script that notes the address).
+    <Fact>
+    Public Sub L2_the_support_web_site_is_opened_by_the_desktop()
+        Dim opened = IO.Path.Combine(IO.Path.GetTempPath(), "support-" & Guid.NewGuid().ToString("N") & ".txt")
+        IO.File.WriteAllText(opened & ".sh", "#!/bin/sh" & vbLf & "echo ""$1"" >> '" & opened & "'" & vbLf)
+        Process.Start("chmod", "+x " & opened & ".sh").WaitForExit()
+        Environment.SetEnvironmentVariable("BROWSER", opened & ".sh")
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        GetType(ContractForm).GetMethod("OpenHelpLink", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(main, New Object() {Nothing, EventArgs.Empty})
+        Dim waited = 0
+        While waited < 10000 AndAlso Not IO.File.Exists(opened)
+            Threading.Thread.Sleep(200)
+            waited += 200
+        End While
+        Assert.StartsWith("http://", IO.File.ReadAllText(opened))
+    End Sub
 End Class
