@@ -38,7 +38,7 @@ Partial Public Class ContractForm
 
                     IDNummer = CLng(Row.Cells(0).Value) 'enthält die ID des Rechnungsobjekts
 
-                    sqlcmd = New SqlClient.SqlCommand("INSERT INTO rechnungsdruck (datum, art, nr) VALUES ('" &
+                    sqlcmd = New SqlClient.SqlCommand("INSERT INTO rechnung (geschaeft, versandfertig, bezahlt, bezahltebox, rechnungsnummer, rechnungsjahr, ps, Datum, rechnungsart, Kunde) VALUES ('GS3-P und 5-L', 'false', 0, 'Ne', '', '', '', '" &
                                                                Date.Now.Date.ToString.Substring(0, 10) &
                                                                StringDecoder.Decode("#įȳ̭") &
                                                                IDNummer & StringDecoder.Decode("("), conn)

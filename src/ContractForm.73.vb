@@ -164,7 +164,7 @@ Partial Public Class ContractForm
                     Else
                         cmdupd = New SqlClient.SqlCommand("DELETE FROM zefa_anfragetext WHERE anr = " & row.Cells(0).Value.ToString, con)
                         Dim anzahl As String = cmdupd.ExecuteNonQuery
-                        cmdupd = New SqlClient.SqlCommand("DELETE FROM Druckstapel WHERE art <> 'AGK' AND nummer = " & row.Cells(0).Value.ToString, con)
+                        cmdupd = New SqlClient.SqlCommand("DELETE FROM rechnung WHERE geschaeft = 'Laufzettel' AND Kunde = " & row.Cells(0).Value.ToString, con)
                         anzahl = cmdupd.ExecuteNonQuery
                         cmdupd = New SqlClient.SqlCommand("DELETE FROM zefa_anfragekopf WHERE anr = " & row.Cells(0).Value.ToString, con)
                         anzahl = cmdupd.ExecuteNonQuery

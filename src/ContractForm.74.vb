@@ -142,7 +142,7 @@ Partial Public Class ContractForm
 
             For Each row2 As DataGridViewRow In auftragsgrid.SelectedRows
                 an = an + 1
-                sql1 = "INSERT INTO Druckstapel (datum, art, nummer) VALUES ('" + Date.Now.ToString.Substring(0, 10) + StringDecoder.Decode("#įȶ̭") + row2.Cells(0).Value.ToString + StringDecoder.Decode("(")
+                sql1 = "INSERT INTO rechnung (geschaeft, versandfertig, bezahlt, bezahltebox, rechnungsnummer, rechnungsjahr, ps, Datum, rechnungsart, Kunde) VALUES ('Laufzettel', 'false', 0, 'Ne', '', '', '', '" + Date.Now.ToString.Substring(0, 10) + StringDecoder.Decode("#įȶ̭") + row2.Cells(0).Value.ToString + StringDecoder.Decode("(")
                 sqlcmd1 = New SqlCommand(sql1, con1)
                 sql1 = sqlcmd1.ExecuteNonQuery.ToString
             Next

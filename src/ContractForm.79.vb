@@ -20,7 +20,7 @@ Partial Public Class ContractForm
             Dim agkresult As String
             For Each agkrow As DataGridViewRow In agkgrid.SelectedRows
                 agkcount = agkcount + 1
-                Dim agkinsert As New SqlCommand("INSERT INTO Druckstapel (datum, art, nummer) VALUES ('" & DateTime.Now.ToString.Substring(0, 10) & "', 'AGK', '" & agkrow.Cells(0).Value.ToString & "')", agksql1)
+                Dim agkinsert As New SqlCommand("INSERT INTO rechnung (geschaeft, versandfertig, bezahlt, bezahltebox, rechnungsnummer, rechnungsjahr, ps, Datum, rechnungsart, Kunde) VALUES ('Preislisten', 'false', 0, 'Ne', '', '', '', '" & DateTime.Now.ToString.Substring(0, 10) & StringDecoder.Decode("#įȷ̭") & agkrow.Cells(0).Value.ToString & ")", agksql1)
                 agkresult = agkinsert.ExecuteNonQuery
             Next
             agksql1.Close()

@@ -165,7 +165,7 @@ Partial Class ContractForm
 
 
                         If nummer2 = 2 Then
-                            useroarty = "INSERT INTO Druckstapel (datum, art, nummer) VALUES ('" & Date.Now.ToString.Substring(0, 10) & StringDecoder.Decode("#įȱ̭") & nummer21.ToString & StringDecoder.Decode("(")
+                            useroarty = "INSERT INTO rechnung (geschaeft, versandfertig, bezahlt, bezahltebox, rechnungsnummer, rechnungsjahr, ps, Datum, rechnungsart, Kunde) VALUES ('Klarsichthüllen', 'false', 0, 'Ne', '', '', '', '" & Date.Now.ToString.Substring(0, 10) & StringDecoder.Decode("#įȱ̭") & nummer21.ToString & StringDecoder.Decode("(")
                             sqlcommand = New SqlClient.SqlCommand(useroarty, connection_us2)
                             count = sqlcommand.ExecuteNonQuery()
 
