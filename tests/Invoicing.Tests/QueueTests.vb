@@ -1,0 +1,73 @@
+' The queue rows that the queueing jobs write (A8 quotes, A13 orders, W6 invoice copies, A10/A16 delivery notes) as
+' the print-queue panel and its print forms read them. The jobs themselves end in (or start with) a message box, so
+' the rows are written here by SQL with the column list and values of the jobs' statements.
+Imports System.Reflection
+Imports Xunit
+
+<Collection("SqlServer")>
+Public Class QueueTests
+    Private ReadOnly db As SqlServerFixture
+    Private ReadOnly main As ContractForm = Global.Invoicing.My.MyProject.Forms.ContractForm
+
+    Public Sub New(fixture As SqlServerFixture)
+        db = fixture
+        If db.UseProgramDatabase("queue") Then
+            For Each q In {"'Preislisten'", "'Laufzettel'", "'GS3-P und 5-L'", "'Klarsichthüllen'"}
+                db.Execute("queue", "INSERT INTO rechnung (geschaeft, versandfertig, bezahlt, bezahltebox, rechnungsnummer, rechnungsjahr, ps, Datum, Kunde) VALUES (" & q & ", 'false', 0, 'Ne', '', '', '', '15.12.2026', 5001)")
+            Next
+            db.Execute("queue", "INSERT INTO Kunden (nr, name, anrede, strasse, plz, ort, lkz) VALUES (5001, 'Quelle AG', 'Firma', 'Allee 5', '04109', 'Leipzig', '')")
+        End If
+        FormDataLoader.LoadDocumentGrids()
+    End Sub
+
+    ' A8, A13, W6, A10/A16: each queued document is counted in the tab of its kind and listed by its number.
+    <Fact>
+    Public Sub Queued_documents_are_counted_in_their_tabs()
+        Assert.StartsWith("Preislisten - 1 ", main.KryptonPage62.Text)
+        Assert.StartsWith("Laufzettel - 1 ", main.KryptonPage59.Text)
+        Assert.StartsWith("GS3-P und 5-L - 1 ", main.KryptonPage47.Text)
+        Assert.StartsWith("Klarsichthüllen - 1 ", main.KryptonPage17.Text)
+        Assert.Contains(main.agkdruckgrid.Rows.Cast(Of Windows.Forms.DataGridViewRow), Function(r) r.Cells(0).Value.ToString() = "5001")
+    End Sub
+
+    ' A8 -> D9: a queued quote (no address on the queue row) prints with the name and street of its customer.
+    <Fact>
+    Public Sub A_queued_quote_prints_with_the_customers_address()
+        main.agkdruckgrid.ClearSelection()
+        main.agkdruckgrid.Rows(0).Selected = True
+        Dim f As New InvoicePrintForm9()
+        AnsweringPrintDialog(Sub() f.PrintInvoice(1))
+        Dim desc = CType(f.GetType().GetField("desc", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), String(,))
+        Assert.Contains("Quelle AG", Enumerable.Range(1, 6).Select(Function(k) desc(1, k)))
+        Assert.Equal("Allee 5", desc(1, 4))
+    End Sub
+
+    ' The print dialog that the print form opens is answered with its OK button (printer: the default, cups-pdf).
+    Private Shared Sub AnsweringPrintDialog(print As Action)
+        Dim t As New Windows.Forms.Timer With {.Interval = 300}
+        AddHandler t.Tick, Sub()
+                               For Each f As Windows.Forms.Form In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form).ToList()
+                                   If f.Modal Then
+                                       Dim ok = FindOk(f)
+                                       If ok IsNot Nothing Then ok.PerformClick()
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            print()
+        Finally
+            t.Stop()
+            t.Dispose()
+        End Try
+    End Sub
+
+    Private Shared Function FindOk(c As Windows.Forms.Control) As Windows.Forms.Button
+        For Each child As Windows.Forms.Control In c.Controls
+            If TypeOf child Is Windows.Forms.Button AndAlso child.Text = "OK" Then Return CType(child, Windows.Forms.Button)
+            Dim found = FindOk(child)
+            If found IsNot Nothing Then Return found
+        Next
+        Return Nothing
+    End Function
+End Class
