@@ -8,7 +8,6 @@ Partial Public Class ContractForm
     Inherits Form
 
 #Region "Datumsfelder und Zahlenfelder richtig machen"
-    Public ContractKey As String
 
     Private Sub LoadContractDetails(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles vertragartikelcombo.SelectedIndexChanged
         Try
@@ -210,7 +209,7 @@ Partial Public Class ContractForm
             vertraglabox7.Text = ""
 
             com = New SqlCommand("SELECT * FROM tblWehrwoman WHERE ID = @id", connection)
-            com.Parameters.AddWithValue("@id", ContractKey)
+            com.Parameters.AddWithValue("@id", ContractNumber)
             reader = com.ExecuteReader
             While reader.Read
                 vertraglabox2.Text = reader("fldmessageboxenname")
@@ -245,7 +244,7 @@ Partial Public Class ContractForm
 
             'Kontrolle, ob vertrag schon vorhanden ist 
             com = New SqlCommand("Select Count(*) from tblartikel where fldartikelname = @id", connection)
-            com.Parameters.AddWithValue("@id", ContractKey)
+            com.Parameters.AddWithValue("@id", ContractNumber)
             artanzah = com.ExecuteScalar
 
             If artanzah > 1 Then

@@ -10,7 +10,7 @@ Partial Public Class ContractForm
         FormDataLoader.ResetSearchBox()
         Dim fehlerStatus As Boolean = True
 
-        If vneubutton.Text = "Neu" Then
+        If vneubutton.Text = StringDecoder.Decode("mŧɴ") Then
 
             vertraglieferscheincb.Checked = False
 
@@ -35,8 +35,8 @@ Partial Public Class ContractForm
             vertragaktivbox.Visible = True
             vertragaktivbox.Checked = True
 
-            vaendernbutton.Text = ""
-            vneubutton.Text = ""
+            vaendernbutton.Text = "Abbrechen"
+            vneubutton.Text = "Speichern"
             vertragsnavigator.Visible = True
             vertragsnavigator.SelectedPage = KryptonPage23
 
@@ -102,7 +102,7 @@ Partial Public Class ContractForm
                     SQLConnection.Open()
 
 
-                    cmd = New SqlCommand("SELECT id FROM rechnunglegungszeitraum WHERE zeitraum LIKE '" & vertraglaufzeitgruppecombo.SelectedItem.ToString() & "&", SQLConnection)
+                    cmd = New SqlCommand("SELECT id FROM rechnunglegungszeitraum WHERE zeitraum LIKE '" & vertraglaufzeitgruppecombo.SelectedItem.ToString() & StringDecoder.Decode("&"), SQLConnection)
 
                     raggid = CInt(cmd.ExecuteScalar)
 
@@ -157,9 +157,9 @@ Partial Public Class ContractForm
                         z += 1
                     Loop
 
-                    cmd = New SqlCommand("SELECT altZaehler FROM artikel WHERE anummer LIKE '" & artikelnummer & "&", SQLConnection)
+                    cmd = New SqlCommand("SELECT altZaehler FROM artikel WHERE anummer LIKE '" & artikelnummer & StringDecoder.Decode("&"), SQLConnection)
                     lastid = CInt(cmd.ExecuteScalar)
-                    cmd = New SqlCommand("SELECT neuZaehler FROM artikel WHERE anummer LIKE '" & artikelnummer & "&", SQLConnection)
+                    cmd = New SqlCommand("SELECT neuZaehler FROM artikel WHERE anummer LIKE '" & artikelnummer & StringDecoder.Decode("&"), SQLConnection)
                     test = CInt(cmd.ExecuteScalar)
 
                     If vertragartikelnettolabel1.Text = "" Then
@@ -168,10 +168,10 @@ Partial Public Class ContractForm
                         brutto = False
                     End If
 
-                    cmd = New SqlCommand("SELECT id FROM art WHERE art LIKE '" & ContractKey & "';" & nummer, SQLConnection)
+                    cmd = New SqlCommand("SELECT id FROM art WHERE art LIKE '" & ContractNumber & StringDecoder.Decode("&"), SQLConnection)
                     Dim artid As Integer = CInt(cmd.ExecuteScalar)
 
-                    sqlzeile = ""
+                    sqlzeile = "INSERT INTO vertrag (kundenr, artikel_id, vertragspreis, anzahl, versandmethod, lrwzAuto, autolwgnormal, versand, bemerkung, altzaehler, neuzaehler, laufzeit_id, rechnungslegung01, rechnungslegung02, rechnungslegung03, rechnungslegung04, rechnungslegung05, rechnungslegung06, rechnungslegung07, rechnungslegung08, rechnungslegung09, rechnungslegung10, rechnungslegung11, rechnungslegung12, art_id, beginnmonat, endemonat, beginnjahr, endejahr, gekuendigt, artikelnummer, artikelname, artikelbeschreibung, mprozent, arabzent, sparrabzent, preisnetto, bestelldatum, anmeldungdatum, verrechnungslegungs, aktiv, angelegt, menge1, menge2, vertragskonto, lieferschein) VALUES ("
                     sqlzeile += ""
                     sqlzeile += ""
                     sqlzeile += ""
@@ -181,150 +181,150 @@ Partial Public Class ContractForm
                     sqlzeile += ""
                     sqlzeile += ""
 
-                    sqlzeile += FormDataLoader.ExecuteLongQuery(ContractKey) & "-" & FormDataLoader.ExecuteScalarLong(artikelnummer) & "-"
-                    sqlzeile += FormDataLoader.ReplaceDashesWithSlash(vertragartikelpreisbox.Text) & "-"
-                    sqlzeile += vertragartikelanzahlbox.Text & "-"
-                    sqlzeile += ""
+                    sqlzeile += FormDataLoader.ExecuteLongQuery(ContractNumber) & StringDecoder.Decode("-") & FormDataLoader.ExecuteScalarLong(artikelnummer) & StringDecoder.Decode("-")
+                    sqlzeile += FormDataLoader.ReplaceDashesWithSlash(vertragartikelpreisbox.Text) & StringDecoder.Decode("-")
+                    sqlzeile += vertragartikelanzahlbox.Text & StringDecoder.Decode("-")
+                    sqlzeile += "'" & StringDecoder.Decode("L") & "', "
 
                     If vertragrgradio.Checked Then
-                        sqlzeile += ""
+                        sqlzeile += "'Nein', "
                     Else
-                        sqlzeile += ""
+                        sqlzeile += "'" & StringDecoder.Decode("Pűɷͤ") & "', "
                     End If
                     If vertragrgbeilscb.Checked Then
-                        sqlzeile += ""
+                        sqlzeile += "'" & StringDecoder.Decode("Pűɷͤ") & "', "
                     Else
-                        sqlzeile += ""
+                        sqlzeile += "'Nein', "
                     End If
 
-                    sqlzeile += FormDataLoader.ReplaceDashesWithSlash(vertragartikelversandbox.Text) & "-"
-                    sqlzeile += "&" & vertragbemerkungsbox.Text & "%ĭ"
+                    sqlzeile += FormDataLoader.ReplaceDashesWithSlash(vertragartikelversandbox.Text) & StringDecoder.Decode("-")
+                    sqlzeile += StringDecoder.Decode("&") & vertragbemerkungsbox.Text & StringDecoder.Decode("%ĭ")
 
-                    sqlzeile += lastid & "-"
-                    sqlzeile += test & "-"
-                    sqlzeile += raggid & "-"
+                    sqlzeile += lastid & StringDecoder.Decode("-")
+                    sqlzeile += test & StringDecoder.Decode("-")
+                    sqlzeile += raggid & StringDecoder.Decode("-")
 
                     If PrintHeaderCheckBox.Checked Then
-                        sqlzeile += ""
+                        sqlzeile += "'" & StringDecoder.Decode("Pűɷͤ") & "', "
                     Else
-                        sqlzeile += ""
+                        sqlzeile += "'Nein', "
                     End If
                     If PrintItemsCheckBox.Checked Then
-                        sqlzeile += ""
+                        sqlzeile += "'" & StringDecoder.Decode("Pűɷͤ") & "', "
                     Else
-                        sqlzeile += ""
+                        sqlzeile += "'Nein', "
                     End If
                     If PrintTermsCheckBox.Checked Then
-                        sqlzeile += ""
+                        sqlzeile += "'" & StringDecoder.Decode("Pűɷͤ") & "', "
                     Else
-                        sqlzeile += ""
+                        sqlzeile += "'Nein', "
                     End If
                     If PrintSignatureCheckBox.Checked Then
-                        sqlzeile += ""
+                        sqlzeile += "'" & StringDecoder.Decode("Pűɷͤ") & "', "
                     Else
-                        sqlzeile += ""
+                        sqlzeile += "'Nein', "
                     End If
                     If OptionCheckBox052.Checked Then
-                        sqlzeile += ""
+                        sqlzeile += "'" & StringDecoder.Decode("Pűɷͤ") & "', "
                     Else
-                        sqlzeile += ""
+                        sqlzeile += "'Nein', "
                     End If
                     If OptionCheckBox062.Checked Then
-                        sqlzeile += ""
+                        sqlzeile += "'" & StringDecoder.Decode("Pűɷͤ") & "', "
                     Else
-                        sqlzeile += ""
+                        sqlzeile += "'Nein', "
                     End If
                     If OptionCheckBox072.Checked Then
-                        sqlzeile += ""
+                        sqlzeile += "'" & StringDecoder.Decode("Pűɷͤ") & "', "
                     Else
-                        sqlzeile += ""
+                        sqlzeile += "'Nein', "
                     End If
                     If OptionCheckBox08.Checked Then
-                        sqlzeile += ""
+                        sqlzeile += "'" & StringDecoder.Decode("Pűɷͤ") & "', "
                     Else
-                        sqlzeile += ""
+                        sqlzeile += "'Nein', "
                     End If
                     If OptionCheckBox09.Checked Then
-                        sqlzeile += ""
+                        sqlzeile += "'" & StringDecoder.Decode("Pűɷͤ") & "', "
                     Else
-                        sqlzeile += ""
+                        sqlzeile += "'Nein', "
                     End If
                     If OptionCheckBox102.Checked Then
-                        sqlzeile += ""
+                        sqlzeile += "'" & StringDecoder.Decode("Pűɷͤ") & "', "
                     Else
-                        sqlzeile += ""
+                        sqlzeile += "'Nein', "
                     End If
                     If OptionCheckBox11.Checked Then
-                        sqlzeile += ""
+                        sqlzeile += "'" & StringDecoder.Decode("Pűɷͤ") & "', "
                     Else
-                        sqlzeile += ""
+                        sqlzeile += "'Nein', "
                     End If
                     If OptionCheckBox12.Checked Then
-                        sqlzeile += ""
+                        sqlzeile += "'" & StringDecoder.Decode("Pűɷͤ") & "', "
                     Else
-                        sqlzeile += ""
+                        sqlzeile += "'Nein', "
                     End If
 
                     'artikel id
-                    sqlzeile += artid & "-"
+                    sqlzeile += artid & StringDecoder.Decode("-")
                     'Monats Start
-                    sqlzeile += vertragbeginnmonatcombo.SelectedIndex + 1 & "-"
+                    sqlzeile += vertragbeginnmonatcombo.SelectedIndex + 1 & StringDecoder.Decode("-")
 
                     'Monats End
-                    sqlzeile += JahrEnd & "-"
+                    sqlzeile += JahrEnd & StringDecoder.Decode("-")
 
                     'Vertrag Start und Vertrag End
-                    sqlzeile += CStr(vertragbeginnjahrcombo.SelectedItem) & "-" & count & ""
+                    sqlzeile += CStr(vertragbeginnjahrcombo.SelectedItem) & StringDecoder.Decode("-") & count & ", "
 
                     'is Vertrag gekuendigt?
                     If vertraggekuendigtcb.Checked Then
-                        sqlzeile += "1"
+                        sqlzeile += "1, "
                     Else
-                        sqlzeile += "0"
+                        sqlzeile += "0, "
                     End If
 
                     'artikel
-                    sqlzeile += "&" & artikelnummer & "$ĮȦ" & vertragartikelnamebox.Text & "%ĭ"
-                    sqlzeile += "&" & vertragartikelbeschreibungsbox.Text & "%ĭ"
-                    sqlzeile += FormDataLoader.ReplaceDashesWithSlash(vertragartikelmrabattbox.Text) & "-"
-                    sqlzeile += FormDataLoader.ReplaceDashesWithSlash(vertragartikelarabattbox.Text) & "-"
-                    sqlzeile += FormDataLoader.ReplaceDashesWithSlash(vertragartikelsrabattbox.Text) & "-"
+                    sqlzeile += StringDecoder.Decode("&") & artikelnummer & StringDecoder.Decode("$ĮȦ") & vertragartikelnamebox.Text & StringDecoder.Decode("%ĭ")
+                    sqlzeile += StringDecoder.Decode("&") & vertragartikelbeschreibungsbox.Text & StringDecoder.Decode("%ĭ")
+                    sqlzeile += FormDataLoader.ReplaceDashesWithSlash(vertragartikelmrabattbox.Text) & StringDecoder.Decode("-")
+                    sqlzeile += FormDataLoader.ReplaceDashesWithSlash(vertragartikelarabattbox.Text) & StringDecoder.Decode("-")
+                    sqlzeile += FormDataLoader.ReplaceDashesWithSlash(vertragartikelsrabattbox.Text) & StringDecoder.Decode("-")
 
                     If brutto = True Then
-                        sqlzeile += ""
+                        sqlzeile += "'Nein', "
                     Else
-                        sqlzeile += ""
+                        sqlzeile += "'" & StringDecoder.Decode("Pűɷͤ") & "', "
                     End If
 
-                    sqlzeile += ""
-                    sqlzeile += ""
+                    sqlzeile += "'" & Date.Now.ToString("dd.MM.yyyy") & "', "
+                    sqlzeile += "'" & Date.Now.ToString("dd.MM.yyyy") & "', "
                     'rechnungslegung
-                    sqlzeile += vertragrechnungslegungscombo.SelectedIndex + 1 & "-"
+                    sqlzeile += vertragrechnungslegungscombo.SelectedIndex + 1 & StringDecoder.Decode("-")
 
                     'aktiv
                     If vertragaktivbox.Checked Then
-                        sqlzeile += ""
+                        sqlzeile += "'" & StringDecoder.Decode("Pűɷͤ") & "', "
                     Else
-                        sqlzeile += ""
+                        sqlzeile += "'Nein', "
                     End If
 
-                    sqlzeile = sqlzeile & "&" & Date.Now.Date.ToString.Substring(0, 10) & "%ĭ"
+                    sqlzeile = sqlzeile & StringDecoder.Decode("&") & Date.Now.Date.ToString.Substring(0, 10) & StringDecoder.Decode("%ĭ")
                     If AmountTextBox.Visible Then
-                        sqlzeile = sqlzeile & "&" & AmountTextBox.Text & "$ĮȦ" & CalcFieldBox4.Text & "%ĭ"
+                        sqlzeile = sqlzeile & StringDecoder.Decode("&") & AmountTextBox.Text & StringDecoder.Decode("$ĮȦ") & CalcFieldBox4.Text & StringDecoder.Decode("%ĭ")
                     Else
-                        sqlzeile += ""
+                        sqlzeile += "'', '', "
                     End If
 
                     If vertraglsradio.Checked And vertragskontocb.Checked Then
-                        sqlzeile += FormDataLoader.ReplaceDashesWithSlash(vertragskontotb.Text) & "-"
+                        sqlzeile += FormDataLoader.ReplaceDashesWithSlash(vertragskontotb.Text) & StringDecoder.Decode("-")
                     Else
-                        sqlzeile += "2ĭ"
+                        sqlzeile += StringDecoder.Decode("2ĭ")
                     End If
 
                     If vertraglieferscheincb.Checked Then
-                        sqlzeile += ""
+                        sqlzeile += "'" & StringDecoder.Decode("Pűɷͤ") & "'); INSERT INTO zefa_anfragekopf (anr, stufe) SELECT MAX(vertrag_id), 0 FROM vertrag"
                     Else
-                        sqlzeile += ""
+                        sqlzeile += "'Nein'); INSERT INTO zefa_anfragekopf (anr, stufe) SELECT MAX(vertrag_id), 0 FROM vertrag"
                     End If
 
 
@@ -338,8 +338,8 @@ Partial Public Class ContractForm
                     SQLConnection.Close()
 
 
-                    vneubutton.Text = "Neu"
-                    vaendernbutton.Text = ""
+                    vneubutton.Text = StringDecoder.Decode("mŧɴ")
+                    vaendernbutton.Text = "Ändern"
                     vertragsgrid.Enabled = True
                 Catch ex As Exception
                     FormDataLoader.ReportError(ex)

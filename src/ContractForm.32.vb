@@ -70,17 +70,17 @@ Partial Public Class ContractForm
             connection.Open()
             'ablauf abfragen und Meldung erstellen
             vertraggekuendigtcb.Checked = False
-            Dim cmd As New SqlCommand(StringDecoder.Decode("") + vertraglaufzeitgruppecombo.SelectedItem + StringDecoder.Decode("&"), connection)
+            Dim cmd As New SqlCommand("SELECT * FROM vertraglaufzeiten WHERE lfzt_bezeichnung = '" + vertraglaufzeitgruppecombo.SelectedItem + StringDecoder.Decode("&"), connection)
             Dim reader As SqlDataReader = cmd.ExecuteReader
             While reader.Read
                 vertraglaufzeitdauercombo.SelectedIndex = reader(StringDecoder.Decode("aťɶͧѳ")) - 1
-                If reader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
-                    vertragautoverlaengerunglabel.Text = StringDecoder.Decode("")
+                If reader("lfzt_verlaengerung") = StringDecoder.Decode("Pűɷͤ") Then
+                    vertragautoverlaengerunglabel.Text = "verlängert sich automatisch"
                     vertragpauselabel.Visible = True
-                    vertragpauselabel.Text = StringDecoder.Decode("") & reader(StringDecoder.Decode("")).ToString & StringDecoder.Decode("")
+                    vertragpauselabel.Text = "Kündigungsfrist " & reader("lfzt_kuendigungsfrist").ToString & " Monate"
                     vertraggekuendigtcb.Visible = True
                 Else
-                    vertragautoverlaengerunglabel.Text = StringDecoder.Decode("")
+                    vertragautoverlaengerunglabel.Text = "endet nach der Laufzeit"
                     vertragpauselabel.Visible = False
                     vertraggekuendigtcb.Visible = False
                 End If
@@ -197,7 +197,7 @@ Partial Public Class ContractForm
             vertraglabox5.Text = StringDecoder.Decode("")
             vertraglabox6.Text = StringDecoder.Decode("")
             vertraglabox7.Text = StringDecoder.Decode("")
-            sql = StringDecoder.Decode("") & CInt(current) + 1 & StringDecoder.Decode("") & ContractKey & StringDecoder.Decode("&")
+            sql = StringDecoder.Decode("") & CInt(current) + 1 & StringDecoder.Decode("") & ContractNumber & StringDecoder.Decode("&")
             Dim cmd As New SqlCommand(sql, connection)
             Dim reader As SqlDataReader = cmd.ExecuteReader
             While reader.Read
@@ -273,7 +273,7 @@ Partial Public Class ContractForm
             vertraglabox5.Text = StringDecoder.Decode("")
             vertraglabox6.Text = StringDecoder.Decode("")
             vertraglabox7.Text = StringDecoder.Decode("")
-            sql = StringDecoder.Decode("") & CInt(current) - 1 & StringDecoder.Decode("") & ContractKey & StringDecoder.Decode("&")
+            sql = StringDecoder.Decode("") & CInt(current) - 1 & StringDecoder.Decode("") & ContractNumber & StringDecoder.Decode("&")
             Dim cmd As New SqlCommand(sql, connection)
             Dim reader As SqlDataReader = cmd.ExecuteReader
             While reader.Read

@@ -29,7 +29,7 @@ Partial Public Class ContractForm
 
             End If
 
-            vaendernbutton.Text = StringDecoder.Decode("Ändern")
+            vaendernbutton.Text = "Ändern"
 
             vneubutton.Text = StringDecoder.Decode("mŧɴ")
 
@@ -53,21 +53,21 @@ Partial Public Class ContractForm
 
             Dim sql As String = StringDecoder.Decode("")
 
-            sql = sql + StringDecoder.Decode("SE")
+            sql = sql + "SE"
 
-            sql = sql + StringDecoder.Decode("LE")
+            sql = sql + "LE"
 
-            sql = sql + StringDecoder.Decode("CT")
+            sql = sql + "CT"
 
-            sql = sql + StringDecoder.Decode(" *")
+            sql = sql + " *"
 
-            sql = sql + StringDecoder.Decode(" F")
+            sql = sql + " F"
 
-            sql = sql + StringDecoder.Decode("RO")
+            sql = sql + "RO"
 
-            sql = sql + StringDecoder.Decode("M ")
+            sql = sql + "M "
 
-            sql = sql + (StringDecoder.Decode("artikel AS ar") + CStr(CLng(vertragsgrid.SelectedCells(0).Value)))
+            sql = sql + ("(SELECT v.*, rz.zeitraum AS laufzeitgruppe FROM vertrag v LEFT JOIN rechnunglegungszeitraum rz ON rz.id = v.laufzeit_id) AS x LEFT JOIN artikel AS ar ON ar.anummer = x.artikelnummer LEFT JOIN lieferadressen AS la ON la.kundennr = x.kundenr WHERE x.vertrag_id = " + CStr(CLng(vertragsgrid.SelectedCells(0).Value)))
 
             Dim command As New SqlCommand(sql, connection)
 
@@ -91,15 +91,15 @@ Partial Public Class ContractForm
 
                 vertragartikelnamebox.Text = fieldText
 
-                vertragartikelbeschreibungsbox.Text = reader(StringDecoder.Decode("artikelbeschreibung"))
+                vertragartikelbeschreibungsbox.Text = reader("artikelbeschreibung")
 
-                vertraglaufzeitgruppecombo.SelectedItem = reader(StringDecoder.Decode("laufzeitgruppe"))
+                vertraglaufzeitgruppecombo.SelectedItem = reader("laufzeitgruppe")
 
-                number = reader(StringDecoder.Decode("beginnmonat"))
+                number = reader("beginnmonat")
 
                 vertragbeginnmonatcombo.SelectedIndex = number - 1
 
-                number = reader(StringDecoder.Decode("endemonat")) - number + 1
+                number = reader("endemonat") - number + 1
 
                 If number < 1 Then
 
@@ -109,9 +109,9 @@ Partial Public Class ContractForm
 
                 vertraglaufzeitdauercombo.SelectedIndex = number - 1
 
-                vertragbeginnjahrcombo.SelectedItem = CStr(reader(StringDecoder.Decode("beginnjahr")))
+                vertragbeginnjahrcombo.SelectedItem = CStr(reader("beginnjahr"))
 
-                If reader(StringDecoder.Decode("verschickt1")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("verschickt1") = StringDecoder.Decode("Pűɷͤ") Then
 
                     vertragverschicktbox01.Checked = True
 
@@ -121,7 +121,7 @@ Partial Public Class ContractForm
 
                 End If
 
-                If reader(StringDecoder.Decode("verschickt2")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("verschickt2") = StringDecoder.Decode("Pűɷͤ") Then
 
                     vertragverschicktbox02.Checked = True
 
@@ -131,7 +131,7 @@ Partial Public Class ContractForm
 
                 End If
 
-                If reader(StringDecoder.Decode("verschickt3")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("verschickt3") = StringDecoder.Decode("Pűɷͤ") Then
 
                     vertragverschicktbox03.Checked = True
 
@@ -141,7 +141,7 @@ Partial Public Class ContractForm
 
                 End If
 
-                If reader(StringDecoder.Decode("verschickt4")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("verschickt4") = StringDecoder.Decode("Pűɷͤ") Then
 
                     vertragverschicktbox04.Checked = True
 
@@ -151,7 +151,7 @@ Partial Public Class ContractForm
 
                 End If
 
-                If reader(StringDecoder.Decode("verschickt5")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("verschickt5") = StringDecoder.Decode("Pűɷͤ") Then
 
                     vertragverschicktbox05.Checked = True
 
@@ -161,7 +161,7 @@ Partial Public Class ContractForm
 
                 End If
 
-                If reader(StringDecoder.Decode("verschickt6")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("verschickt6") = StringDecoder.Decode("Pűɷͤ") Then
 
                     vertragverschicktbox06.Checked = True
 
@@ -171,7 +171,7 @@ Partial Public Class ContractForm
 
                 End If
 
-                If reader(StringDecoder.Decode("verschickt7")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("verschickt7") = StringDecoder.Decode("Pűɷͤ") Then
 
                     vertragverschicktbox07.Checked = True
 
@@ -181,7 +181,7 @@ Partial Public Class ContractForm
 
                 End If
 
-                If reader(StringDecoder.Decode("verschickt8")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("verschickt8") = StringDecoder.Decode("Pűɷͤ") Then
 
                     vertragverschicktbox08.Checked = True
 
@@ -191,7 +191,7 @@ Partial Public Class ContractForm
 
                 End If
 
-                If reader(StringDecoder.Decode("verschickt9")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("verschickt9") = StringDecoder.Decode("Pűɷͤ") Then
 
                     vertragverschicktbox09.Checked = True
 
@@ -201,7 +201,7 @@ Partial Public Class ContractForm
 
                 End If
 
-                If reader(StringDecoder.Decode("verschickt10")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("verschickt10") = StringDecoder.Decode("Pűɷͤ") Then
 
                     vertragverschicktbox10.Checked = True
 
@@ -211,7 +211,7 @@ Partial Public Class ContractForm
 
                 End If
 
-                If reader(StringDecoder.Decode("verschickt11")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("verschickt11") = StringDecoder.Decode("Pűɷͤ") Then
 
                     vertragverschicktbox11.Checked = True
 
@@ -221,7 +221,7 @@ Partial Public Class ContractForm
 
                 End If
 
-                If reader(StringDecoder.Decode("verschickt12")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("verschickt12") = StringDecoder.Decode("Pűɷͤ") Then
 
                     vertragverschicktbox12.Checked = True
 
@@ -231,7 +231,7 @@ Partial Public Class ContractForm
 
                 End If
 
-                If reader(StringDecoder.Decode("rechnungslegung01")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("rechnungslegung01") = StringDecoder.Decode("Pűɷͤ") Then
 
                     PrintHeaderCheckBox.Checked = True
 
@@ -241,7 +241,7 @@ Partial Public Class ContractForm
 
                 End If
 
-                If reader(StringDecoder.Decode("rechnungslegung02")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("rechnungslegung02") = StringDecoder.Decode("Pűɷͤ") Then
 
                     PrintItemsCheckBox.Checked = True
 
@@ -251,7 +251,7 @@ Partial Public Class ContractForm
 
                 End If
 
-                If reader(StringDecoder.Decode("rechnungslegung03")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("rechnungslegung03") = StringDecoder.Decode("Pűɷͤ") Then
 
                     PrintTermsCheckBox.Checked = True
 
@@ -261,7 +261,7 @@ Partial Public Class ContractForm
 
                 End If
 
-                If reader(StringDecoder.Decode("rechnungslegung04")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("rechnungslegung04") = StringDecoder.Decode("Pűɷͤ") Then
 
                     PrintSignatureCheckBox.Checked = True
 
@@ -271,7 +271,7 @@ Partial Public Class ContractForm
 
                 End If
 
-                If reader(StringDecoder.Decode("rechnungslegung05")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("rechnungslegung05") = StringDecoder.Decode("Pűɷͤ") Then
 
                     OptionCheckBox052.Checked = True
 
@@ -281,7 +281,7 @@ Partial Public Class ContractForm
 
                 End If
 
-                If reader(StringDecoder.Decode("rechnungslegung06")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("rechnungslegung06") = StringDecoder.Decode("Pűɷͤ") Then
 
                     OptionCheckBox062.Checked = True
 
@@ -291,7 +291,7 @@ Partial Public Class ContractForm
 
                 End If
 
-                If reader(StringDecoder.Decode("rechnungslegung07")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("rechnungslegung07") = StringDecoder.Decode("Pűɷͤ") Then
 
                     OptionCheckBox072.Checked = True
 
@@ -301,7 +301,7 @@ Partial Public Class ContractForm
 
                 End If
 
-                If reader(StringDecoder.Decode("rechnungslegung08")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("rechnungslegung08") = StringDecoder.Decode("Pűɷͤ") Then
 
                     OptionCheckBox08.Checked = True
 
@@ -311,7 +311,7 @@ Partial Public Class ContractForm
 
                 End If
 
-                If reader(StringDecoder.Decode("rechnungslegung09")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("rechnungslegung09") = StringDecoder.Decode("Pűɷͤ") Then
 
                     OptionCheckBox09.Checked = True
 
@@ -321,7 +321,7 @@ Partial Public Class ContractForm
 
                 End If
 
-                If reader(StringDecoder.Decode("rechnungslegung10")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("rechnungslegung10") = StringDecoder.Decode("Pűɷͤ") Then
 
                     OptionCheckBox102.Checked = True
 
@@ -331,7 +331,7 @@ Partial Public Class ContractForm
 
                 End If
 
-                If reader(StringDecoder.Decode("rechnungslegung11")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("rechnungslegung11") = StringDecoder.Decode("Pűɷͤ") Then
 
                     OptionCheckBox11.Checked = True
 
@@ -341,7 +341,7 @@ Partial Public Class ContractForm
 
                 End If
 
-                If reader(StringDecoder.Decode("rechnungslegung12")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("rechnungslegung12") = StringDecoder.Decode("Pűɷͤ") Then
 
                     OptionCheckBox12.Checked = True
 
@@ -353,73 +353,73 @@ Partial Public Class ContractForm
 
                 number = 0
 
-                If reader(StringDecoder.Decode("rechnungslegung01")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("rechnungslegung01") = StringDecoder.Decode("Pűɷͤ") Then
 
                     number = number + 1
 
                 End If
 
-                If reader(StringDecoder.Decode("rechnungslegung02")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("rechnungslegung02") = StringDecoder.Decode("Pűɷͤ") Then
 
                     number = number + 1
 
                 End If
 
-                If reader(StringDecoder.Decode("rechnungslegung03")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("rechnungslegung03") = StringDecoder.Decode("Pűɷͤ") Then
 
                     number = number + 1
 
                 End If
 
-                If reader(StringDecoder.Decode("rechnungslegung04")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("rechnungslegung04") = StringDecoder.Decode("Pűɷͤ") Then
 
                     number = number + 1
 
                 End If
 
-                If reader(StringDecoder.Decode("rechnungslegung05")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("rechnungslegung05") = StringDecoder.Decode("Pűɷͤ") Then
 
                     number = number + 1
 
                 End If
 
-                If reader(StringDecoder.Decode("rechnungslegung06")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("rechnungslegung06") = StringDecoder.Decode("Pűɷͤ") Then
 
                     number = number + 1
 
                 End If
 
-                If reader(StringDecoder.Decode("rechnungslegung07")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("rechnungslegung07") = StringDecoder.Decode("Pűɷͤ") Then
 
                     number = number + 1
 
                 End If
 
-                If reader(StringDecoder.Decode("rechnungslegung08")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("rechnungslegung08") = StringDecoder.Decode("Pűɷͤ") Then
 
                     number = number + 1
 
                 End If
 
-                If reader(StringDecoder.Decode("rechnungslegung09")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("rechnungslegung09") = StringDecoder.Decode("Pűɷͤ") Then
 
                     number = number + 1
 
                 End If
 
-                If reader(StringDecoder.Decode("rechnungslegung10")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("rechnungslegung10") = StringDecoder.Decode("Pűɷͤ") Then
 
                     number = number + 1
 
                 End If
 
-                If reader(StringDecoder.Decode("rechnungslegung11")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("rechnungslegung11") = StringDecoder.Decode("Pűɷͤ") Then
 
                     number = number + 1
 
                 End If
 
-                If reader(StringDecoder.Decode("rechnungslegung12")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("rechnungslegung12") = StringDecoder.Decode("Pűɷͤ") Then
 
                     number = number + 1
 
@@ -437,17 +437,17 @@ Partial Public Class ContractForm
 
                 vertragartikelmwstlabel.Text = reader(StringDecoder.Decode("iŴɱ͵")).ToString + StringDecoder.Decode("""Ĥ")
 
-                vertragartikelanzahlbox.Text = reader(StringDecoder.Decode("anzahl")).ToString
+                vertragartikelanzahlbox.Text = reader("anzahl").ToString
 
                 vertragartikelpreisbox.Text = reader(StringDecoder.Decode("uŶɦͫѲ")).ToString
 
-                vertragartikelmrabattbox.Text = FormDataLoader.FormatFixedLengthCode(reader(StringDecoder.Decode("mprozent")).ToString, 5, 2)
+                vertragartikelmrabattbox.Text = FormDataLoader.FormatFixedLengthCode(reader("mprozent").ToString, 5, 2)
 
-                vertragartikelarabattbox.Text = FormDataLoader.FormatFixedLengthCode(reader(StringDecoder.Decode("arabzent")).ToString, 5, 2)
+                vertragartikelarabattbox.Text = FormDataLoader.FormatFixedLengthCode(reader("arabzent").ToString, 5, 2)
 
-                vertragartikelsrabattbox.Text = FormDataLoader.FormatFixedLengthCode(reader(StringDecoder.Decode("sparrabzent")).ToString, 5, 2)
+                vertragartikelsrabattbox.Text = FormDataLoader.FormatFixedLengthCode(reader("sparrabzent").ToString, 5, 2)
 
-                vertragartikelversandbox.Text = FormDataLoader.FormatFixedLengthCode(reader(StringDecoder.Decode("versand")).ToString, 5, 2)
+                vertragartikelversandbox.Text = FormDataLoader.FormatFixedLengthCode(reader("versand").ToString, 5, 2)
 
                 If Not IsDBNull(reader(StringDecoder.Decode("sūɢ"))) Then
 
@@ -469,9 +469,9 @@ Partial Public Class ContractForm
 
                 End If
 
-                vertragbemerkungsbox.Text = reader(StringDecoder.Decode("bemerkung"))
+                vertragbemerkungsbox.Text = reader("bemerkung")
 
-                vertragrechnungslegungscombo.SelectedIndex = reader(StringDecoder.Decode("verrechnungslegungs")) - 1
+                vertragrechnungslegungscombo.SelectedIndex = reader("verrechnungslegungs") - 1
 
                 vertragrechnungslegungscombo.Enabled = False
 
@@ -487,11 +487,11 @@ Partial Public Class ContractForm
 
                 End If
 
-                If reader(StringDecoder.Decode("lrwzAuto")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("lrwzAuto") = StringDecoder.Decode("Pűɷͤ") Then
 
                     vertraglsradio.Checked = True
 
-                    If reader(StringDecoder.Decode("autolwgnormal")) = StringDecoder.Decode("Pűɷͤ") Then
+                    If reader("autolwgnormal") = StringDecoder.Decode("Pűɷͤ") Then
 
                         vertragrgbeilscb.Checked = True
 
@@ -507,7 +507,7 @@ Partial Public Class ContractForm
 
                 End If
 
-                If reader(StringDecoder.Decode("gekuendigt")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("gekuendigt") = StringDecoder.Decode("Pűɷͤ") Then
 
                     vertraggekuendigtcb.Checked = True
 
@@ -529,9 +529,9 @@ Partial Public Class ContractForm
 
                 vertraglabox2.Text = reader(StringDecoder.Decode("iŪɢͯѤ"))
 
-                vertraglabox3.Text = reader(StringDecoder.Decode("bestelldatum"))
+                vertraglabox3.Text = reader("bestelldatum")
 
-                vertraglabox4.Text = reader(StringDecoder.Decode("anmeldungdatum"))
+                vertraglabox4.Text = reader("anmeldungdatum")
 
                 vertraglabox5.Text = reader(StringDecoder.Decode("oũɻ"))
 
@@ -539,7 +539,7 @@ Partial Public Class ContractForm
 
                 vertraglabox7.Text = reader(StringDecoder.Decode("lŰɵ"))
 
-                fieldText = reader(StringDecoder.Decode("versandmethod"))
+                fieldText = reader("versandmethod")
 
                 If fieldText = StringDecoder.Decode("L") Then
 
@@ -585,25 +585,25 @@ Partial Public Class ContractForm
 
                 vertraglalabel1.Text = CStr(number) + StringDecoder.Decode("#ĭȡ")
 
-                If reader(StringDecoder.Decode("preisnetto")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("preisnetto") = StringDecoder.Decode("Pűɷͤ") Then
 
-                    vertragartikelnettolabel1.Text = StringDecoder.Decode("Nettopreis")
+                    vertragartikelnettolabel1.Text = "Nettopreis"
 
-                    vertragartikelnettolabel2.Text = StringDecoder.Decode("Nettopreis")
+                    vertragartikelnettolabel2.Text = "Nettopreis"
 
-                    vertragartikelnettolabel3.Text = StringDecoder.Decode("Nettopreis")
+                    vertragartikelnettolabel3.Text = "Nettopreis"
 
-                    vertragartikelnettolabel4.Text = StringDecoder.Decode("Nettopreis")
+                    vertragartikelnettolabel4.Text = "Nettopreis"
 
                 Else
 
-                    vertragartikelnettolabel1.Text = StringDecoder.Decode("Bruttopreis")
+                    vertragartikelnettolabel1.Text = "Bruttopreis"
 
-                    vertragartikelnettolabel2.Text = StringDecoder.Decode("Bruttopreis")
+                    vertragartikelnettolabel2.Text = "Bruttopreis"
 
-                    vertragartikelnettolabel3.Text = StringDecoder.Decode("Bruttopreis")
+                    vertragartikelnettolabel3.Text = "Bruttopreis"
 
-                    vertragartikelnettolabel4.Text = StringDecoder.Decode("Bruttopreis")
+                    vertragartikelnettolabel4.Text = "Bruttopreis"
 
                 End If
 
@@ -659,7 +659,7 @@ Partial Public Class ContractForm
 
                 End If
 
-                If CInt(reader(StringDecoder.Decode("vertragskonto"))) = 0 Then
+                If CInt(reader("vertragskonto")) = 0 Then
 
                     vertragskontocb.Checked = False
 
@@ -677,11 +677,11 @@ Partial Public Class ContractForm
 
                     vertragskontotb.Visible = True
 
-                    vertragskontotb.Text = reader(StringDecoder.Decode("vertragskonto"))
+                    vertragskontotb.Text = reader("vertragskonto")
 
                 End If
 
-                If reader(StringDecoder.Decode("lieferschein")) = StringDecoder.Decode("Pűɷͤ") Then
+                If reader("lieferschein") = StringDecoder.Decode("Pűɷͤ") Then
 
                     vertraglieferscheincb.Checked = True
 
@@ -695,7 +695,7 @@ Partial Public Class ContractForm
 
             reader.Close()
 
-            command = New SqlCommand(StringDecoder.Decode("") + ContractKey + StringDecoder.Decode("&"), connection)
+            command = New SqlCommand("SELECT COUNT(*) FROM vertrag WHERE (geloescht IS NULL OR geloescht = '0') AND kundenr = '" + ContractNumber + StringDecoder.Decode("&"), connection)
 
             number = command.ExecuteScalar
 

@@ -64,7 +64,7 @@ Partial Public Class ContractForm
                         loeschencmd = New SqlCommand("UPDATE vertrag SET edv_id=NULL, geloescht='Ja' WHERE vertrag_id=@id", loeschen)
                         loeschencmd.Parameters.AddWithValue("@id", vertragsgrid.SelectedCells(0).Value)
                         back = loeschencmd.ExecuteNonQuery
-                        vneubutton.Text = "Neu"
+                        vneubutton.Text = StringDecoder.Decode("mŧɴ")
                         vaendernbutton.Text = "Ändern"
                         vertragsgrid.Enabled = True
                         FormDataLoader.LoadContractRows()

@@ -123,7 +123,7 @@ Partial Module FormDataLoader
                     End If
                 End If
             Next
-            Dim myScoutCommand02 As New SqlCommand(StringDecoder.Decode("") + sql02$ + StringDecoder.Decode("&"), verbindung)
+            Dim myScoutCommand02 As New SqlCommand("SELECT g.artikelrabatt FROM artikel a JOIN artikelgruppe g ON g.id = a.gruppe_id WHERE a.anummer = '" + sql02$ + StringDecoder.Decode("&"), verbindung)
             If myScoutCommand02.ExecuteScalar = StringDecoder.Decode("Pűɷͤ") Then 'Artikelrabatte
 
                 Dim hhgjh& = 0
@@ -183,29 +183,29 @@ Partial Module FormDataLoader
             verbindung.ConnectionString = verbindungs_generator.ConnectionString
             verbindung.Open()
 
-            Dim myScoutCommand As New SqlCommand(StringDecoder.Decode("") + ContractForm.ContractNumber + StringDecoder.Decode(""), verbindung)
+            Dim myScoutCommand As New SqlCommand("SELECT * FROM vertrag LEFT JOIN artikel AS ar ON ar.anummer = vertrag.artikelnummer WHERE (geloescht IS NULL OR geloescht = '0') AND kundenr = '" + ContractForm.ContractNumber + "' ORDER BY vertrag_id", verbindung)
             Dim myReader As SqlDataReader
             myReader = myScoutCommand.ExecuteReader
             Do While myReader.Read()
                 counter& = 0
-                If myReader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then counter& += 1
-                If myReader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then counter& += 1
-                If myReader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then counter& += 1
-                If myReader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then counter& += 1
-                If myReader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then counter& += 1
-                If myReader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then counter& += 1
+                If myReader("rechnungslegung01") = StringDecoder.Decode("Pűɷͤ") Then counter& += 1
+                If myReader("rechnungslegung02") = StringDecoder.Decode("Pűɷͤ") Then counter& += 1
+                If myReader("rechnungslegung03") = StringDecoder.Decode("Pűɷͤ") Then counter& += 1
+                If myReader("rechnungslegung04") = StringDecoder.Decode("Pűɷͤ") Then counter& += 1
+                If myReader("rechnungslegung05") = StringDecoder.Decode("Pűɷͤ") Then counter& += 1
+                If myReader("rechnungslegung06") = StringDecoder.Decode("Pűɷͤ") Then counter& += 1
 
-                If myReader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then counter& += 1
-                If myReader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then counter& += 1
-                If myReader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then counter& += 1
-                If myReader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then counter& += 1
-                If myReader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then counter& += 1
-                If myReader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then counter& += 1
+                If myReader("rechnungslegung07") = StringDecoder.Decode("Pűɷͤ") Then counter& += 1
+                If myReader("rechnungslegung08") = StringDecoder.Decode("Pűɷͤ") Then counter& += 1
+                If myReader("rechnungslegung09") = StringDecoder.Decode("Pűɷͤ") Then counter& += 1
+                If myReader("rechnungslegung10") = StringDecoder.Decode("Pűɷͤ") Then counter& += 1
+                If myReader("rechnungslegung11") = StringDecoder.Decode("Pűɷͤ") Then counter& += 1
+                If myReader("rechnungslegung12") = StringDecoder.Decode("Pűɷͤ") Then counter& += 1
 
-                Dim retard$ = counter& & StringDecoder.Decode("#źȡ") & myReader(StringDecoder.Decode("")).ToString & StringDecoder.Decode("!") & myReader(StringDecoder.Decode("")).ToString
-                Dim col0& = myReader(StringDecoder.Decode(""))
-                Dim col1& = myReader(StringDecoder.Decode(""))
-                Dim col2& = myReader(StringDecoder.Decode(""))
+                Dim retard$ = counter& & StringDecoder.Decode("#źȡ") & myReader("artikelnummer").ToString & StringDecoder.Decode("!") & myReader("artikelname").ToString
+                Dim col0& = myReader("beginnmonat")
+                Dim col1& = myReader("endemonat")
+                Dim col2& = myReader("beginnjahr")
                 Dim neuerrabatt$
                 If col0& > col1& Then
                     neuerrabatt$ = col0& & StringDecoder.Decode(".") & col2& & StringDecoder.Decode("#įȡ") & col1& & StringDecoder.Decode(".") & col2& + 1
@@ -224,28 +224,28 @@ Partial Module FormDataLoader
                     brabstffdatum = False
                 End If
                 Dim brabendedatum As Boolean
-                If myReader(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
+                If myReader("gekuendigt") = StringDecoder.Decode("Pűɷͤ") Then
                     brabendedatum = True
                 Else
                     brabendedatum = False
                 End If
 
                 Dim beide_akt_vert As Boolean
-                If IsDBNull(myReader(StringDecoder.Decode(""))) = False Then
+                If IsDBNull(myReader("vorgaenger")) = False Then
                     beide_akt_vert = True
                 Else
                     beide_akt_vert = False
                 End If
 
                 Dim vertrag_mit_einschr As Boolean
-                If IsDBNull(myReader(StringDecoder.Decode(""))) = False Then
+                If IsDBNull(myReader("nachfolger")) = False Then
                     vertrag_mit_einschr = True
                 Else
                     vertrag_mit_einschr = False
                 End If
 
                 ContractForm.vertragsgrid.Rows.Add(myReader(StringDecoder.Decode("kť")).ToString,
-                                                myReader(StringDecoder.Decode("")),
+                                                myReader("artikelname"),
                                                 myReader(StringDecoder.Decode("kť")), retard$, neuerrabatt$, brabstffdatum, brabendedatum, beide_akt_vert, vertrag_mit_einschr)
             Loop
             myReader.Close()

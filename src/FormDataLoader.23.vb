@@ -28,13 +28,13 @@ Partial Module FormDataLoader
             Dim periode, maandenVerschil, nieuwId, eqdnr As Long
             Dim maand As String
             Dim gevonden As Boolean
-            SqlComm = New SqlCommand(StringDecoder.Decode(""), SqlCon1)
+            SqlComm = New SqlCommand("SELECT laeuft FROM vertragspruefunglauf WHERE laeuft = '" & StringDecoder.Decode("Pűɷͤ") & "'", SqlCon1)
 
             If SqlComm.ExecuteScalar = StringDecoder.Decode("Pűɷͤ") Then
-                SqlComm = New SqlCommand(StringDecoder.Decode(""), SqlCon1)
+                SqlComm = New SqlCommand("SELECT MAX(gestartet) FROM vertragspruefunglauf", SqlCon1)
                 Dim d As Date = SqlComm.ExecuteScalar
                 If d.AddDays(1) < Date.Now Then
-                    SqlComm = New SqlCommand(StringDecoder.Decode(""), SqlCon1)
+                    SqlComm = New SqlCommand("UPDATE vertragspruefunglauf SET laeuft = 'Nein'", SqlCon1)
                     s = SqlComm.ExecuteNonQuery
                     SyncInvoices()
                 Else
@@ -43,99 +43,99 @@ Partial Module FormDataLoader
 
 
             Else
-                SqlComm = New SqlCommand(StringDecoder.Decode("") & Date.Now.ToString & StringDecoder.Decode(""), SqlCon1)
+                SqlComm = New SqlCommand("INSERT INTO vertragspruefunglauf (laeuft, gestartet) VALUES ('" & StringDecoder.Decode("Pűɷͤ") & "', '" & Date.Now.ToString & "')", SqlCon1)
                 s = SqlComm.ExecuteNonQuery
 
 
-                SqlComm = New SqlCommand(StringDecoder.Decode(""), SqlCon1)
+                SqlComm = New SqlCommand("SELECT CASE WHEN COUNT(*) > 0 THEN '" & StringDecoder.Decode("Pűɷͤ") & "' ELSE 'Nein' END FROM vertrag v WHERE (v.geloescht IS NULL OR v.geloescht = '0') AND v.aktiv = '" & StringDecoder.Decode("Pűɷͤ") & "' AND v.endejahr * 100 + v.endemonat < YEAR(GETDATE()) * 100 + MONTH(GETDATE())", SqlCon1)
                 If SqlComm.ExecuteScalar = StringDecoder.Decode("Pűɷͤ") Then
-                    s = StringDecoder.Decode("")
+                    s = "SELECT * FROM vertrag v JOIN KUNDEN k ON k.nr = v.kundenr WHERE (v.geloescht IS NULL OR v.geloescht = '0') AND v.aktiv = '" & StringDecoder.Decode("Pűɷͤ") & "' AND v.endejahr * 100 + v.endemonat < YEAR(GETDATE()) * 100 + MONTH(GETDATE())"
                     SqlComm = New SqlCommand(s, SqlCon1)
                     sr1 = SqlComm.ExecuteReader
                     While sr1.Read
-                        maand1 = CLng(sr1(StringDecoder.Decode("")))
-                        maand2 = CLng(sr1(StringDecoder.Decode("")))
-                        jaar1 = CLng(sr1(StringDecoder.Decode("")))
+                        maand1 = CLng(sr1("beginnmonat"))
+                        maand2 = CLng(sr1("endemonat"))
+                        jaar1 = CLng(sr1("beginnjahr"))
                         If maand2 < maand1 Then
                             jaar2 = jaar1 + 1
                         Else
                             jaar2 = jaar1
                         End If
-                        s = StringDecoder.Decode("") + Date.Now.ToString + StringDecoder.Decode("") + sr1(StringDecoder.Decode("")).ToString + StringDecoder.Decode("^įɚ") + sr1(StringDecoder.Decode("")).ToString + StringDecoder.Decode("#źȡ") + sr1(StringDecoder.Decode("")) + StringDecoder.Decode("!") + sr1(StringDecoder.Decode("")) + StringDecoder.Decode("""ĩ") + CStr(maand1) + StringDecoder.Decode(".") + CStr(jaar1) + StringDecoder.Decode(",") + CStr(maand2) + StringDecoder.Decode(".") + CStr(jaar2) + StringDecoder.Decode("") + StringDecoder.Decode("Z") + sr1(StringDecoder.Decode("")) + StringDecoder.Decode("Yģȸ̡") + sr1(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode(".ġ") + sr1(StringDecoder.Decode("")) + StringDecoder.Decode("""ĨȤ̥Ш")
+                        s = "INSERT INTO vertrag_pruefung (datum, level, art, text) VALUES ('" + Date.Now.ToString + "', 1, 'Ablauf', '" + sr1("vertrag_id").ToString + StringDecoder.Decode("^įɚ") + sr1("kundenr").ToString + StringDecoder.Decode("#źȡ") + sr1("artikelnummer") + StringDecoder.Decode("!") + sr1("artikelname") + StringDecoder.Decode("""ĩ") + CStr(maand1) + StringDecoder.Decode(".") + CStr(jaar1) + StringDecoder.Decode(",") + CStr(maand2) + StringDecoder.Decode(".") + CStr(jaar2) + "" + StringDecoder.Decode("Z") + sr1("kundenr") + StringDecoder.Decode("Yģȸ̡") + sr1(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode(".ġ") + sr1("name") + StringDecoder.Decode("""ĨȤ̥Ш")
                         SqlComm2 = New SqlCommand(s, SqlCon2)
                         s = SqlComm2.ExecuteNonQuery
-                        s = StringDecoder.Decode("") & sr1(StringDecoder.Decode("")).ToString
+                        s = "UPDATE vertrag SET aktiv = 'Nein' WHERE vertrag_id = " & sr1("vertrag_id").ToString
                         SqlComm2 = New SqlCommand(s, SqlCon2)
                         s = SqlComm2.ExecuteNonQuery
                     End While
                     sr1.Close()
                 End If
 
-                SqlComm = New SqlCommand(StringDecoder.Decode("") & My.Forms.ContractForm.equipmentid, SqlCon1)
+                SqlComm = New SqlCommand("DELETE FROM vertragspruefungneu WHERE equipmentid = " & My.Forms.ContractForm.equipmentid, SqlCon1)
                 s = SqlComm.ExecuteNonQuery
-                s = StringDecoder.Decode("")
-                SqlComm = New SqlCommand(StringDecoder.Decode(""), SqlCon1)
+                s = ""
+                SqlComm = New SqlCommand("SELECT * FROM vertragspruefungoptionen", SqlCon1)
                 sr1 = SqlComm.ExecuteReader
                 While sr1.Read
-                    If sr1(StringDecoder.Decode("")) = StringDecoder.Decode("") Then
-                        s = StringDecoder.Decode("")
+                    If sr1("nur_rechnung") = "Ja" Then
+                        s = "v.lrwzAuto = 'Nein'"
                     End If
-                    If sr1(StringDecoder.Decode("")) = StringDecoder.Decode("") Then
-                        If s = StringDecoder.Decode("") Then
-                            s += StringDecoder.Decode("")
+                    If sr1("nur_lieferschein") = "Ja" Then
+                        If s = "" Then
+                            s += "v.lrwzAuto = '" & StringDecoder.Decode("Pűɷͤ") & "'"
                         Else
-                            s += StringDecoder.Decode("")
+                            s += " OR v.lrwzAuto = '" & StringDecoder.Decode("Pűɷͤ") & "'"
                         End If
                     End If
-                    If sr1(StringDecoder.Decode("")) = StringDecoder.Decode("") Then
-                        If s = StringDecoder.Decode("") Then
-                            s += StringDecoder.Decode("")
+                    If sr1("nur_aktive") = "Ja" Then
+                        If s = "" Then
+                            s += "v.aktiv = '" & StringDecoder.Decode("Pűɷͤ") & "'"
                         Else
-                            s += StringDecoder.Decode("")
+                            s += " AND v.aktiv = '" & StringDecoder.Decode("Pűɷͤ") & "'"
                         End If
                     End If
-                    If sr1(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
+                    If sr1("vertragspreis_behalten") = StringDecoder.Decode("Pűɷͤ") Then
                         flag1 = True
                     Else
                         flag1 = False
                     End If
-                    If sr1(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
+                    If sr1("versand_behalten") = StringDecoder.Decode("Pűɷͤ") Then
                         flag2 = True
                     Else
                         flag2 = False
                     End If
-                    If sr1(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
+                    If sr1("artikelnummer_behalten") = StringDecoder.Decode("Pűɷͤ") Then
                         flag3 = True
                     Else
                         flag3 = False
                     End If
-                    If sr1(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
+                    If sr1("artikelname_behalten") = StringDecoder.Decode("Pűɷͤ") Then
                         flag4 = True
                     Else
                         flag4 = False
                     End If
-                    If sr1(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
+                    If sr1("beschreibung_behalten") = StringDecoder.Decode("Pűɷͤ") Then
                         flag5 = True
                     Else
                         flag5 = False
                     End If
-                    If sr1(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
+                    If sr1("preisart_behalten") = StringDecoder.Decode("Pűɷͤ") Then
                         flag6 = True
                     Else
                         flag6 = False
                     End If
                 End While
                 sr1.Close()
-                If Not s = StringDecoder.Decode("") Then
+                If Not s = "" Then
                     s = StringDecoder.Decode("QōɁ͑чԡ") & s
                 End If
-                SqlComm = New SqlCommand(StringDecoder.Decode("") & s, SqlCon1)
+                SqlComm = New SqlCommand("SELECT * FROM vertrag v JOIN KUNDEN k ON k.nr = v.kundenr WHERE (v.geloescht IS NULL OR v.geloescht = '0') AND v.aktiv = '" & StringDecoder.Decode("Pűɷͤ") & "' AND v.gekuendigt = '0' AND v.nachfolger IS NULL AND v.laufzeit_id IN (SELECT rz.id FROM rechnunglegungszeitraum rz JOIN vertraglaufzeiten lz ON lz.lfzt_bezeichnung = rz.zeitraum WHERE lz.lfzt_verlaengerung = '" & StringDecoder.Decode("Pűɷͤ") & "')" & s, SqlCon1)
                 sr1 = SqlComm.ExecuteReader
                 While sr1.Read
-                    periode = CLng(sr1(StringDecoder.Decode("")))
-                    maand1 = CLng(sr1(StringDecoder.Decode("")))
-                    maand2 = CLng(sr1(StringDecoder.Decode("")))
-                    jaar1 = CLng(sr1(StringDecoder.Decode("")))
+                    periode = CLng(sr1("pause"))
+                    maand1 = CLng(sr1("beginnmonat"))
+                    maand2 = CLng(sr1("endemonat"))
+                    jaar1 = CLng(sr1("beginnjahr"))
                     If maand2 < maand1 Then
                         jaar2 = jaar1 + 1
                     Else
@@ -162,118 +162,118 @@ Partial Module FormDataLoader
                     End If
                     maandenVerschil = -12 * (Date.Now.Year - jaar2) + maand2 - Date.Now.Month
                     If maandenVerschil <= 0 Then
-                        s = StringDecoder.Decode("") + Date.Now.ToString + StringDecoder.Decode("") + sr1(StringDecoder.Decode("kť")).ToString + StringDecoder.Decode("^įɚ") + sr1(StringDecoder.Decode("")).ToString + StringDecoder.Decode("#źȡ") + sr1(StringDecoder.Decode("")) + StringDecoder.Decode("!") + sr1(StringDecoder.Decode("")) + StringDecoder.Decode("""ĩ") + CStr(maand1) + StringDecoder.Decode(".") + CStr(jaar1) + StringDecoder.Decode(",") + CStr(maand2) + StringDecoder.Decode(".") + CStr(jaar2) + StringDecoder.Decode("") + StringDecoder.Decode("Z") + sr1(StringDecoder.Decode("")) + StringDecoder.Decode("Yģȸ̡") + sr1(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode(".ġ") + sr1(StringDecoder.Decode("")) + StringDecoder.Decode("""ĨȤ̥Ш")
+                        s = "INSERT INTO vertrag_pruefung (datum, level, art, text) VALUES ('" + Date.Now.ToString + "', 3, 'Verlängerung', '" + sr1(StringDecoder.Decode("kť")).ToString + StringDecoder.Decode("^įɚ") + sr1("kundenr").ToString + StringDecoder.Decode("#źȡ") + sr1("artikelnummer") + StringDecoder.Decode("!") + sr1("artikelname") + StringDecoder.Decode("""ĩ") + CStr(maand1) + StringDecoder.Decode(".") + CStr(jaar1) + StringDecoder.Decode(",") + CStr(maand2) + StringDecoder.Decode(".") + CStr(jaar2) + "" + StringDecoder.Decode("Z") + sr1("kundenr") + StringDecoder.Decode("Yģȸ̡") + sr1(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode(".ġ") + sr1("name") + StringDecoder.Decode("""ĨȤ̥Ш")
                         SqlComm2 = New SqlCommand(s, SqlCon2)
                         s = SqlComm2.ExecuteNonQuery
-                        s = StringDecoder.Decode("")
-                        s += StringDecoder.Decode("")
-                        s += StringDecoder.Decode("")
-                        s += StringDecoder.Decode("")
-                        s += StringDecoder.Decode("")
-                        s += StringDecoder.Decode("")
-                        s += StringDecoder.Decode("")
-                        s += StringDecoder.Decode("")
-                        s += StringDecoder.Decode("")
-                        s = s & CStr(sr1(StringDecoder.Decode(""))) & StringDecoder.Decode("-") & CStr(sr1(StringDecoder.Decode(""))) & StringDecoder.Decode("-")
+                        s = "INSERT INTO vertrag (kundenr, artikel_id, vertragspreis, anzahl, versandmethod, lrwzAuto, autolwgnormal, versand, bemerkung, altzaehler, neuzaehler, laufzeit_id, rechnungslegung01, rechnungslegung02, rechnungslegung03, rechnungslegung04, rechnungslegung05, rechnungslegung06, rechnungslegung07, rechnungslegung08, rechnungslegung09, rechnungslegung10, rechnungslegung11, rechnungslegung12, art_id, beginnmonat, endemonat, beginnjahr, endejahr, vorgaenger, gekuendigt, artikelnummer, artikelname, artikelbeschreibung, mprozent, arabzent, sparrabzent, preisnetto, bestelldatum, anmeldungdatum, verrechnungslegungs, aktiv, angelegt, menge1, menge2, vertragskonto, lieferschein) VALUES ("
+                        s += ""
+                        s += ""
+                        s += ""
+                        s += ""
+                        s += ""
+                        s += ""
+                        s += ""
+                        s += ""
+                        s = s & CStr(sr1("kundenr")) & StringDecoder.Decode("-") & CStr(sr1("artikel_id")) & StringDecoder.Decode("-")
                         If flag1 Then
-                            s = s & ReplaceDashesWithSlash(CStr(sr1(StringDecoder.Decode("")))) & StringDecoder.Decode("-")
+                            s = s & ReplaceDashesWithSlash(CStr(sr1("vertragspreis"))) & StringDecoder.Decode("-")
                         Else
                             s = s & ReplaceDashesWithSlash(CStr(sr1(StringDecoder.Decode("uŶɦͫѲ")))) & StringDecoder.Decode("-")
                         End If
-                        s = s & CStr(sr1(StringDecoder.Decode(""))) & StringDecoder.Decode("-")
-                        s += StringDecoder.Decode("")
-                        s = s & StringDecoder.Decode("&") & CStr(sr1(StringDecoder.Decode(""))) & StringDecoder.Decode("%ĭ")
-                        s = s & StringDecoder.Decode("&") & CStr(sr1(StringDecoder.Decode(""))) & StringDecoder.Decode("%ĭ")
+                        s = s & CStr(sr1("anzahl")) & StringDecoder.Decode("-")
+                        s += "'" & StringDecoder.Decode("L") & "', "
+                        s = s & StringDecoder.Decode("&") & CStr(sr1("lrwzAuto")) & StringDecoder.Decode("%ĭ")
+                        s = s & StringDecoder.Decode("&") & CStr(sr1("autolwgnormal")) & StringDecoder.Decode("%ĭ")
                         If flag2 Then
-                            s = s & ReplaceDashesWithSlash(CStr(sr1(StringDecoder.Decode("")))) & StringDecoder.Decode("-")
+                            s = s & ReplaceDashesWithSlash(CStr(sr1("versand"))) & StringDecoder.Decode("-")
                         Else
-                            s = s & ReplaceDashesWithSlash(CStr(sr1(StringDecoder.Decode("")))) & StringDecoder.Decode("-")
+                            s = s & ReplaceDashesWithSlash(CStr(sr1("versand"))) & StringDecoder.Decode("-")
                         End If
-                        s = s & StringDecoder.Decode("&") & CStr(sr1(StringDecoder.Decode(""))) & StringDecoder.Decode("%ĭ")
-                        s = s & CStr(sr1(StringDecoder.Decode(""))) & StringDecoder.Decode("-")
-                        s = s & CStr(sr1(StringDecoder.Decode(""))) & StringDecoder.Decode("-")
-                        s = s & CStr(sr1(StringDecoder.Decode(""))) & StringDecoder.Decode("-")
-                        s = s & StringDecoder.Decode("&") & CStr(sr1(StringDecoder.Decode(""))) & StringDecoder.Decode("%ĭ")
-                        s = s & StringDecoder.Decode("&") & CStr(sr1(StringDecoder.Decode(""))) & StringDecoder.Decode("%ĭ")
-                        s = s & StringDecoder.Decode("&") & CStr(sr1(StringDecoder.Decode(""))) & StringDecoder.Decode("%ĭ")
-                        s = s & StringDecoder.Decode("&") & CStr(sr1(StringDecoder.Decode(""))) & StringDecoder.Decode("%ĭ")
-                        s = s & StringDecoder.Decode("&") & CStr(sr1(StringDecoder.Decode(""))) & StringDecoder.Decode("%ĭ")
-                        s = s & StringDecoder.Decode("&") & CStr(sr1(StringDecoder.Decode(""))) & StringDecoder.Decode("%ĭ")
-                        s = s & StringDecoder.Decode("&") & CStr(sr1(StringDecoder.Decode(""))) & StringDecoder.Decode("%ĭ")
-                        s = s & StringDecoder.Decode("&") & CStr(sr1(StringDecoder.Decode(""))) & StringDecoder.Decode("%ĭ")
-                        s = s & StringDecoder.Decode("&") & CStr(sr1(StringDecoder.Decode(""))) & StringDecoder.Decode("%ĭ")
-                        s = s & StringDecoder.Decode("&") & CStr(sr1(StringDecoder.Decode(""))) & StringDecoder.Decode("%ĭ")
-                        s = s & StringDecoder.Decode("&") & CStr(sr1(StringDecoder.Decode(""))) & StringDecoder.Decode("%ĭ")
-                        s = s & StringDecoder.Decode("&") & CStr(sr1(StringDecoder.Decode(""))) & StringDecoder.Decode("%ĭ")
-                        s = s & CStr(sr1(StringDecoder.Decode(""))) & StringDecoder.Decode("-")
+                        s = s & StringDecoder.Decode("&") & CStr(sr1("bemerkung")) & StringDecoder.Decode("%ĭ")
+                        s = s & CStr(sr1("altzaehler")) & StringDecoder.Decode("-")
+                        s = s & CStr(sr1("neuzaehler")) & StringDecoder.Decode("-")
+                        s = s & CStr(sr1("laufzeit_id")) & StringDecoder.Decode("-")
+                        s = s & StringDecoder.Decode("&") & CStr(sr1("rechnungslegung01")) & StringDecoder.Decode("%ĭ")
+                        s = s & StringDecoder.Decode("&") & CStr(sr1("rechnungslegung02")) & StringDecoder.Decode("%ĭ")
+                        s = s & StringDecoder.Decode("&") & CStr(sr1("rechnungslegung03")) & StringDecoder.Decode("%ĭ")
+                        s = s & StringDecoder.Decode("&") & CStr(sr1("rechnungslegung04")) & StringDecoder.Decode("%ĭ")
+                        s = s & StringDecoder.Decode("&") & CStr(sr1("rechnungslegung05")) & StringDecoder.Decode("%ĭ")
+                        s = s & StringDecoder.Decode("&") & CStr(sr1("rechnungslegung06")) & StringDecoder.Decode("%ĭ")
+                        s = s & StringDecoder.Decode("&") & CStr(sr1("rechnungslegung07")) & StringDecoder.Decode("%ĭ")
+                        s = s & StringDecoder.Decode("&") & CStr(sr1("rechnungslegung08")) & StringDecoder.Decode("%ĭ")
+                        s = s & StringDecoder.Decode("&") & CStr(sr1("rechnungslegung09")) & StringDecoder.Decode("%ĭ")
+                        s = s & StringDecoder.Decode("&") & CStr(sr1("rechnungslegung10")) & StringDecoder.Decode("%ĭ")
+                        s = s & StringDecoder.Decode("&") & CStr(sr1("rechnungslegung11")) & StringDecoder.Decode("%ĭ")
+                        s = s & StringDecoder.Decode("&") & CStr(sr1("rechnungslegung12")) & StringDecoder.Decode("%ĭ")
+                        s = s & CStr(sr1("art_id")) & StringDecoder.Decode("-")
                         s = s & maand3 & StringDecoder.Decode("-")
                         s = s & maand4 & StringDecoder.Decode("-")
                         s = s & jaar3 & StringDecoder.Decode("-")
                         s = s & jaar4 & StringDecoder.Decode("-")
-                        s = s & CStr(sr1(StringDecoder.Decode("kť"))) & StringDecoder.Decode("")
+                        s = s & CStr(sr1(StringDecoder.Decode("kť"))) & ", '0', "
                         If flag3 Then
-                            s = s + (StringDecoder.Decode("&") + sr1(StringDecoder.Decode("")) + StringDecoder.Decode("%ĭ"))
+                            s = s + (StringDecoder.Decode("&") + sr1("artikelnummer") + StringDecoder.Decode("%ĭ"))
                         Else
-                            s = s + (StringDecoder.Decode("&") + sr1(StringDecoder.Decode("")) + StringDecoder.Decode("%ĭ"))
+                            s = s + (StringDecoder.Decode("&") + sr1("artikelnummer") + StringDecoder.Decode("%ĭ"))
                         End If
                         If flag4 Then
-                            s = s + (StringDecoder.Decode("&") + sr1(StringDecoder.Decode("")) + StringDecoder.Decode("%ĭ"))
+                            s = s + (StringDecoder.Decode("&") + sr1("artikelname") + StringDecoder.Decode("%ĭ"))
                         Else
-                            s = s + (StringDecoder.Decode("&") + sr1(StringDecoder.Decode("")) + StringDecoder.Decode("%ĭ"))
+                            s = s + (StringDecoder.Decode("&") + sr1("artikelname") + StringDecoder.Decode("%ĭ"))
                         End If
                         If flag5 Then
-                            s = s + (StringDecoder.Decode("&") + sr1(StringDecoder.Decode("")) + StringDecoder.Decode("%ĭ"))
+                            s = s + (StringDecoder.Decode("&") + sr1("artikelbeschreibung") + StringDecoder.Decode("%ĭ"))
                         Else
-                            s = s + (StringDecoder.Decode("&") + sr1(StringDecoder.Decode("")) + StringDecoder.Decode("%ĭ"))
+                            s = s + (StringDecoder.Decode("&") + sr1("artikelbeschreibung") + StringDecoder.Decode("%ĭ"))
                         End If
-                        s = s & ReplaceDashesWithSlash(CStr(sr1(StringDecoder.Decode("")))) & StringDecoder.Decode("-")
-                        s = s & ReplaceDashesWithSlash(CStr(sr1(StringDecoder.Decode("")))) & StringDecoder.Decode("-")
-                        s = s & ReplaceDashesWithSlash(CStr(sr1(StringDecoder.Decode("")))) & StringDecoder.Decode("-")
+                        s = s & ReplaceDashesWithSlash(CStr(sr1("mprozent"))) & StringDecoder.Decode("-")
+                        s = s & ReplaceDashesWithSlash(CStr(sr1("arabzent"))) & StringDecoder.Decode("-")
+                        s = s & ReplaceDashesWithSlash(CStr(sr1("sparrabzent"))) & StringDecoder.Decode("-")
                         If flag6 Then
-                            s = s & StringDecoder.Decode("&") & sr1(StringDecoder.Decode("")).ToString & StringDecoder.Decode("%ĭ")
+                            s = s & StringDecoder.Decode("&") & sr1("preisnetto").ToString & StringDecoder.Decode("%ĭ")
                         Else
-                            s = s & StringDecoder.Decode("&") & sr1(StringDecoder.Decode("")).ToString & StringDecoder.Decode("%ĭ")
+                            s = s & StringDecoder.Decode("&") & sr1("preisnetto").ToString & StringDecoder.Decode("%ĭ")
                         End If
-                        s += StringDecoder.Decode("")
-                        s += StringDecoder.Decode("")
-                        s = s & CStr(sr1(StringDecoder.Decode(""))) & StringDecoder.Decode("-")
-                        s = s & StringDecoder.Decode("") & Date.Now.Date.ToString.Substring(0, 10) & StringDecoder.Decode("%ĭ")
-                        s = s + (StringDecoder.Decode("&") + sr1(StringDecoder.Decode("")) + StringDecoder.Decode("%ĭ"))
-                        s = s + (StringDecoder.Decode("&") + sr1(StringDecoder.Decode("")) + StringDecoder.Decode("%ĭ") + ReplaceDashesWithSlash(sr1(StringDecoder.Decode("")).ToString))
-                        If sr1(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
-                            s += StringDecoder.Decode("")
+                        s += "'" & Date.Now.ToString("dd.MM.yyyy") & "', "
+                        s += "'" & Date.Now.ToString("dd.MM.yyyy") & "', "
+                        s = s & CStr(sr1("verrechnungslegungs")) & StringDecoder.Decode("-")
+                        s = s & "'" & StringDecoder.Decode("Pűɷͤ") & "', '" & Date.Now.Date.ToString.Substring(0, 10) & StringDecoder.Decode("%ĭ")
+                        s = s + (StringDecoder.Decode("&") + sr1("menge1") + StringDecoder.Decode("%ĭ"))
+                        s = s + (StringDecoder.Decode("&") + sr1("menge2") + StringDecoder.Decode("%ĭ") + ReplaceDashesWithSlash(sr1("vertragskonto").ToString))
+                        If sr1("lieferschein") = StringDecoder.Decode("Pűɷͤ") Then
+                            s += ", '" & StringDecoder.Decode("Pűɷͤ") & "'); INSERT INTO zefa_anfragekopf (anr, stufe) SELECT MAX(vertrag_id), 0 FROM vertrag"
                         Else
-                            s += StringDecoder.Decode("")
+                            s += ", 'Nein'); INSERT INTO zefa_anfragekopf (anr, stufe) SELECT MAX(vertrag_id), 0 FROM vertrag"
                         End If
                         SqlComm2 = New SqlCommand(s, SqlCon2)
                         s = SqlComm2.ExecuteNonQuery
-                        SqlComm2 = New SqlCommand(StringDecoder.Decode(""), SqlCon2)
+                        SqlComm2 = New SqlCommand("SELECT MAX(vertrag_id) FROM vertrag", SqlCon2)
                         eqdnr = SqlComm2.ExecuteScalar
                         Application.DoEvents()
-                        SqlComm2 = New SqlCommand(StringDecoder.Decode("") & My.Forms.ContractForm.equipmentid & StringDecoder.Decode("-") & sr1(StringDecoder.Decode("kť")).ToString & StringDecoder.Decode("-") & eqdnr & StringDecoder.Decode("("), SqlCon2)
+                        SqlComm2 = New SqlCommand("INSERT INTO vertragspruefungneu VALUES (" & My.Forms.ContractForm.equipmentid & StringDecoder.Decode("-") & sr1(StringDecoder.Decode("kť")).ToString & StringDecoder.Decode("-") & eqdnr & StringDecoder.Decode("("), SqlCon2)
                         s = SqlComm2.ExecuteNonQuery
                     End If
                 End While
                 sr1.Close()
                 Application.DoEvents()
-                SqlComm = New SqlCommand(StringDecoder.Decode("") & My.Forms.ContractForm.equipmentid, SqlCon1)
+                SqlComm = New SqlCommand("SELECT * FROM vertragspruefungneu WHERE equipmentid = " & My.Forms.ContractForm.equipmentid, SqlCon1)
                 sr1 = SqlComm.ExecuteReader
                 While sr1.Read
-                    SqlComm2 = New SqlCommand(StringDecoder.Decode("") & CStr(sr1(StringDecoder.Decode("kĳ"))) & StringDecoder.Decode("") & sr1(StringDecoder.Decode("kİ")).ToString, SqlCon2)
+                    SqlComm2 = New SqlCommand("UPDATE vertrag SET nachfolger = " & CStr(sr1(StringDecoder.Decode("kĳ"))) & " WHERE vertrag_id = " & sr1(StringDecoder.Decode("kİ")).ToString, SqlCon2)
                     s = SqlComm2.ExecuteNonQuery
                 End While
                 sr1.Close()
 
                 SynchronizeInvoices()
 
-                SqlComm = New SqlCommand(StringDecoder.Decode("") & My.Forms.ContractForm.equipmentid.ToString, SqlCon1)
+                SqlComm = New SqlCommand("DELETE FROM vertragspruefungneu WHERE equipmentid = " & My.Forms.ContractForm.equipmentid.ToString, SqlCon1)
                 s = SqlComm.ExecuteNonQuery
 
 
-                SqlComm = New SqlCommand(StringDecoder.Decode(""), SqlCon1)
+                SqlComm = New SqlCommand("SELECT ISNULL(MAX(zahlungsziel), 0) FROM vertragspruefungoptionen", SqlCon1)
                 Dim eqdid As Long = SqlComm.ExecuteScalar
-                SqlComm = New SqlCommand(StringDecoder.Decode(""), SqlCon1)
-                If SqlComm.ExecuteScalar = StringDecoder.Decode("") Then
+                SqlComm = New SqlCommand("SELECT laeuft FROM vertragspruefunglauf WHERE gestartet = (SELECT MAX(gestartet) FROM vertragspruefunglauf)", SqlCon1)
+                If SqlComm.ExecuteScalar = StringDecoder.Decode("Pűɷͤ") Then
                     maand1 = Date.Now.Month
                     jaar1 = Date.Now.Year
                     Dim m As Long
@@ -282,74 +282,74 @@ Partial Module FormDataLoader
                         If m < 10 Then
                             maand = StringDecoder.Decode("1") & maand
                         End If
-                        s = StringDecoder.Decode("") & maand & StringDecoder.Decode("")
+                        s = "SELECT * FROM vertrag v JOIN KUNDEN k ON k.nr = v.kundenr WHERE (v.geloescht IS NULL OR v.geloescht = '0') AND v.aktiv = '" & StringDecoder.Decode("Pűɷͤ") & "' AND v.rechnungslegung" & maand & " = '" & StringDecoder.Decode("Pűɷͤ") & "' AND v.beginnjahr * 100 + v.beginnmonat <= " & (jaar1 * 100 + m).ToString
 
                         If m <= maand1 Then
-                            s = s & StringDecoder.Decode("") & maand1.ToString & StringDecoder.Decode("") & jaar1.ToString & StringDecoder.Decode("") & maand & StringDecoder.Decode("$Ōɐ̡")
-                            s = s & StringDecoder.Decode("") & maand1.ToString & StringDecoder.Decode("") & (jaar1 - 1).ToString & StringDecoder.Decode("") & maand & StringDecoder.Decode("+ġ")
+                            s = s & " AND v.beginnjahr * 100 + v.beginnmonat <= " & maand1.ToString & " + 100 * " & jaar1.ToString & " /* " & maand & StringDecoder.Decode("$Ōɐ̡")
+                            s = s & " */ AND v.endejahr * 100 + v.endemonat >= " & maand1.ToString & " + 100 + 100 * " & (jaar1 - 1).ToString & " -- " & maand & StringDecoder.Decode("+ġ")
                         Else
-                            s = s & StringDecoder.Decode("") & maand & StringDecoder.Decode("") & (jaar1 - 1).ToString
+                            s = s & " AND v.beginnjahr * 100 + v.beginnmonat <= 0 * " & maand & " + 0 * " & (jaar1 - 1).ToString
                         End If
 
-                        SqlComm = New SqlCommand(StringDecoder.Decode(""), SqlCon1)
+                        SqlComm = New SqlCommand("SELECT nur_rechnung FROM vertragspruefungoptionen", SqlCon1)
                         If SqlComm.ExecuteScalar = StringDecoder.Decode("Pűɷͤ") Then
-                            s += StringDecoder.Decode("")
+                            s += " AND v.lrwzAuto = 'Nein'"
                         End If
 
-                        SqlComm = New SqlCommand(StringDecoder.Decode(""), SqlCon1)
+                        SqlComm = New SqlCommand("SELECT nur_lieferschein FROM vertragspruefungoptionen", SqlCon1)
                         If SqlComm.ExecuteScalar = StringDecoder.Decode("Pűɷͤ") Then
-                            s += StringDecoder.Decode("")
+                            s += " AND v.lieferschein = '" & StringDecoder.Decode("Pűɷͤ") & "'"
                         End If
 
-                        SqlComm = New SqlCommand(StringDecoder.Decode(""), SqlCon1)
+                        SqlComm = New SqlCommand("SELECT nur_aktive FROM vertragspruefungoptionen", SqlCon1)
                         If SqlComm.ExecuteScalar = StringDecoder.Decode("Pűɷͤ") Then
-                            s += StringDecoder.Decode("")
+                            s += " AND v.gekuendigt = '0'"
                         End If
 
                         SqlComm = New SqlCommand(s, SqlCon1)
                         sr1 = SqlComm.ExecuteReader
                         While sr1.Read
                             If Not GetBit(CLng(sr1(StringDecoder.Decode("kť"))), m) Then
-                                SqlComm2 = New SqlCommand(StringDecoder.Decode("") & Date.Now.ToString.Substring(0, 10) & StringDecoder.Decode("""ĨȤ̥Э") & sr1(StringDecoder.Decode("")).ToString & StringDecoder.Decode(""), SqlCon2)
+                                SqlComm2 = New SqlCommand("INSERT INTO rechn (datum, brkb, kundennr) VALUES ('" & Date.Now.ToString.Substring(0, 10) & StringDecoder.Decode("""ĨȤ̥Э") & sr1("kundenr").ToString & ")", SqlCon2)
                                 s = SqlComm2.ExecuteNonQuery
-                                SqlComm2 = New SqlCommand(StringDecoder.Decode(""), SqlCon2)
+                                SqlComm2 = New SqlCommand("SELECT MAX(id) FROM rechn", SqlCon2)
                                 nieuwId = SqlComm2.ExecuteScalar
-                                s = StringDecoder.Decode("")
-                                s = s & ReplaceDashesWithSlash(NewLateBinding.LateGet(Nothing, GetType(Math), StringDecoder.Decode("Wūɶͬѥ"), New Object() {sr1(StringDecoder.Decode("")) / sr1(StringDecoder.Decode("")), 3}, Nothing, Nothing, Nothing).ToString)
-                                s = s + (StringDecoder.Decode(".Ħ") + sr1(StringDecoder.Decode("")) + StringDecoder.Decode("$ĮȦ") + sr1(StringDecoder.Decode("")) + StringDecoder.Decode("$ĮȦ") + sr1(StringDecoder.Decode("")) + StringDecoder.Decode("%ĭ") + sr1(StringDecoder.Decode("kť")).ToString + StringDecoder.Decode("-") + nieuwId.ToString + StringDecoder.Decode("("))
+                                s = "INSERT INTO rechab (rgpr, artikelnummer, artikelname, beschreibung, vertrag_id, rechid) VALUES ("
+                                s = s & ReplaceDashesWithSlash(NewLateBinding.LateGet(Nothing, GetType(Math), StringDecoder.Decode("Wūɶͬѥ"), New Object() {sr1("vertragspreis") / sr1("raten"), 3}, Nothing, Nothing, Nothing).ToString)
+                                s = s + (StringDecoder.Decode(".Ħ") + sr1("artikelnummer") + StringDecoder.Decode("$ĮȦ") + sr1("artikelname") + StringDecoder.Decode("$ĮȦ") + sr1("artikelbeschreibung") + StringDecoder.Decode("%ĭ") + sr1(StringDecoder.Decode("kť")).ToString + StringDecoder.Decode("-") + nieuwId.ToString + StringDecoder.Decode("("))
                                 SqlComm2 = New SqlCommand(s, SqlCon2)
                                 s = SqlComm2.ExecuteNonQuery
-                                If sr1(StringDecoder.Decode("")) > 0 Then
-                                    s = StringDecoder.Decode("") & sr1(StringDecoder.Decode("kť")).ToString & StringDecoder.Decode("-") & nieuwId.ToString & StringDecoder.Decode("(")
+                                If sr1("vertragskonto") > 0 Then
+                                    s = "INSERT INTO rechab (artikelname, vertrag_id, rechid) VALUES ('Verrechnungskonto', " & sr1(StringDecoder.Decode("kť")).ToString & StringDecoder.Decode("-") & nieuwId.ToString & StringDecoder.Decode("(")
                                     SqlComm2 = New SqlCommand(s, SqlCon2)
                                     s = SqlComm2.ExecuteNonQuery
                                 End If
                                 If eqdid > 0 Then
-                                    SqlComm2 = New SqlCommand(StringDecoder.Decode("") & Date.Now.ToString.Substring(0, 10) & StringDecoder.Decode("#įȱ̭") & nieuwId.ToString & StringDecoder.Decode("("), SqlCon2)
+                                    SqlComm2 = New SqlCommand("UPDATE rechn SET zpflag = '" & StringDecoder.Decode("Pűɷͤ") & "', zpwann = '" & Date.Now.ToString.Substring(0, 10) & StringDecoder.Decode("#įȱ̭") & nieuwId.ToString & StringDecoder.Decode("("), SqlCon2)
                                     s = SqlComm2.ExecuteNonQuery
-                                    SqlComm2 = New SqlCommand(StringDecoder.Decode("") & nieuwId.ToString, SqlCon2)
+                                    SqlComm2 = New SqlCommand("UPDATE rechn SET audruk = 'Nein' WHERE id = " & nieuwId.ToString, SqlCon2)
                                     s = SqlComm2.ExecuteNonQuery
                                 End If
-                                SqlComm2 = New SqlCommand(StringDecoder.Decode("") & My.Forms.ContractForm.equipmentid.ToString & StringDecoder.Decode("-") & sr1(StringDecoder.Decode("kť")).ToString & StringDecoder.Decode("-") & m.ToString & StringDecoder.Decode("("), SqlCon2)
+                                SqlComm2 = New SqlCommand("INSERT INTO vertragspruefungneu VALUES (" & My.Forms.ContractForm.equipmentid.ToString & StringDecoder.Decode("-") & sr1(StringDecoder.Decode("kť")).ToString & StringDecoder.Decode("-") & m.ToString & StringDecoder.Decode("("), SqlCon2)
                                 s = SqlComm2.ExecuteNonQuery
-                                s = StringDecoder.Decode("") & Date.Now.ToString & StringDecoder.Decode("") & sr1(StringDecoder.Decode("kť")).ToString & StringDecoder.Decode("[ĢȨ̤ХԨ")
+                                s = "INSERT INTO vertrag_pruefung (datum, level, art, vertrag_id, text) VALUES ('" & Date.Now.ToString & "', 2, 'Rechnung', '" & sr1(StringDecoder.Decode("kť")).ToString & StringDecoder.Decode("[ĢȨ̤ХԨ")
                                 SqlComm2 = New SqlCommand(s, SqlCon2)
                                 s = SqlComm2.ExecuteNonQuery
                             End If
                         End While
                         sr1.Close()
                     Next
-                    SqlComm = New SqlCommand(StringDecoder.Decode("") & My.Forms.ContractForm.equipmentid.ToString, SqlCon1)
+                    SqlComm = New SqlCommand("SELECT * FROM vertragspruefungneu WHERE equipmentid = " & My.Forms.ContractForm.equipmentid.ToString, SqlCon1)
                     sr1 = SqlComm.ExecuteReader
                     While sr1.Read
                         SetBit(CLng(sr1(StringDecoder.Decode("kİ"))), CLng(sr1(StringDecoder.Decode("kĳ"))))
                     End While
                     sr1.Close()
-                    SqlComm = New SqlCommand(StringDecoder.Decode("") & My.Forms.ContractForm.equipmentid.ToString, SqlCon1)
+                    SqlComm = New SqlCommand("DELETE FROM vertragspruefungneu WHERE equipmentid = " & My.Forms.ContractForm.equipmentid.ToString, SqlCon1)
                     s = SqlComm.ExecuteNonQuery
                 End If
 
-                s = StringDecoder.Decode("")
+                s = "SELECT * FROM vertrag v JOIN KUNDEN k ON k.nr = v.kundenr WHERE (v.geloescht IS NULL OR v.geloescht = '0') AND v.aktiv = '" & StringDecoder.Decode("Pűɷͤ") & "'"
                 SqlComm = New SqlCommand(s, SqlCon1)
                 sr1 = SqlComm.ExecuteReader
                 While sr1.Read
@@ -360,7 +360,7 @@ Partial Module FormDataLoader
                         If maand.Length = 1 Then
                             maand = StringDecoder.Decode("1") & maand
                         End If
-                        SqlComm2 = New SqlCommand(StringDecoder.Decode("") & maand & StringDecoder.Decode("") & sr1(StringDecoder.Decode("")).ToString, SqlCon2)
+                        SqlComm2 = New SqlCommand("SELECT rechnungslegung" & maand & " FROM vertrag WHERE vertrag_id = " & sr1("vertrag_id").ToString, SqlCon2)
                         If Not IsNothing(SqlComm2.ExecuteScalar) Then
                             If SqlComm2.ExecuteScalar = StringDecoder.Decode("Pűɷͤ") Then
                                 gevonden = True
@@ -368,24 +368,24 @@ Partial Module FormDataLoader
                         End If
                     Next
                     If Not gevonden Then
-                        maand1 = CLng(sr1(StringDecoder.Decode("")))
-                        maand2 = CLng(sr1(StringDecoder.Decode("")))
-                        jaar1 = CLng(sr1(StringDecoder.Decode("")))
+                        maand1 = CLng(sr1("beginnmonat"))
+                        maand2 = CLng(sr1("endemonat"))
+                        jaar1 = CLng(sr1("beginnjahr"))
                         If maand2 < maand1 Then
                             jaar2 = jaar1 + 1
                         Else
                             jaar2 = jaar1
                         End If
-                        s = StringDecoder.Decode("") + Date.Now.ToString + StringDecoder.Decode("") + sr1(StringDecoder.Decode("")).ToString + StringDecoder.Decode("^įɚ") + sr1(StringDecoder.Decode("")).ToString + StringDecoder.Decode("#źȡ") + sr1(StringDecoder.Decode("")) + StringDecoder.Decode("!") + sr1(StringDecoder.Decode("")) + StringDecoder.Decode("""ĩ") + CStr(maand1) + StringDecoder.Decode(".") + CStr(jaar1) + StringDecoder.Decode(",") + CStr(maand2) + StringDecoder.Decode(".") + CStr(jaar2) + StringDecoder.Decode("") + StringDecoder.Decode("Z") + sr1(StringDecoder.Decode("")) + StringDecoder.Decode("Yģȸ̡") + sr1(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode(".ġ") + sr1(StringDecoder.Decode("")) + StringDecoder.Decode("""ĨȤ̥Ш")
+                        s = "INSERT INTO vertrag_pruefung (datum, level, art, text) VALUES ('" + Date.Now.ToString + "', 1, 'Rechnungslegung', '" + sr1("vertrag_id").ToString + StringDecoder.Decode("^įɚ") + sr1("kundenr").ToString + StringDecoder.Decode("#źȡ") + sr1("artikelnummer") + StringDecoder.Decode("!") + sr1("artikelname") + StringDecoder.Decode("""ĩ") + CStr(maand1) + StringDecoder.Decode(".") + CStr(jaar1) + StringDecoder.Decode(",") + CStr(maand2) + StringDecoder.Decode(".") + CStr(jaar2) + "" + StringDecoder.Decode("Z") + sr1("kundenr") + StringDecoder.Decode("Yģȸ̡") + sr1(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode(".ġ") + sr1("name") + StringDecoder.Decode("""ĨȤ̥Ш")
                         SqlComm2 = New SqlCommand(s, SqlCon2)
                         s = SqlComm2.ExecuteNonQuery
-                        s = StringDecoder.Decode("") & sr1(StringDecoder.Decode("")).ToString
+                        s = "UPDATE vertrag SET aktiv = 'Nein' WHERE vertrag_id = " & sr1("vertrag_id").ToString
                         SqlComm2 = New SqlCommand(s, SqlCon2)
                         s = SqlComm2.ExecuteNonQuery
                     End If
                 End While
                 sr1.Close()
-                SqlComm = New SqlCommand(StringDecoder.Decode(""), SqlCon1)
+                SqlComm = New SqlCommand("UPDATE vertragspruefunglauf SET laeuft = 'Nein'", SqlCon1)
                 s = SqlComm.ExecuteNonQuery
 
             End If
@@ -394,7 +394,7 @@ Partial Module FormDataLoader
             SqlCon1.Close()
             SqlCon2.Close()
 
-            InsertLogEntry(StringDecoder.Decode(""))
+            InsertLogEntry("Vertragsprüfung durchgeführt")
         Catch ex As Exception
             ReportError(ex)
         End Try

@@ -52,15 +52,15 @@ Partial Module FormDataLoader
             writeConnection.Open()
             journalConnection.ConnectionString = builder.ConnectionString
             journalConnection.Open()
-            Dim readCommand As New SqlClient.SqlCommand("Select ValutaObvez From API WHERE (IDApi = )", readConnection)
+            Dim readCommand As New SqlClient.SqlCommand("Select ValutaObvez From API WHERE (IDApi = 1)", readConnection)
             If readCommand.ExecuteScalar = "Pűɷͤ" Then
                 currencyRequired = True
             Else
                 currencyRequired = False
             End If
-            readCommand = New SqlClient.SqlCommand("Select MinimumZaValutu From API WHERE (IDApi = )", readConnection)
+            readCommand = New SqlClient.SqlCommand("Select MinimumZaValutu From API WHERE (IDApi = 1)", readConnection)
             Dim minimumAmount As Long = readCommand.ExecuteScalar
-            readCommand = New SqlClient.SqlCommand("Select ValutizacijaOvisnost From API WHERE (IDApi = )", readConnection)
+            readCommand = New SqlClient.SqlCommand("Select ValutizacijaOvisnost From API WHERE (IDApi = 1)", readConnection)
             If readCommand.ExecuteScalar = "Pűɷͤ" Then
                 calcDependent = True
             Else
@@ -78,9 +78,9 @@ Partial Module FormDataLoader
             headerReader.Close()
             readCommand = New SqlClient.SqlCommand("SELECT (Max(JK_Broj)+1) FROM JanKnj", readConnection)
             nextNumber = readCommand.ExecuteScalar
-            readCommand = New SqlClient.SqlCommand("Select OrganizacionaJedinica From API WHERE (IDApi = )", readConnection)
+            readCommand = New SqlClient.SqlCommand("Select OrganizacionaJedinica From API WHERE (IDApi = 1)", readConnection)
             Dim unitId As Integer = readCommand.ExecuteScalar
-            sql = "Select * From ObvezZag Where ((MONTH(DatumIsporukeObvezZag) = " & monthText & ") AND (YEAR(DatumIsporukeObvezZag) = " & yearText & ")) OR ((MONTH(DatumIsporukeObvezZag) = " & monthText & ") AND (YEAR(DatumIsporukeObvezZag) = " & yearText & "("
+            sql = "Select * From ObvezZag Where ((MONTH(DatumIsporukeObvezZag) = " & monthText & ") AND (YEAR(DatumIsporukeObvezZag) = " & yearText & ")) OR ((MONTH(DatumIsporukeObvezZag) = " & monthText & ") AND (YEAR(DatumIsporukeObvezZag) = " & yearText & StringDecoder.Decode("(") & ")"
             readCommand = New SqlClient.SqlCommand(sql, readConnection)
             headerReader = readCommand.ExecuteReader
             While headerReader.Read

@@ -17,7 +17,7 @@ Partial Module FormDataLoader
             con.ConnectionString = constringbuilder.ConnectionString
             con.Open()
             My.Forms.ContractForm.vertragspruefungsgrid.Rows.Clear()
-            Dim sql As String = ""
+            Dim sql As String = "SELECT * FROM vertrag_pruefung ORDER BY vertrag_pruefung_id"
             Dim cmd As New SqlCommand(sql, con)
 
             Dim reader As SqlDataReader
@@ -25,7 +25,7 @@ Partial Module FormDataLoader
             Do While reader.Read()
                 My.Forms.ContractForm.vertragspruefungsgrid.Rows.Add(reader.Item("id").ToString)
                 Dim rowid As Long = My.Forms.ContractForm.vertragspruefungsgrid.Rows.Count - 1
-                If reader.Item("gelesen") = "Pűɷͤ" Then
+                If reader.Item("gelesen") = StringDecoder.Decode("Pűɷͤ") Then
                     My.Forms.ContractForm.vertragspruefungsgrid.Rows(rowid).Cells(1).Value = App.Resources.Resources2.NULL
                 Else
                     My.Forms.ContractForm.vertragspruefungsgrid.Rows(rowid).Cells(1).Value = App.Resources.Resources2.star

@@ -84,6 +84,10 @@ Partial Module InvoiceDatabase
                                  "VALUES (1, '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '19', '0', '0', 0, 0)", cn)
             sql = cmd.ExecuteNonQuery
 
+            ' The first journal number the contract check's bookkeeping counts on from.
+            cmd = New SqlCommand("INSERT INTO JanKnj (JK_Broj) VALUES (0)", cn)
+            sql = cmd.ExecuteNonQuery
+
             ' The master password (updating or deleting the database): admin.
             cmd = New SqlCommand("INSERT INTO mastertbl (dbversion, masterpass) VALUES (@version, @masterpass)", cn)
             cmd.Parameters.AddWithValue("@version", CInt(My.Settings.supporteddbversion))
