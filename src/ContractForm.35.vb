@@ -199,7 +199,7 @@ Partial Public Class ContractForm
 
     Private Sub DeleteCheckedContracts(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles vploeschenbutton.Click
         FormDataLoader.ResetSearchBox()
-        If KryptonMessageBox.Show("", "!", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
+        If KryptonMessageBox.Show("Markierte Prüfmeldungen löschen?", "!", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
             Try
                 Dim vdc As SqlCommand
                 Dim vdvbd As New SqlConnectionStringBuilder
@@ -223,7 +223,7 @@ Partial Public Class ContractForm
             End Try
             FormDataLoader.RefreshRibbonCounts()
             FormDataLoader.LoadReviewRows()
-            FormDataLoader.InsertLogEntry("")
+            FormDataLoader.InsertLogEntry("Prüfmeldungen gelöscht")
         End If
     End Sub
 

@@ -17,11 +17,11 @@ Partial Public Class ContractForm
             druckpoolverbindung.ConnectionString = druckpoolverbindungsstring.ConnectionString
             druckpoolverbindung.Open()
             Dim druckpoolbefehl As SqlCommand
-            druckpoolbefehl = New SqlCommand(StringDecoder.Decode("") + BatchId.ToString, druckpoolverbindung)
+            druckpoolbefehl = New SqlCommand("DELETE FROM temptable WHERE sml_id = " + BatchId.ToString, druckpoolverbindung)
             Dim druckpoolergebniss As String
             druckpoolergebniss = druckpoolbefehl.ExecuteNonQuery
             For Each druckpoolzeile As DataGridViewRow In vertragspruefungsgrid.Rows
-                druckpoolbefehl = New SqlCommand(StringDecoder.Decode("") + druckpoolzeile.Cells(0).Value.ToString + StringDecoder.Decode(".Ħ") + druckpoolzeile.Cells(3).Value.ToString + StringDecoder.Decode("$ĮȦ") + druckpoolzeile.Cells(4).Value.ToString + StringDecoder.Decode("%ĭ") + BatchId.ToString + StringDecoder.Decode("("), druckpoolverbindung)
+                druckpoolbefehl = New SqlCommand("INSERT INTO temptable (id, art, text, sml_id) VALUES ('" + druckpoolzeile.Cells(0).Value.ToString + StringDecoder.Decode(".Ħ") + druckpoolzeile.Cells(3).Value.ToString + StringDecoder.Decode("$ĮȦ") + druckpoolzeile.Cells(4).Value.ToString + StringDecoder.Decode("%ĭ") + BatchId.ToString + StringDecoder.Decode("("), druckpoolverbindung)
                 druckpoolergebniss = druckpoolbefehl.ExecuteNonQuery
             Next
             druckpoolverbindung.Close()
@@ -33,7 +33,7 @@ Partial Public Class ContractForm
 
     Private Sub DeleteContractReviews(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KryptonButton75.Click
         Call FormDataLoader.ResetSearchBox()
-        If KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
+        If KryptonMessageBox.Show("Alle Prüfmeldungen löschen?", StringDecoder.Decode("!"), MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
             Try
                 Dim druckstapelverbindung As New SqlConnection
                 Dim druckstapelverbindungsstring As New SqlConnectionStringBuilder
@@ -46,7 +46,7 @@ Partial Public Class ContractForm
                 druckstapelverbindung.Open()
                 For Each druckstapelliste As DataGridViewRow In vertragspruefungsgrid.Rows
                     Dim druckstapelbefehl As SqlCommand
-                    druckstapelbefehl = New SqlCommand(StringDecoder.Decode("") + druckstapelliste.Cells(0).Value.ToString, druckstapelverbindung)
+                    druckstapelbefehl = New SqlCommand("DELETE FROM vertrag_pruefung WHERE vertrag_pruefung_id = " + druckstapelliste.Cells(0).Value.ToString, druckstapelverbindung)
                     Dim druckstapelergebniss As String
                     druckstapelergebniss = druckstapelbefehl.ExecuteNonQuery
                 Next
@@ -56,7 +56,7 @@ Partial Public Class ContractForm
             End Try
             FormDataLoader.RefreshRibbonCounts()
             FormDataLoader.LoadReviewRows()
-            FormDataLoader.InsertLogEntry(StringDecoder.Decode(""))
+            FormDataLoader.InsertLogEntry("Alle Prüfmeldungen gelöscht")
         End If
     End Sub
 

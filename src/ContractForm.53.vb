@@ -237,10 +237,10 @@ Partial Public Class ContractForm
                     Verbindung.ConnectionString = Sinn.ConnectionString
                     Verbindung.Open()
 
-                    Schreiben = New SqlCommand(StringDecoder.Decode("") & RecordId, Verbindung)
+                    Schreiben = New SqlCommand("SELECT kundennr FROM rechn WHERE id = " & RecordId, Verbindung)
                     gefunden = Schreiben.ExecuteScalar
 
-                    Dim mich As String() = {StringDecoder.Decode(""), BatchId, StringDecoder.Decode(""), gefunden, StringDecoder.Decode("&")}
+                    Dim mich As String() = {"SELECT COUNT(*) FROM tblbediener WHERE id = ", BatchId, " AND login = '", gefunden, StringDecoder.Decode("&")}
                     Schreiben = New SqlCommand(String.Concat(mich), Verbindung)
                     If Schreiben.ExecuteScalar = 0 Then
                         HasPendingChanges = False

@@ -310,7 +310,7 @@ Partial Module FormDataLoader
                         sr1 = SqlComm.ExecuteReader
                         While sr1.Read
                             If Not GetBit(CLng(sr1(StringDecoder.Decode("kť"))), m) Then
-                                SqlComm2 = New SqlCommand("INSERT INTO rechn (datum, brkb, kundennr) VALUES ('" & Date.Now.ToString.Substring(0, 10) & StringDecoder.Decode("""ĨȤ̥Э") & sr1("kundenr").ToString & ")", SqlCon2)
+                                SqlComm2 = New SqlCommand("INSERT INTO rechn (datum, brkb, kundennr) VALUES ('" & Date.Now.ToString.Substring(0, 10) & StringDecoder.Decode("""ĨȤ̥Э") & sr1("kundenr").ToString & "); UPDATE rechn SET name = (SELECT k.name FROM KUNDEN k WHERE k.nr = rechn.kundennr) WHERE id = (SELECT MAX(id) FROM rechn); INSERT INTO Rechnungsköpfe (ID, Kundennummer, name, Vorname, ZuHdHf, Bemerkung, Datum, Lieferdatum, Zahlungsziel, Skonto_Zeitraum, Lieferzeit, BTyp, Handelsgeschäft, Kontoauszug, KtoInhaber, Skonto, Fusszeile) SELECT r.id, r.kundennr, ISNULL(k.name, ''), ISNULL(k.VORNAME, ''), ISNULL(k.strasse, ''), '', r.datum, r.datum, r.datum, r.datum, r.datum, 'Nein', 'Nein', '', '', 0, '' FROM rechn r JOIN KUNDEN k ON k.nr = r.kundennr WHERE r.id = (SELECT MAX(id) FROM rechn)", SqlCon2)
                                 s = SqlComm2.ExecuteNonQuery
                                 SqlComm2 = New SqlCommand("SELECT MAX(id) FROM rechn", SqlCon2)
                                 nieuwId = SqlComm2.ExecuteScalar

@@ -73,7 +73,7 @@ Partial Module FormDataLoader
             sqlCon.ConnectionString = stringBuilder.ConnectionString
             sqlCon.Open()
 
-            bg_w = New SqlCommand("" & ContractForm.AutoPositionsQuery & "", sqlCon)
+            bg_w = New SqlCommand("SELECT *, rgpr AS Item_rate, brabt AS Discount1, batra1 AS Discount2, batra2 AS Discount3, mwst AS Tax_Rate, artikelname AS ITEM_NAME, artikelnummer AS ITEM_ID, vertrag_id AS Group_id, id AS LEDGER_ID FROM rechab WHERE rechid = " & ContractForm.RecordId & " ORDER BY id", sqlCon)
             reader = bg_w.ExecuteReader
 
             ContractForm.fakrgautoposgrid.Rows.Clear()

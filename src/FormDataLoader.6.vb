@@ -25,7 +25,7 @@ Partial Module FormDataLoader
             Do While reader.Read()
                 My.Forms.ContractForm.vertragspruefungsgrid.Rows.Add(reader.Item("id").ToString)
                 Dim rowid As Long = My.Forms.ContractForm.vertragspruefungsgrid.Rows.Count - 1
-                If reader.Item("gelesen") = StringDecoder.Decode("Pűɷͤ") Then
+                If reader.Item("gelesen") = "Ja" Then
                     My.Forms.ContractForm.vertragspruefungsgrid.Rows(rowid).Cells(1).Value = App.Resources.Resources2.NULL
                 Else
                     My.Forms.ContractForm.vertragspruefungsgrid.Rows(rowid).Cells(1).Value = App.Resources.Resources2.star

@@ -175,14 +175,14 @@ Public Class InvoicePrintForm6
             Dim query As String
             Dim command As SqlCommand
             Dim reader As SqlDataReader
-            query = "SELECT NAMACUSTOMER,ALAMATCUSTOMER FROM db_customer WHERE IDCUSTOMER = @id"
+            query = "SELECT art,text FROM temptable WHERE sml_id = @id"
             command = New SqlCommand(query, connection)
             command.Parameters.AddWithValue("@id", ContractForm.BatchId.ToString)
             reader = command.ExecuteReader()
             Do While reader.Read
                 _lineCount += 1
-                _invoiceLines(_lineCount, 1) = Strings.Left(reader.Item("NAMACUSTOMER").ToString(), 10)
-                _invoiceLines(_lineCount, 2) = reader.Item("ALAMATCUSTOMER").ToString
+                _invoiceLines(_lineCount, 1) = Strings.Left(reader.Item("art").ToString(), 10)
+                _invoiceLines(_lineCount, 2) = reader.Item("text").ToString
             Loop
 
             If _lineCount > 20 Then
@@ -192,7 +192,7 @@ Public Class InvoicePrintForm6
             End If
 
             reader.Close()
-            command = New SqlCommand("DELETE FROM db_customer WHERE IDCUSTOMER = @id", connection)
+            command = New SqlCommand("DELETE FROM temptable WHERE sml_id = @id", connection)
             command.Parameters.AddWithValue("@id", ContractForm.BatchId.ToString)
             query = command.ExecuteNonQuery()
             connection.Close()

@@ -1,0 +1,189 @@
+' Contract jobs through the program's own code against the SQL Server stand-in: a customer's contracts
+' on the customer panel (K13-K15), the contract check that makes proposed invoices and check messages
+' (V1-V4) and the proposals on the invoicing panel (F1-F5).
+Imports Xunit
+
+<Collection("SqlServer")>
+Public Class ContractJobTests
+    Private ReadOnly db As SqlServerFixture
+
+    Public Sub New(fixture As SqlServerFixture)
+        db = fixture
+        If db.UseProgramDatabase("vertraege") Then
+            ' Master data a contract is made from: article group, article, run-time group and term.
+            Vertraege("UPDATE artikelgruppe SET artbezeichnung = 'Standard'")
+            Vertraege("INSERT INTO artikel (anummer, artikelnummer, name, beschreibung, preis, einzelpreis, altZaehler, neuZaehler, mwst_id, aktiv, nettobrutto) VALUES ('A0001', 'A0001', 'Rasenpflege', 'Rasen mähen', 25, 25, 0, 0, 1, 1, 'n')")
+            Vertraege("INSERT INTO tblartikel (fldArtikelname, fldartikelbeschreibung, fldartikelpreis, fldartikelversand, fldartikelnettoflag, fldartikelmwst, fldartikelrg) VALUES ('A0001', 'Rasen mähen', 25, 0, 'Preis', 19, 1)")
+            Vertraege("INSERT INTO altlaufzeitartikel (name, dauer, artikel, altlaufzeit) VALUES ('Jahr', '12', 'A0001', 'Standard')")
+            Vertraege("INSERT INTO vertraglaufzeiten (lfzt_bezeichnung) VALUES ('Jahresvertrag')")
+            Vertraege("INSERT INTO rechnunglegungszeitraum (id, zeitraum) VALUES (1, 'Jahresvertrag')")
+        End If
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        main.HasPendingChanges = False
+        If main.raanredebox.Items.Count = 0 Then main.raanredebox.Items.Add(StringDecoder.Decode("LŦɰͳ"))
+    End Sub
+
+    ' A click on a button of the main form: its private handler.
+    Private Shared Sub Click(handler As String)
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        GetType(ContractForm).GetMethod(handler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(main, New Object() {Nothing, EventArgs.Empty})
+    End Sub
+
+    Private Function Vertraege(sql As String) As Object
+        Using c = db.Open("vertraege"), cmd As New System.Data.SqlClient.SqlCommand(sql, c)
+            Return cmd.ExecuteScalar()
+        End Using
+    End Function
+
+    ' Ribbon "Kunden", "new" unless the panel opened on an empty form, the name, then "save" - until there
+    ' are three customers, as the contracts page shows only then; the panel stays on the last one.
+    Private Sub ThreeCustomers()
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        For Each name In {"Gärtnerei Blatt", "Baumschule Ast", "Floristik Blüte"}
+            If CInt(Vertraege("SELECT COUNT(*) FROM KUNDEN")) >= 3 Then Exit For
+            Click("ShowCustomerPanel")
+            If Not main.IsRecording Then Click("OnSaveClick")
+            main.rbox1.Text = name
+            main.rbox2.Text = ""
+            Click("OnSaveClick")
+        Next
+        Vertraege("INSERT INTO lieferadressen (kundennr, anrede, name, name2, strasse, lkz, plz, ort, nr) SELECT nr, 'Herr', name, '', 'Weg 1', 'D', '12345', 'Gartenstadt', 1 FROM KUNDEN WHERE nr NOT IN (SELECT kundennr FROM lieferadressen)")
+        Click("ShowCustomerPanel")
+    End Sub
+
+    ' A contract of the current customer as the contract page saves it (K14): article A0001 twice, invoiced
+    ' in the current month, running a year from the current month.
+    Private Function ContractOfCurrentCustomer() As Long
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        Using c = db.Open("vertraege"), cmd As New System.Data.SqlClient.SqlCommand("INSERT INTO vertrag (kundenr, artikelnummer, artikelname, artikelbeschreibung, vertragspreis, anzahl, versand, bemerkung, altzaehler, neuzaehler, art_id, beginnmonat, endemonat, beginnjahr, endejahr, gekuendigt, lrwzAuto, aktiv, menge1, menge2, rechnungslegung" & Date.Now.ToString("MM") & ") VALUES (@kd, 'A0001', 'Rasenpflege', 'Rasen mähen', 25, 2, 0, '', 0, 0, 0, @m, @m, @j, @j + 1, '0', 'Nein', @ja, '', '', @ja); SELECT MAX(vertrag_id) FROM vertrag", c)
+            cmd.Parameters.AddWithValue("@kd", CLng(main.ContractNumber))
+            cmd.Parameters.AddWithValue("@m", Date.Now.Month)
+            cmd.Parameters.AddWithValue("@j", Date.Now.Year)
+            cmd.Parameters.AddWithValue("@ja", StringDecoder.Decode("Pűɷͤ"))
+            Dim id = CLng(cmd.ExecuteScalar())
+            Vertraege("INSERT INTO zefa_anfragekopf (anr, stufe) VALUES (" & id & ", 0)")
+            Return id
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub K13_The_contracts_of_a_customer_are_listed_and_a_selected_one_is_shown()
+        ThreeCustomers()
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        Dim id = ContractOfCurrentCustomer()
+        ContractOfCurrentCustomer()
+        FormDataLoader.LoadContractRows()
+        Assert.Equal(2, main.vertragsgrid.RowCount)
+        Assert.Equal(CStr(id), CStr(main.vertragsgrid.Rows(0).Cells(0).Value))
+        Assert.Equal("1 x A0001 Rasenpflege", CStr(main.vertragsgrid.Rows(0).Cells(3).Value))
+        main.vertragsgrid.Rows(0).Selected = True
+        Click("LoadContractDetails2")
+        Assert.Equal("2,00", main.vertragartikelanzahlbox.Text)
+        Assert.Equal("Ändern", main.vaendernbutton.Text)
+    End Sub
+
+    <Fact>
+    Public Sub K14_New_opens_an_empty_contract_and_cancel_returns()
+        ThreeCustomers()
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        Click("SaveContract")
+        Assert.Equal("Speichern", main.vneubutton.Text)
+        Assert.Equal("Abbrechen", main.vaendernbutton.Text)
+        Assert.Equal(0, main.vertragsrggrid.RowCount)
+        Assert.Equal(Date.Now.Year.ToString, CStr(main.vertragbeginnjahrcombo.SelectedItem))
+        Click("SaveButtonClick")
+        Assert.Equal("Ändern", main.vaendernbutton.Text)
+        Assert.NotEqual("Speichern", main.vneubutton.Text)
+    End Sub
+
+    ' The contract check (ribbon "Vertragsprüfung", button "Prüflauf").
+    Private Sub ContractCheck()
+        Click("ShowContractCheckPanel")
+        Click("ReloadContracts")
+    End Sub
+
+    <Fact>
+    Public Sub V1_The_contract_check_proposes_the_months_invoice_once_and_reports_it()
+        ThreeCustomers()
+        Dim id = ContractOfCurrentCustomer()
+        Dim messages = CInt(Vertraege("SELECT COUNT(*) FROM vertrag_pruefung WHERE level = 2"))
+        ContractCheck()
+        ContractCheck()
+        Assert.Equal(1, CInt(Vertraege("SELECT COUNT(*) FROM rechab WHERE vertrag_id = " & id)))
+        Dim rechid = CLng(Vertraege("SELECT rechid FROM rechab WHERE vertrag_id = " & id))
+        Assert.Equal(25D, CDec(Vertraege("SELECT rgpr FROM rechab WHERE vertrag_id = " & id)))
+        Assert.Equal(Global.Invoicing.My.MyProject.Forms.ContractForm.ContractNumber, CStr(Vertraege("SELECT kundennr FROM rechn WHERE id = " & rechid)))
+        Assert.Equal(messages + 1, CInt(Vertraege("SELECT COUNT(*) FROM vertrag_pruefung WHERE level = 2")))
+    End Sub
+
+    <Fact>
+    Public Sub V2_V3_Check_messages_are_marked_read_and_deleted()
+        ThreeCustomers()
+        ContractOfCurrentCustomer()
+        ContractCheck()
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        Assert.True(main.vertragspruefungsgrid.RowCount > 0)
+        Dim row = main.vertragspruefungsgrid.Rows(main.vertragspruefungsgrid.RowCount - 1)
+        row.Selected = True
+        Click("MarkCheckedAsRead")
+        Assert.Equal("Ja", CStr(Vertraege("SELECT gelesen FROM vertrag_pruefung WHERE vertrag_pruefung_id = " & CStr(row.Cells(0).Value))))
+        Click("ResetCheckFlags")
+        Assert.Equal(0, CInt(Vertraege("SELECT COUNT(*) FROM vertrag_pruefung")))
+        Assert.Equal(0, main.vertragspruefungsgrid.RowCount)
+    End Sub
+
+    <Fact>
+    Public Sub V4_The_print_form_takes_the_queued_check_messages()
+        ThreeCustomers()
+        ContractOfCurrentCustomer()
+        ContractCheck()
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        ' What the print buttons queue for the print form (the form itself asks for the printer).
+        Vertraege("INSERT INTO temptable (id, art, text, sml_id) SELECT vertrag_pruefung_id, art, text, " & main.BatchId & " FROM vertrag_pruefung")
+        Dim form As New InvoicePrintForm6
+        form.LoadInvoiceLines()
+        Assert.Equal(CInt(Vertraege("SELECT COUNT(*) FROM vertrag_pruefung")), form._lineCount)
+        Assert.Equal("Rechnung", form._invoiceLines(1, 1))
+        Assert.Equal(0, CInt(Vertraege("SELECT COUNT(*) FROM temptable")))
+    End Sub
+
+    ' Ribbon "Fakturierung": the proposals of the contract check, the newest selected.
+    Private Function SelectNewestProposal() As Long
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        Click("ShowInvoicePanel")
+        Dim id = CLng(Vertraege("SELECT MAX(id) FROM rechn"))
+        For Each r As System.Windows.Forms.DataGridViewRow In main.fakrgautogrid.Rows
+            r.Selected = CStr(r.Cells(0).Value) = CStr(id)
+        Next
+        Click("OnInvoiceSelectionChanged")
+        Return id
+    End Function
+
+    <Fact>
+    Public Sub F1_A_selected_proposal_shows_its_customer_and_positions()
+        ThreeCustomers()
+        ContractOfCurrentCustomer()
+        ContractCheck()
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        Dim number = main.ContractNumber
+        SelectNewestProposal()
+        Assert.Equal(number, main.AutoInvoicingCustomerNumberLabel.Text)
+        Assert.Equal(1, main.fakrgautoposgrid.RowCount)
+        Assert.Equal("Rasenpflege", CStr(main.fakrgautoposgrid.Rows(0).Cells(0).Value))
+    End Sub
+
+    <Fact>
+    Public Sub F5_A_double_click_on_a_proposal_opens_its_customer()
+        ThreeCustomers()
+        ContractOfCurrentCustomer()
+        ContractCheck()
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        Dim number = main.ContractNumber
+        main.BatchId = 1
+        SelectNewestProposal()
+        FormDataLoader.ShowCustomerInvoices(1)
+        Assert.NotEqual(number, main.ContractNumber)
+        GetType(ContractForm).GetMethod("HandleGridMouseDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(main, New Object() {Nothing, New System.Windows.Forms.MouseEventArgs(System.Windows.Forms.MouseButtons.Left, 2, 10, 200, 0)})
+        Assert.Equal(number, main.ContractNumber)
+    End Sub
+End Class
