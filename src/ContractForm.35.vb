@@ -25,12 +25,12 @@ Partial Public Class ContractForm
             loeschencmd = New SqlCommand("SELECT geloescht FROM vertrag WHERE vertrag_id=@id", loeschen)
             loeschencmd.Parameters.AddWithValue("@id", vertragsgrid.SelectedCells(0).Value)
             If loeschencmd.ExecuteScalar > 0 Then
-                KryptonMessageBox.Show("", "", MessageBoxButtons.OK)
+                KryptonMessageBox.Show("Der Vertrag ist bereits gelöscht !", "Fehler", MessageBoxButtons.OK)
             Else
                 loeschencmd = New SqlCommand("SELECT sicherungspruefung_id FROM vertrag WHERE vertrag_id=@id", loeschen)
                 loeschencmd.Parameters.AddWithValue("@id", vertragsgrid.SelectedCells(0).Value)
                 If loeschencmd.ExecuteScalar > 0 Then
-                    KryptonMessageBox.Show("", "", MessageBoxButtons.OK)
+                    KryptonMessageBox.Show("Der Vertrag ist in einer Sicherungsprüfung und kann nicht gelöscht werden !", "Fehler", MessageBoxButtons.OK)
                 Else
                     loeschencmd = New SqlCommand("SELECT * FROM vertrag WHERE vertrag_id=@id", loeschen)
                     loeschencmd.Parameters.AddWithValue("@id", vertragsgrid.SelectedCells(0).Value)
@@ -53,10 +53,10 @@ Partial Public Class ContractForm
                     End While
                     loeschenreader.Close()
                     If vsicon Then
-                        KryptonMessageBox.Show("", "", MessageBoxButtons.OK)
+                        KryptonMessageBox.Show("Der Vertrag ist gesichert und kann nicht gelöscht werden !", "Fehler", MessageBoxButtons.OK)
                     ElseIf loeschenrgnr > 0 Then
-                        KryptonMessageBox.Show("", "", MessageBoxButtons.OK)
-                    ElseIf KryptonMessageBox.Show("", "!", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
+                        KryptonMessageBox.Show("Zum Vertrag gibt es schon Rechnungen, er kann nicht gelöscht werden !", "Fehler", MessageBoxButtons.OK)
+                    ElseIf KryptonMessageBox.Show("Vertrag wirklich löschen?", "!", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
                         If kann Then
                             loeschencmd = New SqlCommand("UPDATE anlagegegenstand SET edv_id=NULL WHERE edv_id=" & FormDataLoader.QueryLongByCode(vertragsgrid.SelectedCells(0).Value), loeschen)
                             back = loeschencmd.ExecuteNonQuery
