@@ -272,7 +272,7 @@ Partial Module FormDataLoader
 
                 SqlComm = New SqlCommand("SELECT ISNULL(MAX(zahlungsziel), 0) FROM vertragspruefungoptionen", SqlCon1)
                 Dim eqdid As Long = SqlComm.ExecuteScalar
-                SqlComm = New SqlCommand("SELECT laeuft FROM vertragspruefunglauf WHERE gestartet = (SELECT MAX(gestartet) FROM vertragspruefunglauf)", SqlCon1)
+                SqlComm = New SqlCommand("SELECT MAX(laeuft) FROM vertragspruefunglauf WHERE laeuft = '" & StringDecoder.Decode("Pűɷͤ") & "'", SqlCon1)
                 If SqlComm.ExecuteScalar = StringDecoder.Decode("Pűɷͤ") Then
                     maand1 = Date.Now.Month
                     jaar1 = Date.Now.Year
