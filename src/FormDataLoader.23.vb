@@ -319,8 +319,8 @@ Partial Module FormDataLoader
                                 s = s + (StringDecoder.Decode(".Ħ") + sr1("artikelnummer") + StringDecoder.Decode("$ĮȦ") + sr1("artikelname") + StringDecoder.Decode("$ĮȦ") + sr1("artikelbeschreibung") + StringDecoder.Decode("%ĭ") + sr1(StringDecoder.Decode("kť")).ToString + StringDecoder.Decode("-") + nieuwId.ToString + StringDecoder.Decode("("))
                                 SqlComm2 = New SqlCommand(s, SqlCon2)
                                 s = SqlComm2.ExecuteNonQuery
-                                If sr1("vertragskonto") > 0 Then
-                                    s = "INSERT INTO rechab (artikelname, vertrag_id, rechid) VALUES ('Verrechnungskonto', " & sr1(StringDecoder.Decode("kť")).ToString & StringDecoder.Decode("-") & nieuwId.ToString & StringDecoder.Decode("(")
+                                If sr1("anzahl") > 0 Then
+                                    s = "UPDATE rechab SET Units = (SELECT v.anzahl FROM vertrag v WHERE v.vertrag_id = rechab.vertrag_id) WHERE rechid IN (" & sr1(StringDecoder.Decode("kť")).ToString & StringDecoder.Decode("-") & nieuwId.ToString & StringDecoder.Decode("(")
                                     SqlComm2 = New SqlCommand(s, SqlCon2)
                                     s = SqlComm2.ExecuteNonQuery
                                 End If

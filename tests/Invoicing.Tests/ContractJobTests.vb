@@ -112,6 +112,7 @@ Public Class ContractJobTests
         Assert.Equal(1, CInt(Vertraege("SELECT COUNT(*) FROM rechab WHERE vertrag_id = " & id)))
         Dim rechid = CLng(Vertraege("SELECT rechid FROM rechab WHERE vertrag_id = " & id))
         Assert.Equal(25D, CDec(Vertraege("SELECT rgpr FROM rechab WHERE vertrag_id = " & id)))
+        Assert.Equal(2D, CDec(Vertraege("SELECT Units FROM rechab WHERE vertrag_id = " & id)))
         Assert.Equal(Global.Invoicing.My.MyProject.Forms.ContractForm.ContractNumber, CStr(Vertraege("SELECT kundennr FROM rechn WHERE id = " & rechid)))
         Assert.Equal(messages + 1, CInt(Vertraege("SELECT COUNT(*) FROM vertrag_pruefung WHERE level = 2")))
     End Sub
