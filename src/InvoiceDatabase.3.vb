@@ -101,6 +101,8 @@ Partial Module InvoiceDatabase
             cmd = New SqlCommand("INSERT INTO Rechnungsgestaltung_gast (Kennwort, o, x, y, θ, μ, ν, ξ, ρ1, ρ2, ρ3, ρ4, ς, ψ, ι, ια, ιβ, ιγ, ιδ, ιε, ιι) VALUES ('kopf', '20', '20', '30', '40', '40', '50', '100', '60', '70', '80', '90', '250', '30', 'ja', 'ja', 'ja', 'ja', 'ja', 'ja', 'ja')", cn)
             sql = cmd.ExecuteNonQuery
             cmd = New SqlCommand("INSERT INTO Rechnungsgestaltung_mensch (Kennwort, x, y, θ, ξ, ι, ια, ιε) VALUES ('kopf', '20', '30', '40', '100', 'ja', 'ja', 'ja')", cn)
+            ' The first journal number the contract check's bookkeeping counts on from.
+            cmd = New SqlCommand("INSERT INTO JanKnj (JK_Broj) VALUES (0)", cn)
             sql = cmd.ExecuteNonQuery
 
             ' The master password (updating or deleting the database): admin.
