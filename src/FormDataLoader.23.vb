@@ -286,7 +286,7 @@ Partial Module FormDataLoader
 
                         If m <= maand1 Then
                             s = s & " AND v.beginnjahr * 100 + v.beginnmonat <= " & maand1.ToString & " + 100 * " & jaar1.ToString & " /* " & maand & StringDecoder.Decode("$Ōɐ̡")
-                            s = s & " */ AND v.endejahr * 100 + v.endemonat >= " & maand1.ToString & " + 100 + 100 * " & (jaar1 - 1).ToString & " -- " & maand & StringDecoder.Decode("+ġ")
+                            s = s & " */ AND v.endejahr * 100 + v.endemonat >= " & maand1.ToString & " + 100 + 100 * " & (jaar1 - 1).ToString & " /* " & maand & StringDecoder.Decode("+ġ") & " */"
                         Else
                             s = s & " AND v.beginnjahr * 100 + v.beginnmonat <= 0 * " & maand & " + 0 * " & (jaar1 - 1).ToString
                         End If
