@@ -262,7 +262,6 @@ Partial Module InvoiceDatabase
                 "[gruppe_id] int NULL",
                 "[versandgruppe_id] int NULL",
                 "[nettobrutto] nvarchar(1) NULL",
-                "[mwst] decimal(18,2) NULL DEFAULT 0",
                 "[menge] decimal(18,2) NULL",
                 "[standart] int NULL",
                 "[zahlungsweise] int NULL",
