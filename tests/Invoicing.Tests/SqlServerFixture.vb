@@ -56,6 +56,8 @@ Public Class SqlServerFixture
     Public Function UseProgramDatabase(name As String) As Boolean
         Dim isNew = made.Add(name)
         If isNew Then
+            ' The new-database path counts the bank list on this bar (its maximum 100); a user makes one database, the tests many.
+            Global.Invoicing.My.MyProject.Forms.ContractForm.dbkprogressbar.Value = 0
             InvoiceDatabase.ExecuteScript("127.0.0.1," & Port, name, "sa", "geheim")
             InvoiceDatabase.PrepareDatabase()
             InvoiceDatabase.Initialize()
