@@ -91,6 +91,7 @@ Partial Module InvoiceDatabase
             cmd = New SqlCommand("UPDATE firma SET b1 = @an, b2 = @an, b3 = @an, b4 = @an, b5 = @an, b6 = @an, b7 = @an, b8 = @an, b9 = @an; " &
                                  "INSERT INTO kuerzel (b1, b2, b3, b4, b5, b6, b7, b8) VALUES (@an, @an, @an, @an, @an, @an, @an, @an)", cn)
             cmd.Parameters.AddWithValue("@an", StringDecoder.Decode("Pűɷͤ"))
+            sql = cmd.ExecuteNonQuery
             ' The one row of account and discount data that the master-data panel shows and saves.
             cmd = New SqlCommand("INSERT INTO konten (kontonr, iban1, iban2, bic, ktoinh, pzt, tzv) VALUES (0, 0, 0, 0, 0, 0, 0)", cn)
             sql = cmd.ExecuteNonQuery
@@ -101,6 +102,7 @@ Partial Module InvoiceDatabase
             cmd = New SqlCommand("INSERT INTO Rechnungsgestaltung_gast (Kennwort, o, x, y, θ, μ, ν, ξ, ρ1, ρ2, ρ3, ρ4, ς, ψ, ι, ια, ιβ, ιγ, ιδ, ιε, ιι) VALUES ('kopf', '20', '20', '30', '40', '40', '50', '100', '60', '70', '80', '90', '250', '30', 'ja', 'ja', 'ja', 'ja', 'ja', 'ja', 'ja')", cn)
             sql = cmd.ExecuteNonQuery
             cmd = New SqlCommand("INSERT INTO Rechnungsgestaltung_mensch (Kennwort, x, y, θ, ξ, ι, ια, ιε) VALUES ('kopf', '20', '30', '40', '100', 'ja', 'ja', 'ja')", cn)
+            sql = cmd.ExecuteNonQuery
             ' The first journal number the contract check's bookkeeping counts on from.
             cmd = New SqlCommand("INSERT INTO JanKnj (JK_Broj) VALUES (0)", cn)
             sql = cmd.ExecuteNonQuery

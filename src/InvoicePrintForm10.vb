@@ -572,7 +572,7 @@ Public Class InvoicePrintForm10
             For i = 1 To PageCount
                 id = ids(i)
 
-                cmd = New SqlCommand("SELECT ISNULL(k.zusatz, '') AS zusatz, ISNULL(k.anrede, '') AS anrede, * FROM rechnung r INNER JOIN Kunden k ON k.nr = r.Kunde WHERE r.Kunde = " & id, conn)
+                cmd = New SqlCommand("SELECT ISNULL(k.zusatz, '') AS zusatz, ISNULL(k.anrede, '') AS anrede, k.name AS name, * FROM rechnung r INNER JOIN Kunden k ON k.nr = r.Kunde WHERE r.Kunde = " & id, conn)
                 reader = cmd.ExecuteReader()
                 While reader.Read()
                     Select Case reader("anrede")

@@ -648,7 +648,7 @@ Public Class InvoicePrintForm7
 
             For c = 1 To _pageCount
                 Dim ada As Long = abzugn(c)
-                sqlc = New SqlClient.SqlCommand("SELECT ISNULL(k.zusatz, '') AS zusatz, ISNULL(k.anrede, '') AS anrede, * FROM rechnung r INNER JOIN Kunden k ON k.nr = r.Kunde WHERE r.Kunde = " + CStr(ada), dbs)
+                sqlc = New SqlClient.SqlCommand("SELECT ISNULL(k.zusatz, '') AS zusatz, ISNULL(k.anrede, '') AS anrede, k.name AS name, * FROM rechnung r INNER JOIN Kunden k ON k.nr = r.Kunde WHERE r.Kunde = " + CStr(ada), dbs)
                 drs = sqlc.ExecuteReader
                 Do While drs.Read = True
                     skonto = drs("skonto")

@@ -647,7 +647,7 @@ Public Class InvoicePrintForm9
 
             For gdh = 1 To _pageCount
                 cont = rowcountarray(gdh)
-                objCmd = New SqlCommand("SELECT ISNULL(k.zusatz, '') AS zusatz, ISNULL(k.anrede, '') AS anrede, * FROM rechnung r INNER JOIN Kunden k ON k.nr = r.Kunde WHERE r.Kunde = " & cont, objConnection)
+                objCmd = New SqlCommand("SELECT ISNULL(k.zusatz, '') AS zusatz, ISNULL(k.anrede, '') AS anrede, k.name AS name, * FROM rechnung r INNER JOIN Kunden k ON k.nr = r.Kunde WHERE r.Kunde = " & cont, objConnection)
                 objReader = objCmd.ExecuteReader()
                 While objReader.Read()
                     gesamtrabatt = objReader("skonto")

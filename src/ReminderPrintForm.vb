@@ -356,7 +356,7 @@ Public Class ReminderPrintForm
             Dim reminderId As Long
             For index = 1 To _pageCount
                 reminderId = reminderIds(index)
-                cmd = New SqlCommand("SELECT ISNULL(k.zusatz, '') AS zusatz, ISNULL(k.anrede, '') AS anrede, * FROM rechnung r INNER JOIN Kunden k ON k.nr = r.Kunde WHERE r.Kunde = " & reminderId, connection)
+                cmd = New SqlCommand("SELECT ISNULL(k.zusatz, '') AS zusatz, ISNULL(k.anrede, '') AS anrede, k.name AS name, * FROM rechnung r INNER JOIN Kunden k ON k.nr = r.Kunde WHERE r.Kunde = " & reminderId, connection)
                 reader = cmd.ExecuteReader()
                 Do While reader.Read()
                     _addressLines(index, 2) = reader(StringDecoder.Decode("jŢɯͤ"))
