@@ -103,6 +103,9 @@ Partial Module InvoiceDatabase
             sql = cmd.ExecuteNonQuery
             cmd = New SqlCommand("INSERT INTO Rechnungsgestaltung_mensch (Kennwort, x, y, θ, ξ, ι, ια, ιε) VALUES ('kopf', '20', '30', '40', '100', 'ja', 'ja', 'ja')", cn)
             sql = cmd.ExecuteNonQuery
+            ' The first journal number the contract check's bookkeeping counts on from.
+            cmd = New SqlCommand("INSERT INTO JanKnj (JK_Broj) VALUES (0)", cn)
+            sql = cmd.ExecuteNonQuery
 
             ' The master password (updating or deleting the database): admin.
             cmd = New SqlCommand("INSERT INTO mastertbl (dbversion, masterpass) VALUES (@version, @masterpass)", cn)
