@@ -60,8 +60,6 @@ Public Class SqlServerFixture
             Global.Invoicing.My.MyProject.Forms.ContractForm.dbkprogressbar.Value = 0
             InvoiceDatabase.ExecuteScript("127.0.0.1," & Port, name, "sa", "geheim")
             InvoiceDatabase.PrepareDatabase()
-            ' Each database starts on an empty progress bar, as in a fresh program run (the bar keeps its value otherwise).
-            Global.Invoicing.My.MyProject.Forms.ContractForm.dbkprogressbar.Value = 0
             InvoiceDatabase.Initialize()
         End If
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
