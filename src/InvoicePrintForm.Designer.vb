@@ -24,7 +24,7 @@ Partial Class InvoicePrintForm
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(InvoicePrintForm))
         Me.PrintDialog1 = New System.Windows.Forms.PrintDialog
-        Me.PrintDocument1 = New System.Drawing.Printing.PrintDocument
+        Me.PrintDocument1 = New BitmapPrintDocument
         Me.SuspendLayout()
         '
         'PrintDialog1
