@@ -44,6 +44,43 @@ Public Class ArticleTests
         Return CLng(Artikel("SELECT ID FROM artikel WHERE artikelnummer = '" & number & "'"))
     End Function
 
+    ' Runs a handler whose message boxes are answered with Yes (or OK where that is the only button).
+    Private Shared Sub AnsweringYes(run As Action)
+        Dim t As New System.Windows.Forms.Timer With {.Interval = 300}
+        AddHandler t.Tick, Sub()
+                               For Each f As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form).ToList()
+                                   If f.Modal Then
+                                       Dim b = f.Controls.OfType(Of System.Windows.Forms.Button).OrderBy(Function(x) If(x.Text = "OK", 1, 0)).FirstOrDefault(Function(x) x.Text = "Yes" OrElse x.Text = "Ja" OrElse x.Text = "OK")
+                                       If b IsNot Nothing Then b.PerformClick()
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            run()
+        Finally
+            t.Stop()
+            t.Dispose()
+        End Try
+    End Sub
+
+    ' R4: an article used in a position is refused; an unused one is deleted after "Yes".
+    <Fact>
+    Public Sub An_unused_article_is_deleted_and_a_used_one_kept()
+        NewArticle("DEL01", "Wandkalender", "9.90", True)
+        NewArticle("DEL02", "Taschenkalender", "4.90", True)
+        Artikel("INSERT INTO Positionen (Gruppe, PosNr, Artikel, Kunde, Preis, MwSt, name, menge) VALUES ('', 1, 'DEL02', 1, 4.9, 19, 'Taschenkalender', 1)")
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        For Each number In {"DEL01", "DEL02"}
+            For Each r As System.Windows.Forms.DataGridViewRow In main.artikelneugrid.Rows
+                r.Selected = CStr(r.Cells(1).Value) = number
+            Next
+            AnsweringYes(Sub() Click("DeleteArticle"))
+        Next
+        Assert.Equal(0, CInt(Artikel("SELECT COUNT(*) FROM artikel WHERE artikelnummer = 'DEL01'")))
+        Assert.Equal(1, CInt(Artikel("SELECT COUNT(*) FROM artikel WHERE artikelnummer = 'DEL02'")))
+    End Sub
+
     <Fact>
     Public Sub A_new_article_is_saved_with_its_groups_and_shown_in_the_list()
         NewArticle("NEU01", "Gartenheft", "12.50", True)
