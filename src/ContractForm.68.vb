@@ -239,11 +239,11 @@ Partial Public Class ContractForm
                 PositionQuantityBox.Text = FormDataLoader.FormatCodeTrimmed(anzahl, 5, 3)
                 lsposnametb.Text = lsposgrid.SelectedCells(3).Value.ToString
                 lsposbeschreibungtb.Text = lsposgrid.SelectedCells(5).Value.ToString
-                cmd = New SqlCommand("SELECT  FROM  WHERE  = @wert", conn2)
+                cmd = New SqlCommand("SELECT (SELECT name FROM artikelgruppe WHERE id = gruppe_id) FROM artikel WHERE artikelnummer = @wert", conn2)
                 cmd.Parameters.AddWithValue("@wert", lsposgrid.SelectedCells(2).Value.ToString)
                 lsposartikelgruppecombo.SelectedItem = cmd.ExecuteScalar
                 lsposartikelnummercombo.SelectedItem = lsposgrid.SelectedCells(2).Value.ToString
-                cmd = New SqlCommand("SELECT  FROM  WHERE  = @wert", conn2)
+                cmd = New SqlCommand("SELECT bild FROM artikel WHERE artikelnummer = @wert", conn2)
                 cmd.Parameters.AddWithValue("@wert", "" + lsposartikelnummercombo.SelectedItem)
                 If IsDBNull(cmd.ExecuteScalar) <> True Then
                     Try
@@ -280,12 +280,12 @@ Partial Public Class ContractForm
             conn2.ConnectionString = selbstneu.ConnectionString
             conn2.Open()
             _Command =
-            New SqlCommand("SELECT  FROM    WHERE = @wert", conn2)
+            New SqlCommand("SELECT artikelnummer FROM artikel WHERE gruppe_id = (SELECT id FROM artikelgruppe WHERE name = @wert)", conn2)
             _Command.Parameters.AddWithValue("@wert", "" + lsposartikelgruppecombo.SelectedItem)
             SDR = _Command.ExecuteReader
             lsposartikelnummercombo.Items.Clear()
             Do While SDR.Read() = True
-                lsposartikelnummercombo.Items.Add(SDR("")) 'Füllt Combo  mit Einträgen
+                lsposartikelnummercombo.Items.Add(SDR("artikelnummer")) 'Füllt Combo  mit Einträgen
             Loop
             SDR.Close()
             lsposartikelnummercombo.SelectedIndex = 0
@@ -351,11 +351,11 @@ Partial Public Class ContractForm
                 selbstneu.Password = Password
                 conn2.ConnectionString = selbstneu.ConnectionString
                 conn2.Open()
-                _Command = New SqlCommand("SELECT  FROM  WHERE  = @wert", conn2)
+                _Command = New SqlCommand("SELECT name FROM artikel WHERE artikelnummer = @wert", conn2)
                 _Command.Parameters.AddWithValue("@wert", "" + lsposartikelnummercombo.SelectedItem)
                 lsposnametb.Text = _Command.ExecuteScalar
                 lsposgrid.SelectedCells(3).Value = lsposnametb.Text
-                _Command = New SqlCommand("SELECT  FROM  WHERE  = @wert", conn2)
+                _Command = New SqlCommand("SELECT bild FROM artikel WHERE artikelnummer = @wert", conn2)
                 _Command.Parameters.AddWithValue("@wert", "" + lsposartikelnummercombo.SelectedItem)
                 If IsDBNull(_Command.ExecuteScalar) <> True Then
                     Try

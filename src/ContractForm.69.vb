@@ -89,7 +89,8 @@ Partial Public Class ContractForm
                 lsinsertedn += 1
                 Dim schreibcmd As New SqlCommand("INSERT INTO Druckstapel (datum, art, nummer) VALUES ('" + Date.Now.ToString.Substring(0, 10) + StringDecoder.Decode("#įȱ̭") + x.Cells(0).Value.ToString + StringDecoder.Decode("("), con)
                 j = schreibcmd.ExecuteNonQuery()
-                schreibcmd = New SqlCommand("UPDATE zefa_anfragekopf SET gedruckt = 1 WHERE anr = " + x.Cells(0).Value.ToString, con)
+                schreibcmd = New SqlCommand("UPDATE lieferschein SET gedruckt = 'True' WHERE idlieferschein = @nr", con)
+                schreibcmd.Parameters.AddWithValue("@nr", x.Cells(0).Value)
                 j = schreibcmd.ExecuteNonQuery()
             Next
 
@@ -115,13 +116,15 @@ Partial Public Class ContractForm
             con.ConnectionString = builder.ConnectionString
             con.Open()
             For Each x As DataGridViewRow In lieferscheingrid.SelectedRows
-                Dim anzcmd As New SqlCommand("SELECT gesperrt FROM zefa_anfragekopf WHERE anr = " + x.Cells(0).Value.ToString, con)
+                Dim anzcmd As New SqlCommand("SELECT gesperrt FROM lieferschein WHERE idlieferschein = @nr", con)
+                anzcmd.Parameters.AddWithValue("@nr", x.Cells(0).Value)
                 Dim schreibcmd As SqlCommand
                 If anzcmd.ExecuteScalar = StringDecoder.Decode("Pűɷͤ") Then
-                    schreibcmd = New SqlCommand("UPDATE zefa_anfragekopf SET gesperrt = 0 WHERE anr = " + x.Cells(0).Value.ToString, con)
+                    schreibcmd = New SqlCommand("UPDATE lieferschein SET gesperrt = 'False' WHERE idlieferschein = @nr", con)
                 Else
-                    schreibcmd = New SqlCommand("UPDATE zefa_anfragekopf SET gesperrt = 1 WHERE anr = " + x.Cells(0).Value.ToString, con)
+                    schreibcmd = New SqlCommand("UPDATE lieferschein SET gesperrt = 'True' WHERE idlieferschein = @nr", con)
                 End If
+                schreibcmd.Parameters.AddWithValue("@nr", x.Cells(0).Value)
                 j = schreibcmd.ExecuteNonQuery()
             Next
             Call FormDataLoader.LoadDeliveryNotes()
@@ -147,15 +150,19 @@ Partial Public Class ContractForm
                 con.ConnectionString = builder.ConnectionString
                 con.Open()
                 For Each x As DataGridViewRow In lieferscheingrid.SelectedRows
-                    Dim anzcmd As New SqlCommand("SELECT gesperrt FROM zefa_anfragekopf WHERE anr = " + x.Cells(0).Value.ToString, con)
+                    Dim anzcmd As New SqlCommand("SELECT gesperrt FROM lieferschein WHERE idlieferschein = @nr", con)
+                    anzcmd.Parameters.AddWithValue("@nr", x.Cells(0).Value)
                     If anzcmd.ExecuteScalar = StringDecoder.Decode("Pűɷͤ") Then
                         lsdeletedn += 1
                     Else
-                        Dim schreibcmd As New SqlCommand("UPDATE zefa_anfragetext SET lsnr = NULL WHERE lsnr = " + x.Cells(0).Value.ToString, con)
+                        Dim schreibcmd As New SqlCommand("UPDATE zefa_anfragetext SET lsnr = NULL WHERE lsnr = @nr", con)
+                        schreibcmd.Parameters.AddWithValue("@nr", x.Cells(0).Value.ToString)
                         j = schreibcmd.ExecuteNonQuery()
-                        schreibcmd = New SqlCommand("DELETE FROM zefa_anfragetext WHERE anr = " + x.Cells(0).Value.ToString, con)
+                        schreibcmd = New SqlCommand("DELETE FROM zefa_anfragetext WHERE idlieferschein = @nr", con)
+                        schreibcmd.Parameters.AddWithValue("@nr", x.Cells(0).Value)
                         j = schreibcmd.ExecuteNonQuery()
-                        schreibcmd = New SqlCommand("DELETE FROM zefa_anfragekopf WHERE anr = " + x.Cells(0).Value.ToString, con)
+                        schreibcmd = New SqlCommand("DELETE FROM lieferschein WHERE idlieferschein = @nr", con)
+                        schreibcmd.Parameters.AddWithValue("@nr", x.Cells(0).Value)
                         j = schreibcmd.ExecuteNonQuery()
                     End If
                 Next
@@ -197,15 +204,16 @@ Partial Public Class ContractForm
             con2.Open()
 
             Dim sql As String = StringDecoder.Decode("")
-            sql = sql + "UPDATE zefa_anfragekopf SET nr = " + FormDataLoader.QueryLongFromText(lskundennummerlab.Text).ToString
-            sql = sql + ", abtim = '" + lsdatumpicker.Value.ToString.Substring(0, 10) + StringDecoder.Decode("&")
+            sql = sql + "UPDATE lieferschein SET anr = " + FormDataLoader.QueryLongFromText(lskundennummerlab.Text).ToString
+            sql = sql + ", abgelegt = '" + lsdatumpicker.Value.ToString.Substring(0, 10) + StringDecoder.Decode("&")
             sql = sql + ", text = '" + lstexttb.Text.Replace("'", "''") + StringDecoder.Decode("&")
             sql = sql + ", bemerkung = '" + lsbemerkungentb.Text.Replace("'", "''") + StringDecoder.Decode("&")
-            sql = sql + " WHERE anr = " + lsneu.ToString()
+            sql = sql + " WHERE idlieferschein = " + lsneu.ToString()
             Dim cmd = New SqlCommand(sql, con)
             j = cmd.ExecuteNonQuery()
 
-            cmd = New SqlCommand("SELECT * FROM zefa_anfragetext WHERE anr = " + lsneu.ToString(), con)
+            cmd = New SqlCommand("SELECT * FROM zefa_anfragetext WHERE idlieferschein = @nr", con)
+            cmd.Parameters.AddWithValue("@nr", lsneu)
             Dim dr = cmd.ExecuteReader
             Dim lsposinlist As Boolean
             While dr.Read()
@@ -241,7 +249,7 @@ Partial Public Class ContractForm
                 Dim idli As Long
                 idli = CLng(x.Cells(0).Value)
                 If idli < 0 Then
-                    sql = "INSERT INTO zefa_anfragetext (menge, artikelnummer, name, beschreibung, anr) VALUES ("
+                    sql = "INSERT INTO zefa_anfragetext (menge, artikelnummer, name, beschreibung, idlieferschein) VALUES ("
                     sql += FormDataLoader.ReplaceDashesWithSlash(x.Cells(1).Value.ToString)
                     sql = sql + StringDecoder.Decode(".Ħ") + x.Cells(2).Value.ToString.Replace("'", "''") + StringDecoder.Decode("&")
                     sql = sql + StringDecoder.Decode(".Ħ") + x.Cells(3).Value.ToString.Replace("'", "''") + StringDecoder.Decode("&")

@@ -155,12 +155,12 @@ Partial Class ContractForm
                         Dim maxnummer As Long
                         maxnummer = query.ExecuteScalar
 
-                        Dim useroarty As String = "INSERT INTO zefa_anfragekopf (anr, id, ebene0, lnummer, name2, abtim, stufe, nr) VALUES ((SELECT ISNULL(MAX(anr), 0) + 1 FROM zefa_anfragekopf), (SELECT ISNULL(MAX(anr), 0) + 1 FROM zefa_anfragekopf), 'LS', '', '', "
+                        Dim useroarty As String = "INSERT INTO lieferschein (abgelegt, stufe, idkunde) VALUES ("
                         useroarty = useroarty & StringDecoder.Decode("&") & Date.Now.ToString.Substring(0, 10) & StringDecoder.Decode("""ĨȤ̥Э") & maxnummer & ")"
                         Dim sqlcommand As SqlClient.SqlCommand = New SqlClient.SqlCommand(useroarty, connection_us2)
                         Dim count As String = sqlcommand.ExecuteNonQuery()
 
-                        Dim query11 As New SqlClient.SqlCommand("UPDATE zefa_anfragekopf SET lnummer = anr, name = ISNULL((SELECT Nachname FROM Kunden WHERE Kunden.nr = zefa_anfragekopf.nr), ''), VORNAME = ISNULL((SELECT Vorname FROM Kunden WHERE Kunden.nr = zefa_anfragekopf.nr), ''), strasse = ISNULL((SELECT strasse FROM Kunden WHERE Kunden.nr = zefa_anfragekopf.nr), ''), plz = ISNULL((SELECT plz FROM Kunden WHERE Kunden.nr = zefa_anfragekopf.nr), ''), ort = ISNULL((SELECT ort FROM Kunden WHERE Kunden.nr = zefa_anfragekopf.nr), ''), lkz = ISNULL((SELECT lkz FROM Kunden WHERE Kunden.nr = zefa_anfragekopf.nr), '') WHERE anr = (SELECT MAX(anr) FROM zefa_anfragekopf); SELECT MAX(anr) FROM zefa_anfragekopf", connection_us2)
+                        Dim query11 As New SqlClient.SqlCommand("SELECT MAX(idlieferschein) FROM lieferschein", connection_us2)
                         nummer21 = query11.ExecuteScalar
 
 
@@ -170,7 +170,8 @@ Partial Class ContractForm
                             count = sqlcommand.ExecuteNonQuery()
 
 
-                            sqlcommand = New SqlClient.SqlCommand("UPDATE zefa_anfragekopf SET gedruckt = 1 WHERE anr = " & nummer21.ToString, connection_us2)
+                            sqlcommand = New SqlClient.SqlCommand("UPDATE lieferschein SET gedruckt = 'True' WHERE idlieferschein = @nr", connection_us2)
+                            sqlcommand.Parameters.AddWithValue("@nr", nummer21)
                             count = sqlcommand.ExecuteNonQuery()
 
 
@@ -190,7 +191,7 @@ Partial Class ContractForm
                     While dataread.Read = True
 
 
-                        finalstring = "INSERT INTO zefa_anfragetext (menge, artikelnummer, beschreibung, name, amenge03, anr) VALUES (" + FormDataLoader.ReplaceDashesWithSlash(dataread(StringDecoder.Decode("hšɭͥѤ")).ToString) + StringDecoder.Decode(".Ħ") + dataread("AhPostRabattPosProzent") + StringDecoder.Decode("$ĮȦ") + dataread("Gebäudenummer") + StringDecoder.Decode("$ĮȦ") + dataread(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode("%ĭ") + CStr(nummer) + StringDecoder.Decode("-") + CStr(nummer21) + StringDecoder.Decode("(")
+                        finalstring = "INSERT INTO zefa_anfragetext (menge, artikelnummer, beschreibung, name, amenge03, idlieferschein) VALUES (" + FormDataLoader.ReplaceDashesWithSlash(dataread(StringDecoder.Decode("hšɭͥѤ")).ToString) + StringDecoder.Decode(".Ħ") + dataread("AhPostRabattPosProzent") + StringDecoder.Decode("$ĮȦ") + dataread("Gebäudenummer") + StringDecoder.Decode("$ĮȦ") + dataread(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode("%ĭ") + CStr(nummer) + StringDecoder.Decode("-") + CStr(nummer21) + StringDecoder.Decode("(")
 
                         Dim sqlcommand As SqlClient.SqlCommand = New SqlClient.SqlCommand(finalstring, connection_us2)
                         Dim count As String = sqlcommand.ExecuteNonQuery()

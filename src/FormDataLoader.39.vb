@@ -15,22 +15,22 @@ Partial Module FormDataLoader
             verbindung.ConnectionString = builder.ConnectionString
             verbindung.Open()
             My.Forms.ContractForm.lieferscheingrid.Rows.Clear()
-            anfrage = "SELECT * FROM zefa_anfragekopf WHERE ebene0 = 'LS' AND abtim<='" & My.Forms.ContractForm.lsbispicker.Value.AddDays(1).ToString().Substring(0, 10) & "' AND abtim>='" & My.Forms.ContractForm.lsvonpicker.Value.ToString().Substring(0, 10) & StringDecoder.Decode("%ġ")
+            anfrage = "SELECT lieferschein.idlieferschein AS id, CAST(lieferschein.idlieferschein AS nvarchar(255)) AS lnummer, lieferschein.*, KUNDEN.* FROM lieferschein INNER JOIN KUNDEN ON KUNDEN.nr = lieferschein.idkunde WHERE lieferschein.abgelegt <= '" & My.Forms.ContractForm.lsbispicker.Value.AddDays(1).ToString().Substring(0, 10) & "' AND lieferschein.abgelegt >= '" & My.Forms.ContractForm.lsvonpicker.Value.ToString().Substring(0, 10) & StringDecoder.Decode("%ġ")
             Select Case My.Forms.ContractForm.PrintedCheckBox.CheckState
                 Case CheckState.Checked
-                    anfrage = anfrage & " AND gedruckt = 1"
+                    anfrage = anfrage & " AND lieferschein.gedruckt = 'True'"
                 Case CheckState.Unchecked
-                    anfrage = anfrage & " AND (gedruckt = 0 OR gedruckt IS NULL)"
+                    anfrage = anfrage & " AND lieferschein.gedruckt <> 'True'"
             End Select
             Select Case My.Forms.ContractForm.lsgesperrtcb.CheckState
                 Case CheckState.Checked
-                    anfrage = anfrage & " AND gesperrt = 1"
+                    anfrage = anfrage & " AND lieferschein.gesperrt = 'True'"
                 Case CheckState.Unchecked
-                    anfrage = anfrage & " AND (gesperrt = 0 OR gesperrt IS NULL)"
+                    anfrage = anfrage & " AND lieferschein.gesperrt <> 'True'"
             End Select
             Dim bild_ls As Image = App.Resources.Resources2.NULL
             Dim bild_rechnung As Image = App.Resources.Resources2.NULL
-            anfrage = anfrage & " ORDER BY anr DESC"
+            anfrage = anfrage & " ORDER BY lieferschein.idlieferschein DESC"
             Dim befehl As New SqlClient.SqlCommand(anfrage, verbindung)
             Dim leser As SqlClient.SqlDataReader = befehl.ExecuteReader
             While leser.Read
@@ -49,7 +49,7 @@ Partial Module FormDataLoader
                         bild_rechnung = App.Resources.Resources2.NULL
                     End If
 
-                    bearbeitungszustand_fakt = leser(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode("-") + leser("VORNAME") + StringDecoder.Decode("-") + leser("strasse") + StringDecoder.Decode("-") + leser(StringDecoder.Decode("oũɻ")) + StringDecoder.Decode(",") + leser(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + leser(StringDecoder.Decode("lŰɵ"))
+                    bearbeitungszustand_fakt = leser(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode("-") + leser("NAME2") + StringDecoder.Decode("-") + leser("strasse") + StringDecoder.Decode("-") + leser(StringDecoder.Decode("oũɻ")) + StringDecoder.Decode(",") + leser(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + leser(StringDecoder.Decode("lŰɵ"))
 
                     My.Forms.ContractForm.lieferscheingrid.Rows.Add(leser(StringDecoder.Decode("kť")).ToString, bild_ls, bild_rechnung, lieferschein_typ, CDbl(leser(StringDecoder.Decode("kť"))), leser("lnummer"), bearbeitungszustand_fakt)
                 End If
@@ -76,8 +76,9 @@ Partial Module FormDataLoader
             builder.Password = My.Forms.ContractForm.Password
             verbindung.ConnectionString = builder.ConnectionString
             verbindung.Open()
-            anfrage = "SELECT * FROM zefa_anfragekopf WHERE anr = " & mfk_nummer.ToString
+            anfrage = "SELECT lieferschein.idlieferschein AS id, CAST(lieferschein.idlieferschein AS nvarchar(255)) AS lnummer, lieferschein.*, KUNDEN.* FROM lieferschein INNER JOIN KUNDEN ON KUNDEN.nr = lieferschein.idkunde WHERE lieferschein.idlieferschein = @nr"
             Dim befehl As New SqlClient.SqlCommand(anfrage, verbindung)
+            befehl.Parameters.AddWithValue("@nr", mfk_nummer)
             Dim leser As SqlClient.SqlDataReader = befehl.ExecuteReader
             While leser.Read
                 If leser("gesperrt") = StringDecoder.Decode("Pűɷͤ") Then
@@ -93,10 +94,10 @@ Partial Module FormDataLoader
                 End If
                 My.Forms.ContractForm.lskundennummerlab.Text = leser("lnummer") + StringDecoder.Decode("#ĭȡ") + leser(StringDecoder.Decode("lų")).ToString
                 My.Forms.ContractForm.lsnamelab.Text = leser(StringDecoder.Decode("jŢɯͤ"))
-                My.Forms.ContractForm.lsvornamelab.Text = leser("VORNAME")
+                My.Forms.ContractForm.lsvornamelab.Text = leser("NAME2")
                 My.Forms.ContractForm.lsanschriftlab.Text = leser("strasse")
                 My.Forms.ContractForm.lsortlab.Text = leser(StringDecoder.Decode("oũɻ")) + StringDecoder.Decode(",") + leser(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + leser(StringDecoder.Decode("lŰɵ"))
-                My.Forms.ContractForm.lsdatumpicker.Value = leser("abtim")
+                My.Forms.ContractForm.lsdatumpicker.Value = leser("abgelegt")
                 My.Forms.ContractForm.lsbemerkungentb.Text = leser("bemerkung")
                 My.Forms.ContractForm.lstexttb.Text = leser(StringDecoder.Decode("pŦɺ͵"))
             End While
@@ -137,7 +138,8 @@ Partial Module FormDataLoader
             verbindung.Open()
             verbindung2.ConnectionString = builder.ConnectionString
             verbindung2.Open()
-            Dim befehl As New SqlClient.SqlCommand("SELECT * FROM zefa_anfragetext WHERE anr = " & fak_nummer & " ORDER BY id", verbindung)
+            Dim befehl As New SqlClient.SqlCommand("SELECT * FROM zefa_anfragetext WHERE idlieferschein = @nr ORDER BY id", verbindung)
+            befehl.Parameters.AddWithValue("@nr", fak_nummer)
             Dim leser As SqlClient.SqlDataReader = befehl.ExecuteReader
             My.Forms.ContractForm.lsposgrid.Rows.Clear()
             Dim menge_mpm As String

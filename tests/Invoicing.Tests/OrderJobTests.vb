@@ -15,6 +15,12 @@ Public Class OrderJobTests
         End If
     End Sub
 
+    Private Function Value(sql As String) As Object
+        Using c = db.Open("auftragjobs"), cmd As New System.Data.SqlClient.SqlCommand(sql, c)
+            Return cmd.ExecuteScalar()
+        End Using
+    End Function
+
     Private Shared Sub Invoke(name As String)
         GetType(ContractForm).GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Global.Invoicing.My.MyProject.Forms.ContractForm, New Object() {Nothing, EventArgs.Empty})
     End Sub
@@ -76,24 +82,46 @@ Public Class OrderJobTests
         Assert.Equal("eilt", main.abbemerkungentb.Text)
     End Sub
 
-    ' A15/A16: a delivery note is listed with its customer and positions, and "Sperren" locks it.
+    ' A15/A16: a delivery note (table lieferschein) is listed with its customer and positions, and "Sperren" locks it.
     <Fact>
     Public Sub A15_A16_a_delivery_note_is_listed_and_locked()
-        db.Execute("auftragjobs", "INSERT INTO zefa_anfragekopf (anr, id, ebene0, abtim, nr, name, VORNAME, strasse, plz, ort, lkz, lnummer) VALUES (701, 701, 'LS', '12.12.2026', 1, 'Meyer', 'Anna', 'Hauptstr. 1', '10115', 'Berlin', 'D', '701')")
-        db.Execute("auftragjobs", "INSERT INTO zefa_anfragetext (anr, menge, artikelnummer, name, beschreibung, amenge03) VALUES (701, 2, 'A-1', 'Heft', 'Heft A5', 1)")
+        db.Execute("auftragjobs", "INSERT INTO KUNDEN (nr, name, NAME2, strasse, plz, ort, lkz) VALUES (701, 'Meyer', 'Anna', 'Hauptstr. 1', '10115', 'Berlin', 'D')")
+        db.Execute("auftragjobs", "INSERT INTO lieferschein (abgelegt, idkunde) VALUES ('12.12.2026', 701)")
+        Dim note = CLng(Value("SELECT MAX(idlieferschein) FROM lieferschein"))
+        db.Execute("auftragjobs", "INSERT INTO zefa_anfragetext (idlieferschein, menge, artikelnummer, name, beschreibung, amenge03) VALUES (" & note & ", 2, 'A-1', 'Heft', 'Heft A5', 1)")
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
         main.lsvonpicker.Value = New Date(2026, 12, 1)
         main.lsegalradio.Checked = True
         FormDataLoader.LoadDeliveryNotes()
         For Each r As DataGridViewRow In main.lieferscheingrid.Rows
-            r.Selected = CLng(r.Cells(0).Value) = 701
+            r.Selected = CLng(r.Cells(0).Value) = note
         Next
         Assert.Equal("Meyer", main.lsnamelab.Text)
         Assert.Equal("A-1", main.lsposgrid.Rows(0).Cells(2).Value.ToString)
         Invoke("UpdateSelectedDeliveryNotes")
-        Using c = db.Open("auftragjobs"), cmd As New System.Data.SqlClient.SqlCommand("SELECT COUNT(*) FROM zefa_anfragekopf WHERE anr = 701 AND gesperrt = 1", c)
-            Assert.Equal(1, CInt(cmd.ExecuteScalar()))
-        End Using
-        Assert.DoesNotContain(main.lieferscheingrid.Rows.Cast(Of DataGridViewRow), Function(r) CLng(r.Cells(0).Value) = 701)
+        Assert.Equal("True", CStr(Value("SELECT gesperrt FROM lieferschein WHERE idlieferschein = " & note)))
+        Assert.DoesNotContain(main.lieferscheingrid.Rows.Cast(Of DataGridViewRow), Function(r) CLng(r.Cells(0).Value) = note)
+    End Sub
+
+    ' A15: a position added to a delivery note is saved under the note's idlieferschein.
+    <Fact>
+    Public Sub A15_a_delivery_note_gets_a_position_and_is_saved()
+        db.Execute("auftragjobs", "INSERT INTO KUNDEN (nr, name, NAME2, strasse, plz, ort, lkz) VALUES (801, 'Schulz', 'Bernd', 'Ring 2', '20095', 'Hamburg', 'D')")
+        db.Execute("auftragjobs", "INSERT INTO lieferschein (abgelegt, idkunde) VALUES ('13.12.2026', 801)")
+        Dim note = CLng(Value("SELECT MAX(idlieferschein) FROM lieferschein"))
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        main.lsvonpicker.Value = New Date(2026, 12, 1)
+        main.lsegalradio.Checked = True
+        main.lsgesperrtcb.CheckState = CheckState.Indeterminate
+        FormDataLoader.LoadDeliveryNotes()
+        For Each r As DataGridViewRow In main.lieferscheingrid.Rows
+            r.Selected = CLng(r.Cells(0).Value) = note
+        Next
+        main.lsbemerkungentb.Text = "Rampe 3"
+        Invoke("LoadDeliveryItems")
+        Invoke("SaveDeliveryNote")
+        Assert.Equal(1, CInt(Value("SELECT COUNT(*) FROM zefa_anfragetext WHERE idlieferschein = " & note & " AND artikelnummer = 'A-1'")))
+        Assert.Equal("Rampe 3", CStr(Value("SELECT bemerkung FROM lieferschein WHERE idlieferschein = " & note)))
+        Assert.Equal(1, main.lsposgrid.RowCount)
     End Sub
 End Class
