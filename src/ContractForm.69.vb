@@ -87,7 +87,7 @@ Partial Public Class ContractForm
             con.Open()
             For Each x As DataGridViewRow In lieferscheingrid.SelectedRows
                 lsinsertedn += 1
-                Dim schreibcmd As New SqlCommand("INSERT INTO Druckstapel (datum, art, nummer) VALUES ('" + Date.Now.ToString.Substring(0, 10) + StringDecoder.Decode("#įȱ̭") + x.Cells(0).Value.ToString + StringDecoder.Decode("("), con)
+                Dim schreibcmd As New SqlCommand("INSERT INTO rechnung (geschaeft, versandfertig, bezahlt, bezahltebox, rechnungsnummer, rechnungsjahr, ps, Datum, rechnungsart, Kunde) VALUES ('Klarsichthüllen', 'false', 0, 'Ne', '', '', '', '" + Date.Now.ToString.Substring(0, 10) + StringDecoder.Decode("#įȱ̭") + x.Cells(0).Value.ToString + StringDecoder.Decode("("), con)
                 j = schreibcmd.ExecuteNonQuery()
                 schreibcmd = New SqlCommand("UPDATE lieferschein SET gedruckt = 'True' WHERE idlieferschein = @nr", con)
                 schreibcmd.Parameters.AddWithValue("@nr", x.Cells(0).Value)

@@ -60,7 +60,6 @@ Public Class SqlServerFixture
             Global.Invoicing.My.MyProject.Forms.ContractForm.dbkprogressbar.Value = 0
             InvoiceDatabase.ExecuteScript("127.0.0.1," & Port, name, "sa", "geheim")
             InvoiceDatabase.PrepareDatabase()
-            Global.Invoicing.My.MyProject.Forms.ContractForm.dbkprogressbar.Value = 0 ' the bank-code import counts on from here for every new database
             InvoiceDatabase.Initialize()
         End If
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
