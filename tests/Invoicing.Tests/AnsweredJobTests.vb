@@ -1,0 +1,168 @@
+' Jobs whose every path opens a message box, run through the program's own handlers while a timer answers each
+' box with Yes (or OK): the address label (K7), deleting a contract (K15), queueing quotes, orders and delivery
+' notes (A8, A13, A16), a delivery note and an order from a quote (A10) and deleting an order (A12).
+Imports System.Windows.Forms
+Imports Xunit
+
+<Collection("SqlServer")>
+Public Class AnsweredJobTests
+    Private ReadOnly db As SqlServerFixture
+    Private ReadOnly main As ContractForm = Global.Invoicing.My.MyProject.Forms.ContractForm
+
+    Public Sub New(fixture As SqlServerFixture)
+        db = fixture
+        If db.UseProgramDatabase("antworten") Then
+            db.Execute("antworten", "INSERT INTO Kunden (nr, kundennummer, Nachname, Vorname, name, strasse, plz, ort, lkz) VALUES (1, '1001', 'Meyer', 'Anna', 'Meyer', 'Hauptstr. 1', '10115', 'Berlin', 'D'), (2, '1002', 'Schulz', 'Bernd', 'Schulz', 'Ring 2', '20095', 'Hamburg', 'D')")
+            db.Execute("antworten", "INSERT INTO artikel (artikelnummer, name, beschreibung, preis, nettobrutto) VALUES ('A-1', 'Heft', 'Heft A5', 10, '0')")
+        End If
+    End Sub
+
+    ' Runs a handler whose message boxes are answered with Yes (or OK where that is the only button).
+    Private Shared Sub AnsweringYes(run As Action)
+        Dim t As New Timer With {.Interval = 300}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If f.Modal Then
+                                       Dim b = f.Controls.OfType(Of Button).OrderBy(Function(x) If(x.Text = "OK", 1, 0)).FirstOrDefault(Function(x) x.Text = "Yes" OrElse x.Text = "Ja" OrElse x.Text = "OK")
+                                       If b IsNot Nothing Then b.PerformClick()
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            run()
+        Finally
+            t.Stop()
+            t.Dispose()
+        End Try
+    End Sub
+
+    ' A click on a button of the main form: its private handler.
+    Private Shared Sub Click(handler As String)
+        GetType(ContractForm).GetMethod(handler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Global.Invoicing.My.MyProject.Forms.ContractForm, New Object() {Nothing, EventArgs.Empty})
+    End Sub
+
+    Private Function Value(sql As String) As Object
+        Using c = db.Open("antworten"), cmd As New System.Data.SqlClient.SqlCommand(sql, c)
+            Return cmd.ExecuteScalar()
+        End Using
+    End Function
+
+    Private Shared Sub SelectOnly(grid As DataGridView, id As Long)
+        For Each r As DataGridViewRow In grid.Rows
+            r.Selected = CLng(r.Cells(0).Value) = id
+        Next
+    End Sub
+
+    ' A quote of customer 2 with one position, made as A6 makes it, selected in the quote list.
+    Private Function SelectedNewQuote() As Long
+        FormDataLoader.LoadFormDefaults()
+        Click("InsertAndSelectRow")
+        Dim quote = CLng(main.agkgrid.SelectedRows(0).Cells(0).Value)
+        FormDataLoader.FillCustomerDetails("1002")
+        Click("AddPositionRow")
+        Click("SaveInvoice")
+        SelectOnly(main.agkgrid, quote)
+        Return quote
+    End Function
+
+    ' An order (AB) with one position, selected in the order list.
+    Private Function SelectedOrder(anr As Long) As Long
+        db.Execute("antworten", "INSERT INTO zefa_anfragekopf (anr, id, ebene0, abtim, nr, name, name2, ort, plz, lkz, lnummer) VALUES (" & anr & ", " & anr & ", 'Pű', '10.12.2026', 1, 'Meyer', '', 'Berlin', '10115', 'D', 'AB-" & anr & "')")
+        db.Execute("antworten", "INSERT INTO zefa_anfragetext (anr, menge, artikelnummer, name, beschreibung, preis, mwst) VALUES (" & anr & ", 1, 'A-1', 'Heft', 'Heft A5', 10, 19)")
+        main.abvonpicker.Value = New Date(2026, 12, 1)
+        main.abegalradio.Checked = True
+        FormDataLoader.LoadOrderGrid()
+        SelectOnly(main.auftragsgrid, anr)
+        Return anr
+    End Function
+
+    ' K7: "Einzel-Etikett" on the customer panel queues a label with the delivery address.
+    <Fact>
+    Public Sub K7_a_single_label_is_queued_with_the_address()
+        ' A loaded customer: the loader fills number, salutation and delivery address with AutoRefresh off.
+        Dim refresh = main.AutoRefresh
+        main.AutoRefresh = False
+        If main.laanredeBox.Items.Count = 0 Then main.laanredeBox.Items.Add(StringDecoder.Decode("CŭɱͯѠ"))
+        main.laanredeBox.SelectedIndex = 0
+        main.KryptonLabel34.Text = "7007"
+        main.lbox1.Text = "Baeckerei Korn"
+        main.lbox2.Text = "Anna"
+        main.lbox3.Text = "Muehlweg 3"
+        main.lbox4.Text = ""
+        main.lbox5.Text = "12345"
+        main.lbox6.Text = "Kornstadt"
+        main.AutoRefresh = refresh
+        AnsweringYes(Sub() Click("SaveNewCustomer"))
+        Assert.Equal("Muehlweg 3", CStr(Value("SELECT strasse FROM rechnung WHERE geschaeft = 'Etiketten' AND Kunde = 7007")))
+    End Sub
+
+    ' K15: "Löschen" on the contracts page, answered Yes, marks the contract deleted and drops it from the list.
+    <Fact>
+    Public Sub K15_a_contract_is_deleted_after_yes()
+        db.Execute("antworten", "INSERT INTO vertrag (kundenr, artikelnummer, artikelname, artikelbeschreibung, vertragspreis, anzahl, versand, bemerkung, altzaehler, neuzaehler, art_id, beginnmonat, endemonat, beginnjahr, endejahr, gekuendigt, lrwzAuto, aktiv, menge1, menge2) VALUES (8008, 'A-1', 'Heft', 'Heft A5', 10, 1, 0, '', 0, 0, 0, 1, 12, 2026, 2026, '0', 'Nein', 'Nein', '', '')")
+        Dim id = CLng(Value("SELECT MAX(vertrag_id) FROM vertrag"))
+        main.ContractNumber = "8008"
+        FormDataLoader.LoadContractRows()
+        main.vertragsgrid.Rows(0).Selected = True
+        AnsweringYes(Sub() Click("SaveContract2"))
+        Assert.Equal("Ja", CStr(Value("SELECT geloescht FROM vertrag WHERE vertrag_id = " & id)))
+        Assert.Equal(0, main.vertragsgrid.RowCount)
+    End Sub
+
+    ' A8: "Drucken" on the quote page queues the quote on the tab Preislisten.
+    <Fact>
+    Public Sub A8_a_quote_is_queued()
+        Dim quote = SelectedNewQuote()
+        AnsweringYes(Sub() Click("InsertSelectedRows"))
+        Assert.Equal(1, CInt(Value("SELECT COUNT(*) FROM rechnung WHERE geschaeft = 'Preislisten' AND versandfertig = 'false' AND Kunde = " & quote)))
+    End Sub
+
+    ' A10: "Lieferschein erzeugen" and "Auftrag erzeugen", answered Yes, make a delivery note and an order with the quote's position.
+    <Fact>
+    Public Sub A10_a_delivery_note_and_an_order_are_made_from_a_quote()
+        Dim quote = SelectedNewQuote()
+        AnsweringYes(Sub() Click("OnCreateContractsWithTotalClick"))
+        Dim note = CLng(Value("SELECT MAX(idlieferschein) FROM lieferschein"))
+        Assert.Equal(2, CInt(Value("SELECT idkunde FROM lieferschein WHERE idlieferschein = " & note)))
+        Assert.Equal("A-1", CStr(Value("SELECT artikelnummer FROM zefa_anfragetext WHERE idlieferschein = " & note)))
+        SelectOnly(main.agkgrid, quote)
+        AnsweringYes(Sub() Click("OnCreateContractsClick"))
+        Dim order = CLng(Value("SELECT anr FROM zefa_anfragekopf WHERE agknr = " & quote))
+        Assert.Equal("A-1", CStr(Value("SELECT artikelnummer FROM zefa_anfragetext WHERE anr = " & order)))
+    End Sub
+
+    ' A13: "Drucken" on the order page queues the order on the tab Laufzettel.
+    <Fact>
+    Public Sub A13_an_order_is_queued()
+        Dim order = SelectedOrder(1301)
+        AnsweringYes(Sub() Click("SendOrderMessages"))
+        Assert.Equal(1, CInt(Value("SELECT COUNT(*) FROM rechnung WHERE geschaeft = 'Laufzettel' AND Kunde = " & order)))
+    End Sub
+
+    ' A12: "Löschen" on the order page, answered Yes, removes the order, its positions and its queue row.
+    <Fact>
+    Public Sub A12_an_order_is_deleted_with_its_positions_and_queue_row()
+        Dim order = SelectedOrder(1201)
+        db.Execute("antworten", "INSERT INTO rechnung (geschaeft, versandfertig, bezahlt, bezahltebox, rechnungsnummer, rechnungsjahr, ps, Datum, Kunde) VALUES ('Laufzettel', 'false', 0, 'Ne', '', '', '', '15.12.2026', " & order & ")")
+        AnsweringYes(Sub() Click("DeleteOrders"))
+        Assert.Equal(0, CInt(Value("SELECT COUNT(*) FROM zefa_anfragekopf WHERE anr = " & order)))
+        Assert.Equal(0, CInt(Value("SELECT COUNT(*) FROM zefa_anfragetext WHERE anr = " & order)))
+        Assert.Equal(0, CInt(Value("SELECT COUNT(*) FROM rechnung WHERE Kunde = " & order)))
+        Assert.DoesNotContain(main.auftragsgrid.Rows.Cast(Of DataGridViewRow), Function(r) CLng(r.Cells(0).Value) = order)
+    End Sub
+
+    ' A16: "Drucken" on the delivery-note page queues the note on the tab Klarsichthüllen and marks it printed.
+    <Fact>
+    Public Sub A16_a_delivery_note_is_queued()
+        db.Execute("antworten", "INSERT INTO lieferschein (abgelegt, idkunde) VALUES ('12.12.2026', 1)")
+        Dim note = CLng(Value("SELECT MAX(idlieferschein) FROM lieferschein"))
+        main.lsvonpicker.Value = New Date(2026, 12, 1)
+        main.lsegalradio.Checked = True
+        FormDataLoader.LoadDeliveryNotes()
+        SelectOnly(main.lieferscheingrid, note)
+        AnsweringYes(Sub() Click("SaveNewDeliveryNotes"))
+        Assert.Equal(1, CInt(Value("SELECT COUNT(*) FROM rechnung WHERE geschaeft = 'Klarsichthüllen' AND Kunde = " & note)))
+        Assert.Equal("True", CStr(Value("SELECT gedruckt FROM lieferschein WHERE idlieferschein = " & note)))
+    End Sub
+End Class
