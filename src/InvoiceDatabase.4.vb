@@ -1335,6 +1335,8 @@ Partial Module InvoiceDatabase
                 "[Paystatus] int NULL",
                 "[rechnung_email] nvarchar(255) NULL",
                 "[reservationrsv_email] nvarchar(255) NULL",
+                "[ex1] nvarchar(255) NULL",
+                "[ex2] nvarchar(255) NULL",
                 "[shorttext] nvarchar(max) NULL"),
             CreateTable("mastertbl",
                 "[dbversion] int NULL",

@@ -135,7 +135,7 @@ Public Class AnsweredAdminTests
     End Sub
 
     ' G2: Log, "Fehlerliste exportieren", saved under a name: the file lists the error entries.
-    <Fact(Skip:="G2 broken: payment lacks the two hidden columns the export reads (IndexOutOfRangeException); passes once they are in the schema")>
+    <Fact>
     Public Sub G2_the_error_list_is_exported_to_a_file()
         Sql("INSERT INTO payment (datum, Paynr, RservationNr, Paystatus, rechnung_email, reservationrsv_email, shorttext) VALUES ('03.12.2026', 41, 'R-41', 5, 'e@f.de', 'g@h.de', 'Karte abgelehnt'), ('04.12.2026', 42, 'R-42', 2, '', '', 'storno 42')")
         Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "fehlerliste-" & Guid.NewGuid().ToString("N") & ".txt")
