@@ -61,10 +61,10 @@ Partial Public Class ContractForm
 
 
             autofakpostb7.Text = FormDataLoader.FormatCodeWithComma(grossTotal, 5, 2)
-            Dim mscbla5 As New SqlCommand(StringDecoder.Decode("") + fakrgautoposgrid.SelectedCells.Item(2).Value.ToString + StringDecoder.Decode("&"), mscneu)
+            Dim mscbla5 As New SqlCommand("SELECT Gruppe FROM Positionen WHERE Artikel = '" + fakrgautoposgrid.SelectedCells.Item(2).Value.ToString + StringDecoder.Decode("&"), mscneu)
             autofakposgruppecombo.SelectedItem = mscbla5.ExecuteScalar
             autofakposartikelcombo.SelectedItem = fakrgautoposgrid.SelectedCells.Item(2).Value.ToString
-            mscbla5 = New SqlCommand(StringDecoder.Decode("") + autofakposartikelcombo.SelectedItem + StringDecoder.Decode("&"), mscneu)
+            mscbla5 = New SqlCommand("SELECT pic FROM artikel WHERE aname = '" + autofakposartikelcombo.SelectedItem + StringDecoder.Decode("&"), mscneu)
             ks = IsDBNull(mscbla5.ExecuteScalar)
             If ks = False Then
                 Try
@@ -144,7 +144,7 @@ Partial Public Class ContractForm
                 mscneu.ConnectionString = mscim.ConnectionString
                 mscneu.Open()
 
-                Dim mscbla As New SqlCommand(StringDecoder.Decode("") + autofakposartikelcombo.SelectedItem + StringDecoder.Decode("&"), mscneu)
+                Dim mscbla As New SqlCommand("SELECT pic FROM artikel WHERE aname = '" + autofakposartikelcombo.SelectedItem + StringDecoder.Decode("&"), mscneu)
                 ks = IsDBNull(mscbla.ExecuteScalar)
                 If ks = False Then
                     Try
@@ -176,11 +176,11 @@ Partial Public Class ContractForm
                 sdim3 = CDec(fakrgautoposgrid.SelectedCells.Item(10).Value) / 100
                 sdim5 = CDec(fakrgautoposgrid.SelectedCells.Item(11).Value) / 100
                 sdim7 = CDec(fakrgautoposgrid.SelectedCells.Item(9).Value) / 100
-                mscbla = New SqlCommand(StringDecoder.Decode("") + autofakposartikelcombo.SelectedItem + StringDecoder.Decode("&"), mscneu)
+                mscbla = New SqlCommand("SELECT * FROM artikel WHERE aname = '" + autofakposartikelcombo.SelectedItem + StringDecoder.Decode("&"), mscneu)
                 Dim sdda As SqlDataReader = mscbla.ExecuteReader
                 Do While sdda.Read
                     sdim1 = CDec(sdda(StringDecoder.Decode("iŴɱ͵")))
-                    ks = (sdda(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ"))
+                    ks = (sdda("nettobrutto") = StringDecoder.Decode("Pűɷͤ"))
                     If ks Then
                         sdim10 = CDec(sdda(StringDecoder.Decode("uŶɦͫѲ")))
                     Else
@@ -194,7 +194,7 @@ Partial Public Class ContractForm
                     fakrgautoposgrid.SelectedCells.Item(5).Value = CStr(Math.Round(sdim10 * (1 + sdim1 / 100), 2))
 
                     fakrgautoposgrid.SelectedCells.Item(3).Value = sdda(StringDecoder.Decode("jŢɯͤ"))
-                    fakrgautoposgrid.SelectedCells.Item(7).Value = sdda(StringDecoder.Decode(""))
+                    fakrgautoposgrid.SelectedCells.Item(7).Value = sdda("artikelnummer")
                     fakrgautoposgrid.SelectedCells.Item(2).Value = autofakposartikelcombo.SelectedItem
                 Loop
                 sdda.Close()

@@ -34,16 +34,16 @@ Partial Public Class ContractForm
             artnr = StringDecoder.Decode("")
 
             If Me.fakrgautoposgrid.Rows.Count >= 200 Then
-                ComponentFactory.Krypton.Toolkit.KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.OK)
+                ComponentFactory.Krypton.Toolkit.KryptonMessageBox.Show("Es können höchstens 200 Positionen erfasst werden.", StringDecoder.Decode("!"), MessageBoxButtons.OK)
             Else
-                Schreiben = New SqlCommand(StringDecoder.Decode(""), Verbindung)
+                Schreiben = New SqlCommand("SELECT * FROM artikel WHERE ID = (SELECT MIN(ID) FROM artikel)", Verbindung)
                 Daten = Schreiben.ExecuteReader
                 Do While Daten.Read
-                    nummer = Daten.Item(StringDecoder.Decode(""))
+                    nummer = Daten.Item("aname")
                     artikelname = Daten.Item(StringDecoder.Decode("jŢɯͤ"))
-                    artnr = Daten.Item(StringDecoder.Decode(""))
+                    artnr = Daten.Item("artikelnummer")
                     mwst = Daten.Item(StringDecoder.Decode("iŴɱ͵"))
-                    If Daten.Item(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then
+                    If Daten.Item("nettobrutto") = StringDecoder.Decode("Pűɷͤ") Then
                         netto = Daten.Item(StringDecoder.Decode("uŶɦͫѲ"))
                         brutto = netto * (1 + mwst / 100)
                     Else
@@ -117,52 +117,52 @@ Partial Public Class ContractForm
                 If eadflag = True Then
                     eadflag = False
                     posidnummer = Reihe.Cells(0).Value
-                    Schreiben = New SqlCommand(StringDecoder.Decode("") & posidnummer, Verbindung)
+                    Schreiben = New SqlCommand("SELECT * FROM rechn r JOIN Rechnungsköpfe k ON k.ID = r.id WHERE r.id = " & posidnummer, Verbindung)
                     Daten = Schreiben.ExecuteReader
                     Do While Daten.Read
-                        anzmengen = Daten.Item(StringDecoder.Decode(""))
-                        buchungsnummer = Daten.Item(StringDecoder.Decode(""))
-                        If Daten.Item(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then gucken = True Else gucken = False
-                        If Daten.Item(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then mwstflag = True Else mwstflag = False
+                        anzmengen = Daten.Item("Skonto")
+                        buchungsnummer = Daten.Item("kundennr")
+                        If Daten.Item("BTyp") = StringDecoder.Decode("Pűɷͤ") Then gucken = True Else gucken = False
+                        If Daten.Item("Handelsgeschäft") = StringDecoder.Decode("Pűɷͤ") Then mwstflag = True Else mwstflag = False
                         If gucken = True Then
-                            verkauftNNummer = Daten.Item(StringDecoder.Decode(""))
+                            verkauftNNummer = Daten.Item("Kontoauszug")
                             verkauftBNummer = Daten.Item(StringDecoder.Decode("aŮɻ"))
                             artnr = Daten.Item(StringDecoder.Decode("fŢɬͪ"))
-                            MWSTnummer = Daten.Item(StringDecoder.Decode(""))
+                            MWSTnummer = Daten.Item("KtoInhaber")
                         End If
                     Loop
                     Daten.Close()
                 Else
-                    Schreiben = New SqlCommand(StringDecoder.Decode("") & CStr(Reihe.Cells(0).Value), Verbindung)
+                    Schreiben = New SqlCommand("SELECT * FROM rechn r JOIN Rechnungsköpfe k ON k.ID = r.id WHERE r.id = " & CStr(Reihe.Cells(0).Value), Verbindung)
                     Daten = Schreiben.ExecuteReader
                     Do While Daten.Read
-                        If Daten.Item(StringDecoder.Decode("")) <> anzmengen Then abweichung = True
-                        If Daten.Item(StringDecoder.Decode("")) <> buchungsnummer Then abweichung = True
+                        If Daten.Item("Skonto") <> anzmengen Then abweichung = True
+                        If Daten.Item("kundennr") <> buchungsnummer Then abweichung = True
                         If gucken = True Then
 
-                            If Daten.Item(StringDecoder.Decode("")) = StringDecoder.Decode("") Then
+                            If Daten.Item("BTyp") = "Nein" Then
                                 abweichung = True
                             Else
-                                If Daten.Item(StringDecoder.Decode("")) <> verkauftNNummer Then abweichung = True
+                                If Daten.Item("Kontoauszug") <> verkauftNNummer Then abweichung = True
                                 If Daten.Item(StringDecoder.Decode("aŮɻ")) <> verkauftBNummer Then abweichung = True
                                 If Daten.Item(StringDecoder.Decode("fŢɬͪ")) <> artnr Then abweichung = True
-                                If Daten.Item(StringDecoder.Decode("")) <> MWSTnummer Then abweichung = True
+                                If Daten.Item("KtoInhaber") <> MWSTnummer Then abweichung = True
 
                                 If mwstflag = True Then
-                                    If Daten.Item(StringDecoder.Decode("")) = StringDecoder.Decode("") Then abweichung = True
+                                    If Daten.Item("Handelsgeschäft") = "Nein" Then abweichung = True
                                 Else
-                                    If Daten.Item(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then abweichung = True
+                                    If Daten.Item("Handelsgeschäft") = StringDecoder.Decode("Pűɷͤ") Then abweichung = True
                                 End If
                             End If
                         Else
-                            If Daten.Item(StringDecoder.Decode("")) = StringDecoder.Decode("Pűɷͤ") Then abweichung = True
+                            If Daten.Item("BTyp") = StringDecoder.Decode("Pűɷͤ") Then abweichung = True
                         End If
                     Loop
                     Daten.Close()
                 End If
             Next
             If abweichung = True Then
-                ComponentFactory.Krypton.Toolkit.KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.OK)
+                ComponentFactory.Krypton.Toolkit.KryptonMessageBox.Show("Die Vorschläge unterscheiden sich (Kunde, Zahlungsart, Bankdaten oder Skonto) und können nicht zusammengefasst werden.", StringDecoder.Decode("!"), MessageBoxButtons.OK)
             Else
 
                 AutoRefresh = False
@@ -170,35 +170,35 @@ Partial Public Class ContractForm
                 For Each Reihe As DataGridViewRow In Me.fakrgautogrid.SelectedRows
                     If CLng(Reihe.Cells(0).Value) <> posidnummer Then
 
-                        Schreiben = New SqlCommand(StringDecoder.Decode("") & posidnummer & StringDecoder.Decode("") & CStr(Reihe.Cells(0).Value), Verbindung)
+                        Schreiben = New SqlCommand("UPDATE rechab SET rechid = " & posidnummer & " WHERE rechid = " & CStr(Reihe.Cells(0).Value), Verbindung)
                         suchnummer = Schreiben.ExecuteNonQuery
-                        Schreiben = New SqlCommand(StringDecoder.Decode("") & CStr(Reihe.Cells(0).Value), Verbindung)
+                        Schreiben = New SqlCommand("DELETE FROM rechn WHERE id = " & CStr(Reihe.Cells(0).Value), Verbindung)
                         suchnummer = Schreiben.ExecuteNonQuery
-                        Schreiben = New SqlCommand(StringDecoder.Decode("") & posidnummer, Verbindung)
+                        Schreiben = New SqlCommand("DELETE FROM Rechnungsköpfe WHERE ID NOT IN (SELECT id FROM rechn) AND ID <> " & posidnummer, Verbindung)
                         suchnummer = Schreiben.ExecuteNonQuery
 
                     End If
                 Next
 
-                Schreiben = New SqlCommand(StringDecoder.Decode("") & posidnummer, Verbindung)
+                Schreiben = New SqlCommand("SELECT * FROM rechab WHERE rechid = " & posidnummer, Verbindung)
                 Daten = Schreiben.ExecuteReader
                 Dim nettomenge As Decimal
                 Do While Daten.Read
-                    gespeichert = gespeichert + (Daten.Item(StringDecoder.Decode("")) * Daten.Item(StringDecoder.Decode("hšɭͥѤ")))
-                    nettomenge = Daten.Item(StringDecoder.Decode(""))
+                    gespeichert = gespeichert + (Daten.Item("rgpr") * Daten.Item(StringDecoder.Decode("hšɭͥѤ")))
+                    nettomenge = Daten.Item("mwst")
                 Loop
                 Daten.Close()
 
-                Schreiben = New SqlCommand(StringDecoder.Decode(""), Verbindung)
+                Schreiben = New SqlCommand("SELECT ISNULL(MAX(nr), 0) + 1 FROM rechn_summen", Verbindung)
                 Dim nummernummer As Long = Schreiben.ExecuteScalar
 
 
                 If gespeichert > 0 Then
-                    Schreiben = New SqlCommand(StringDecoder.Decode("") & posidnummer, Verbindung)
+                    Schreiben = New SqlCommand("DELETE FROM rechn_summen WHERE rechid = " & posidnummer, Verbindung)
                     suchnummer = Schreiben.ExecuteNonQuery
 
 
-                    suchnummer = StringDecoder.Decode("") & buchungsnummer & StringDecoder.Decode("-") & nummernummer & StringDecoder.Decode("") & FormDataLoader.ReplaceDashesWithSlash(gespeichert) & StringDecoder.Decode("-") & FormDataLoader.ReplaceDashesWithSlash(nettomenge) & StringDecoder.Decode("") & posidnummer & StringDecoder.Decode("(")
+                    suchnummer = "INSERT INTO rechn_summen (kundennr, nr, netto, mwst, rechid) VALUES (" & buchungsnummer & StringDecoder.Decode("-") & nummernummer & ", " & FormDataLoader.ReplaceDashesWithSlash(gespeichert) & StringDecoder.Decode("-") & FormDataLoader.ReplaceDashesWithSlash(nettomenge) & ", " & posidnummer & StringDecoder.Decode("(")
                     Schreiben = New SqlCommand(suchnummer, Verbindung)
                     suchnummer = Schreiben.ExecuteNonQuery
 
