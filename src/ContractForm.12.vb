@@ -65,7 +65,7 @@ Partial Public Class ContractForm
 
             sqlConnection1.Open()
 
-            sqlinsert = ""
+            sqlinsert = "UPDATE kuerzel SET "
             sqlinsert = sqlinsert + StringDecoder.Decode("gĳȼ") + FormDataLoader.ReplaceDashesWithSlash(GroupATextBox1.Text)
             sqlinsert = sqlinsert + StringDecoder.Decode("(ŧȰ̼") + FormDataLoader.ReplaceDashesWithSlash(GroupATextBox2.Text)
             sqlinsert = sqlinsert + StringDecoder.Decode("(ŧȱ̼") + FormDataLoader.ReplaceDashesWithSlash(GroupATextBox3.Text)
@@ -80,42 +80,42 @@ Partial Public Class ContractForm
             sqlinsert = sqlinsert + StringDecoder.Decode(")ŠȲ̰м") + FormDataLoader.ReplaceDashesWithSlash(FieldTextBox12.Text)
 
             If GroupACheckBox1.Checked = True Then
-                sqlinsert = sqlinsert + ", [" + fld16 + "] = 'X'"
+                sqlinsert = sqlinsert + ", [" + fld16 + "] = '" + StringDecoder.Decode("Pűɷͤ") + "'"
             Else
                 sqlinsert = sqlinsert + ", [" + fld16 + "] = ''"
             End If
             If GroupACheckBox2.Checked = True Then
-                sqlinsert = sqlinsert + ", [" + fld17 + "] = 'X'"
+                sqlinsert = sqlinsert + ", [" + fld17 + "] = '" + StringDecoder.Decode("Pűɷͤ") + "'"
             Else
                 sqlinsert = sqlinsert + ", [" + fld17 + "] = ''"
             End If
             If GroupACheckBox3.Checked = True Then
-                sqlinsert = sqlinsert + ", [" + fld15 + "] = 'X'"
+                sqlinsert = sqlinsert + ", [" + fld15 + "] = '" + StringDecoder.Decode("Pűɷͤ") + "'"
             Else
                 sqlinsert = sqlinsert + ", [" + fld15 + "] = ''"
             End If
             If GroupACheckBox4.Checked = True Then
-                sqlinsert = sqlinsert + ", [" + fld20 + "] = 'X'"
+                sqlinsert = sqlinsert + ", [" + fld20 + "] = '" + StringDecoder.Decode("Pűɷͤ") + "'"
             Else
                 sqlinsert = sqlinsert + ", [" + fld20 + "] = ''"
             End If
             If GroupACheckBox5.Checked = True Then
-                sqlinsert = sqlinsert + ", [" + fld21 + "] = 'X'"
+                sqlinsert = sqlinsert + ", [" + fld21 + "] = '" + StringDecoder.Decode("Pűɷͤ") + "'"
             Else
                 sqlinsert = sqlinsert + ", [" + fld21 + "] = ''"
             End If
             If GroupACheckBox6.Checked = True Then
-                sqlinsert = sqlinsert + ", [" + fld18 + "] = 'X'"
+                sqlinsert = sqlinsert + ", [" + fld18 + "] = '" + StringDecoder.Decode("Pűɷͤ") + "'"
             Else
                 sqlinsert = sqlinsert + ", [" + fld18 + "] = ''"
             End If
             If FlagCheckBox9.Checked = True Then
-                sqlinsert = sqlinsert + ", [" + fld19 + "] = 'X'"
+                sqlinsert = sqlinsert + ", [" + fld19 + "] = '" + StringDecoder.Decode("Pűɷͤ") + "'"
             Else
                 sqlinsert = sqlinsert + ", [" + fld19 + "] = ''"
             End If
             If FlagCheckBox10.Checked = True Then
-                sqlinsert = sqlinsert + ", [" + fld22 + "] = 'X'"
+                sqlinsert = sqlinsert + ", [" + fld22 + "] = '" + StringDecoder.Decode("Pűɷͤ") + "'"
             Else
                 sqlinsert = sqlinsert + ", [" + fld22 + "] = ''"
             End If
@@ -400,7 +400,7 @@ Partial Public Class ContractForm
 
             sqlConnection1.Open()
 
-            sqlinsert = ""
+            sqlinsert = "UPDATE firma SET "
             sqlinsert = sqlinsert + StringDecoder.Decode("gĳȼ") + FormDataLoader.ReplaceDashesWithSlash(ListTextBox1.Text)
             sqlinsert = sqlinsert + StringDecoder.Decode("(ŧȰ̼") + FormDataLoader.ReplaceDashesWithSlash(ListTextBox2.Text)
             sqlinsert = sqlinsert + StringDecoder.Decode("(ŧȶ̼") + FormDataLoader.ReplaceDashesWithSlash(ListTextBox4.Text)
@@ -414,37 +414,37 @@ Partial Public Class ContractForm
             sqlinsert = sqlinsert + StringDecoder.Decode(")ŠȲ̰м") + FormDataLoader.ReplaceDashesWithSlash(ListTextBox12.Text)
 
             If ListCheckBox1.Checked = True Then
-                sqlinsert = sqlinsert + ", [" + fld16 + "] = 'X'"
+                sqlinsert = sqlinsert + ", [" + fld16 + "] = '" + StringDecoder.Decode("Pűɷͤ") + "'"
             Else
                 sqlinsert = sqlinsert + ", [" + fld16 + "] = ''"
             End If
             If OptionCheckBox2.Checked = True Then
-                sqlinsert = sqlinsert + ", [" + fld17 + "] = 'X'"
+                sqlinsert = sqlinsert + ", [" + fld17 + "] = '" + StringDecoder.Decode("Pűɷͤ") + "'"
             Else
                 sqlinsert = sqlinsert + ", [" + fld17 + "] = ''"
             End If
             If OptionCheckBox4.Checked = True Then
-                sqlinsert = sqlinsert + ", [" + fld20 + "] = 'X'"
+                sqlinsert = sqlinsert + ", [" + fld20 + "] = '" + StringDecoder.Decode("Pűɷͤ") + "'"
             Else
                 sqlinsert = sqlinsert + ", [" + fld20 + "] = ''"
             End If
             If OptionCheckBox5.Checked = True Then
-                sqlinsert = sqlinsert + ", [" + fld21 + "] = 'X'"
+                sqlinsert = sqlinsert + ", [" + fld21 + "] = '" + StringDecoder.Decode("Pűɷͤ") + "'"
             Else
                 sqlinsert = sqlinsert + ", [" + fld21 + "] = ''"
             End If
             If OptionCheckBox6.Checked = True Then
-                sqlinsert = sqlinsert + ", [" + fld18 + "] = 'X'"
+                sqlinsert = sqlinsert + ", [" + fld18 + "] = '" + StringDecoder.Decode("Pűɷͤ") + "'"
             Else
                 sqlinsert = sqlinsert + ", [" + fld18 + "] = ''"
             End If
             If ListCheckBox9.Checked = True Then
-                sqlinsert = sqlinsert + ", [" + fld19 + "] = 'X'"
+                sqlinsert = sqlinsert + ", [" + fld19 + "] = '" + StringDecoder.Decode("Pűɷͤ") + "'"
             Else
                 sqlinsert = sqlinsert + ", [" + fld19 + "] = ''"
             End If
             If ListCheckBox10.Checked = True Then
-                sqlinsert = sqlinsert + ", [" + fld22 + "] = 'X'"
+                sqlinsert = sqlinsert + ", [" + fld22 + "] = '" + StringDecoder.Decode("Pűɷͤ") + "'"
             Else
                 sqlinsert = sqlinsert + ", [" + fld22 + "] = ''"
             End If
@@ -756,7 +756,7 @@ Partial Public Class ContractForm
 
             sqlConnection1.Open()
 
-            sqlinsert = ""
+            sqlinsert = "UPDATE Rechnungsgestaltung_gast SET "
             sqlinsert = sqlinsert + StringDecoder.Decode("gĳȼ") + FormDataLoader.ReplaceDashesWithSlash(GroupTextBox1.Text)
             sqlinsert = sqlinsert + StringDecoder.Decode("(ŧȰ̼") + FormDataLoader.ReplaceDashesWithSlash(GroupTextBox2.Text)
             sqlinsert = sqlinsert + StringDecoder.Decode("(ŧȱ̼") + FormDataLoader.ReplaceDashesWithSlash(GroupTextBox3.Text)
@@ -772,47 +772,47 @@ Partial Public Class ContractForm
             sqlinsert = sqlinsert + StringDecoder.Decode(")ŠȲ̱м") + FormDataLoader.ReplaceDashesWithSlash(RangeTextBox13.Text)
 
             If GroupCheckBox1.Checked = True Then
-                sqlinsert = sqlinsert + ", [" + fld16 + "] = 'X'"
+                sqlinsert = sqlinsert + ", [" + fld16 + "] = 'ja'"
             Else
                 sqlinsert = sqlinsert + ", [" + fld16 + "] = ''"
             End If
             If GroupCheckBox2.Checked = True Then
-                sqlinsert = sqlinsert + ", [" + fld17 + "] = 'X'"
+                sqlinsert = sqlinsert + ", [" + fld17 + "] = 'ja'"
             Else
                 sqlinsert = sqlinsert + ", [" + fld17 + "] = ''"
             End If
             If GroupCheckBox3.Checked = True Then
-                sqlinsert = sqlinsert + ", [" + fld15 + "] = 'X'"
+                sqlinsert = sqlinsert + ", [" + fld15 + "] = 'ja'"
             Else
                 sqlinsert = sqlinsert + ", [" + fld15 + "] = ''"
             End If
             If GroupCheckBox4.Checked = True Then
-                sqlinsert = sqlinsert + ", [" + fld20 + "] = 'X'"
+                sqlinsert = sqlinsert + ", [" + fld20 + "] = 'ja'"
             Else
                 sqlinsert = sqlinsert + ", [" + fld20 + "] = ''"
             End If
             If GroupCheckBox5.Checked = True Then
-                sqlinsert = sqlinsert + ", [" + fld21 + "] = 'X'"
+                sqlinsert = sqlinsert + ", [" + fld21 + "] = 'ja'"
             Else
                 sqlinsert = sqlinsert + ", [" + fld21 + "] = ''"
             End If
             If GroupCheckBox6.Checked = True Then
-                sqlinsert = sqlinsert + ", [" + fld18 + "] = 'X'"
+                sqlinsert = sqlinsert + ", [" + fld18 + "] = 'ja'"
             Else
                 sqlinsert = sqlinsert + ", [" + fld18 + "] = ''"
             End If
             If GroupCheckBox9.Checked = True Then
-                sqlinsert = sqlinsert + ", [" + fld19 + "] = 'X'"
+                sqlinsert = sqlinsert + ", [" + fld19 + "] = 'ja'"
             Else
                 sqlinsert = sqlinsert + ", [" + fld19 + "] = ''"
             End If
             If GroupCheckBox10.Checked = True Then
-                sqlinsert = sqlinsert + ", [" + fld22 + "] = 'X'"
+                sqlinsert = sqlinsert + ", [" + fld22 + "] = 'ja'"
             Else
                 sqlinsert = sqlinsert + ", [" + fld22 + "] = ''"
             End If
             If RangeCheckBox13.Checked = True Then
-                sqlinsert = sqlinsert + ", [" + fld23 + "] = 'X'"
+                sqlinsert = sqlinsert + ", [" + fld23 + "] = 'ja'"
             Else
                 sqlinsert = sqlinsert + ", [" + fld23 + "] = ''"
             End If

@@ -89,18 +89,18 @@ Partial Public Class ContractForm
     Private Const xeinsystemjanein As String = "ja"
 
     ' Print-template settings (ContractForm.12).
-    Private Const fld15 As String = ""
-    Private Const fld16 As String = ""
-    Private Const fld17 As String = ""
-    Private Const fld18 As String = ""
-    Private Const fld19 As String = ""
-    Private Const fld20 As String = ""
-    Private Const fld21 As String = ""
-    Private Const fld22 As String = ""
-    Private Const fld23 As String = ""
-    Private Const fkab As String = ""
-    Private Const lvidlv As String = ""
-    Private Const sein As String = ""
+    Private Shared ReadOnly fld15 As String = StringDecoder.Decode("`Ĳ")
+    Private Shared ReadOnly fld16 As String = StringDecoder.Decode("`İ")
+    Private Shared ReadOnly fld17 As String = StringDecoder.Decode("`ĳ")
+    Private Shared ReadOnly fld18 As String = StringDecoder.Decode("`ķ")
+    Private Shared ReadOnly fld19 As String = StringDecoder.Decode("`Ķ")
+    Private Shared ReadOnly fld20 As String = StringDecoder.Decode("`ĵ")
+    Private Shared ReadOnly fld21 As String = StringDecoder.Decode("`Ĵ")
+    Private Shared ReadOnly fld22 As String = StringDecoder.Decode("`Ĺ")
+    Private Const fld23 As String = "ιιδ"
+    Private Const fkab As String = "fkab"
+    Private Const lvidlv As String = "lvidlv"
+    Private Const sein As String = "sein"
 
     ' Article editor (ContractForm.24).
     Private Const BIFilter As String = "Bilder (*.jpg;*.png;*.bmp;*.gif)|*.jpg;*.png;*.bmp;*.gif"

@@ -268,7 +268,7 @@ Partial Module FormDataLoader
             ldbsverbindung.ConnectionString = ldbsbuilder.ConnectionString
             ldbsverbindung.Open()
 
-            ldbscommand = New SqlClient.SqlCommand(StringDecoder.Decode(""), ldbsverbindung)
+            ldbscommand = New SqlClient.SqlCommand("SELECT * FROM druvo_etiketten WHERE etw_nr=1", ldbsverbindung)
             ldbsezd = ldbscommand.ExecuteReader()
 
             While ldbsezd.Read()
@@ -384,7 +384,7 @@ Partial Module FormDataLoader
             ldbsverbindung.ConnectionString = ldbsbuilder.ConnectionString
             ldbsverbindung.Open()
 
-            ldbscommand = New SqlClient.SqlCommand(StringDecoder.Decode(""), ldbsverbindung)
+            ldbscommand = New SqlClient.SqlCommand("SELECT * FROM druvo_gk WHERE etw_nr=1", ldbsverbindung)
             ldbsezd = ldbscommand.ExecuteReader()
 
             While ldbsezd.Read()

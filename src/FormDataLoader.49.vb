@@ -54,7 +54,7 @@ Partial Module FormDataLoader
 
             dvab_connection.ConnectionString = dvRingB.ConnectionString
             dvab_connection.Open()
-            Dim sqlcmd As New Data.SqlClient.SqlCommand(StringDecoder.Decode(""), dvab_connection)
+            Dim sqlcmd As New Data.SqlClient.SqlCommand("SELECT * FROM kuerzel", dvab_connection)
 
             Dim sqlrd As Data.SqlClient.SqlDataReader
 
@@ -144,7 +144,7 @@ Partial Module FormDataLoader
 
             dvls_connection1.ConnectionString = dvRingB.ConnectionString
             dvls_connection1.Open()
-            Dim sqlcmd As New Data.SqlClient.SqlCommand(StringDecoder.Decode(""), dvls_connection1)
+            Dim sqlcmd As New Data.SqlClient.SqlCommand("SELECT * FROM firma", dvls_connection1)
 
             Dim sqlrd As Data.SqlClient.SqlDataReader
 

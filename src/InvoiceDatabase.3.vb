@@ -99,9 +99,16 @@ Partial Module InvoiceDatabase
             ' The print-template layouts (positions in mm, parts shown) that the options' print-template pages show.
             cmd = New SqlCommand("INSERT INTO Rechnungsgestaltung_ag (Kennwort, o, x, y, θ, ι, ια, ιβ, ιγ, ιδ, ιε, μ, ξ, ψ) VALUES ('kopf', '20', '20', '30', '40', 'ja', 'ja', 'ja', 'ja', 'ja', 'ja', '40', '100', '30')", cn)
             sql = cmd.ExecuteNonQuery
-            cmd = New SqlCommand("INSERT INTO Rechnungsgestaltung_gast (Kennwort, o, x, y, θ, μ, ν, ξ, ρ1, ρ2, ρ3, ρ4, ς, ψ, ι, ια, ιβ, ιγ, ιδ, ιε, ιι) VALUES ('kopf', '20', '20', '30', '40', '40', '50', '100', '60', '70', '80', '90', '250', '30', 'ja', 'ja', 'ja', 'ja', 'ja', 'ja', 'ja')", cn)
+            cmd = New SqlCommand("INSERT INTO Rechnungsgestaltung_gast (Kennwort, d4, d1, d2, d6, d3, d9, d7, d10, d11, d12, d13, d8, d5, b1, b2, b3, b4, b5, b6, b7, b8, ιιδ) VALUES ('kopf', '20', '20', '30', '40', '40', '50', '100', '60', '70', '80', '90', '250', '30', 'ja', 'ja', 'ja', 'ja', 'ja', 'ja', 'ja', 'ja', 'ja')", cn)
             sql = cmd.ExecuteNonQuery
             cmd = New SqlCommand("INSERT INTO Rechnungsgestaltung_mensch (Kennwort, x, y, θ, ξ, ι, ια, ιε) VALUES ('kopf', '20', '30', '40', '100', 'ja', 'ja', 'ja')", cn)
+            sql = cmd.ExecuteNonQuery
+            ' The label and row templates (positions in mm, parts shown): one layout each (etw_nr 1).
+            cmd = New SqlCommand("INSERT INTO druvo_etiketten (etw_nr, etw_an1, etw_an2, etw_an3, etw_an4, etw_an6, etw_an7, etw_absender, etw_linie, ja) VALUES (1, '20', '20', '30', '40', '50', '60', 1, 1, @an)", cn)
+            cmd.Parameters.AddWithValue("@an", StringDecoder.Decode("Pűɷͤ"))
+            sql = cmd.ExecuteNonQuery
+            cmd = New SqlCommand("INSERT INTO druvo_gk (etw_nr, etw_gk1, etw_gk2, etw_gk3, etw_gk4, etw_gk5, etw_gk6, etw_gk7, etw_gk8, etw_gk9, etw_gk10a, etw_gk10b, etw_gk10c, etw_drucken1, etw_drucken2, etw_drucken3, etw_drucken4, etw_drucken5, etw_drucken6, etw_drucken7, etw_drucken8, ja) VALUES (1, '20', '50', '60', '30', '40', '50', '100', '30', '40', '50', '100', '30', 1, 1, 1, 1, 1, 1, 1, 1, @an)", cn)
+            cmd.Parameters.AddWithValue("@an", StringDecoder.Decode("Pűɷͤ"))
             sql = cmd.ExecuteNonQuery
             ' The first journal number the contract check's bookkeeping counts on from.
             cmd = New SqlCommand("INSERT INTO JanKnj (JK_Broj) VALUES (0)", cn)

@@ -107,4 +107,76 @@ Public Class AdministrationJobTests
         End While
         Assert.StartsWith("http://", IO.File.ReadAllText(opened))
     End Sub
+    ' Druckvorlagen, template 0 (labels): a position and the line changed, "Speichern", page opened again.
+    <Fact>
+    Public Sub O5_the_label_template_is_saved_and_read_back()
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        FormDataLoader.LoadLabelSettings()
+        main.druvo_etiketten_tbd.Text = "77"
+        main.druvo_etiketten_liniecb.Checked = False
+        Click("SaveLabelSettings")
+        FormDataLoader.LoadLabelSettings()
+        Assert.Equal("77", main.druvo_etiketten_tbd.Text)
+        Assert.False(main.druvo_etiketten_liniecb.Checked)
+        Assert.True(main.druvo_etiketten_absendercb.Checked)
+    End Sub
+
+    ' Druckvorlagen, template 3 (rows): the page opens with its preview; a position and a part changed, saved, read back.
+    <Fact>
+    Public Sub O5_the_row_template_is_saved_and_read_back()
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        FormDataLoader.LoadRowSettings()
+        Assert.NotNull(main.dvagks1pb.Image)
+        main.TextBoxSeven.Text = "120"
+        main.CheckBoxTwo.Checked = False
+        Click("SaveDvagkSettings")
+        FormDataLoader.LoadRowSettings()
+        Assert.Equal("120", main.TextBoxSeven.Text)
+        Assert.False(main.CheckBoxTwo.Checked)
+        Assert.True(main.CheckBoxOne.Checked)
+    End Sub
+
+    ' Druckvorlagen, template 5 (order confirmation layout): a position and a part changed, saved, read back.
+    <Fact>
+    Public Sub O5_the_order_confirmation_template_is_saved_and_read_back()
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        FormDataLoader.LoadSheetA()
+        main.GroupATextBox7.Text = "150"
+        main.GroupACheckBox1.Checked = False
+        Click("SaveAbSettings")
+        FormDataLoader.LoadSheetA()
+        Assert.Equal(150D, CDec(main.GroupATextBox7.Text))
+        Assert.False(main.GroupACheckBox1.Checked)
+        Assert.True(main.GroupACheckBox2.Checked)
+    End Sub
+
+    ' Druckvorlagen, template 4 (delivery-note layout): a position and a part changed, saved, read back.
+    <Fact>
+    Public Sub O5_the_delivery_note_template_is_saved_and_read_back()
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        FormDataLoader.LoadSheetB()
+        main.ListTextBox7.Text = "150"
+        main.OptionCheckBox2.Checked = False
+        Click("SaveVlsSettings")
+        FormDataLoader.LoadSheetB()
+        Assert.Equal(150D, CDec(main.ListTextBox7.Text))
+        Assert.False(main.OptionCheckBox2.Checked)
+        Assert.True(main.ListCheckBox1.Checked)
+    End Sub
+
+    ' Druckvorlagen, template 7 (invoice layout): a position and two parts changed, saved, read back.
+    <Fact>
+    Public Sub O5_the_invoice_template_is_saved_and_read_back()
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        FormDataLoader.LoadDvrgFromDatabase()
+        main.GroupTextBox3.Text = "55"
+        main.GroupCheckBox2.Checked = False
+        main.RangeCheckBox13.Checked = False
+        Click("SaveRgSettings")
+        FormDataLoader.LoadDvrgFromDatabase()
+        Assert.Equal("55", main.GroupTextBox3.Text)
+        Assert.False(main.GroupCheckBox2.Checked)
+        Assert.False(main.RangeCheckBox13.Checked)
+        Assert.True(main.GroupCheckBox1.Checked)
+    End Sub
 End Class
