@@ -94,7 +94,7 @@ Partial Public Class ContractForm
 
             druckvorlagennavigator.Visible = True
 
-            If druckvorlagengrid.SelectedCells(0).Value = "0" Then
+            If druckvorlagengrid.SelectedCells(0).Value = "1" Then
                 dvpage1.Visible = True
                 FormDataLoader.LoadLabelSettings()
             End If

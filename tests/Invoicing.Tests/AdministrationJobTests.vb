@@ -112,11 +112,11 @@ Public Class AdministrationJobTests
     Public Sub O5_the_label_template_is_saved_and_read_back()
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
         FormDataLoader.LoadLabelSettings()
-        main.druvo_etiketten_tbd.Text = "77"
+        main.druvo_etiketten_tbd.Text = FormDataLoader.FormatFixedLengthCode("7x7", 5, 2)
         main.druvo_etiketten_liniecb.Checked = False
         Click("SaveLabelSettings")
         FormDataLoader.LoadLabelSettings()
-        Assert.Equal("77", main.druvo_etiketten_tbd.Text)
+        Assert.Equal(77D, CDec(main.druvo_etiketten_tbd.Text))
         Assert.False(main.druvo_etiketten_liniecb.Checked)
         Assert.True(main.druvo_etiketten_absendercb.Checked)
     End Sub
@@ -127,11 +127,11 @@ Public Class AdministrationJobTests
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
         FormDataLoader.LoadRowSettings()
         Assert.NotNull(main.dvagks1pb.Image)
-        main.TextBoxSeven.Text = "120"
+        main.TextBoxSeven.Text = FormDataLoader.FormatFixedLengthCode("120", 5, 2)
         main.CheckBoxTwo.Checked = False
         Click("SaveDvagkSettings")
         FormDataLoader.LoadRowSettings()
-        Assert.Equal("120", main.TextBoxSeven.Text)
+        Assert.Equal(120D, CDec(main.TextBoxSeven.Text))
         Assert.False(main.CheckBoxTwo.Checked)
         Assert.True(main.CheckBoxOne.Checked)
     End Sub
@@ -141,7 +141,7 @@ Public Class AdministrationJobTests
     Public Sub O5_the_order_confirmation_template_is_saved_and_read_back()
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
         FormDataLoader.LoadSheetA()
-        main.GroupATextBox7.Text = "150"
+        main.GroupATextBox7.Text = FormDataLoader.FormatFixedLengthCode("150", 5, 2)
         main.GroupACheckBox1.Checked = False
         Click("SaveAbSettings")
         FormDataLoader.LoadSheetA()
@@ -155,7 +155,7 @@ Public Class AdministrationJobTests
     Public Sub O5_the_delivery_note_template_is_saved_and_read_back()
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
         FormDataLoader.LoadSheetB()
-        main.ListTextBox7.Text = "150"
+        main.ListTextBox7.Text = FormDataLoader.FormatFixedLengthCode("150", 5, 2)
         main.OptionCheckBox2.Checked = False
         Click("SaveVlsSettings")
         FormDataLoader.LoadSheetB()
@@ -169,12 +169,12 @@ Public Class AdministrationJobTests
     Public Sub O5_the_invoice_template_is_saved_and_read_back()
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
         FormDataLoader.LoadDvrgFromDatabase()
-        main.GroupTextBox3.Text = "55"
+        main.GroupTextBox3.Text = FormDataLoader.FormatFixedLengthCode("55", 5, 2)
         main.GroupCheckBox2.Checked = False
         main.RangeCheckBox13.Checked = False
         Click("SaveRgSettings")
         FormDataLoader.LoadDvrgFromDatabase()
-        Assert.Equal("55", main.GroupTextBox3.Text)
+        Assert.Equal(55D, CDec(main.GroupTextBox3.Text))
         Assert.False(main.GroupCheckBox2.Checked)
         Assert.False(main.RangeCheckBox13.Checked)
         Assert.True(main.GroupCheckBox1.Checked)
