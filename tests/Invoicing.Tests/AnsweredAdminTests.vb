@@ -12,7 +12,7 @@ Public Class AnsweredAdminTests
     Public Sub New(fixture As SqlServerFixture)
         db = fixture
         If db.UseProgramDatabase("antworten2") Then
-            Sql("INSERT INTO Kunden (nr, kundennummer, name, VORNAME) VALUES (30001, '30001', 'Kraus OHG', 'Ida')")
+            Sql("INSERT INTO Kunden (nr, name, NAME2) VALUES (30001, 'Kraus OHG', 'Ida')")
             Sql("INSERT INTO Ausgangsrechnungen (nr, Kundennummer, datum, jahr, jahres, betrag, mahnstufe, mahnen1) VALUES (9, '30001', '05.12.2026', '12', '2026', 238, 0, '19.12.2026')")
         End If
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm

@@ -12,8 +12,8 @@ Public Class AnsweredJobTests
     Public Sub New(fixture As SqlServerFixture)
         db = fixture
         If db.UseProgramDatabase("antworten") Then
-            db.Execute("antworten", "INSERT INTO Kunden (nr, kundennummer, Nachname, Vorname, name, strasse, plz, ort, lkz) VALUES (1, '1001', 'Meyer', 'Anna', 'Meyer', 'Hauptstr. 1', '10115', 'Berlin', 'D'), (2, '1002', 'Schulz', 'Bernd', 'Schulz', 'Ring 2', '20095', 'Hamburg', 'D')")
-            db.Execute("antworten", "INSERT INTO artikel (artikelnummer, name, beschreibung, preis, nettobrutto) VALUES ('A-1', 'Heft', 'Heft A5', 10, '0')")
+            db.Execute("antworten", "INSERT INTO Kunden (nr, name, NAME2, strasse, plz, ort, lkz) VALUES (1, 'Meyer', 'Anna', 'Hauptstr. 1', '10115', 'Berlin', 'D'), (2, 'Schulz', 'Bernd', 'Ring 2', '20095', 'Hamburg', 'D')")
+            db.Execute("antworten", "INSERT INTO artikel (artikelnummer, name, beschreibung, einzelpreis, nettobrutto) VALUES ('A-1', 'Heft', 'Heft A5', 10, '0')")
         End If
     End Sub
 
@@ -59,7 +59,7 @@ Public Class AnsweredJobTests
         FormDataLoader.LoadFormDefaults()
         Click("InsertAndSelectRow")
         Dim quote = CLng(main.agkgrid.SelectedRows(0).Cells(0).Value)
-        FormDataLoader.FillCustomerDetails("1002")
+        FormDataLoader.FillCustomerDetails("2")
         Click("AddPositionRow")
         Click("SaveInvoice")
         SelectOnly(main.agkgrid, quote)

@@ -56,7 +56,7 @@ Public Class InvoicingTests
     <Fact>
     Public Sub A_selected_manual_invoice_shows_its_customer_and_takes_a_new_article_position()
         ThreeCustomers()
-        Faktur("INSERT INTO artikel (artikelnummer, name, beschreibung, einzelpreis, preis, aktiv, mwst_id, nettobrutto) VALUES ('A0001', 'Gartenschere', 'Schere', 20, 20, 1, 1, 'n')")
+        Faktur("INSERT INTO artikel (artikelnummer, name, beschreibung, einzelpreis, aktiv, mwst_id, nettobrutto) VALUES ('A0001', 'Gartenschere', 'Schere', 20, 1, 1, 'n')")
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
         Click("ShowInvoicePanel")
         Click("SaveAndSelectPosition")

@@ -10,8 +10,8 @@ Public Class OrderJobTests
     Public Sub New(fixture As SqlServerFixture)
         db = fixture
         If db.UseProgramDatabase("auftragjobs") Then
-            db.Execute("auftragjobs", "INSERT INTO Kunden (nr, kundennummer, Nachname, Vorname, strasse, plz, ort, lkz) VALUES (1, '1001', 'Meyer', 'Anna', 'Hauptstr. 1', '10115', 'Berlin', 'D'), (2, '1002', 'Schulz', 'Bernd', 'Ring 2', '20095', 'Hamburg', 'D')")
-            db.Execute("auftragjobs", "INSERT INTO artikel (artikelnummer, name, beschreibung, preis, nettobrutto) VALUES ('A-1', 'Heft', 'Heft A5', 10, '0')")
+            db.Execute("auftragjobs", "INSERT INTO Kunden (nr, name, NAME2, strasse, plz, ort, lkz) VALUES (1, 'Meyer', 'Anna', 'Hauptstr. 1', '10115', 'Berlin', 'D'), (2, 'Schulz', 'Bernd', 'Ring 2', '20095', 'Hamburg', 'D')")
+            db.Execute("auftragjobs", "INSERT INTO artikel (artikelnummer, name, beschreibung, einzelpreis, nettobrutto) VALUES ('A-1', 'Heft', 'Heft A5', 10, '0')")
         End If
     End Sub
 
@@ -32,7 +32,7 @@ Public Class OrderJobTests
         FormDataLoader.LoadFormDefaults()
         Invoke("InsertAndSelectRow")
         Dim quote = CLng(main.agkgrid.SelectedRows(0).Cells(0).Value)
-        FormDataLoader.FillCustomerDetails("1002")
+        FormDataLoader.FillCustomerDetails("2")
         Invoke("AddPositionRow")
         Invoke("SaveInvoice")
         Using c = db.Open("auftragjobs"), cmd As New System.Data.SqlClient.SqlCommand("SELECT COUNT(*) FROM AgghRgPos WHERE AhPostRgkID = @q", c)

@@ -10,7 +10,7 @@ Public Class ProposalJobTests
     Public Sub New(fixture As SqlServerFixture)
         db = fixture
         If db.UseProgramDatabase("vorschlaege") Then
-            db.Execute("vorschlaege", "INSERT INTO artikel (anummer, artikelnummer, name, aname, preis, mwst, nettobrutto) VALUES ('A0001', 'A0001', 'Rasenpflege', 'Rasenpflege', 25, 19, 'n')")
+            db.Execute("vorschlaege", "INSERT INTO artikel (artikelnummer, name, einzelpreis, mwst, nettobrutto) VALUES ('A0001', 'Rasenpflege', 25, 19, 'n')")
         End If
     End Sub
 

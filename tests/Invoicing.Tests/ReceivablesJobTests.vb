@@ -12,8 +12,8 @@ Public Class ReceivablesJobTests
     Public Sub New(fixture As SqlServerFixture)
         db = fixture
         If db.UseProgramDatabase("rwjobs") Then
-            Run("INSERT INTO Kunden (nr, kundennummer, name, VORNAME, kdinhaber, kto, blz, bank) VALUES (20001, '20001', 'Meier GmbH', 'Hans', 'Hans Meier', '555666777', '99910003', 'Probe-Volksbank Suedtal')")
-            Run("INSERT INTO Kunden (nr, kundennummer, name, VORNAME) VALUES (20002, '20002', 'Albrecht KG', 'Eva')")
+            Run("INSERT INTO Kunden (nr, name, NAME2, kdinhaber, kto, blz, bank) VALUES (20001, 'Meier GmbH', 'Hans', 'Hans Meier', '555666777', '99910003', 'Probe-Volksbank Suedtal')")
+            Run("INSERT INTO Kunden (nr, name, NAME2) VALUES (20002, 'Albrecht KG', 'Eva')")
             Run("INSERT INTO Ausgangsrechnungen (nr, Kundennummer, datum, jahr, jahres, betrag, mahnstufe, mahnen1) VALUES (7, '20001', '03.12.2026', '12', '2026', 119, 0, '17.12.2026')")
             Run("INSERT INTO Ausgangsrechnungen (nr, Kundennummer, datum, jahr, jahres, betrag, mahnstufe, mahnen1) VALUES (8, '20002', '04.12.2026', '12', '2026', 59.5, 0, '18.12.2026')")
             Run("INSERT INTO lastschriften (name, zweck, datum, betrag, kto, blz) VALUES ('Meier GmbH', 'RG 7', '10.12.2026', 119, '1234567890', '99910001')")
