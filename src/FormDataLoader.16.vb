@@ -189,7 +189,11 @@ Partial Module FormDataLoader
 
 
                 My.Forms.ContractForm.CurrentRecord = New InvoiceRecord
-                command = New SqlCommand("SELECT * FROM lieferadressen WHERE kundennr = '" & My.Forms.ContractForm.ContractNumber & "' ORDER BY id", connection)
+                ' The addresses the record chain steps through; a customer without any starts on his own address (the chain needs one).
+                command = New SqlCommand("SELECT id, kundennr, anrede, name, name2, strasse, lkz, plz, ort, lname, nr FROM lieferadressen WHERE kundennr = @k " &
+                                         "UNION ALL SELECT 0, CAST(nr AS nvarchar(255)), ISNULL(anrede, ''), ISNULL(name, ''), ISNULL(NAME2, ''), ISNULL(strasse, ''), ISNULL(lkz, ''), ISNULL(plz, ''), ISNULL(ort, ''), '', 0 " &
+                                         "FROM KUNDEN WHERE CAST(nr AS nvarchar(255)) = @k AND NOT EXISTS (SELECT 1 FROM lieferadressen WHERE kundennr = @k) ORDER BY id", connection)
+                command.Parameters.AddWithValue("@k", CStr(My.Forms.ContractForm.ContractNumber))
                 reader = command.ExecuteReader
 
                 While reader.Read

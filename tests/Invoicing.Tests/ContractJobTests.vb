@@ -47,7 +47,6 @@ Public Class ContractJobTests
             main.rbox2.Text = ""
             Click("OnSaveClick")
         Next
-        Vertraege("INSERT INTO lieferadressen (kundennr, anrede, name, name2, strasse, lkz, plz, ort, nr) SELECT nr, 'Herr', name, '', 'Weg 1', 'D', '12345', 'Gartenstadt', 1 FROM KUNDEN WHERE nr NOT IN (SELECT kundennr FROM lieferadressen)")
         Click("ShowCustomerPanel")
     End Sub
 

@@ -100,6 +100,18 @@ Public Class CustomerTests
         search.Dispose()
     End Sub
 
+    ' A customer made in the panel has no delivery address yet: his page steps through his own address (and goes on to his contracts).
+    <Fact>
+    Public Sub A_customer_without_delivery_address_opens_on_his_own_address()
+        NewCustomer("Imkerei Wabe", "Eva Wabe")
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        main.rbox3.Text = "Bienenweg 2"
+        Click("OnConfirmClick")
+        FormDataLoader.ShowCustomerInvoices(FormDataLoader.FindNumberByKey(CStr(Kunden("SELECT nr FROM KUNDEN WHERE name = 'Imkerei Wabe'"))))
+        Assert.Equal("Bienenweg 2", main.CurrentRecord.Street)
+        Assert.Equal("Imkerei Wabe", main.CurrentRecord.CustomerName)
+    End Sub
+
     <Fact>
     Public Sub Edited_master_data_are_saved()
         NewCustomer("Gärtnerei Grün", "")
