@@ -12,12 +12,6 @@ Public Class AdministrationJobTests
         db.UseProgramDatabase("verwaltungjobs")
     End Sub
 
-    ' A click on a button of the main form: its private handler.
-    Private Shared Sub Click(handler As String)
-        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
-        GetType(ContractForm).GetMethod(handler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(main, New Object() {Nothing, EventArgs.Empty})
-    End Sub
-
     Private Function Verwaltung(sql As String) As Object
         Using c = db.Open("verwaltungjobs"), cmd As New System.Data.SqlClient.SqlCommand(sql, c)
             Return cmd.ExecuteScalar()

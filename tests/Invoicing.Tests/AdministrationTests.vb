@@ -12,12 +12,6 @@ Public Class AdministrationTests
         db.UseProgramDatabase("verwaltung")
     End Sub
 
-    ' A click on a button of the main form: its private handler.
-    Private Shared Sub Click(handler As String)
-        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
-        GetType(ContractForm).GetMethod(handler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(main, New Object() {Nothing, EventArgs.Empty})
-    End Sub
-
     ' A panel as the user sees it (the code asks whether its controls are visible, which rows are current): in a shown window, then back.
     Private Shared Sub OnScreen(job As Action)
         OnScreen(Global.Invoicing.My.MyProject.Forms.ContractForm.nutzerpanel, job)

@@ -26,45 +26,6 @@ Public Class AnsweredAdminTests
         End Using
     End Function
 
-    ' A click on a button of the main form: its private handler.
-    Private Shared Sub Click(handler As String)
-        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
-        GetType(ContractForm).GetMethod(handler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(main, New Object() {Nothing, EventArgs.Empty})
-    End Sub
-
-    ' Runs a handler whose modal boxes are answered with Yes (or OK where that is the only button); a save dialog saves as saveAs.
-    Private Shared Sub AnsweringYes(run As Action, Optional saveAs As String = Nothing)
-        Dim t As New Timer With {.Interval = 300}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   If f.Modal Then
-                                       Dim all = Controls(f)
-                                       Dim name = all.OfType(Of ComboBox).FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
-                                       If name IsNot Nothing AndAlso saveAs IsNot Nothing Then name.Text = saveAs
-                                       Dim answers = {"Yes", "Ja", "Save", "&Save", "OK"}
-                                       Dim b = all.OfType(Of Button).Where(Function(x) answers.Contains(x.Text)).OrderBy(Function(x) Array.IndexOf(answers, x.Text)).FirstOrDefault()
-                                       If b IsNot Nothing Then b.PerformClick()
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            run()
-        Finally
-            t.Stop()
-            t.Dispose()
-        End Try
-    End Sub
-
-    Private Shared Function Controls(c As Control) As List(Of Control)
-        Dim all As New List(Of Control)
-        For Each child As Control In c.Controls
-            all.Add(child)
-            all.AddRange(Controls(child))
-        Next
-        Return all
-    End Function
-
     ' Ribbon "Rechnungswesen", then the row of the given invoice selected.
     Private Shared Sub SelectInvoice(nr As Integer)
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm

@@ -17,31 +17,6 @@ Public Class AnsweredJobTests
         End If
     End Sub
 
-    ' Runs a handler whose message boxes are answered with Yes (or OK where that is the only button).
-    Private Shared Sub AnsweringYes(run As Action)
-        Dim t As New Timer With {.Interval = 300}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   If f.Modal Then
-                                       Dim b = f.Controls.OfType(Of Button).OrderBy(Function(x) If(x.Text = "OK", 1, 0)).FirstOrDefault(Function(x) x.Text = "Yes" OrElse x.Text = "Ja" OrElse x.Text = "OK")
-                                       If b IsNot Nothing Then b.PerformClick()
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            run()
-        Finally
-            t.Stop()
-            t.Dispose()
-        End Try
-    End Sub
-
-    ' A click on a button of the main form: its private handler.
-    Private Shared Sub Click(handler As String)
-        GetType(ContractForm).GetMethod(handler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Global.Invoicing.My.MyProject.Forms.ContractForm, New Object() {Nothing, EventArgs.Empty})
-    End Sub
-
     Private Function Value(sql As String) As Object
         Using c = db.Open("antworten"), cmd As New System.Data.SqlClient.SqlCommand(sql, c)
             Return cmd.ExecuteScalar()

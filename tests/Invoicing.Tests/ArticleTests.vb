@@ -13,12 +13,6 @@ Public Class ArticleTests
         db.UseProgramDatabase("artikel")
     End Sub
 
-    ' A click on a button of the main form: its private handler.
-    Private Shared Sub Click(handler As String)
-        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
-        GetType(ContractForm).GetMethod(handler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(main, New Object() {Nothing, EventArgs.Empty})
-    End Sub
-
     Private Function Artikel(sql As String) As Object
         Using c = db.Open("artikel"), cmd As New System.Data.SqlClient.SqlCommand(sql, c)
             Return cmd.ExecuteScalar()
@@ -43,26 +37,6 @@ Public Class ArticleTests
     Private Function Id(number As String) As Long
         Return CLng(Artikel("SELECT ID FROM artikel WHERE artikelnummer = '" & number & "'"))
     End Function
-
-    ' Runs a handler whose message boxes are answered with Yes (or OK where that is the only button).
-    Private Shared Sub AnsweringYes(run As Action)
-        Dim t As New System.Windows.Forms.Timer With {.Interval = 300}
-        AddHandler t.Tick, Sub()
-                               For Each f As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form).ToList()
-                                   If f.Modal Then
-                                       Dim b = f.Controls.OfType(Of System.Windows.Forms.Button).OrderBy(Function(x) If(x.Text = "OK", 1, 0)).FirstOrDefault(Function(x) x.Text = "Yes" OrElse x.Text = "Ja" OrElse x.Text = "OK")
-                                       If b IsNot Nothing Then b.PerformClick()
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            run()
-        Finally
-            t.Stop()
-            t.Dispose()
-        End Try
-    End Sub
 
     ' R4: an article used in a position is refused; an unused one is deleted after "Yes".
     <Fact>

@@ -23,12 +23,6 @@ Public Class ContractJobTests
         If main.raanredebox.Items.Count = 0 Then main.raanredebox.Items.Add(StringDecoder.Decode("LŦɰͳ"))
     End Sub
 
-    ' A click on a button of the main form: its private handler.
-    Private Shared Sub Click(handler As String)
-        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
-        GetType(ContractForm).GetMethod(handler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(main, New Object() {Nothing, EventArgs.Empty})
-    End Sub
-
     Private Function Vertraege(sql As String) As Object
         Using c = db.Open("vertraege"), cmd As New System.Data.SqlClient.SqlCommand(sql, c)
             Return cmd.ExecuteScalar()

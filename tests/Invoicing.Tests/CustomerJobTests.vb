@@ -12,12 +12,6 @@ Public Class CustomerJobTests
         db.UseProgramDatabase("kundenjobs")
     End Sub
 
-    ' A click on a button of the main form: its private handler.
-    Private Shared Sub Click(handler As String)
-        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
-        GetType(ContractForm).GetMethod(handler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(main, New Object() {Nothing, EventArgs.Empty})
-    End Sub
-
     Private Function Run(sql As String, ParamArray p As Object()) As Object
         Using c = db.Open("kundenjobs"), cmd As New System.Data.SqlClient.SqlCommand(sql, c)
             For i = 0 To p.Length - 1

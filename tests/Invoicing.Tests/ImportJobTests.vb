@@ -14,11 +14,6 @@ Public Class ImportJobTests
         db.UseProgramDatabase("zucht")
     End Sub
 
-    Private Shared Sub Click(handler As String)
-        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
-        GetType(ContractForm).GetMethod(handler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(main, New Object() {Nothing, EventArgs.Empty})
-    End Sub
-
     <Fact>
     Public Sub The_breeding_panel_opens_cleared_with_the_follow_up_buttons_hidden()
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm

@@ -11,12 +11,6 @@ Public Class MasterDataJobTests
         db.UseProgramDatabase("stammdaten")
     End Sub
 
-    ' A click on a button of the main form: its private handler.
-    Private Shared Sub Click(handler As String)
-        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
-        GetType(ContractForm).GetMethod(handler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(main, New Object() {Nothing, EventArgs.Empty})
-    End Sub
-
     Private Function Stammdaten(sql As String) As Object
         Using c = db.Open("stammdaten"), cmd As New System.Data.SqlClient.SqlCommand(sql, c)
             Return cmd.ExecuteScalar()

@@ -43,35 +43,6 @@ Public Class PrintQueueTests
         End Using
     End Function
 
-    ' Runs a print path of the program; the print dialog it opens is answered with OK (printer: the default, cups-pdf).
-    Private Shared Sub AnsweringPrintDialog(print As Action)
-        Dim t As New Windows.Forms.Timer With {.Interval = 300}
-        AddHandler t.Tick, Sub()
-                               For Each f As Windows.Forms.Form In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form).ToList()
-                                   If f.Modal Then
-                                       Dim ok = FindOk(f)
-                                       If ok IsNot Nothing Then ok.PerformClick()
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            print()
-        Finally
-            t.Stop()
-            t.Dispose()
-        End Try
-    End Sub
-
-    Private Shared Function FindOk(c As Windows.Forms.Control) As Windows.Forms.Button
-        For Each child As Windows.Forms.Control In c.Controls
-            If TypeOf child Is Windows.Forms.Button AndAlso child.Text = "OK" Then Return CType(child, Windows.Forms.Button)
-            Dim found = FindOk(child)
-            If found IsNot Nothing Then Return found
-        Next
-        Return Nothing
-    End Function
-
     Private Shared Function Field(o As Object, name As String) As Object
         Return o.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(o)
     End Function
@@ -88,7 +59,7 @@ Public Class PrintQueueTests
     Public Sub D13_the_address_labels_print()
         SelectOnly(main.etikettengrid, "1001")
         Dim f As New PrintableInvoiceForm()
-        AnsweringPrintDialog(Sub() f.PrintAndClose(1))
+        AnsweringYes(Sub() f.PrintAndClose(1))
         Dim items = CType(Field(f, "_lineItems"), String(,))
         Assert.Equal("Firma, Erika Musterfrau", items(1, 1))
         Assert.Equal("Berlin", items(1, 3))
@@ -98,7 +69,7 @@ Public Class PrintQueueTests
     Public Sub D5_the_delivery_notes_print()
         SelectOnly(main.lieferscheindruckgrid, "1001")
         Dim f As New PrintReportForm()
-        AnsweringPrintDialog(Sub() f.PrintAndClose(1))
+        AnsweringYes(Sub() f.PrintAndClose(1))
         Assert.Equal("Max Mustermann", CType(Field(f, "kundenname"), String())(1))
     End Sub
 
@@ -107,14 +78,14 @@ Public Class PrintQueueTests
     Public Sub D7_the_order_confirmations_print()
         SelectOnly(main.auftragsdruckgrid, "1001")
         Dim f As New OrderPrintForm()
-        AnsweringPrintDialog(Sub() f.PrintAndClose(1))
+        AnsweringYes(Sub() f.PrintAndClose(1))
         Assert.Equal("Mustermann GmbH", CType(Field(f, "_addressLines"), String(,))(1, 3))
     End Sub
     ' D11: the single-shipment list prints the queued shipments with their addresses.
     <Fact>
     Public Sub D11_the_single_shipment_list_prints()
         Dim f As New InvoicePrintForm4()
-        AnsweringPrintDialog(Sub() f.Show())
+        AnsweringYes(Sub() f.Show())
         Assert.Equal(3, f._rowCount)
         Assert.Contains("Mustermann GmbH", f._rowTexts(1, 1))
         Assert.Equal("Hauptstr. 1", f._rowTexts(1, 2))
@@ -125,10 +96,10 @@ Public Class PrintQueueTests
     Public Sub D12_the_bundle_slips_print()
         Assert.Equal("1", main.bundexemplarebox.Text)
         Dim slips As New InvoicePrintForm()
-        AnsweringPrintDialog(Sub() slips.Show())
+        AnsweringYes(Sub() slips.Show())
         Assert.Equal(1, slips._pageCount)
         Dim list As New InvoicePrintForm2()
-        AnsweringPrintDialog(Sub() list.Show())
+        AnsweringYes(Sub() list.Show())
         Assert.Equal(1, list._totalRows)
     End Sub
 
@@ -141,7 +112,7 @@ Public Class PrintQueueTests
     Public Sub D1_the_invoices_of_the_run_print()
         SelectOnly(main.rechnungsdruckgrid, "1001")
         Dim f As New InvoicePrintForm7()
-        AnsweringPrintDialog(Sub() f.PrintAndClose(1))
+        AnsweringYes(Sub() f.PrintAndClose(1))
         Assert.True(Shows(CType(Field(f, "addressLines"), String(,)), 1, "Mustermann GmbH"))
         Assert.Contains("42", CType(Field(f, "invoiceNumbers"), String())(1))
         Assert.Equal(1L, f._lineCounts(1))
@@ -161,7 +132,7 @@ Public Class PrintQueueTests
     Public Sub D3_the_reminders_print()
         SelectOnly(main.mahnungsdruckgrid, "1001")
         Dim f As New ReminderPrintForm()
-        AnsweringPrintDialog(Sub() f.PrintReminders(1))
+        AnsweringYes(Sub() f.PrintReminders(1))
         Assert.True(Shows(CType(Field(f, "_addressLines"), String(,)), 1, "Mustermann GmbH"))
         Assert.Equal(124D, CType(Field(f, "_openAmounts"), Decimal())(1))
     End Sub
@@ -194,7 +165,7 @@ Public Class PrintQueueTests
     Public Sub D9_the_queued_quotes_print()
         SelectOnly(main.agkdruckgrid, "1001")
         Dim f As New InvoicePrintForm9()
-        AnsweringPrintDialog(Sub() f.PrintInvoice(1))
+        AnsweringYes(Sub() f.PrintInvoice(1))
         Assert.True(Shows(CType(Field(f, "desc"), String(,)), 1, "Mustermann GmbH"))
         Assert.Equal(1L, f._lineCounts(1))
     End Sub
@@ -204,7 +175,7 @@ Public Class PrintQueueTests
     Public Sub D10_the_queued_contract_offers_print()
         SelectOnly(main.agvdruckgrid, "1001")
         Dim f As New InvoicePrintForm10()
-        AnsweringPrintDialog(Sub() f.PrintAndClose(1))
+        AnsweringYes(Sub() f.PrintAndClose(1))
         Assert.True(Shows(CType(Field(f, "lmsgws"), String(,)), 1, "Mustermann GmbH"))
         Assert.Contains("26", CType(Field(f, "lb"), String(,,))(1, 6, 1))
     End Sub

@@ -14,11 +14,6 @@ Public Class ProposalJobTests
         End If
     End Sub
 
-    ' A click on a button of the main form: its private handler.
-    Private Sub Click(handler As String)
-        GetType(ContractForm).GetMethod(handler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(main, New Object() {Nothing, EventArgs.Empty})
-    End Sub
-
     Private Function Value(sql As String) As Object
         Using c = db.Open("vorschlaege"), cmd As New System.Data.SqlClient.SqlCommand(sql, c)
             Return cmd.ExecuteScalar()

@@ -36,38 +36,10 @@ Public Class QueueTests
         main.agkdruckgrid.ClearSelection()
         main.agkdruckgrid.Rows(0).Selected = True
         Dim f As New InvoicePrintForm9()
-        AnsweringPrintDialog(Sub() f.PrintInvoice(1))
+        AnsweringYes(Sub() f.PrintInvoice(1))
         Dim desc = CType(f.GetType().GetField("desc", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), String(,))
         Assert.Contains("Quelle AG", Enumerable.Range(1, 6).Select(Function(k) desc(1, k)))
         Assert.Equal("Allee 5", desc(1, 4))
     End Sub
 
-    ' The print dialog that the print form opens is answered with its OK button (printer: the default, cups-pdf).
-    Private Shared Sub AnsweringPrintDialog(print As Action)
-        Dim t As New Windows.Forms.Timer With {.Interval = 300}
-        AddHandler t.Tick, Sub()
-                               For Each f As Windows.Forms.Form In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form).ToList()
-                                   If f.Modal Then
-                                       Dim ok = FindOk(f)
-                                       If ok IsNot Nothing Then ok.PerformClick()
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            print()
-        Finally
-            t.Stop()
-            t.Dispose()
-        End Try
-    End Sub
-
-    Private Shared Function FindOk(c As Windows.Forms.Control) As Windows.Forms.Button
-        For Each child As Windows.Forms.Control In c.Controls
-            If TypeOf child Is Windows.Forms.Button AndAlso child.Text = "OK" Then Return CType(child, Windows.Forms.Button)
-            Dim found = FindOk(child)
-            If found IsNot Nothing Then Return found
-        Next
-        Return Nothing
-    End Function
 End Class

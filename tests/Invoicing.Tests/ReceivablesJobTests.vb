@@ -34,11 +34,6 @@ Public Class ReceivablesJobTests
         End Using
     End Function
 
-    Private Shared Sub Click(handler As String, Optional e As EventArgs = Nothing)
-        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
-        GetType(ContractForm).GetMethod(handler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(main, New Object() {Nothing, If(e, EventArgs.Empty)})
-    End Sub
-
     ' Ribbon "Rechnungswesen", then the row of the given invoice selected.
     Private Shared Function OpenInvoice(nr As Integer) As ContractForm
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm

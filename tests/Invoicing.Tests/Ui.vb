@@ -1,0 +1,46 @@
+' What the tests do on the program's windows: click a button of the main form (its private handler), and run a
+' handler while its modal boxes and dialogs are answered as a user answers them.
+Imports System.Windows.Forms
+
+Friend Module Ui
+
+    ' A click on a button of the main form: its private handler.
+    Public Sub Click(handler As String, Optional e As EventArgs = Nothing)
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        GetType(ContractForm).GetMethod(handler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(main, New Object() {Nothing, If(e, EventArgs.Empty)})
+    End Sub
+
+    ' Runs a handler whose modal boxes are answered with Yes (or Save, or OK where that is the only answer: message
+    ' boxes, the print dialog); a save dialog saves as saveAs.
+    Public Sub AnsweringYes(run As Action, Optional saveAs As String = Nothing)
+        Dim t As New Timer With {.Interval = 300}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If f.Modal Then
+                                       Dim all = AllControls(f)
+                                       Dim name = all.OfType(Of ComboBox).FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                                       If name IsNot Nothing AndAlso saveAs IsNot Nothing Then name.Text = saveAs
+                                       Dim answers = {"Yes", "Ja", "Save", "&Save", "OK"}
+                                       Dim b = all.OfType(Of Button).Where(Function(x) answers.Contains(x.Text)).OrderBy(Function(x) Array.IndexOf(answers, x.Text)).FirstOrDefault()
+                                       If b IsNot Nothing Then b.PerformClick()
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            run()
+        Finally
+            t.Stop()
+            t.Dispose()
+        End Try
+    End Sub
+
+    Private Function AllControls(c As Control) As List(Of Control)
+        Dim all As New List(Of Control)
+        For Each child As Control In c.Controls
+            all.Add(child)
+            all.AddRange(AllControls(child))
+        Next
+        Return all
+    End Function
+End Module
