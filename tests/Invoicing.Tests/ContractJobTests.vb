@@ -11,7 +11,6 @@ Public Class ContractJobTests
         db = fixture
         If db.UseProgramDatabase("vertraege") Then
             ' Master data a contract is made from: article group, article, run-time group and term.
-            Vertraege("UPDATE artikelgruppe SET artbezeichnung = 'Standard'")
             Vertraege("INSERT INTO artikel (artikelnummer, name, beschreibung, einzelpreis, altZaehler, neuZaehler, mwst_id, aktiv, nettobrutto) VALUES ('A0001', 'Rasenpflege', 'Rasen mähen', 25, 0, 0, 1, 1, 'n')")
             Vertraege("INSERT INTO tblartikel (fldArtikelname, fldartikelbeschreibung, fldartikelpreis, fldartikelversand, fldartikelnettoflag, fldartikelmwst, fldartikelrg) VALUES ('A0001', 'Rasen mähen', 25, 0, 'Preis', 19, 1)")
             Vertraege("INSERT INTO altlaufzeitartikel (name, dauer, artikel, altlaufzeit) VALUES ('Jahr', '12', 'A0001', 'Standard')")
