@@ -13,9 +13,7 @@ Public Class AdministrationJobTests
     End Sub
 
     Private Function Verwaltung(sql As String) As Object
-        Using c = db.Open("verwaltungjobs"), cmd As New System.Data.SqlClient.SqlCommand(sql, c)
-            Return cmd.ExecuteScalar()
-        End Using
+        Return db.Query("verwaltungjobs", sql)
     End Function
 
     ' Extras -> Einstellungen: paths, mail account, a number above its limit, two options, "Speichern"; read back on the next visit.

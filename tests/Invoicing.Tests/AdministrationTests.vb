@@ -34,9 +34,7 @@ Public Class AdministrationTests
     End Sub
 
     Private Function Verwaltung(sql As String) As Object
-        Using c = db.Open("verwaltung"), cmd As New System.Data.SqlClient.SqlCommand(sql, c)
-            Return cmd.ExecuteScalar()
-        End Using
+        Return db.Query("verwaltung", sql)
     End Function
 
     ' A user as another administrator would have entered him.

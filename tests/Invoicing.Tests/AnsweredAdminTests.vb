@@ -21,9 +21,7 @@ Public Class AnsweredAdminTests
     End Sub
 
     Private Function Sql(text As String) As Object
-        Using c = db.Open("antworten2"), cmd As New System.Data.SqlClient.SqlCommand(text, c)
-            Return cmd.ExecuteScalar()
-        End Using
+        Return db.Query("antworten2", text)
     End Function
 
     ' Ribbon "Rechnungswesen", then the row of the given invoice selected.

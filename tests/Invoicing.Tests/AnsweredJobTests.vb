@@ -18,9 +18,7 @@ Public Class AnsweredJobTests
     End Sub
 
     Private Function Value(sql As String) As Object
-        Using c = db.Open("antworten"), cmd As New System.Data.SqlClient.SqlCommand(sql, c)
-            Return cmd.ExecuteScalar()
-        End Using
+        Return db.Query("antworten", sql)
     End Function
 
     Private Shared Sub SelectOnly(grid As DataGridView, id As Long)

@@ -14,9 +14,7 @@ Public Class ArticleTests
     End Sub
 
     Private Function Artikel(sql As String) As Object
-        Using c = db.Open("artikel"), cmd As New System.Data.SqlClient.SqlCommand(sql, c)
-            Return cmd.ExecuteScalar()
-        End Using
+        Return db.Query("artikel", sql)
     End Function
 
     ' Ribbon "Artikel" (lists of the panel), "Neu" (empty form), the fields, then "Speichern".

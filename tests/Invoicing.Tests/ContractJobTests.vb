@@ -23,9 +23,7 @@ Public Class ContractJobTests
     End Sub
 
     Private Function Vertraege(sql As String) As Object
-        Using c = db.Open("vertraege"), cmd As New System.Data.SqlClient.SqlCommand(sql, c)
-            Return cmd.ExecuteScalar()
-        End Using
+        Return db.Query("vertraege", sql)
     End Function
 
     ' Ribbon "Kunden", "new" unless the panel opened on an empty form, the name, then "save" - until there

@@ -13,12 +13,7 @@ Public Class CustomerJobTests
     End Sub
 
     Private Function Run(sql As String, ParamArray p As Object()) As Object
-        Using c = db.Open("kundenjobs"), cmd As New System.Data.SqlClient.SqlCommand(sql, c)
-            For i = 0 To p.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, p(i))
-            Next
-            Return cmd.ExecuteScalar()
-        End Using
+        Return db.Query("kundenjobs", sql, p)
     End Function
 
     <Fact>

@@ -23,9 +23,7 @@ Public Class CustomerTests
     End Sub
 
     Private Function Kunden(sql As String) As Object
-        Using c = db.Open("kunden"), cmd As New System.Data.SqlClient.SqlCommand(sql, c)
-            Return cmd.ExecuteScalar()
-        End Using
+        Return db.Query("kunden", sql)
     End Function
 
     ' Ribbon "Kunden", then "new" (empty form) unless the panel opened on one, fields, then "save".

@@ -24,9 +24,7 @@ Public Class EvaluationTests
     End Sub
 
     Private Function Scalar(sql As String) As Object
-        Using c = db.Open("auswertung"), cmd As New System.Data.SqlClient.SqlCommand(sql, c)
-            Return cmd.ExecuteScalar()
-        End Using
+        Return db.Query("auswertung", sql)
     End Function
 
     ' Ribbon "Auswertungen", then a row of the diagram list.

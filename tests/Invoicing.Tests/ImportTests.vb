@@ -14,9 +14,7 @@ Public Class ImportTests
     End Sub
 
     Private Function Import(sql As String) As Object
-        Using c = db.Open("import"), cmd As New System.Data.SqlClient.SqlCommand(sql, c)
-            Return cmd.ExecuteScalar()
-        End Using
+        Return db.Query("import", sql)
     End Function
 
     <Fact>

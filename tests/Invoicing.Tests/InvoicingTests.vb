@@ -16,9 +16,7 @@ Public Class InvoicingTests
     End Sub
 
     Private Function Faktur(sql As String) As Object
-        Using c = db.Open("faktur"), cmd As New System.Data.SqlClient.SqlCommand(sql, c)
-            Return cmd.ExecuteScalar()
-        End Using
+        Return db.Query("faktur", sql)
     End Function
 
     ' Ribbon "Kunden", "new" (empty form) unless the panel opened on one, the name, then "save" - three times,

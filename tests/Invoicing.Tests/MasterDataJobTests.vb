@@ -12,9 +12,7 @@ Public Class MasterDataJobTests
     End Sub
 
     Private Function Stammdaten(sql As String) As Object
-        Using c = db.Open("stammdaten"), cmd As New System.Data.SqlClient.SqlCommand(sql, c)
-            Return cmd.ExecuteScalar()
-        End Using
+        Return db.Query("stammdaten", sql)
     End Function
 
     ' Artikel -> "Steuer und Laufzeit": "Neu", name, 3 months, renewed automatically after 2 months' pause, "Speichern".

@@ -16,9 +16,7 @@ Public Class OrderJobTests
     End Sub
 
     Private Function Value(sql As String) As Object
-        Using c = db.Open("auftragjobs"), cmd As New System.Data.SqlClient.SqlCommand(sql, c)
-            Return cmd.ExecuteScalar()
-        End Using
+        Return db.Query("auftragjobs", sql)
     End Function
 
     Private Shared Sub Invoke(name As String)

@@ -38,9 +38,7 @@ Public Class PrintQueueTests
     End Sub
 
     Private Function Scalar(text As String) As Object
-        Using c = db.Open("druckstapel"), cmd As New SqlCommand(text, c)
-            Return cmd.ExecuteScalar()
-        End Using
+        Return db.Query("druckstapel", text)
     End Function
 
     Private Shared Function Field(o As Object, name As String) As Object

@@ -15,9 +15,7 @@ Public Class ProposalJobTests
     End Sub
 
     Private Function Value(sql As String) As Object
-        Using c = db.Open("vorschlaege"), cmd As New System.Data.SqlClient.SqlCommand(sql, c)
-            Return cmd.ExecuteScalar()
-        End Using
+        Return db.Query("vorschlaege", sql)
     End Function
 
     ' A proposal of customer 11111111 as the contract check makes it: header, head data and one position.

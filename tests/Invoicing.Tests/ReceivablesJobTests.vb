@@ -29,9 +29,7 @@ Public Class ReceivablesJobTests
     End Sub
 
     Private Function Scalar(sql As String) As Object
-        Using c = db.Open("rwjobs"), cmd As New SqlCommand(sql, c)
-            Return cmd.ExecuteScalar()
-        End Using
+        Return db.Query("rwjobs", sql)
     End Function
 
     ' Ribbon "Rechnungswesen", then the row of the given invoice selected.

@@ -75,7 +75,12 @@ Public Class SqlServerFixture
     End Function
 
     Public Function Scalar(sql As String, ParamArray p As Object()) As Object
-        Using c = Open(), cmd As New SqlCommand(sql, c)
+        Return Query("Rechnung", sql, p)
+    End Function
+
+    ' One value from a database of the stand-in; the values p as @p0, @p1, ...
+    Public Function Query(database As String, sql As String, ParamArray p As Object()) As Object
+        Using c = Open(database), cmd As New SqlCommand(sql, c)
             For i = 0 To p.Length - 1
                 cmd.Parameters.AddWithValue("@p" & i, p(i))
             Next

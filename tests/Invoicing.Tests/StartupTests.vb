@@ -54,9 +54,7 @@ Public Class StartupTests
     End Sub
 
     Private Function Neu(sql As String) As Object
-        Using c = db.Open("neu"), cmd As New System.Data.SqlClient.SqlCommand(sql, c)
-            Return cmd.ExecuteScalar()
-        End Using
+        Return db.Query("neu", sql)
     End Function
 
     <Fact>
