@@ -12,25 +12,9 @@ Public Class AdministrationTests
         db.UseProgramDatabase("verwaltung")
     End Sub
 
-    ' A panel as the user sees it (the code asks whether its controls are visible, which rows are current): in a shown window, then back.
+    ' The users panel as the user sees it (Ui.OnScreen).
     Private Shared Sub OnScreen(job As Action)
-        OnScreen(Global.Invoicing.My.MyProject.Forms.ContractForm.nutzerpanel, job)
-    End Sub
-
-    Private Shared Sub OnScreen(panel As System.Windows.Forms.Control, job As Action)
-        Dim parent = panel.Parent
-        Using host As New System.Windows.Forms.Form With {.ShowInTaskbar = False, .StartPosition = System.Windows.Forms.FormStartPosition.Manual, .Location = New System.Drawing.Point(-3000, -3000)}
-            host.Controls.Add(panel)
-            panel.Visible = True
-            host.Show()
-            System.Windows.Forms.Application.DoEvents()
-            Try
-                job()
-            Finally
-                host.Controls.Remove(panel)
-                If parent IsNot Nothing Then parent.Controls.Add(panel)
-            End Try
-        End Using
+        Ui.OnScreen(Global.Invoicing.My.MyProject.Forms.ContractForm.nutzerpanel, job)
     End Sub
 
     Private Function Verwaltung(sql As String) As Object
@@ -96,7 +80,7 @@ Public Class AdministrationTests
     Public Sub G1_error_entries_are_listed_and_the_selected_one_is_shown()
         Verwaltung("insert into payment (Paynr, RservationNr, Paystatus, rechnung_email, reservationrsv_email, shorttext) values (11, 'R-11', 2, 'a@b.de', 'c@d.de', 'Zahlung offen'), (12, 'R-12', 5, 'e@f.de', 'g@h.de', 'Karte abgelehnt'), (13, 'R-13', 2, '', '', 'storno 13'), (14, 'R-14', 1, '', '', 'bezahlt')")
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
-        OnScreen(main.logpanel, Sub()
+        Ui.OnScreen(main.logpanel, Sub()
                                     FormDataLoader.LoadErrorAndEventGrids()
                                     Assert.Equal(2, main.errorgrid.Rows.Count)
                                     main.errorgrid.CurrentCell = main.errorgrid.Rows(1).Cells(0)

@@ -18,26 +18,19 @@ Public Class ImportJobTests
     Public Sub The_breeding_panel_opens_cleared_with_the_follow_up_buttons_hidden()
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
         Dim panel = main.zuchtpanel
-        Dim parent = panel.Parent
-        Using host As New System.Windows.Forms.Form With {.ShowInTaskbar = False, .StartPosition = System.Windows.Forms.FormStartPosition.Manual, .Location = New System.Drawing.Point(-3000, -3000)}
-            host.Controls.Add(panel)
-            host.Show()
-            Try
-                main.zuchtimportrtb.Text = "alt"
-                main.etikettenzuchtbutton.Visible = True
-                main.rechnungzuchtbutton.Visible = True
-                Click("ShowBreedingPanel")
-                Assert.True(panel.Visible)
-                Assert.Equal("", main.zuchtimportrtb.Text)
-                Assert.False(main.etikettenzuchtbutton.Visible)
-                Assert.False(main.rechnungzuchtbutton.Visible)
-                Assert.True(main.importzuchtbutton.Visible)
-                Click("CloseBreedingPanel")
-                Assert.False(panel.Visible)
-            Finally
-                host.Controls.Remove(panel)
-                If parent IsNot Nothing Then parent.Controls.Add(panel)
-            End Try
-        End Using
+        Ui.OnScreen(panel, Sub()
+                               panel.Visible = False ' as before the ribbon click
+                               main.zuchtimportrtb.Text = "alt"
+                               main.etikettenzuchtbutton.Visible = True
+                               main.rechnungzuchtbutton.Visible = True
+                               Click("ShowBreedingPanel")
+                               Assert.True(panel.Visible)
+                               Assert.Equal("", main.zuchtimportrtb.Text)
+                               Assert.False(main.etikettenzuchtbutton.Visible)
+                               Assert.False(main.rechnungzuchtbutton.Visible)
+                               Assert.True(main.importzuchtbutton.Visible)
+                               Click("CloseBreedingPanel")
+                               Assert.False(panel.Visible)
+                           End Sub)
     End Sub
 End Class

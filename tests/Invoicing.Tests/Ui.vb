@@ -4,6 +4,23 @@ Imports System.Windows.Forms
 
 Friend Module Ui
 
+    ' A panel as the user sees it (the code asks whether its controls are visible, which rows are current): in a shown window, then back.
+    Public Sub OnScreen(panel As Control, job As Action)
+        Dim parent = panel.Parent
+        Using host As New Form With {.ShowInTaskbar = False, .StartPosition = FormStartPosition.Manual, .Location = New System.Drawing.Point(-3000, -3000)}
+            host.Controls.Add(panel)
+            panel.Visible = True
+            host.Show()
+            Application.DoEvents()
+            Try
+                job()
+            Finally
+                host.Controls.Remove(panel)
+                If parent IsNot Nothing Then parent.Controls.Add(panel)
+            End Try
+        End Using
+    End Sub
+
     ' A click on a button of the main form: its private handler.
     Public Sub Click(handler As String, Optional e As EventArgs = Nothing)
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
