@@ -16,6 +16,7 @@ Public Class StartupTests
     ' What the panel's "Speichern" does with the fields typed in, then the grid of configurations.
     Private Shared Sub SaveConfiguration(name As String, database As String, server As String)
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        FormDataLoader.LoadConfigGrid() ' as the panel opens: on a new machine it makes the registry key the configurations go in
         main.DatabaseNameTextBox.Text = name
         main.dbkbeschreibungtb.Text = "Test"
         main.dbkservertb.Text = server
