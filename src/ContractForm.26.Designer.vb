@@ -211,6 +211,7 @@ Partial Class ContractForm
         Me.PositionGrid.AllowUserToAddRows = False
         Me.PositionGrid.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.DataGridViewTextBoxColumn237, Me.DataGridViewTextBoxColumn238, Me.DataGridViewTextBoxColumn239, Me.DataGridViewTextBoxColumn240, Me.DataGridViewTextBoxColumn241, Me.DataGridViewTextBoxColumn242, Me.DataGridViewTextBoxColumn243, Me.DataGridViewTextBoxColumn244, Me.DataGridViewTextBoxColumn245, Me.DataGridViewTextBoxColumn246, Me.DataGridViewTextBoxColumn247, Me.DataGridViewTextBoxColumn248, Me.DataGridViewTextBoxColumn249})
         Me.PositionGrid.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
+        Me.PositionGrid.MultiSelect = False
         'DataGridViewTextBoxColumn237
         Me.DataGridViewTextBoxColumn237.HeaderText = " "
         Me.DataGridViewTextBoxColumn237.Name = "DataGridViewTextBoxColumn237"
@@ -305,7 +306,7 @@ Partial Class ContractForm
         'KryptonLabel375
         Me.KryptonLabel375.Location = New System.Drawing.Point(6, 115)
         Me.KryptonLabel375.Name = "KryptonLabel375"
-        Me.KryptonLabel375.Text = "Einzelpreis"
+        Me.KryptonLabel375.Text = "Menge"
         'KryptonLabel376
         Me.KryptonLabel376.Location = New System.Drawing.Point(6, 141)
         Me.KryptonLabel376.Name = "KryptonLabel376"
@@ -321,7 +322,7 @@ Partial Class ContractForm
         'KryptonLabel377
         Me.KryptonLabel377.Location = New System.Drawing.Point(6, 167)
         Me.KryptonLabel377.Name = "KryptonLabel377"
-        Me.KryptonLabel377.Text = "Menge"
+        Me.KryptonLabel377.Text = "Einzelpreis"
         'KryptonLabel378
         Me.KryptonLabel378.Location = New System.Drawing.Point(6, 193)
         Me.KryptonLabel378.Name = "KryptonLabel378"

@@ -132,7 +132,7 @@ Partial Class ContractForm
                 connection_us2.ConnectionString = sqlconnstringbuild.ConnectionString
                 connection_us2.Open()
 
-                Dim query12 As New SqlClient.SqlCommand("SELECT 0", connection_us1)
+                Dim query12 As New SqlClient.SqlCommand("SELECT auswahl FROM allgdaten", connection_us1)
                 Dim nummer2 As Long = query12.ExecuteScalar
 
 

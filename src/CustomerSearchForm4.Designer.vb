@@ -106,7 +106,7 @@ Partial Class CustomerSearchForm4
         '
         'Column2
         '
-        Me.Column2.HeaderText = "JŢɯͤ"
+        Me.Column2.HeaderText = StringDecoder.Decode("JŢɯͤ")
         Me.Column2.Name = ""
         Me.Column2.ReadOnly = True
         Me.Column2.Width = 120
@@ -126,21 +126,21 @@ Partial Class CustomerSearchForm4
         '
         'Column5
         '
-        Me.Column5.HeaderText = "SŎɛ"
+        Me.Column5.HeaderText = StringDecoder.Decode("SŎɛ")
         Me.Column5.Name = ""
         Me.Column5.ReadOnly = True
         Me.Column5.Width = 50
         '
         'Ort
         '
-        Me.Ort.HeaderText = "LŰɵ"
+        Me.Ort.HeaderText = StringDecoder.Decode("LŰɵ")
         Me.Ort.Name = "LŰɵ"
         Me.Ort.ReadOnly = True
         Me.Ort.Width = 140
         '
         'Email
         '
-        Me.Email.HeaderText = "@ũɢͫѭ"
+        Me.Email.HeaderText = StringDecoder.Decode("@ũɢͫѭ")
         Me.Email.Name = "@ũɢͫѭ"
         Me.Email.ReadOnly = True
         Me.Email.Width = 140

@@ -40,7 +40,7 @@ Public Class CustomerSearchForm4
                     End If
                     sqlparamvar = sqlparamvar + 1
                 Loop
-                Dim sqlrest As String = "'Ħ"
+                Dim sqlrest As String = StringDecoder.Decode("'Ħ")
                 sqlcmd = "SELECT COUNT(*) AS ®ţ˝δ« FROM Kunden WHERE facebookanfrage like '%' + @suchtext + '" + sqlrest
                 sqlbefehl = New SqlCommand(sqlcmd, verbindung)
                 sqlbefehl.Parameters.AddWithValue("@suchtext", suchtext)
@@ -51,11 +51,11 @@ Public Class CustomerSearchForm4
                 dateileser = sqlbefehl.ExecuteReader()
                 _rowsAvailable = False
                 Do While dateileser.Read()
-                    kdgv1.Rows.Add(dateileser("®ţ˝δ«").ToString, dateileser("jŢɯͤ"), dateileser("˕© ̞"), dateileser("ȿɱ».˘˞"), dateileser("sŮɻ"), dateileser("lŰɵ"), dateileser("`ũɢͫѭ"), dateileser("NotizenͲ"))
+                    kdgv1.Rows.Add(dateileser(StringDecoder.Decode("®ţ˝δ«")).ToString, dateileser(StringDecoder.Decode("jŢɯͤ")), dateileser(StringDecoder.Decode("˕© ̞")), dateileser(StringDecoder.Decode("ȿɱ».˘˞")), dateileser(StringDecoder.Decode("sŮɻ")), dateileser(StringDecoder.Decode("lŰɵ")), dateileser(StringDecoder.Decode("`ũɢͫѭ")), dateileser(StringDecoder.Decode("NotizenͲ")))
                 Loop
                 dateileser.Close()
                 verbindung.Close()
-                KryptonLabel1.Values.Text = kdgv1.RowCount.ToString & "#ĭȡ" & KryptonLabel1.Values.Text
+                KryptonLabel1.Values.Text = kdgv1.RowCount.ToString & StringDecoder.Decode("#ĭȡ") & KryptonLabel1.Values.Text
             Catch ex As Exception
                 FormDataLoader.ReportError(ex)
             End Try

@@ -149,7 +149,7 @@ Partial Module FormDataLoader
                         For fld As Integer = 1 To 5
                             sqlrpl(fld) = StringDecoder.Decode("")
                         Next
-                        Dim cop As Integer = 0
+                        Dim cop As Integer = 1
                         Dim inc As Integer
                         For inc = 0 To (LineBuffer.Lines(lin).Length - 1)
                             If Asc(LineBuffer.Lines(lin).Substring(inc, 1)) = 9 Then

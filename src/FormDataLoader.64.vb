@@ -368,7 +368,7 @@ Partial Module FormDataLoader
             mycommand = New SqlClient.SqlCommand("SELECT CASE WHEN EXISTS( SELECT name FROM sys.tables WHERE name = @tname ) THEN 1 ELSE 0 END", myconn)
             mycommand.Parameters.AddWithValue("@tname", If(tname, ""))
 
-            If mycommand.ExecuteScalar = StringDecoder.Decode("Pűɷͤ") Then
+            If CBool(mycommand.ExecuteScalar) = StringDecoder.Decode("Pűɷͤ") Then
                 HasMatchingRow = True
             End If
 

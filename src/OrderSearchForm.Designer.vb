@@ -106,7 +106,7 @@ Partial Class OrderSearchForm
         '
         'Column2
         '
-        Me.Column2.HeaderText = "JŢɯͤ"
+        Me.Column2.HeaderText = StringDecoder.Decode("JŢɯͤ")
         Me.Column2.Name = ""
         Me.Column2.ReadOnly = True
         Me.Column2.Width = 120
@@ -126,21 +126,21 @@ Partial Class OrderSearchForm
         '
         'Column5
         '
-        Me.Column5.HeaderText = "SŎɛ"
+        Me.Column5.HeaderText = StringDecoder.Decode("SŎɛ")
         Me.Column5.Name = ""
         Me.Column5.ReadOnly = True
         Me.Column5.Width = 50
         '
         'CityColumn
         '
-        Me.CityColumn.HeaderText = "LŰɵ"
+        Me.CityColumn.HeaderText = StringDecoder.Decode("LŰɵ")
         Me.CityColumn.Name = "LŰɵ"
         Me.CityColumn.ReadOnly = True
         Me.CityColumn.Width = 140
         '
         'Email
         '
-        Me.Email.HeaderText = "kť"
+        Me.Email.HeaderText = StringDecoder.Decode("kť")
         Me.Email.Name = "@ũɢͫѭ"
         Me.Email.ReadOnly = True
         Me.Email.Visible = False

@@ -36,30 +36,30 @@ Public Class OrderSearchForm
                     End If
                     charZaehler += 1
                 End While
-                ausgabe = ausgabe & "'Ħ"
-                Dim sql As String = "ľɲ˰ͱ" & ausgabe
+                ausgabe = ausgabe & StringDecoder.Decode("'Ħ")
+                Dim sql As String = StringDecoder.Decode("ľɲ˰ͱ") & ausgabe
 
                 Dim cmd As New SqlClient.SqlCommand(sql, objConnection)
                 Dim dr As SqlClient.SqlDataReader
                 KryptonLabel1.Values.Text = cmd.ExecuteScalar.ToString
-                sql = "ľɲ˰ͱ" & ausgabe
+                sql = StringDecoder.Decode("ľɲ˰ͱ") & ausgabe
 
                 cmd = New SqlClient.SqlCommand(sql, objConnection)
                 dr = cmd.ExecuteReader
                 HasResults = False
                 While dr.Read
-                    ResultsGrid.Rows.Add(dr("ΰѶӖܙÿ").ToString, _
-                                   dr("jŢɯͤ"), _
-                                   dr("ĊşɶͣԨݼ"), _
-                                   dr("Ğɵ"), _
-                                   dr("sŮɻ"), _
-                                   dr("lŰɵ"), _
-                                   dr("kť").ToString, _
-                                   dr("Ŀɥͪ"))
+                    ResultsGrid.Rows.Add(dr(StringDecoder.Decode("ΰѶӖܙÿ")).ToString, _
+                                   dr(StringDecoder.Decode("jŢɯͤ")), _
+                                   dr(StringDecoder.Decode("ĊşɶͣԨݼ")), _
+                                   dr(StringDecoder.Decode("Ğɵ")), _
+                                   dr(StringDecoder.Decode("sŮɻ")), _
+                                   dr(StringDecoder.Decode("lŰɵ")), _
+                                   dr(StringDecoder.Decode("kť")).ToString, _
+                                   dr(StringDecoder.Decode("Ŀɥͪ")))
                 End While
                 dr.Close()
                 objConnection.Close()
-                KryptonLabel1.Values.Text = ResultsGrid.RowCount.ToString & "#ĭȡ" & KryptonLabel1.Values.Text
+                KryptonLabel1.Values.Text = ResultsGrid.RowCount.ToString & StringDecoder.Decode("#ĭȡ") & KryptonLabel1.Values.Text
             Catch ex As Exception
                 FormDataLoader.ReportError(ex)
             End Try

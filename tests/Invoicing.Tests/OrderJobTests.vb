@@ -99,6 +99,9 @@ Public Class OrderJobTests
         Invoke("UpdateSelectedDeliveryNotes")
         Assert.Equal("True", CStr(Value("SELECT gesperrt FROM lieferschein WHERE idlieferschein = " & note)))
         Assert.DoesNotContain(main.lieferscheingrid.Rows.Cast(Of DataGridViewRow), Function(r) CLng(r.Cells(0).Value) = note)
+        main.lsgesperrtcb.CheckState = CheckState.Checked
+        FormDataLoader.LoadDeliveryNotes()
+        Assert.Contains(main.lieferscheingrid.Rows.Cast(Of DataGridViewRow), Function(r) CLng(r.Cells(0).Value) = note)
     End Sub
 
     ' A15: a position added to a delivery note is saved under the note's idlieferschein.
