@@ -211,7 +211,6 @@ Partial Class ContractForm
         Me.PositionGrid.AllowUserToAddRows = False
         Me.PositionGrid.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.DataGridViewTextBoxColumn237, Me.DataGridViewTextBoxColumn238, Me.DataGridViewTextBoxColumn239, Me.DataGridViewTextBoxColumn240, Me.DataGridViewTextBoxColumn241, Me.DataGridViewTextBoxColumn242, Me.DataGridViewTextBoxColumn243, Me.DataGridViewTextBoxColumn244, Me.DataGridViewTextBoxColumn245, Me.DataGridViewTextBoxColumn246, Me.DataGridViewTextBoxColumn247, Me.DataGridViewTextBoxColumn248, Me.DataGridViewTextBoxColumn249})
         Me.PositionGrid.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-        Me.PositionGrid.MultiSelect = False
         'DataGridViewTextBoxColumn237
         Me.DataGridViewTextBoxColumn237.HeaderText = " "
         Me.DataGridViewTextBoxColumn237.Name = "DataGridViewTextBoxColumn237"

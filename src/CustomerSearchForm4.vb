@@ -40,8 +40,8 @@ Public Class CustomerSearchForm4
                     End If
                     sqlparamvar = sqlparamvar + 1
                 Loop
-                Dim sqlrest As String = StringDecoder.Decode("'Ħ")
-                sqlcmd = "SELECT COUNT(*) AS ®ţ˝δ« FROM Kunden WHERE facebookanfrage like '%' + @suchtext + '" + sqlrest
+                Dim sqlrest As String = "%'"
+                sqlcmd = "SELECT COUNT(*) AS anzahl FROM Kunden WHERE facebookanfrage like '%' + @suchtext + '" + sqlrest
                 sqlbefehl = New SqlCommand(sqlcmd, verbindung)
                 sqlbefehl.Parameters.AddWithValue("@suchtext", suchtext)
                 KryptonLabel1.Values.Text = sqlbefehl.ExecuteScalar.ToString
@@ -51,7 +51,7 @@ Public Class CustomerSearchForm4
                 dateileser = sqlbefehl.ExecuteReader()
                 _rowsAvailable = False
                 Do While dateileser.Read()
-                    kdgv1.Rows.Add(dateileser(StringDecoder.Decode("®ţ˝δ«")).ToString, dateileser(StringDecoder.Decode("jŢɯͤ")), dateileser(StringDecoder.Decode("˕© ̞")), dateileser(StringDecoder.Decode("ȿɱ».˘˞")), dateileser(StringDecoder.Decode("sŮɻ")), dateileser(StringDecoder.Decode("lŰɵ")), dateileser(StringDecoder.Decode("`ũɢͫѭ")), dateileser(StringDecoder.Decode("NotizenͲ")))
+                    kdgv1.Rows.Add(dateileser("kundennummer").ToString, dateileser(StringDecoder.Decode("jŢɯͤ")), dateileser("VORNAME"), dateileser("strasse"), dateileser(StringDecoder.Decode("sŮɻ")), dateileser(StringDecoder.Decode("lŰɵ")), dateileser(StringDecoder.Decode("`ũɢͫѭ")), dateileser("NOTIZ"))
                 Loop
                 dateileser.Close()
                 verbindung.Close()

@@ -94,9 +94,13 @@ Public Class AnsweredJobTests
     ' A10: "Lieferschein erzeugen" and "Auftrag erzeugen", answered Yes, make a delivery note and an order with the quote's position.
     <Fact>
     Public Sub A10_a_delivery_note_and_an_order_are_made_from_a_quote()
+        main.ResetSettingsPage()
+        main.ChoiceRadio2.Checked = True ' Extras, Einstellungen: "Auswahl 2" queues new delivery notes
+        Click("SaveOptionsAndHideButton")
         Dim quote = SelectedNewQuote()
         AnsweringYes(Sub() Click("OnCreateContractsWithTotalClick"))
         Dim note = CLng(Value("SELECT MAX(idlieferschein) FROM lieferschein"))
+        Assert.Equal(1, CInt(Value("SELECT COUNT(*) FROM rechnung WHERE geschaeft = 'Klarsichthüllen' AND Kunde = " & note)))
         Assert.Equal(2, CInt(Value("SELECT idkunde FROM lieferschein WHERE idlieferschein = " & note)))
         Assert.Equal("A-1", CStr(Value("SELECT artikelnummer FROM zefa_anfragetext WHERE idlieferschein = " & note)))
         SelectOnly(main.agkgrid, quote)

@@ -10,7 +10,6 @@ Public Class ContractOfferTests
     Public Sub New(fixture As SqlServerFixture)
         db = fixture
         If db.UseProgramDatabase("angebot") Then
-            db.Execute("angebot", "insert into Artikelliste (Bezeichnung, Kundennummer, Nachname, Vorname, Anschrift, Postleitzahl, Ort) values ('K1', '1', 'Meier', 'Anna', 'Hauptstr. 1', '10115', 'Berlin'), ('K2', '2', 'Schulz', 'Bernd', 'Ring 2', '20095', 'Hamburg')")
             db.Execute("angebot", "insert into Kunde (Kundennummer, firma) values (1, 'Meier GmbH'); insert into Abuarten (AbuID, Abuart) values (1, 'Monat'); insert into Rechnungen (Rechnungnummer, KID, AbuID, date, Summe, Menge, Wiederholung) values (7, 1, 1, '01.02.2020', 10, 1, 0)")
         End If
     End Sub
@@ -29,13 +28,22 @@ Public Class ContractOfferTests
         Assert.False(System.Windows.Forms.Application.OpenForms.OfType(Of ErrorReportForm)().Any(Function(f) f.Visible))
     End Sub
 
-    ' A1: the customer picked in the search form (suche9) is shown on the offer.
+    ' A1: "Kunde ändern" (suche9) finds a customer made in the customer panel; the picked one is shown on the offer.
     <Fact>
     Public Sub The_picked_customer_is_shown_on_the_offer()
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
-        FormDataLoader.LoadCustomerDetails2("K2")
-        Assert.Equal("2", main.agvnamelab.Text)
+        CustomerTests.NewCustomer("Schulz", "Bernd")
+        Using f As New SearchForm
+            f.Show()
+            f.KryptonTextBox1.Text = "Schulz"
+            Dim t = Now.AddSeconds(5)
+            Do While f.ResultGrid.RowCount = 0 AndAlso Now < t
+                System.Windows.Forms.Application.DoEvents()
+            Loop
+            f.ResultGrid.CurrentCell = f.ResultGrid.Rows(0).Cells(0)
+            GetType(SearchForm).GetMethod("ResultGrid_MouseDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {Nothing, New System.Windows.Forms.MouseEventArgs(System.Windows.Forms.MouseButtons.Left, 2, 5, f.ResultGrid.ColumnHeadersHeight + 5, 0)})
+        End Using
         Assert.Equal("Schulz", main.FirstNameLabel.Text)
-        Assert.Equal("Ring 2,20095!Hamburg", main.agvortlab.Text)
+        Assert.Equal("Bernd", main.agvanschriftlab.Text)
     End Sub
 End Class

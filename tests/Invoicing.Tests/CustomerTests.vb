@@ -10,9 +10,6 @@ Public Class CustomerTests
         db = fixture
         db.UseProgramDatabase("kunden")
         Use("kunden")
-        ' The salutation the form's Load (ContractForm.3) puts first; the form is not loaded here.
-        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
-        If main.raanredebox.Items.Count = 0 Then main.raanredebox.Items.Add(StringDecoder.Decode("LŦɰͳ"))
     End Sub
 
     Private Sub Use(database As String)
@@ -27,8 +24,10 @@ Public Class CustomerTests
     End Function
 
     ' Ribbon "Kunden", then "new" (empty form) unless the panel opened on one, fields, then "save".
-    Private Shared Sub NewCustomer(name1 As String, name2 As String)
+    Friend Shared Sub NewCustomer(name1 As String, name2 As String)
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        ' The salutation the form's Load (ContractForm.3) puts first; the form is not loaded here.
+        If main.raanredebox.Items.Count = 0 Then main.raanredebox.Items.Add(StringDecoder.Decode("LŦɰͳ"))
         Click("ShowCustomerPanel")
         If Not main.IsRecording Then Click("OnSaveClick")
         main.rbox1.Text = name1

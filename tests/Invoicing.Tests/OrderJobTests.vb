@@ -125,4 +125,18 @@ Public Class OrderJobTests
         Assert.Equal("Rampe 3", CStr(Value("SELECT bemerkung FROM lieferschein WHERE idlieferschein = " & note)))
         Assert.Equal(1, main.lsposgrid.RowCount)
     End Sub
+    ' A11 "Anschrift ändern": the order customer search (suche7) lists a customer made in the customer panel.
+    <Fact>
+    Public Sub A11_the_customer_search_finds_a_customer_of_the_panel()
+        CustomerTests.NewCustomer("Krause", "Karl")
+        Using f As New CustomerSearchForm4
+            f.Show()
+            f.KryptonTextBox1.Text = "Krause"
+            Dim t = Now.AddSeconds(5)
+            Do While f.kdgv1.RowCount = 0 AndAlso Now < t
+                Application.DoEvents()
+            Loop
+            Assert.Equal("Krause", f.kdgv1.Rows(0).Cells(1).Value.ToString)
+        End Using
+    End Sub
 End Class
