@@ -305,7 +305,7 @@ Partial Class ContractForm
         'KryptonLabel375
         Me.KryptonLabel375.Location = New System.Drawing.Point(6, 115)
         Me.KryptonLabel375.Name = "KryptonLabel375"
-        Me.KryptonLabel375.Text = "Einzelpreis"
+        Me.KryptonLabel375.Text = "Menge"
         'KryptonLabel376
         Me.KryptonLabel376.Location = New System.Drawing.Point(6, 141)
         Me.KryptonLabel376.Name = "KryptonLabel376"
@@ -321,7 +321,7 @@ Partial Class ContractForm
         'KryptonLabel377
         Me.KryptonLabel377.Location = New System.Drawing.Point(6, 167)
         Me.KryptonLabel377.Name = "KryptonLabel377"
-        Me.KryptonLabel377.Text = "Menge"
+        Me.KryptonLabel377.Text = "Einzelpreis"
         'KryptonLabel378
         Me.KryptonLabel378.Location = New System.Drawing.Point(6, 193)
         Me.KryptonLabel378.Name = "KryptonLabel378"

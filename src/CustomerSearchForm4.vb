@@ -40,8 +40,8 @@ Public Class CustomerSearchForm4
                     End If
                     sqlparamvar = sqlparamvar + 1
                 Loop
-                Dim sqlrest As String = "'Ħ"
-                sqlcmd = "SELECT COUNT(*) AS ®ţ˝δ« FROM Kunden WHERE facebookanfrage like '%' + @suchtext + '" + sqlrest
+                Dim sqlrest As String = "%'"
+                sqlcmd = "SELECT COUNT(*) AS anzahl FROM Kunden WHERE facebookanfrage like '%' + @suchtext + '" + sqlrest
                 sqlbefehl = New SqlCommand(sqlcmd, verbindung)
                 sqlbefehl.Parameters.AddWithValue("@suchtext", suchtext)
                 KryptonLabel1.Values.Text = sqlbefehl.ExecuteScalar.ToString
@@ -51,11 +51,11 @@ Public Class CustomerSearchForm4
                 dateileser = sqlbefehl.ExecuteReader()
                 _rowsAvailable = False
                 Do While dateileser.Read()
-                    kdgv1.Rows.Add(dateileser("®ţ˝δ«").ToString, dateileser("jŢɯͤ"), dateileser("˕© ̞"), dateileser("ȿɱ».˘˞"), dateileser("sŮɻ"), dateileser("lŰɵ"), dateileser("`ũɢͫѭ"), dateileser("NotizenͲ"))
+                    kdgv1.Rows.Add(dateileser("kundennummer").ToString, dateileser(StringDecoder.Decode("jŢɯͤ")), dateileser("VORNAME"), dateileser("strasse"), dateileser(StringDecoder.Decode("sŮɻ")), dateileser(StringDecoder.Decode("lŰɵ")), dateileser(StringDecoder.Decode("`ũɢͫѭ")), dateileser("NOTIZ"))
                 Loop
                 dateileser.Close()
                 verbindung.Close()
-                KryptonLabel1.Values.Text = kdgv1.RowCount.ToString & "#ĭȡ" & KryptonLabel1.Values.Text
+                KryptonLabel1.Values.Text = kdgv1.RowCount.ToString & StringDecoder.Decode("#ĭȡ") & KryptonLabel1.Values.Text
             Catch ex As Exception
                 FormDataLoader.ReportError(ex)
             End Try

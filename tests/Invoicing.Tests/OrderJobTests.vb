@@ -99,6 +99,9 @@ Public Class OrderJobTests
         Invoke("UpdateSelectedDeliveryNotes")
         Assert.Equal("True", CStr(Value("SELECT gesperrt FROM lieferschein WHERE idlieferschein = " & note)))
         Assert.DoesNotContain(main.lieferscheingrid.Rows.Cast(Of DataGridViewRow), Function(r) CLng(r.Cells(0).Value) = note)
+        main.lsgesperrtcb.CheckState = CheckState.Checked
+        FormDataLoader.LoadDeliveryNotes()
+        Assert.Contains(main.lieferscheingrid.Rows.Cast(Of DataGridViewRow), Function(r) CLng(r.Cells(0).Value) = note)
     End Sub
 
     ' A15: a position added to a delivery note is saved under the note's idlieferschein.
@@ -121,5 +124,19 @@ Public Class OrderJobTests
         Assert.Equal(1, CInt(Value("SELECT COUNT(*) FROM zefa_anfragetext WHERE idlieferschein = " & note & " AND artikelnummer = 'A-1'")))
         Assert.Equal("Rampe 3", CStr(Value("SELECT bemerkung FROM lieferschein WHERE idlieferschein = " & note)))
         Assert.Equal(1, main.lsposgrid.RowCount)
+    End Sub
+    ' A11 "Anschrift ändern": the order customer search (suche7) lists a customer made in the customer panel.
+    <Fact>
+    Public Sub A11_the_customer_search_finds_a_customer_of_the_panel()
+        CustomerTests.NewCustomer("Krause", "Karl")
+        Using f As New CustomerSearchForm4
+            f.Show()
+            f.KryptonTextBox1.Text = "Krause"
+            Dim t = Now.AddSeconds(5)
+            Do While f.kdgv1.RowCount = 0 AndAlso Now < t
+                Application.DoEvents()
+            Loop
+            Assert.Equal("Krause", f.kdgv1.Rows(0).Cells(1).Value.ToString)
+        End Using
     End Sub
 End Class
