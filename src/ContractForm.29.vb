@@ -279,7 +279,7 @@ Partial Public Class ContractForm
             con.ConnectionString = conS.ConnectionString
             con.Open()
             Dim command As SqlCommand
-            command = New SqlCommand($"SELECT artikel FROM altlaufzeitartikel WHERE altlaufzeit = @gruppe", con)
+            command = New SqlCommand($"SELECT artikelnummer AS artikel FROM artikel WHERE gruppe_id IN (SELECT id FROM artikelgruppe WHERE artbezeichnung = @gruppe)", con)
             command.Parameters.AddWithValue($"@gruppe", If(vertragartikelgruppecombo.SelectedItem, $""))
             Dim reader As SqlDataReader = command.ExecuteReader
             vertragartikelcombo.Items.Clear()
