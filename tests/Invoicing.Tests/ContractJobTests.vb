@@ -10,12 +10,7 @@ Public Class ContractJobTests
     Public Sub New(fixture As SqlServerFixture)
         db = fixture
         If db.UseProgramDatabase("vertraege") Then
-            ' Master data a contract is made from: article group, article, run-time group and term.
-            Vertraege("INSERT INTO artikel (artikelnummer, name, beschreibung, einzelpreis, altZaehler, neuZaehler, mwst_id, aktiv, nettobrutto) VALUES ('A0001', 'Rasenpflege', 'Rasen mähen', 25, 0, 0, 1, 1, 'n')")
-            Vertraege("INSERT INTO tblartikel (fldArtikelname, fldartikelbeschreibung, fldartikelpreis, fldartikelversand, fldartikelnettoflag, fldartikelmwst, fldartikelrg) VALUES ('A0001', 'Rasen mähen', 25, 0, 'Preis', 19, 1)")
-            Vertraege("INSERT INTO altlaufzeitartikel (name, dauer, artikel, altlaufzeit) VALUES ('Jahr', '12', 'A0001', 'Standard')")
-            Vertraege("INSERT INTO vertraglaufzeiten (lfzt_bezeichnung) VALUES ('Jahresvertrag')")
-            Vertraege("INSERT INTO rechnunglegungszeitraum (id, zeitraum) VALUES (1, 'Jahresvertrag')")
+            NewContractArticle("A0001", "Rasenpflege", "25")
         End If
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
         main.HasPendingChanges = False
@@ -41,34 +36,26 @@ Public Class ContractJobTests
         Click("ShowCustomerPanel")
     End Sub
 
-    ' A contract of the current customer as the contract page saves it (K14): article A0001 twice, invoiced
-    ' in the current month, running a year from the current month.
+    ' A contract of the current customer made on the contract page (K14): article A0001 twice.
     Private Function ContractOfCurrentCustomer() As Long
-        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
-        Using c = db.Open("vertraege"), cmd As New System.Data.SqlClient.SqlCommand("INSERT INTO vertrag (kundenr, artikelnummer, artikelname, artikelbeschreibung, vertragspreis, anzahl, versand, bemerkung, altzaehler, neuzaehler, art_id, beginnmonat, endemonat, beginnjahr, endejahr, gekuendigt, lrwzAuto, aktiv, menge1, menge2, rechnungslegung" & Date.Now.ToString("MM") & ") VALUES (@kd, 'A0001', 'Rasenpflege', 'Rasen mähen', 25, 2, 0, '', 0, 0, 0, @m, @m, @j, @j + 1, '0', 'Nein', @ja, '', '', @ja); SELECT MAX(vertrag_id) FROM vertrag", c)
-            cmd.Parameters.AddWithValue("@kd", CLng(main.ContractNumber))
-            cmd.Parameters.AddWithValue("@m", Date.Now.Month)
-            cmd.Parameters.AddWithValue("@j", Date.Now.Year)
-            cmd.Parameters.AddWithValue("@ja", StringDecoder.Decode("Pűɷͤ"))
-            Dim id = CLng(cmd.ExecuteScalar())
-            Vertraege("INSERT INTO zefa_anfragekopf (anr, stufe) VALUES (" & id & ", 0)")
-            Return id
-        End Using
+        NewContract("A0001", "2")
+        Return CLng(Vertraege("SELECT MAX(vertrag_id) FROM vertrag"))
     End Function
 
     <Fact>
     Public Sub K13_The_contracts_of_a_customer_are_listed_and_a_selected_one_is_shown()
         ThreeCustomers()
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
-        Dim id = ContractOfCurrentCustomer()
+        NewContract("A0001", "3")
+        Dim id = CLng(Vertraege("SELECT MAX(vertrag_id) FROM vertrag"))
         ContractOfCurrentCustomer()
         FormDataLoader.LoadContractRows()
         Assert.Equal(2, main.vertragsgrid.RowCount)
         Assert.Equal(CStr(id), CStr(main.vertragsgrid.Rows(0).Cells(0).Value))
-        Assert.Equal("1 x A0001 Rasenpflege", CStr(main.vertragsgrid.Rows(0).Cells(3).Value))
+        Assert.Equal("12 x A0001 A0001", CStr(main.vertragsgrid.Rows(0).Cells(3).Value))
         main.vertragsgrid.Rows(0).Selected = True
         Click("LoadContractDetails2")
-        Assert.Equal("2,00", main.vertragartikelanzahlbox.Text)
+        Assert.Equal("3,00", main.vertragartikelanzahlbox.Text)
         Assert.Equal("Ändern", main.vaendernbutton.Text)
     End Sub
 
@@ -160,7 +147,7 @@ Public Class ContractJobTests
         SelectNewestProposal()
         Assert.Equal(number, main.AutoInvoicingCustomerNumberLabel.Text)
         Assert.Equal(1, main.fakrgautoposgrid.RowCount)
-        Assert.Equal("Rasenpflege", CStr(main.fakrgautoposgrid.Rows(0).Cells(0).Value))
+        Assert.Equal("A0001", CStr(main.fakrgautoposgrid.Rows(0).Cells(0).Value))
     End Sub
 
     <Fact>

@@ -10,7 +10,7 @@ Public Class ProposalJobTests
     Public Sub New(fixture As SqlServerFixture)
         db = fixture
         If db.UseProgramDatabase("vorschlaege") Then
-            db.Execute("vorschlaege", "INSERT INTO artikel (artikelnummer, name, einzelpreis, mwst, nettobrutto) VALUES ('A0001', 'Rasenpflege', 25, 19, 'n')")
+            NewContractArticle("A0001", "Rasenpflege", "25")
         End If
     End Sub
 

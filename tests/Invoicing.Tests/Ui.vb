@@ -52,6 +52,44 @@ Friend Module Ui
         End Try
     End Sub
 
+    ' An article of the group "Abos" running "Jahr" (12 months), made in the article panel as a user makes it (R2);
+    ' the group (R6) and the run-time group (R8) are made there first where the database has none.
+    Public Sub NewContractArticle(number As String, name As String, price As String)
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        FormDataLoader.LoadArticleLists()
+        If Not main.artikelneuartikelgruppecb.Items.Contains("Abos") Then
+            main.artikelaltartikelgruppengrid.Rows(0).Selected = True
+            Click("StartNewArticleGroup")
+            main.artikelaltartikelgruppennametb.Text = "Abos"
+            Click("HandleArticleGroupSaveClick")
+            main.artikelaltlaufzeitgrid.Rows(0).Selected = True
+            Click("PrepareNewRuntime")
+            main.artikelaltlaufzeitnametb.Text = "Jahr"
+            main.artikelaltlaufzeitdauerbox.SelectedIndex = 11
+            Click("SaveRuntime")
+        End If
+        Click("SaveArticle2")
+        main.artikelneuartikelnummertb.Text = number
+        main.artikelneunametb.Text = name
+        main.artikelneubeschreibungtb.Text = name
+        main.artikelneupreistb.Text = price
+        main.artikelneuartikelgruppecb.SelectedItem = "Abos"
+        main.artikelneulaufzeitgruppecb.SelectedItem = "Jahr"
+        main.artikelneuversandgruppecb.SelectedIndex = 0
+        Click("SaveArticle2")
+    End Sub
+
+    ' A contract of the current customer as the contract page makes it (K14): "Neu", the group, the article, the
+    ' quantity, "Speichern" (its box answered); it starts this month, runs the article's "Jahr" and is invoiced monthly.
+    Public Sub NewContract(number As String, quantity As String)
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        Click("SaveContract")
+        main.vertragartikelgruppecombo.SelectedItem = "Abos"
+        main.vertragartikelcombo.SelectedItem = number
+        main.vertragartikelanzahlbox.Text = quantity
+        AnsweringYes(Sub() Click("SaveContract"))
+    End Sub
+
     Private Function AllControls(c As Control) As List(Of Control)
         Dim all As New List(Of Control)
         For Each child As Control In c.Controls
