@@ -173,6 +173,14 @@ Partial Public Class ContractForm
     End Sub
 
     Private Function SendMessage(ByVal hWnd As Integer, ByVal msg As Integer, ByVal wParam As Integer, ByRef lParam As Long) As Integer
+        ' &HA1 with 2: the header is dragged like a caption; the window follows the mouse until the button is released.
+        If msg = &HA1 AndAlso wParam = 2 Then
+            Dim offset As New Point(Cursor.Position.X - Left, Cursor.Position.Y - Top)
+            While MouseButtons = MouseButtons.Left
+                Location = New Point(Cursor.Position.X - offset.X, Cursor.Position.Y - offset.Y)
+                Application.DoEvents()
+            End While
+        End If
         Return 0
     End Function
 End Class
