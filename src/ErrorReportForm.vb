@@ -7,6 +7,7 @@ Public Class ErrorReportForm
         ContractForm.Enabled = True
     End Sub
     Private Sub ErrorReportForm_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+        Owner = ContractForm ' Mono adaptation: the window belongs to the main window, so it comes up in front of it while the main window is disabled.
         userbox.Text = Txt("02522")
     End Sub
 #End Region
