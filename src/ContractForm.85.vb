@@ -42,7 +42,7 @@ Partial Public Class ContractForm
         End Try
     End Sub
 
-    Private Sub OpenHelpLink(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KryptonLinkLabel1.LinkClicked
+    Private Sub OpenHelpLink(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KryptonLinkLabel1.LinkClicked, KryptonLinkLabel2.LinkClicked
         Dim url As String = KryptonLinkLabel1.Text
         url = "http://calvito.support.ch"
         System.Diagnostics.Process.Start("xdg-open", url)
@@ -53,7 +53,7 @@ Partial Public Class ContractForm
         Call EnableRibbon()
     End Sub
 
-    Private Sub OpenHelpLinkWithPrefix(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KryptonLinkLabel2.LinkClicked
+    Private Sub OpenHelpLinkWithPrefix(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim url As String = KryptonLinkLabel1.Text
         url = "" & url
         System.Diagnostics.Process.Start("xdg-open", url)

@@ -117,6 +117,7 @@ Partial Module FormDataLoader
                 End If
 
                 ContractForm.PathTextBox.Text = CStr(reader("doku_pfad"))
+                ContractForm.TempDirectory = CStr(reader("tempverzeichnis"))
                 ContractForm.BackupPathTextBox.Text = CStr(reader("sicherungspfad"))
                 ContractForm.cwordvorlagetb.Text = CStr(reader("wordvorlage"))
                 ContractForm.srkundetb.Text = CStr(reader("srkunde"))

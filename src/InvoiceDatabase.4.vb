@@ -1452,9 +1452,6 @@ Partial Module InvoiceDatabase
                 "[text] nvarchar(max) NULL",
                 "[zahlungsart] int NULL",
                 "[mwst] decimal(18,2) NULL"}.Concat(PrintLayoutColumns).ToArray()),
-            CreateTable("systemwerte",
-                "[name] nvarchar(255) NULL",
-                "[wert] nvarchar(max) NULL"),
             CreateTable("setup1",
                 "[feldname] nvarchar(255) NULL",
                 "[textinhalt] nvarchar(max) NULL"),
@@ -1500,6 +1497,7 @@ Partial Module InvoiceDatabase
                 "[standardversand] int NULL DEFAULT 0",
                 "[auswahl] int NULL DEFAULT 0",
                 "[mwstsatz] decimal(18,2) NULL"),
+            "CREATE VIEW systemwerte AS SELECT 'DatabaseBackup' AS name, sicherungspfad + '\' AS wert FROM allgdaten", ' the backup (B1) reads its folder here: the Sicherungspfad of the options
             CreateTable("konfiguration",
                 "[skontoprozent] decimal(18,2) NULL",
                 "[skontotage] int NULL"),

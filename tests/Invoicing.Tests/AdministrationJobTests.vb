@@ -16,7 +16,7 @@ Public Class AdministrationJobTests
         Return db.Query("verwaltungjobs", sql)
     End Function
 
-    ' Extras -> Einstellungen: paths, mail account, a number above its limit, two options, "Speichern"; read back on the next visit.
+    ' Extras -> Einstellungen: paths, mail account, a number above its limit, two options, "Speichern"; read back on the next visit (the temporary folder as after a restart).
     <Fact>
     Public Sub O1_the_program_options_are_saved_and_read_back()
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
@@ -24,6 +24,7 @@ Public Class AdministrationJobTests
         main.KryptonTextBox41.Text = "500"
         main.PathTextBox.Text = "/tmp/kopien"
         main.BackupPathTextBox.Text = "/tmp/sicherungen"
+        main.ctempdirtb.Text = "/tmp/temp"
         main.cmailservertb.Text = "127.0.0.1"
         main.cmailsendertb.Text = "verlag@localhost"
         main.cmailpasswordtb.Text = "geheim"
@@ -38,7 +39,9 @@ Public Class AdministrationJobTests
         main.KryptonCheckBox30.Checked = False
         main.via02cb.Checked = True
         main.ChoiceRadio0.Checked = True
+        main.TempDirectory = ""
         main.ResetSettingsPage()
+        Assert.Equal("/tmp/temp", main.ctempdirtb.Text)
         Assert.InRange(CInt(main.KryptonTextBox41.Text), 1, 120)
         Assert.Equal("/tmp/kopien", main.PathTextBox.Text)
         Assert.Equal("/tmp/sicherungen", main.BackupPathTextBox.Text)
@@ -83,7 +86,7 @@ Public Class AdministrationJobTests
             Assert.DoesNotContain("rechnung@example.org", console.SqlBox.Text)
         End Using
     End Sub
-    ' Info -> the support link: opened by the desktop's browser (BROWSER points xdg-open at a script that notes the address).
+    ' Info -> "Webseite": the support address is opened by the desktop's browser (BROWSER points xdg-open at a script that notes the address).
     <Fact>
     Public Sub L2_the_support_web_site_is_opened_by_the_desktop()
         Dim opened = IO.Path.Combine(IO.Path.GetTempPath(), "support-" & Guid.NewGuid().ToString("N") & ".txt")
@@ -91,7 +94,7 @@ Public Class AdministrationJobTests
         Process.Start("chmod", "+x " & opened & ".sh").WaitForExit()
         Environment.SetEnvironmentVariable("BROWSER", opened & ".sh")
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
-        GetType(ContractForm).GetMethod("OpenHelpLink", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(main, New Object() {Nothing, EventArgs.Empty})
+        GetType(Windows.Forms.LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(main.KryptonLinkLabel2, New Object() {New Windows.Forms.LinkLabelLinkClickedEventArgs(main.KryptonLinkLabel2.Links(0))})
         Dim waited = 0
         While waited < 10000 AndAlso Not IO.File.Exists(opened)
             Threading.Thread.Sleep(200)

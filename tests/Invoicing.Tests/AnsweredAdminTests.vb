@@ -1,7 +1,7 @@
 ' Jobs whose every path asks first in a message box or a dialog, run through the program's own handlers
 ' with the boxes answered as a user answers them: surcharges (W5) and invoice copies (W6) of the receivables
 ' panel, deleting manual invoices (F7) and users (U4), the error list cleared (G3) and exported (G2), and the
-' database backup (O3).
+' database backups (O3, B1).
 Imports System.Windows.Forms
 Imports Xunit
 
@@ -116,5 +116,18 @@ Public Class AnsweredAdminTests
         main.PathTextBox.Text = IO.Path.Combine(db.DataFolder, "kopien")
         AnsweringYes(Sub() Click("BackupDatabase"))
         Assert.Single(IO.Directory.GetFiles(folder, "antworten2_*"))
+    End Sub
+
+    ' B1: the backup folder saved under Extras -> Einstellungen, ribbon "Sicherung", OK: the backup file is written there.
+    <Fact>
+    Public Sub B1_the_database_is_backed_up_into_the_saved_backup_folder()
+        Dim folder = IO.Path.Combine(db.DataFolder, "sicherung-" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(folder)
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        main.ResetSettingsPage()
+        main.BackupPathTextBox.Text = folder
+        Click("SaveOptionsAndHideButton")
+        AnsweringYes(Sub() Click("WriteDailyLog"))
+        Assert.Single(IO.Directory.GetFiles(folder, "* antworten2^*.bak"))
     End Sub
 End Class
