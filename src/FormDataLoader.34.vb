@@ -46,9 +46,9 @@ Partial Module FormDataLoader
                             DatabaseName = row.Cells(5).Value.ToString
 
                             Try
-                                UserName = Registry.LocalMachine.OpenSubKey("SOFTWARE\ExampleCompany\" + row.Cells(2).Value.ToString).GetValue("Userstring").ToString
+                                UserName = Registry.LocalMachine.OpenSubKey(ContractForm.xuserroot + row.Cells(2).Value.ToString).GetValue(ContractForm.xuser).ToString
                                 Try
-                                    Password = Registry.LocalMachine.OpenSubKey("SOFTWARE\ExampleCompany\" + row.Cells(2).Value.ToString).GetValue("Superstring").ToString
+                                    Password = Registry.LocalMachine.OpenSubKey(ContractForm.xuserroot + row.Cells(2).Value.ToString).GetValue(ContractForm.xpasswort).ToString
                                     Password = MapAndReverse(Password, False)
 
 

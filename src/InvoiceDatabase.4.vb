@@ -1545,6 +1545,7 @@ Partial Module InvoiceDatabase
                 "[Kunde] nvarchar(255) NULL"),
             CreateTable("dbversion",
                 "[buchversion] int NULL"),
+            "CREATE VIEW CRTVR_DBVERSION AS SELECT buchversion AS RefNum, buchversion AS [date] FROM dbversion", ' the update's version check (VerifyDatabaseVersion) reads the versions here, the newest first
             CreateTable("diagramme",
                 "[srschriftfarbe] int NULL",
                 "[azhintergrundfarbe] int NULL",

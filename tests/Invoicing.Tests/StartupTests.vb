@@ -53,6 +53,23 @@ Public Class StartupTests
         Assert.Null(Microsoft.Win32.Registry.LocalMachine.OpenSubKey(ContractForm.xuserroot & "wegcfg"))
     End Sub
 
+    ' "Aktualisieren" of an older database (version 115 only by SQL), master password, Yes, OK: the row shows its version and the one it needs.
+    <Fact>
+    Public Sub An_older_database_is_checked_again_after_the_update()
+        db.UseProgramDatabase("alt")
+        db.Query("alt", "update dbversion set buchversion = 115")
+        SaveConfiguration("altcfg", "alt", "127.0.0.1," & db.Port)
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        Dim alt = main.dbkonfiggrid.Rows.Cast(Of System.Windows.Forms.DataGridViewRow)().Single(Function(r) r.Cells(2).Value.ToString = "altcfg")
+        alt.Selected = True
+        Dim prompt As New DatabaseUpdateForm
+        prompt.passwordtb.Text = "admin"
+        AnsweringYes(Sub() prompt.UpdateDatabase())
+        Assert.Equal("115", alt.Cells(6).Value.ToString)
+        Assert.EndsWith(" 116/", alt.Cells(7).Value.ToString)
+        Microsoft.Win32.Registry.LocalMachine.OpenSubKey(ContractForm.hivepath, True).DeleteSubKey("altcfg")
+    End Sub
+
     Private Function Neu(sql As String) As Object
         Return db.Query("neu", sql)
     End Function
