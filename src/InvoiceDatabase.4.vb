@@ -1426,9 +1426,6 @@ Partial Module InvoiceDatabase
                 "[text] nvarchar(max) NULL",
                 "[zahlungsart] int NULL",
                 "[mwst] decimal(18,2) NULL"}.Concat(PrintLayoutColumns).ToArray()),
-            CreateTable("systemwerte",
-                "[name] nvarchar(255) NULL",
-                "[wert] nvarchar(max) NULL"),
             CreateTable("setup1",
                 "[feldname] nvarchar(255) NULL",
                 "[textinhalt] nvarchar(max) NULL"),
@@ -1474,6 +1471,7 @@ Partial Module InvoiceDatabase
                 "[standardversand] int NULL DEFAULT 0",
                 "[auswahl] int NULL DEFAULT 0",
                 "[mwstsatz] decimal(18,2) NULL"),
+            "CREATE VIEW systemwerte AS SELECT 'DatabaseBackup' AS name, sicherungspfad + '\' AS wert FROM allgdaten", ' the backup (B1) reads its folder here: the Sicherungspfad of the options
             CreateTable("konfiguration",
                 "[skontoprozent] decimal(18,2) NULL",
                 "[skontotage] int NULL"),
@@ -1521,6 +1519,7 @@ Partial Module InvoiceDatabase
                 "[Kunde] nvarchar(255) NULL"),
             CreateTable("dbversion",
                 "[buchversion] int NULL"),
+            "CREATE VIEW CRTVR_DBVERSION AS SELECT buchversion AS RefNum, buchversion AS [date] FROM dbversion", ' the update's version check (VerifyDatabaseVersion) reads the versions here, the newest first
             CreateTable("diagramme",
                 "[srschriftfarbe] int NULL",
                 "[azhintergrundfarbe] int NULL",
