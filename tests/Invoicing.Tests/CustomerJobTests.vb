@@ -20,9 +20,10 @@ Public Class CustomerJobTests
     Public Sub The_Word_letter_is_filled_with_the_customer_address()
         Dim template = IO.Path.Combine(IO.Path.GetTempPath(), "brief-" & Guid.NewGuid().ToString("N") & ".txt")
         IO.File.WriteAllText(template, "%adresse" & vbLf & "%vorname" & vbLf & "%strasse" & vbLf & vbLf & "%anrede")
-        Run("DELETE FROM formularxml")
-        Run("INSERT INTO formularxml (xmlausgabe2019) VALUES (@p0)", template)
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        main.ResetSettingsPage() ' Extras -> Einstellungen: the Word template, "Speichern"
+        main.cwordvorlagetb.Text = template
+        Click("SaveOptionsAndHideButton")
         main.rbox1.Text = "Bäckerei Korn"
         main.rbox2.Text = "Anna Korn"
         main.rbox3.Text = "Mehlweg 3"
