@@ -205,7 +205,7 @@ Partial Public Class ContractForm
             Dim land As String = ""
 
             Select Case lbox4.Text
-                Case "", "E"
+                Case "", StringDecoder.Decode("E")
 
                     land = ""
                     zuchrneu = False
@@ -273,7 +273,7 @@ Partial Public Class ContractForm
     Private Sub UpdateCustomer(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles kddruckbundzetteletikettbutton.Click
         FormDataLoader.ResetSearchBox()
         Try
-            If lbox4.Text <> "E" And lbox4.Text <> "" Then
+            If lbox4.Text <> StringDecoder.Decode("E") And lbox4.Text <> "" Then
                 KryptonMessageBox.Show("Bundzettel-Etiketten gibt es nur für Anschriften im Inland.", "Etikett", MessageBoxButtons.OK)
             Else
                 Dim d As New System.Data.SqlClient.SqlConnection, scsb As New System.Data.SqlClient.SqlConnectionStringBuilder
@@ -303,7 +303,7 @@ Partial Public Class ContractForm
                 Dim land As String = ""
 
                 Select Case lbox4.Text
-                    Case "", "E"
+                    Case "", StringDecoder.Decode("E")
 
                         land = ""
                     Case "EŃ"

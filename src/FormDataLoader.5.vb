@@ -222,7 +222,7 @@ Partial Module FormDataLoader
         ContractForm.rbox1.Text = ""
         ContractForm.rbox2.Text = ""
         ContractForm.rbox3.Text = ""
-        ContractForm.rbox4.Text = "E"
+        ContractForm.rbox4.Text = StringDecoder.Decode("E")
         ContractForm.rbox5.Text = ""
         ContractForm.rbox6.Text = ""
         ContractForm.zuordnungsBox.SelectedIndex = 0
@@ -232,7 +232,7 @@ Partial Module FormDataLoader
         ContractForm.CurrentRecord.CustomerName = ""
         ContractForm.CurrentRecord.Reference = ""
         ContractForm.CurrentRecord.Street = ""
-        ContractForm.CurrentRecord.PostalCode = "E"
+        ContractForm.CurrentRecord.PostalCode = StringDecoder.Decode("E")
         ContractForm.CurrentRecord.City = ""
         ContractForm.CurrentRecord.Country = ""
         ContractForm.CurrentRecord.Year = 1
