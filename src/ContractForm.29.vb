@@ -13,7 +13,7 @@ Partial Public Class ContractForm
             artikelaltlaufzeitneubutton.Visible = True
 
             artikelaltlaufzeitaendernbutton.Text = $"Daten bearbeiten"
-            artikelaltlaufzeitloeschenbutton.Text = $"Abbrechen"
+            artikelaltlaufzeitloeschenbutton.Text = $"Löschen"
             artikelaltlaufzeitaendernbutton.Values.Image = App.Resources.Resources2.disk
             artikelaltlaufzeitloeschenbutton.Values.Image = App.Resources.Resources2.bin
 
@@ -72,7 +72,7 @@ Partial Public Class ContractForm
             artikelaltlaufzeitaendernbutton.Visible = True
             artikelaltlaufzeitloeschenbutton.Visible = True
             artikelaltlaufzeitaendernbutton.Text = $"Daten bearbeiten"
-            artikelaltlaufzeitloeschenbutton.Text = $"Abbrechen"
+            artikelaltlaufzeitloeschenbutton.Text = $"Löschen"
             artikelaltlaufzeitaendernbutton.Values.Image = App.Resources.Resources2.disk
             artikelaltlaufzeitloeschenbutton.Values.Image = App.Resources.Resources2.bin
             LoadSelectedRuntime()

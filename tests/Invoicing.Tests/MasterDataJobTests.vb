@@ -15,9 +15,9 @@ Public Class MasterDataJobTests
         Return db.Query("stammdaten", sql)
     End Function
 
-    ' Artikel -> "Steuer und Laufzeit": "Neu", name, 3 months, renewed automatically after 2 months' pause, "Speichern".
+    ' Artikel -> "Steuer und Laufzeit": "Neu", name, 3 months, renewed automatically after 2 months' pause, "Speichern"; then "Löschen".
     <Fact>
-    Public Sub R8_a_new_run_time_group_is_saved_with_its_months_renewal_and_pause_and_listed()
+    Public Sub R8_a_new_run_time_group_is_saved_with_its_months_renewal_and_pause_listed_and_deleted()
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
         FormDataLoader.LoadArticleLists()
         main.artikelaltlaufzeitgrid.Rows(0).Selected = True ' as on the screen, where the first row is selected
@@ -33,6 +33,10 @@ Public Class MasterDataJobTests
         Assert.Contains("3", CStr(row.Cells(1).Value))
         Assert.NotEqual("", CStr(row.Cells(2).Value))
         Assert.Equal(2, CInt(row.Cells(3).Value))
+        row.Selected = True
+        Assert.Equal("Löschen", main.artikelaltlaufzeitloeschenbutton.Text)
+        AnsweringYes(Sub() Click("DeleteRuntime"))
+        Assert.Equal(0, CInt(Stammdaten("SELECT COUNT(*) FROM altlaufzeitartikel WHERE name = 'Quartalsabo'")))
     End Sub
 
     ' Stammdaten -> "Bank und Skonto": discounts and cash discount, "Speichern", read back when the panel opens again.
