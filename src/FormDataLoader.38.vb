@@ -68,9 +68,6 @@ Partial Module FormDataLoader
             If My.Forms.ContractForm.artikelneulisteaktivcb.CheckState = CheckState.Checked Then
                 query = query & " and aktiv=1"
             End If
-            If My.Forms.ContractForm.artikelneulisteaktivcb.CheckState = CheckState.Unchecked Then
-                query = query & " and aktiv=0"
-            End If
             query = query & " order by artikelnummer asc"
             Dim command As New SqlClient.SqlCommand(query, connection)
             If groupFilter IsNot Nothing Then

@@ -69,7 +69,6 @@ Partial Module FormDataLoader
                 command.Parameters.AddWithValue("@gruppe", My.Forms.ContractForm.artikelneugaleriegruppecb.SelectedItem.ToString)
             End If
             If My.Forms.ContractForm.artikelneugalerieaktivcb.CheckState = CheckState.Checked Then query = query & " and aktiv=1"
-            If My.Forms.ContractForm.artikelneugalerieaktivcb.CheckState = CheckState.Unchecked Then query = query & " and aktiv=0"
             command.CommandText = query & " order by artikelnummer asc"
             command.Connection = connection
             Dim reader As SqlClient.SqlDataReader = command.ExecuteReader
