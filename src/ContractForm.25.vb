@@ -64,8 +64,8 @@ Partial Class ContractForm
             artikelneuversandtb.Text = StringDecoder.Decode("4įȲ̱")
             artikelneuartikelgruppecb.SelectedIndex = 0
             NewArticleVatGroupComboBox.SelectedIndex = 2
-            artikelneuversandgruppecb.SelectedItem = ""
-            artikelneulaufzeitgruppecb.SelectedItem = ""
+            artikelneuversandgruppecb.SelectedIndex = 0
+            artikelneulaufzeitgruppecb.SelectedIndex = 0
             artikelneubildpb.Image = Resources2.keinbild
             artikelneubildpb.AccessibleDescription = StringDecoder.Decode("JŖɎ͍")
             KryptonNavigator15.Visible = False
