@@ -28,6 +28,7 @@ Namespace ComponentFactory.Krypton.Navigator
         Inherits TabControl
 
         Public Sub New()
+            ItemSize = New Size(0, 20) ' the tab row keeps its height when the tabs' texts are empty (Mono measures it from them)
             Pages = New ItemList(Of KryptonPage)(
                 Sub(i, page)
                     page.Owner = Me

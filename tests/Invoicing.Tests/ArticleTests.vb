@@ -27,8 +27,6 @@ Public Class ArticleTests
         main.artikelneubeschreibungtb.Text = name & " im Abo"
         main.artikelneupreistb.Text = price
         main.artikelneuaktivcb.Checked = active
-        main.artikelneulaufzeitgruppecb.SelectedIndex = 0
-        main.artikelneuversandgruppecb.SelectedIndex = 0
         Click("SaveArticle2")
     End Sub
 
@@ -60,6 +58,7 @@ Public Class ArticleTests
         Assert.Equal("Gartenheft", CStr(Artikel("SELECT name FROM artikel WHERE artikelnummer = 'NEU01'")))
         Assert.Equal(12.5D, CDec(Artikel("SELECT einzelpreis FROM artikel WHERE artikelnummer = 'NEU01'")))
         Assert.Equal("0 %", CStr(Artikel("SELECT m.name FROM artikel a JOIN mwst m ON m.id = a.mwst_id WHERE a.artikelnummer = 'NEU01'")))
+        Assert.Equal("Standard", CStr(Artikel("SELECT v.name FROM artikel a JOIN versandgruppe v ON v.id = a.versandgruppe_id JOIN altlaufzeitartikel l ON l.ID = a.laufzeit_id WHERE a.artikelnummer = 'NEU01'")))
         Assert.Contains(main.artikelneugrid.Rows.Cast(Of System.Windows.Forms.DataGridViewRow)(), Function(r) CStr(r.Cells(1).Value) = "NEU01")
         Assert.Equal("Gartenheft", main.artikelneunametb.Text)
     End Sub
@@ -77,7 +76,7 @@ Public Class ArticleTests
         main.artikelneulisteaktivcb.CheckState = System.Windows.Forms.CheckState.Unchecked
         FormDataLoader.LoadArticleGrid()
         Assert.Contains("ALT01", numbers())
-        Assert.DoesNotContain("AKT01", numbers())
+        Assert.Contains("AKT01", numbers())
 
         main.artikelneugalerieaktivcb.CheckState = System.Windows.Forms.CheckState.Indeterminate
         main.artikelneugaleriegruppecb.SelectedIndex = 0

@@ -47,6 +47,26 @@ Public Class CustomerTests
         Assert.Equal("11111111", main.KryptonLabel34.Text)
     End Sub
 
+    ' K7: "Bundzettel-Etikett" for a new customer whose delivery address has "D" in the country line.
+    <Fact>
+    Public Sub A_bundle_label_is_queued_for_a_new_inland_customer()
+        NewCustomer("Gärtnerei Blum", "Rosa Blum")
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        If main.laanredeBox.Items.Count = 0 Then main.laanredeBox.Items.Add(StringDecoder.Decode("LŦɰͳ"))
+        main.laanredeBox.SelectedIndex = 0
+        main.lbox4.Text = "D"
+        AnsweringYes(Sub() Click("UpdateCustomer"))
+        Assert.Equal("Rosa Blum", CStr(Kunden("SELECT vorname FROM rechnung WHERE geschaeft = 'Bundzettel' AND Kunde = " & main.KryptonLabel34.Text)))
+    End Sub
+
+    ' The customer page's tabs keep a row as tall as their text above the page, also when their texts are empty.
+    <Fact>
+    Public Sub The_page_tabs_are_not_covered_by_the_page()
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        OnScreen(main.kundenpanel, Sub() Click("ShowCustomerPanel"))
+        Assert.True(main.KryptonNavigator1.DisplayRectangle.Top >= main.KryptonNavigator1.Font.Height)
+    End Sub
+
     <Fact>
     Public Sub A_new_customer_is_saved_and_shown()
         NewCustomer("Bäckerei Korn", "Anna Korn")
