@@ -1297,8 +1297,6 @@ Partial Module InvoiceDatabase
                 "[ι] nvarchar(255) NULL",
                 "[ια] nvarchar(255) NULL",
                 "[ιε] nvarchar(255) NULL"),
-            CreateTable("formularxml",
-                "[xmlausgabe2019] nvarchar(max) NULL"),
             CreateTable("1",
                 "[oSortiment] nvarchar(255) NULL",
                 "[oBundwert] decimal(18,2) NULL",
@@ -1472,6 +1470,7 @@ Partial Module InvoiceDatabase
                 "[auswahl] int NULL DEFAULT 0",
                 "[mwstsatz] decimal(18,2) NULL"),
             "CREATE VIEW systemwerte AS SELECT 'DatabaseBackup' AS name, sicherungspfad + '\' AS wert FROM allgdaten", ' the backup (B1) reads its folder here: the Sicherungspfad of the options
+            "CREATE VIEW formularxml AS SELECT wordvorlage AS xmlausgabe2019 FROM allgdaten",
             CreateTable("konfiguration",
                 "[skontoprozent] decimal(18,2) NULL",
                 "[skontotage] int NULL"),
