@@ -280,7 +280,7 @@ Partial Public Class ContractForm
             vdcn.ConnectionString = vdvbd.ConnectionString
             vdcn.Open()
             For Each vdro As DataGridViewRow In vertragspruefungsgrid.Rows
-                vdc = New SqlCommand("DELETE FROM vertrag_pruefung WHERE vertrag_pruefung_id=@id", vdcn)
+                vdc = New SqlCommand("UPDATE vertrag_pruefung SET gelesen='Ja' WHERE vertrag_pruefung_id=@id", vdcn)
                 vdc.Parameters.AddWithValue("@id", vdro.Cells(0).Value.ToString)
                 vduc = vdc.ExecuteNonQuery
             Next

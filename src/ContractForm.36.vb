@@ -21,7 +21,7 @@ Partial Public Class ContractForm
             Dim druckpoolergebniss As String
             druckpoolergebniss = druckpoolbefehl.ExecuteNonQuery
             For Each druckpoolzeile As DataGridViewRow In vertragspruefungsgrid.Rows
-                druckpoolbefehl = New SqlCommand("INSERT INTO temptable (id, art, text, sml_id) VALUES ('" + druckpoolzeile.Cells(0).Value.ToString + StringDecoder.Decode(".Ħ") + druckpoolzeile.Cells(3).Value.ToString + StringDecoder.Decode("$ĮȦ") + druckpoolzeile.Cells(4).Value.ToString + StringDecoder.Decode("%ĭ") + BatchId.ToString + StringDecoder.Decode("("), druckpoolverbindung)
+                druckpoolbefehl = New SqlCommand("INSERT INTO temptable (id, art, text, sml_id) VALUES (" + druckpoolzeile.Cells(0).Value.ToString + StringDecoder.Decode(".Ħ") + druckpoolzeile.Cells(3).Value.ToString + StringDecoder.Decode("$ĮȦ") + druckpoolzeile.Cells(4).Value.ToString + StringDecoder.Decode("%ĭ") + BatchId.ToString + StringDecoder.Decode("("), druckpoolverbindung)
                 druckpoolergebniss = druckpoolbefehl.ExecuteNonQuery
             Next
             druckpoolverbindung.Close()

@@ -118,23 +118,27 @@ Public Class ContractJobTests
         row.Selected = True
         Click("MarkCheckedAsRead")
         Assert.Equal("Ja", CStr(Vertraege("SELECT gelesen FROM vertrag_pruefung WHERE vertrag_pruefung_id = " & CStr(row.Cells(0).Value))))
+        ' "Alle gelesen" marks every message read and keeps it; "Alle löschen" (Yes) deletes them.
+        Dim count = main.vertragspruefungsgrid.RowCount
         Click("ResetCheckFlags")
+        Assert.Equal(0, CInt(Vertraege("SELECT COUNT(*) FROM vertrag_pruefung WHERE gelesen <> 'Ja'")))
+        Assert.Equal(count, main.vertragspruefungsgrid.RowCount)
+        AnsweringYes(Sub() Click("DeleteContractReviews"))
         Assert.Equal(0, CInt(Vertraege("SELECT COUNT(*) FROM vertrag_pruefung")))
         Assert.Equal(0, main.vertragspruefungsgrid.RowCount)
     End Sub
 
     <Fact>
-    Public Sub V4_The_print_form_takes_the_queued_check_messages()
+    Public Sub V4_All_check_messages_are_queued_and_printed()
         ThreeCustomers()
         ContractOfCurrentCustomer()
         ContractCheck()
-        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
-        ' What the print buttons queue for the print form (the form itself asks for the printer).
-        Vertraege("INSERT INTO temptable (id, art, text, sml_id) SELECT vertrag_pruefung_id, art, text, " & main.BatchId & " FROM vertrag_pruefung")
-        Dim form As New InvoicePrintForm6
-        form.LoadInvoiceLines()
-        Assert.Equal(CInt(Vertraege("SELECT COUNT(*) FROM vertrag_pruefung")), form._lineCount)
-        Assert.Equal("Rechnung", form._invoiceLines(1, 1))
+        For Each f In System.Windows.Forms.Application.OpenForms.OfType(Of ErrorReportForm)().ToList()
+            f.Hide()
+        Next
+        ' "Alle drucken": the messages are queued, the print form reads them and the print dialog is answered OK.
+        AnsweringYes(Sub() Click("PrintContractReview"))
+        Assert.False(System.Windows.Forms.Application.OpenForms.OfType(Of ErrorReportForm)().Any(Function(f) f.Visible))
         Assert.Equal(0, CInt(Vertraege("SELECT COUNT(*) FROM temptable")))
     End Sub
 
