@@ -99,12 +99,12 @@ Partial Class ContractForm
         Me.KryptonButton58.Location = New System.Drawing.Point(6, 6)
         Me.KryptonButton58.Name = "KryptonButton58"
         Me.KryptonButton58.Size = New System.Drawing.Size(145, 26)
-        Me.KryptonButton58.Text = "Markierte drucken"
+        Me.KryptonButton58.Text = "Markierte versandt"
         'KryptonButton60
         Me.KryptonButton60.Location = New System.Drawing.Point(157, 6)
         Me.KryptonButton60.Name = "KryptonButton60"
         Me.KryptonButton60.Size = New System.Drawing.Size(110, 26)
-        Me.KryptonButton60.Text = "Alle drucken"
+        Me.KryptonButton60.Text = "Alle versandt"
         'bundzettelgrid
         Me.bundzettelgrid.Location = New System.Drawing.Point(6, 70)
         Me.bundzettelgrid.Name = "bundzettelgrid"

@@ -149,6 +149,7 @@ Partial Class ContractForm
         Me.diagsrdiagbox.Location = New System.Drawing.Point(6, 38)
         Me.diagsrdiagbox.Name = "diagsrdiagbox"
         Me.diagsrdiagbox.Size = New System.Drawing.Size(640, 300)
+        Me.diagsrdiagbox.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
         'KryptonLabel122
         Me.KryptonLabel122.Location = New System.Drawing.Point(652, 38)
         Me.KryptonLabel122.Name = "KryptonLabel122"

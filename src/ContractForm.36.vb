@@ -80,7 +80,7 @@ Partial Public Class ContractForm
                 einzelversandverbindung.Open()
                 For Each einzelversandzeile As DataGridViewRow In versandlistengrid.SelectedRows
                     Dim einzelversandbefehl As SqlCommand
-                    einzelversandbefehl = New SqlCommand("UPDATE rechnung SET versandfertig = 'true' WHERE Kunde = " & einzelversandzeile.Cells(0).Value, einzelversandverbindung)
+                    einzelversandbefehl = New SqlCommand("UPDATE rechnung SET versandfertig = 'true' WHERE geschaeft = 'Büromaterial' AND Kunde = " & einzelversandzeile.Cells(0).Value, einzelversandverbindung)
                     Dim einzelversandergebniss As String
                     einzelversandergebniss = einzelversandbefehl.ExecuteNonQuery
                 Next
@@ -115,7 +115,7 @@ Partial Public Class ContractForm
                 einzelversandverbindung.Open()
                 For Each versandmengezeile As DataGridViewRow In versandlistengrid.Rows
                     Dim versandmengebefehl As SqlCommand
-                    versandmengebefehl = New SqlCommand("UPDATE rechnung SET versandfertig = 'true' WHERE Kunde = " & versandmengezeile.Cells(0).Value, einzelversandverbindung)
+                    versandmengebefehl = New SqlCommand("UPDATE rechnung SET versandfertig = 'true' WHERE geschaeft = 'Büromaterial' AND Kunde = " & versandmengezeile.Cells(0).Value, einzelversandverbindung)
                     Dim versandmengeergebniss As String
                     versandmengeergebniss = versandmengebefehl.ExecuteNonQuery
                 Next
@@ -150,7 +150,7 @@ Partial Public Class ContractForm
                 versandfreigabeverbindung.ConnectionString = versandfreigabeverbindungsstring.ConnectionString
                 versandfreigabeverbindung.Open()
                 Dim einzelversandfilterbefehl As SqlCommand
-                einzelversandfilterbefehl = New SqlCommand("UPDATE rechnung SET versandfertig = 'true' WHERE versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne'", versandfreigabeverbindung)
+                einzelversandfilterbefehl = New SqlCommand("UPDATE rechnung SET versandfertig = 'true' WHERE versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne' and geschaeft = 'Büromaterial'", versandfreigabeverbindung)
                 Dim einzelversandfilterergebniss As String
                 einzelversandfilterergebniss = einzelversandfilterbefehl.ExecuteNonQuery
                 versandfreigabeverbindung.Close()
@@ -177,7 +177,7 @@ Partial Public Class ContractForm
                 bundzettelverbindung.Open()
                 For Each bundzettelliste As DataGridViewRow In bundzettelgrid.SelectedRows
                     Dim bundzettelbefehl As SqlCommand
-                    bundzettelbefehl = New SqlCommand("UPDATE rechnung SET versandfertig = 'true' WHERE Kunde = " & bundzettelliste.Cells(0).Value, bundzettelverbindung)
+                    bundzettelbefehl = New SqlCommand("UPDATE rechnung SET versandfertig = 'true' WHERE geschaeft = 'Bundzettel' AND Kunde = " & bundzettelliste.Cells(0).Value, bundzettelverbindung)
                     Dim bundzettelergebniss As String
                     bundzettelergebniss = bundzettelbefehl.ExecuteNonQuery
                 Next
@@ -213,7 +213,7 @@ Partial Public Class ContractForm
                 bundzettelverbindung.Open()
                 For Each dokumentenzeile As DataGridViewRow In bundzettelgrid.Rows
                     Dim bundzettelbefehl As SqlCommand
-                    bundzettelbefehl = New SqlCommand("UPDATE rechnung SET versandfertig = 'true' WHERE Kunde = " & dokumentenzeile.Cells(0).Value, bundzettelverbindung)
+                    bundzettelbefehl = New SqlCommand("UPDATE rechnung SET versandfertig = 'true' WHERE geschaeft = 'Bundzettel' AND Kunde = " & dokumentenzeile.Cells(0).Value, bundzettelverbindung)
                     Dim bundzettelergebniss As String
                     bundzettelergebniss = bundzettelbefehl.ExecuteNonQuery
                 Next

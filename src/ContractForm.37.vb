@@ -32,7 +32,7 @@ Partial Public Class ContractForm
                 Else
                     cmd = New SqlClient.SqlCommand("SELECT Rechnungsnummer FROM verkauf WHERE Rechnungsnummer = @Rechnungsnummer", Con)
                     cmd.Parameters.AddWithValue("@Rechnungsnummer", muh.Cells(0).Value)
-                    If (IsValidCode(CStr(cmd.ExecuteScalar())) = False) Then
+                    If (IsValidCode(Convert.ToString(cmd.ExecuteScalar())) = False) Then
                         KryptonMessageBox.Show("Rechnungsnummer " + muh.Cells(1).Value, "Offene Rechnung", MessageBoxButtons.OK)
                     Else
                         cmd = New SqlClient.SqlCommand("DELETE FROM versandliste WHERE Rechnungsnummer = @Rechnungsnummer", Con)

@@ -29,7 +29,7 @@ Partial Public Class ContractForm
 
                     Dim row As DataGridViewRow
                     For Each row In agkdruckgrid.SelectedRows
-                        Dim sqlcomzl As New SqlClient.SqlCommand("UPDATE rechnung SET versandfertig = 'true' WHERE Kunde = " & row.Cells(0).Value, sammcn)
+                        Dim sqlcomzl As New SqlClient.SqlCommand("UPDATE rechnung SET versandfertig = 'true' WHERE geschaeft = 'Preislisten' AND Kunde = " & row.Cells(0).Value, sammcn)
                         strsqlbef = sqlcomzl.ExecuteNonQuery()
                     Next
 
@@ -71,7 +71,7 @@ Partial Public Class ContractForm
 
                     Dim row As DataGridViewRow
                     For Each row In agkdruckgrid.Rows
-                        Dim sqlcomzl As New SqlClient.SqlCommand("UPDATE rechnung SET versandfertig = 'true' WHERE Kunde = " & row.Cells(0).Value, sammcn)
+                        Dim sqlcomzl As New SqlClient.SqlCommand("UPDATE rechnung SET versandfertig = 'true' WHERE geschaeft = 'Preislisten' AND Kunde = " & row.Cells(0).Value, sammcn)
                         strsqlbef = sqlcomzl.ExecuteNonQuery()
                     Next
 
@@ -121,7 +121,7 @@ Partial Public Class ContractForm
 
                     Dim row As DataGridViewRow
                     For Each row In agkdruckgrid.SelectedRows
-                        Dim sqlcomzl As New SqlClient.SqlCommand("UPDATE rechnung SET versandfertig = 'true' WHERE Kunde = " & row.Cells(0).Value, sammcn)
+                        Dim sqlcomzl As New SqlClient.SqlCommand("UPDATE rechnung SET versandfertig = 'true' WHERE geschaeft = 'Preislisten' AND Kunde = " & row.Cells(0).Value, sammcn)
                         strsqlbef = sqlcomzl.ExecuteNonQuery()
                     Next
 
@@ -171,7 +171,7 @@ Partial Public Class ContractForm
 
                     Dim row As DataGridViewRow
                     For Each row In agkdruckgrid.Rows
-                        Dim sqlcomzl As New SqlClient.SqlCommand("UPDATE rechnung SET versandfertig = 'true' WHERE Kunde = " & row.Cells(0).Value, sammcn)
+                        Dim sqlcomzl As New SqlClient.SqlCommand("UPDATE rechnung SET versandfertig = 'true' WHERE geschaeft = 'Preislisten' AND Kunde = " & row.Cells(0).Value, sammcn)
                         strsqlbef = sqlcomzl.ExecuteNonQuery()
                     Next
 
@@ -213,7 +213,7 @@ Partial Public Class ContractForm
 
                     Dim row As DataGridViewRow
                     For Each row In agvdruckgrid.SelectedRows
-                        Dim sqlcomzl As New SqlClient.SqlCommand("UPDATE rechnung SET versandfertig = 'true' WHERE Kunde = " & row.Cells(0).Value, sammcn)
+                        Dim sqlcomzl As New SqlClient.SqlCommand("UPDATE rechnung SET versandfertig = 'true' WHERE geschaeft = 'Vario-Flex' AND Kunde = " & row.Cells(0).Value, sammcn)
                         strsqlbef = sqlcomzl.ExecuteNonQuery()
                     Next
 
@@ -254,7 +254,7 @@ Partial Public Class ContractForm
 
                     Dim row As DataGridViewRow
                     For Each row In agvdruckgrid.Rows
-                        Dim sqlcomzl As New SqlClient.SqlCommand("UPDATE rechnung SET versandfertig = 'true' WHERE Kunde = " & row.Cells(0).Value, sammcn)
+                        Dim sqlcomzl As New SqlClient.SqlCommand("UPDATE rechnung SET versandfertig = 'true' WHERE geschaeft = 'Vario-Flex' AND Kunde = " & row.Cells(0).Value, sammcn)
                         strsqlbef = sqlcomzl.ExecuteNonQuery()
                     Next
 
@@ -303,7 +303,7 @@ Partial Public Class ContractForm
 
                     Dim row As DataGridViewRow
                     For Each row In agvdruckgrid.SelectedRows
-                        Dim sqlcomzl As New SqlClient.SqlCommand("UPDATE rechnung SET versandfertig = 'true' WHERE Kunde = " & row.Cells(0).Value, sammcn)
+                        Dim sqlcomzl As New SqlClient.SqlCommand("UPDATE rechnung SET versandfertig = 'true' WHERE geschaeft = 'Vario-Flex' AND Kunde = " & row.Cells(0).Value, sammcn)
                         strsqlbef = sqlcomzl.ExecuteNonQuery()
                     Next
 
@@ -353,7 +353,7 @@ Partial Public Class ContractForm
 
                     Dim row As DataGridViewRow
                     For Each row In agvdruckgrid.Rows
-                        Dim sqlcomzl As New SqlClient.SqlCommand("UPDATE rechnung SET versandfertig = 'true' WHERE Kunde = " & row.Cells(0).Value, sammcn)
+                        Dim sqlcomzl As New SqlClient.SqlCommand("UPDATE rechnung SET versandfertig = 'true' WHERE geschaeft = 'Vario-Flex' AND Kunde = " & row.Cells(0).Value, sammcn)
                         strsqlbef = sqlcomzl.ExecuteNonQuery()
                     Next
 

@@ -38,10 +38,13 @@ Partial Public Class ContractForm
 
                     IDNummer = CLng(Row.Cells(0).Value) 'enthält die ID des Rechnungsobjekts
 
-                    sqlcmd = New SqlClient.SqlCommand("INSERT INTO rechnung (geschaeft, versandfertig, bezahlt, bezahltebox, rechnungsnummer, rechnungsjahr, ps, Datum, rechnungsart, Kunde) VALUES ('GS3-P und 5-L', 'false', 0, 'Ne', '', '', '', '" &
+                    sqlcmd = New SqlClient.SqlCommand("INSERT INTO rechnung (geschaeft, versandfertig, bezahlt, bezahltebox, rechnungsnummer, rechnungsjahr, ps, lieferdatum, Datum, rechnungsart, Kunde) VALUES ('GS3-P und 5-L', 'false', 0, 'Ne', @nr, @jahres, @jahr, GETDATE(), '" &
                                                                Date.Now.Date.ToString.Substring(0, 10) &
                                                                StringDecoder.Decode("#įȳ̭") &
                                                                IDNummer & StringDecoder.Decode("("), conn)
+                    sqlcmd.Parameters.AddWithValue("@nr", Row.Cells(8).Value.ToString)
+                    sqlcmd.Parameters.AddWithValue("@jahres", Row.Cells(9).Value.ToString.Split("-"c)(0))
+                    sqlcmd.Parameters.AddWithValue("@jahr", Row.Cells(9).Value.ToString.Split("-"c)(1))
 
                     sqlfullstring = sqlcmd.ExecuteNonQuery
 

@@ -52,7 +52,7 @@ Partial Module FormDataLoader
             End While
             reader.Close()
             For Each bundleRow As DataGridViewRow In My.Forms.ContractForm.bundzettelgrid.Rows
-                command = New SqlCommand("SELECT artikelnummer FROM rechnung WHERE Kunde = " + bundleRow.Cells(0).Value.ToString, connection)
+                command = New SqlCommand("SELECT plz FROM rechnung WHERE geschaeft = 'Bundzettel' AND Kunde = " + bundleRow.Cells(0).Value.ToString, connection)
                 result = command.ExecuteScalar.ToString.Substring(0, 2)
                 Dim found As Boolean = False
                 For Each gridRow As DataGridViewRow In My.Forms.ContractForm.zebugrid.Rows
@@ -62,7 +62,7 @@ Partial Module FormDataLoader
                     End If
                 Next
                 If found = False Then
-                    command = New SqlCommand("INSERT INTO [2] (aExemplarID, pAusgabe) VALUES (" + bundleRow.Cells(0).Value.ToString + "-" + My.Forms.ContractForm.CurrentIssue.ToString + "(", connection)
+                    command = New SqlCommand("INSERT INTO [2] (aExemplarID, pAusgabe) VALUES (" + bundleRow.Cells(0).Value.ToString + StringDecoder.Decode("-") + My.Forms.ContractForm.CurrentIssue.ToString + StringDecoder.Decode("("), connection)
                     result = command.ExecuteNonQuery
                 End If
 

@@ -38,7 +38,7 @@ Partial Friend Module FormDataLoader
             My.Forms.ContractForm.KryptonPage58.Text = ("Vario-Flex - ") + CStr(command.ExecuteScalar()) + (" Lieferungen\")
 
             My.Forms.ContractForm.versandlistengrid.Rows.Clear()
-            command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne'", cnStr)
+            command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne' and geschaeft = 'Büromaterial'", cnStr)
             reader = command.ExecuteReader()
             While reader.Read()
                 My.Forms.ContractForm.versandlistengrid.Rows.Add(reader("Kunde").ToString, reader("strasse") + "!" + reader("plz") + ".ġ" + reader("ort") + ".ġ" + reader("telefon"), reader("ps"))
@@ -76,7 +76,7 @@ Partial Friend Module FormDataLoader
             My.Forms.ContractForm.KryptonButton62.Values.Image = App.Resources.Resources2.printer
             My.Forms.ContractForm.KryptonButton63.Values.Image = App.Resources.Resources2.printer
             My.Forms.ContractForm.rechnungsdruckgrid.Rows.Clear()
-            command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne'", cnStr)
+            command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne' and geschaeft = 'GS3-P und 5-L'", cnStr)
             reader = command.ExecuteReader()
             While reader.Read()
                 rechnungsnummer = CStr(reader("rechnungsnummer"))
@@ -94,7 +94,7 @@ Partial Friend Module FormDataLoader
             reader.Close()
 
             My.Forms.ContractForm.mahnungsdruckgrid.Rows.Clear()
-            command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne'", cnStr)
+            command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne' and geschaeft = 'GS-Register'", cnStr)
             reader = command.ExecuteReader()
             While reader.Read()
                 rechnungsnummer = CStr(reader("rechnungsnummer"))
@@ -119,7 +119,7 @@ Partial Friend Module FormDataLoader
             Next
 
             My.Forms.ContractForm.lieferscheindruckgrid.Rows.Clear()
-            command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne'", cnStr)
+            command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne' and geschaeft = 'Klarsichthüllen'", cnStr)
             reader = command.ExecuteReader()
             While reader.Read()
                 rechnungsdatum = CStr(reader("tag") + (".ġ") + reader("monat") + (".ġ") + reader("jahr") + (".ġ") + reader("oũɻ") + (",") + reader("stunden") + ("!") + reader("minuten"))
@@ -128,7 +128,7 @@ Partial Friend Module FormDataLoader
             reader.Close()
 
             My.Forms.ContractForm.auftragsdruckgrid.Rows.Clear()
-            command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne'", cnStr)
+            command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne' and geschaeft = 'Laufzettel'", cnStr)
             reader = command.ExecuteReader()
             While reader.Read()
                 rechnungsdatum = CStr(reader("tag") + (".ġ") + reader("monat") + (".ġ") + reader("jahr") + (".ġ") + reader("oũɻ") + (",") + reader("stunden") + ("!") + reader("minuten"))
@@ -138,7 +138,7 @@ Partial Friend Module FormDataLoader
 
 
             My.Forms.ContractForm.agkdruckgrid.Rows.Clear()
-            command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne'", cnStr)
+            command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne' and geschaeft = 'Preislisten'", cnStr)
             reader = command.ExecuteReader()
             While reader.Read()
                 rechnungsdatum = CStr(reader("tag") + (".ġ") + reader("monat") + (".ġ") + reader("jahr") + (".ġ") + reader("oũɻ") + (",") + reader("stunden") + ("!") + reader("minuten"))
@@ -147,7 +147,7 @@ Partial Friend Module FormDataLoader
             reader.Close()
 
             My.Forms.ContractForm.agvdruckgrid.Rows.Clear()
-            command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne'", cnStr)
+            command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne' and geschaeft = 'Vario-Flex'", cnStr)
             reader = command.ExecuteReader()
             While reader.Read()
                 rechnungsdatum = CStr(reader("tag") + (".ġ") + reader("monat") + (".ġ") + reader("jahr") + (".ġ") + reader("oũɻ") + (",") + reader("stunden") + ("!") + reader("minuten"))

@@ -572,7 +572,7 @@ Public Class InvoicePrintForm10
             For i = 1 To PageCount
                 id = ids(i)
 
-                cmd = New SqlCommand("SELECT ISNULL(k.zusatz, '') AS zusatz, ISNULL(k.anrede, '') AS anrede, k.name AS name, ISNULL(r.vorname, k.VORNAME) AS vorname, ISNULL(r.strasse, k.strasse) AS strasse, ISNULL(r.plz, k.plz) AS plz, ISNULL(r.ort, k.ort) AS ort, * FROM rechnung r INNER JOIN Kunden k ON k.nr = r.Kunde WHERE r.Kunde = " & id, conn)
+                cmd = New SqlCommand("SELECT ISNULL(k.zusatz, '') AS zusatz, ISNULL(k.anrede, '') AS anrede, k.name AS name, ISNULL(r.vorname, k.VORNAME) AS vorname, ISNULL(r.strasse, k.strasse) AS strasse, ISNULL(r.plz, k.plz) AS plz, ISNULL(r.ort, k.ort) AS ort, * FROM rechnung r INNER JOIN Kunden k ON k.nr = r.Kunde WHERE r.geschaeft = 'Vario-Flex' AND r.Kunde = " & id, conn)
                 reader = cmd.ExecuteReader()
                 While reader.Read()
                     Select Case reader("anrede")

@@ -191,7 +191,7 @@ Public Class InvoicePrintForm4
 
             _rowCount = 0
 
-            sqlstr = "SELECT ISNULL(k.anrede, '') AS anrede, ISNULL(k.name, '') AS name, ISNULL(k.NAME2, '') AS NAME2, r.strasse, r.plz, r.ort, r.telefon FROM rechnung r INNER JOIN Kunden k ON k.nr = r.Kunde WHERE r.versandfertig = 'false' and r.bezahlt = '0' and r.bezahltebox = 'Ne'"
+            sqlstr = "SELECT ISNULL(k.anrede, '') AS anrede, ISNULL(k.name, '') AS name, ISNULL(k.NAME2, '') AS NAME2, r.strasse, r.plz, r.ort, r.telefon FROM rechnung r INNER JOIN Kunden k ON k.nr = r.Kunde WHERE r.versandfertig = 'false' and r.bezahlt = '0' and r.bezahltebox = 'Ne' and r.geschaeft = 'Büromaterial'"
             cd = New SqlCommand(sqlstr, c)
             dr = cd.ExecuteReader()
 

@@ -648,7 +648,7 @@ Public Class InvoicePrintForm7
 
             For c = 1 To _pageCount
                 Dim ada As Long = abzugn(c)
-                sqlc = New SqlClient.SqlCommand("SELECT ISNULL(k.zusatz, '') AS zusatz, ISNULL(k.anrede, '') AS anrede, k.name AS name, ISNULL(r.vorname, k.VORNAME) AS vorname, ISNULL(r.strasse, k.strasse) AS strasse, ISNULL(r.plz, k.plz) AS plz, ISNULL(r.ort, k.ort) AS ort, * FROM rechnung r INNER JOIN Kunden k ON k.nr = r.Kunde WHERE r.Kunde = " + CStr(ada), dbs)
+                sqlc = New SqlClient.SqlCommand("SELECT ISNULL(k.zusatz, '') AS zusatz, ISNULL(k.anrede, '') AS anrede, k.name AS name, ISNULL(r.vorname, k.VORNAME) AS vorname, ISNULL(r.strasse, k.strasse) AS strasse, ISNULL(r.plz, k.plz) AS plz, ISNULL(r.ort, k.ort) AS ort, * FROM rechnung r INNER JOIN Kunden k ON k.nr = r.Kunde WHERE r.geschaeft = 'GS3-P und 5-L' AND r.Kunde = " + CStr(ada), dbs)
                 drs = sqlc.ExecuteReader
                 Do While drs.Read = True
                     skonto = drs("skonto")

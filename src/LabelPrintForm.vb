@@ -322,7 +322,7 @@ Public Class LabelPrintForm
             LabelCount = 0
 
             For Each datenReihe As DataGridViewRow In ContractForm.zebugrid.Rows
-                sqlr = New SqlCommand("SELECT count(*) FROM rechnung WHERE geschaeft = 'Bundzettel' AND SUBSTRING(artikelnummer, 1, 2) = '" + datenReihe.Cells(0).Value.ToString().Substring(0, 2) + StringDecoder.Decode("&"), oConnection1)
+                sqlr = New SqlCommand("SELECT count(*) FROM rechnung WHERE geschaeft = 'Bundzettel' AND SUBSTRING(plz, 1, 2) = '" + datenReihe.Cells(0).Value.ToString().Substring(0, 2) + StringDecoder.Decode("&"), oConnection1)
                 If sqlr.ExecuteScalar > 0 Then
                     positionsnummer = 1
                     Dim auszaehler As Int64 = 0

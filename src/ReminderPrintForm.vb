@@ -356,7 +356,7 @@ Public Class ReminderPrintForm
             Dim reminderId As Long
             For index = 1 To _pageCount
                 reminderId = reminderIds(index)
-                cmd = New SqlCommand("SELECT ISNULL(k.zusatz, '') AS zusatz, ISNULL(k.anrede, '') AS anrede, k.name AS name, ISNULL(r.vorname, k.VORNAME) AS vorname, ISNULL(r.strasse, k.strasse) AS strasse, ISNULL(r.plz, k.plz) AS plz, ISNULL(r.ort, k.ort) AS ort, * FROM rechnung r INNER JOIN Kunden k ON k.nr = r.Kunde WHERE r.Kunde = " & reminderId, connection)
+                cmd = New SqlCommand("SELECT ISNULL(k.zusatz, '') AS zusatz, ISNULL(k.anrede, '') AS anrede, k.name AS name, ISNULL(r.vorname, k.VORNAME) AS vorname, ISNULL(r.strasse, k.strasse) AS strasse, ISNULL(r.plz, k.plz) AS plz, ISNULL(r.ort, k.ort) AS ort, * FROM rechnung r INNER JOIN Kunden k ON k.nr = r.Kunde WHERE r.geschaeft = 'GS-Register' AND r.Kunde = " & reminderId, connection)
                 reader = cmd.ExecuteReader()
                 Do While reader.Read()
                     _addressLines(index, 2) = reader(StringDecoder.Decode("jŢɯͤ"))

@@ -12,8 +12,8 @@ Public Class AnsweredAdminTests
     Public Sub New(fixture As SqlServerFixture)
         db = fixture
         If db.UseProgramDatabase("antworten2") Then
-            Sql("INSERT INTO Kunden (nr, name, NAME2) VALUES (30001, 'Kraus OHG', 'Ida')")
-            Sql("INSERT INTO Ausgangsrechnungen (nr, Kundennummer, datum, jahr, jahres, betrag, mahnstufe, mahnen1) VALUES (9, '30001', '05.12.2026', '12', '2026', 238, 0, '19.12.2026')")
+            Sql("INSERT INTO Kunden (nr, name, NAME2, strasse, plz, ort, lkz) VALUES (30001, 'Kraus OHG', 'Ida', 'Ring 1', '20095', 'Hamburg', ''), (30002, 'Lenz KG', 'Udo', 'Weg 2', '50667', 'Köln', '')")
+            Sql("INSERT INTO Ausgangsrechnungen (nr, Kundennummer, datum, jahr, jahres, betrag, mahnstufe, mahnen1) VALUES (9, '30001', '05.12.2026', '12', '2026', 238, 0, '19.12.2026'), (10, '30002', '06.12.2026', '12', '2026', 119, 0, '20.12.2026')")
         End If
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
         main.BatchId = 1
@@ -24,14 +24,14 @@ Public Class AnsweredAdminTests
         Return db.Query("antworten2", text)
     End Function
 
-    ' Ribbon "Rechnungswesen", then the row of the given invoice selected.
-    Private Shared Sub SelectInvoice(nr As Integer)
+    ' Ribbon "Rechnungswesen", then the rows of the given invoices selected.
+    Private Shared Sub SelectInvoice(ParamArray nrs As Integer())
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
         Click("ShowReconciliationPanel")
         For Each row As DataGridViewRow In main.rwngrid.Rows
-            row.Selected = CInt(row.Cells(8).Value) = nr
+            row.Selected = nrs.Contains(CInt(row.Cells(8).Value))
         Next
-        Assert.Equal(1, main.rwngrid.SelectedRows.Count)
+        Assert.Equal(nrs.Length, main.rwngrid.SelectedRows.Count)
     End Sub
 
     ' W5: "Mahnen" on the selected invoice, Yes to each question: its surcharge row is booked out.
@@ -44,13 +44,19 @@ Public Class AnsweredAdminTests
         Assert.Equal(1, CInt(Sql("SELECT COUNT(*) FROM Nachberechnung WHERE Rechnungsnummer = 30002")))
     End Sub
 
-    ' W6: "Rechnung drucken" on the selected invoice, Yes: a copy is queued for printing.
+    ' W6: "Rechnung drucken" on two selected invoices, Yes: a copy of each is queued; D1 "Alle drucken" prints both with their numbers and dates.
     <Fact>
-    Public Sub W6_a_copy_of_the_selected_invoice_is_queued()
-        SelectInvoice(9)
+    Public Sub W6_copies_of_the_selected_invoices_are_queued_and_printed()
+        SelectInvoice(9, 10)
         Dim before = CInt(Sql("SELECT COUNT(*) FROM rechnung WHERE geschaeft = 'GS3-P und 5-L' AND Kunde = 30001"))
         AnsweringYes(Sub() Click("BookSelectedRows"))
         Assert.Equal(before + 1, CInt(Sql("SELECT COUNT(*) FROM rechnung WHERE geschaeft = 'GS3-P und 5-L' AND Kunde = 30001")))
+        FormDataLoader.LoadDocumentGrids()
+        Dim f As New InvoicePrintForm7()
+        AnsweringYes(Sub() f.PrintAndClose(2))
+        Dim numbers = CType(PrintQueueTests.Field(f, "invoiceNumbers"), String())
+        Assert.Equal({"00009", "00010"}, {numbers(1), numbers(2)}.Select(Function(n) Right(n, 5)).OrderBy(Function(n) n))
+        Assert.Equal(10, CType(PrintQueueTests.Field(f, "invoiceDates"), String())(2).Length)
     End Sub
 
     ' F7: page of manual invoices, one selected, "Markierte löschen", Yes: head and positions are gone, the other stays.

@@ -50,9 +50,8 @@ Public Class AnsweredJobTests
         Return anr
     End Function
 
-    ' K7: "Einzel-Etikett" on the customer panel queues a label with the delivery address.
-    <Fact>
-    Public Sub K7_a_single_label_is_queued_with_the_address()
+    ' K7: "Einzel-Etikett" on the customer panel (customer 7007 loaded) queues a label with the delivery address.
+    Private Sub QueueLabel()
         ' A loaded customer: the loader fills number, salutation and delivery address with AutoRefresh off.
         Dim refresh = main.AutoRefresh
         main.AutoRefresh = False
@@ -67,7 +66,25 @@ Public Class AnsweredJobTests
         main.lbox6.Text = "Kornstadt"
         main.AutoRefresh = refresh
         AnsweringYes(Sub() Click("SaveNewCustomer"))
+    End Sub
+
+    <Fact>
+    Public Sub K7_a_single_label_is_queued_with_the_address()
+        QueueLabel()
         Assert.Equal("Muehlweg 3", CStr(Value("SELECT strasse FROM rechnung WHERE geschaeft = 'Etiketten' AND Kunde = 7007")))
+    End Sub
+
+    ' D13: the label queued by K7 prints its address from the Druckstapel's "Etiketten" tab.
+    <Fact>
+    Public Sub D13_a_label_queued_by_K7_prints_its_address()
+        QueueLabel()
+        FormDataLoader.LoadDocumentGrids()
+        SelectOnly(main.etikettengrid, 7007)
+        Dim f As New PrintableInvoiceForm()
+        AnsweringYes(Sub() f.PrintAndClose(1))
+        Dim items = CType(PrintQueueTests.Field(f, "_lineItems"), String(,))
+        Assert.Equal("Muehlweg 3", items(1, 3))
+        Assert.EndsWith("Kornstadt", items(1, 4))
     End Sub
 
     ' K15: "Löschen" on the contracts page, answered Yes, marks the contract deleted and drops it from the list.

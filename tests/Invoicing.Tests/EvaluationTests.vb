@@ -55,6 +55,23 @@ Public Class EvaluationTests
         main.DiagramYearRadio.Checked = True
     End Sub
 
+    ' E1 in months: the diagram box shows the whole period, up to the bar of its last month (the only invoice, December).
+    <Fact>
+    Public Sub The_month_diagram_shows_the_last_month_of_the_period()
+        AddInvoice(921, "15.12.2027", 300D)
+        OpenDiagram(0)
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        main.diagsrmonatradio.Checked = True
+        main.diagsrvonpicker.Value = New Date(2027, 1, 1)
+        main.diagsrbispicker.Value = New Date(2027, 12, 31)
+        FormDataLoader.DrawChart()
+        Dim shown As New Bitmap(main.diagsrdiagbox.Width, main.diagsrdiagbox.Height)
+        main.diagsrdiagbox.DrawToBitmap(shown, New Rectangle(0, 0, shown.Width, shown.Height))
+        Dim bar = main.diagsrbalken1lab.BackColor.ToArgb()
+        Assert.Contains(bar, From x In Enumerable.Range(0, shown.Width) From y In Enumerable.Range(0, shown.Height) Select shown.GetPixel(x, y).ToArgb())
+        main.DiagramYearRadio.Checked = True
+    End Sub
+
     ' "Drucken" of the invoice-sum diagram: the print form draws the diagram onto the default printer
     ' (cups-pdf); the print dialog in front of it is left out here.
     <Fact>

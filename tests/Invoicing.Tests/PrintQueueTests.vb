@@ -14,21 +14,25 @@ Public Class PrintQueueTests
     Public Sub New(fixture As SqlServerFixture)
         db = fixture
         If db.UseProgramDatabase("druckstapel") Then
-            Sql("INSERT INTO rechnung (id, Kunde, Datum, lieferdatum, faellig, rechnungsnummer, rechnungsjahr, artikelnummer, gesamtpreis, versandfertig, bezahlt, bezahltebox, geschaeft, strasse, plz, ort, telefon, ps, tag, monat, jahr, [oũɻ], stunden, minuten, mahnstufe, mahngebuehr) VALUES " &
-                "(1, 1001, '15.12.2026', '15.12.2026', '29.12.2026', '42', '2026', '1234', 119.00, 0, 0, 'Ne', 'Etiketten', 'Hauptstr. 1', '10115', 'Berlin', '030 123', '1', '15', '12', '2026', 'DE', '10', '30', 1, 5), " &
-                "(2, 1002, '15.12.2026', '15.12.2026', '29.12.2026', '43', '2026', '2345', 59.50, 0, 0, 'Ne', 'Bundzettel', 'Nebenweg 2', '80331', 'München', '089 456', '1', '15', '12', '2026', 'DE', '11', '05', 2, 5), " &
-                "(3, 1003, '15.12.2026', '15.12.2026', '29.12.2026', '44', '2026', '3456', 10.00, 0, 0, 'Ne', 'Laufzettel', 'Ring 3', '50667', 'Köln', '0221 789', '1', '15', '12', '2026', 'DE', '12', '00', 0, 0)")
+            Dim rows = "INSERT INTO rechnung (id, Kunde, Datum, lieferdatum, faellig, rechnungsnummer, rechnungsjahr, artikelnummer, gesamtpreis, versandfertig, bezahlt, bezahltebox, geschaeft, strasse, plz, ort, telefon, ps, tag, monat, jahr, [oũɻ], stunden, minuten, mahnstufe, mahngebuehr) VALUES " &
+                "(1, 1001, '15.12.2026', '15.12.2026', '29.12.2026', '42', '2026', '1234', 119.00, 0, 0, 'Ne', '{0}', 'Hauptstr. 1', '10115', 'Berlin', '030 123', '1', '15', '12', '2026', 'DE', '10', '30', 1, 5), " &
+                "(2, 1002, '15.12.2026', '15.12.2026', '29.12.2026', '43', '2026', '2345', 59.50, 0, 0, 'Ne', '{1}', 'Nebenweg 2', '80331', 'München', '089 456', '1', '15', '12', '2026', 'DE', '11', '05', 2, 5), " &
+                "(3, 1003, '15.12.2026', '15.12.2026', '29.12.2026', '44', '2026', '3456', 10.00, 0, 0, 'Ne', '{2}', 'Ring 3', '50667', 'Köln', '0221 789', '1', '15', '12', '2026', 'DE', '12', '00', 0, 0)"
+            ' Each tab's rows for the three customers, then a label, a bundle and an order row as K7 and A13 queue them (a label has no invoice number).
+            For Each kind In {"GS3-P und 5-L", "GS-Register", "Klarsichthüllen", "Laufzettel", "Preislisten", "Vario-Flex", "Büromaterial"}
+                Sql(String.Format(rows, kind, kind, kind))
+            Next
+            Sql(String.Format(rows, "Etiketten", "Bundzettel", "Laufzettel").Replace("'42'", "''"))
             Sql("INSERT INTO versandliste (Rechnungsnummer, status, versandstatus) VALUES (1001, 'offline', ''), (1002, 'mahnung', ''), (1003, 'offline', '')")
             Sql("INSERT INTO Kunden (nr, name, anrede, plz, ort, lkz) VALUES (1001, 'Mustermann GmbH', 'Firma', '10115', 'Berlin', ''), (1002, 'Schulze', 'Frau', '80331', 'München', ''), (1003, 'Weber', 'Herr', '50667', 'Köln', '')")
             ' One position (100 at 19 %) for the first customer, billed in January and February (the month flags take the
             ' program's own "yes" value, as stored for the active first user).
             Sql("INSERT INTO Positionen (Gruppe, PosNr, Artikel, Kunde, Preis, MwSt, name, menge) VALUES ('', 1, '1234', 1001, 100, 19, 'Ordner A4', 1)")
             Sql("UPDATE Positionen SET m1 = (SELECT TOP 1 aktiv FROM tblbediener), m2 = (SELECT TOP 1 aktiv FROM tblbediener)")
-            Sql("INSERT INTO [1] (aExemplarID, oSortiment, oBundwert, pBundwert) VALUES ('2300', 'Bund A', 10, 5)")
+            Sql("INSERT INTO [1] (aExemplarID, oSortiment, oBundwert, pBundwert) VALUES ('8000', 'Bund A', 10, 5)")
             Sql("INSERT INTO eaddresse (Allecouchtableid_E, Anrede, Straße, Anschrift, Datum, name, plz, ort, id, text) VALUES ('1001', 'Herr', 'Hauptstr. 1', 'Max Mustermann', '15.12.2026', 'Mustermann GmbH', '10115', 'Berlin', '1001', 'Bitte klingeln')")
             Sql("INSERT INTO Lieferscheinarchiv (lieferscheinnummer, artikelnummer, Bereich, name, menge) VALUES ('1001', '1234', 'Lager', 'Ordner A4', 3)")
             Sql("INSERT INTO auftrag (auftragnummer, name, strasse, plz, ort, bestellnummer, id, datum, text) VALUES ('1001', 'Mustermann GmbH', 'Hauptstr. 1', '10115', 'Berlin', 'B-77', 1001, '15.12.2026', '')")
-            Sql("INSERT INTO tblInvoiceSearchDeadline (fldInvoiceNo, fldNAME, fldINV_FOR, fldADDR1, fldCITY, fldPOST) VALUES ('1001', 'Firma', 'Erika Musterfrau', 'Hauptstr. 1', 'Berlin', '10115')")
         End If
         FormDataLoader.LoadDocumentGrids()
     End Sub
@@ -41,7 +45,7 @@ Public Class PrintQueueTests
         Return db.Query("druckstapel", text)
     End Function
 
-    Private Shared Function Field(o As Object, name As String) As Object
+    Friend Shared Function Field(o As Object, name As String) As Object
         Return o.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(o)
     End Function
 
@@ -52,16 +56,6 @@ Public Class PrintQueueTests
         Next
     End Sub
 
-    ' D13: the label print of the queue prints the address of the selected queued label.
-    <Fact>
-    Public Sub D13_the_address_labels_print()
-        SelectOnly(main.etikettengrid, "1001")
-        Dim f As New PrintableInvoiceForm()
-        AnsweringYes(Sub() f.PrintAndClose(1))
-        Dim items = CType(Field(f, "_lineItems"), String(,))
-        Assert.Equal("Firma, Erika Musterfrau", items(1, 1))
-        Assert.Equal("Berlin", items(1, 3))
-    End Sub
     ' D5: the delivery notes of the queue print with the customer of each note.
     <Fact>
     Public Sub D5_the_delivery_notes_print()
@@ -87,6 +81,10 @@ Public Class PrintQueueTests
         Assert.Equal(3, f._rowCount)
         Assert.Contains("Mustermann GmbH", f._rowTexts(1, 1))
         Assert.Equal("Hauptstr. 1", f._rowTexts(1, 2))
+        ' "Liste drucken", Yes: the listed shipments are closed, the other tabs' rows stay open.
+        AnsweringYes(Sub() Click("PrintSingleShippingList"))
+        Assert.Equal(0, CInt(Scalar("SELECT count(*) FROM rechnung WHERE versandfertig = 'false' AND geschaeft = 'Büromaterial'")))
+        Assert.Equal(3, CInt(Scalar("SELECT count(*) FROM rechnung WHERE versandfertig = 'false' AND geschaeft = 'GS3-P und 5-L'")))
     End Sub
 
     ' D12: the bundle slips and the slip list print one slip per bundle of the queued bundle deliveries.
@@ -176,5 +174,14 @@ Public Class PrintQueueTests
         AnsweringYes(Sub() f.PrintAndClose(1))
         Assert.True(Shows(CType(Field(f, "lmsgws"), String(,)), 1, "Mustermann GmbH"))
         Assert.Contains("26", CType(Field(f, "lb"), String(,,))(1, 6, 1))
+    End Sub
+
+    ' D10: removing a queued contract offer closes that offer only, not the customer's rows in the other tabs.
+    <Fact>
+    Public Sub D10_removing_a_contract_offer_leaves_the_other_rows()
+        SelectOnly(main.agvdruckgrid, "1002")
+        Dim open = CInt(Scalar("SELECT count(*) FROM rechnung WHERE versandfertig = 'false' AND Kunde = 1002"))
+        AnsweringYes(Sub() Click("ProcessSelectedAgvRows"))
+        Assert.Equal(open - 1, CInt(Scalar("SELECT count(*) FROM rechnung WHERE versandfertig = 'false' AND Kunde = 1002")))
     End Sub
 End Class

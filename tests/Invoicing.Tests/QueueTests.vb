@@ -20,14 +20,14 @@ Public Class QueueTests
         FormDataLoader.LoadDocumentGrids()
     End Sub
 
-    ' A8, A13, W6, A10/A16: each queued document is counted in the tab of its kind and listed by its number.
+    ' A8, A13, W6, A10/A16: each queued document is counted and listed only in the tab of its kind.
     <Fact>
     Public Sub Queued_documents_are_counted_in_their_tabs()
         Assert.StartsWith("Preislisten - 1 ", main.KryptonPage62.Text)
         Assert.StartsWith("Laufzettel - 1 ", main.KryptonPage59.Text)
         Assert.StartsWith("GS3-P und 5-L - 1 ", main.KryptonPage47.Text)
         Assert.StartsWith("Klarsichthüllen - 1 ", main.KryptonPage17.Text)
-        Assert.Contains(main.agkdruckgrid.Rows.Cast(Of Windows.Forms.DataGridViewRow), Function(r) r.Cells(0).Value.ToString() = "5001")
+        Assert.Equal("5001", main.agkdruckgrid.Rows.Cast(Of Windows.Forms.DataGridViewRow).Single().Cells(0).Value.ToString())
     End Sub
 
     ' A8 -> D9: a queued quote (no address on the queue row) prints with the name and street of its customer.
