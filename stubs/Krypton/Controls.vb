@@ -81,6 +81,14 @@ Namespace ComponentFactory.Krypton.Toolkit
                 MyBase.OnSelectionChanged(e)
             End If
         End Sub
+
+        ' Windows Forms lists the cells of selected full rows from the row selected last on (Mono from the first); the program's handlers read and write that row's cells.
+        Public Shadows ReadOnly Property SelectedCells As IList(Of DataGridViewCell)
+            Get
+                If SelectionMode <> DataGridViewSelectionMode.FullRowSelect Then Return MyBase.SelectedCells.Cast(Of DataGridViewCell)().ToList()
+                Return SelectedRows.Cast(Of DataGridViewRow)().SelectMany(Function(r) r.Cells.Cast(Of DataGridViewCell)()).ToList()
+            End Get
+        End Property
     End Class
 
     Public Class KryptonDataGridViewTextBoxColumn
