@@ -399,12 +399,12 @@ Partial Module FormDataLoader
             myconn.ConnectionString = stringbuilder.ConnectionString
             myconn.Open()
 
-            mycommand = New SqlClient.SqlCommand("SELECT CASE WHEN EXISTS( SELECT name FROM sys.tables WHERE name = '" & tname.ToString, myconn)
+            mycommand = New SqlClient.SqlCommand("SELECT CASE WHEN EXISTS( SELECT name FROM sys.tables WHERE name = '" & tname.ToString & "' ) THEN 1 ELSE 0 END", myconn)
 
-            If mycommand.ExecuteScalar = StringDecoder.Decode("Pűɷͤ") Then
+            If CBool(mycommand.ExecuteScalar) = StringDecoder.Decode("Pűɷͤ") Then
                 mycommand = New SqlClient.SqlCommand("SELECT SUM(row_count)
                                                                                 FROM sys.dm_db_partition_stats
-                                                                                WHERE object_id = OBJECT_ID('')
+                                                                                WHERE object_id = OBJECT_ID('" & tname.ToString & "')
                                                                                 AND(index_id = 0 OR index_id = 1)", myconn)
                 QueryDecimalValue = mycommand.ExecuteScalar
             End If

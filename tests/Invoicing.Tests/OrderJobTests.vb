@@ -32,15 +32,20 @@ Public Class OrderJobTests
         Dim quote = CLng(main.agkgrid.SelectedRows(0).Cells(0).Value)
         FormDataLoader.FillCustomerDetails("2")
         Invoke("AddPositionRow")
+        Invoke("AddPositionRow")
+        main.EntryPriceTextBox.Text = "3"
+        Invoke("HandleEntryPriceChanged") ' "Menge" of the new, second position
+        Assert.StartsWith("3", CStr(main.PositionGrid.Rows(1).Cells(1).Value))
+        Assert.False(CStr(main.PositionGrid.Rows(0).Cells(1).Value).StartsWith("3"))
         Invoke("SaveInvoice")
         Using c = db.Open("auftragjobs"), cmd As New System.Data.SqlClient.SqlCommand("SELECT COUNT(*) FROM AgghRgPos WHERE AhPostRgkID = @q", c)
             cmd.Parameters.AddWithValue("@q", quote)
-            Assert.Equal(1, CInt(cmd.ExecuteScalar()))
+            Assert.Equal(2, CInt(cmd.ExecuteScalar()))
         End Using
         Dim row = main.agkgrid.Rows.Cast(Of DataGridViewRow).First(Function(r) CLng(r.Cells(0).Value) = quote)
         Assert.StartsWith("Schulz", row.Cells(4).Value.ToString)
         Assert.True(CDbl(row.Cells(5).Value) > 0)
-        Assert.Equal(1, main.PositionGrid.RowCount)
+        Assert.Equal(2, main.PositionGrid.RowCount)
     End Sub
 
     ' A11: the order list shows an order confirmation with its customer and total; its positions load.
