@@ -1,6 +1,6 @@
 ' Import jobs through the program's own code against the SQL Server stand-in: the built-in bank-code
 ' list (I2) as the new-database path loads it without asking, and the coloured lines of the import
-' log that every import writes. I1 and I3 open a file dialog and message boxes first and have no
+' log that every import writes, and I3's list import through its file dialog and boxes. I1 opens a file dialog and message boxes first and has no
 ' path without them.
 Imports Xunit
 
@@ -35,5 +35,15 @@ Public Class ImportTests
         FormDataLoader.AppendColoredLine("", Drawing.Color.Lime, box)
         FormDataLoader.AppendColoredLine("5", Drawing.Color.Lime, box)
         Assert.Contains("5", box.Text)
+    End Sub
+
+    ' I3 "Liste importieren": each tab-separated field of a line lands in its column, from the first on.
+    <Fact>
+    Public Sub I3_a_tab_separated_list_is_imported_from_its_first_field()
+        Dim file = IO.Path.GetTempFileName()
+        IO.File.WriteAllText(file, "a" & vbTab & "b" & vbTab & "c" & vbTab & "d" & vbLf)
+        AnsweringYes(Sub() Click("RunMaintenanceStepTwo"), file)
+        Assert.Equal("a", CStr(Import("select spalte1 from importliste")))
+        Assert.Equal("d", CStr(Import("select spalte4 from importliste")))
     End Sub
 End Class

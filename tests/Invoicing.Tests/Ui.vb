@@ -28,7 +28,7 @@ Friend Module Ui
     End Sub
 
     ' Runs a handler whose modal boxes are answered with Yes (or Save, or OK where that is the only answer: message
-    ' boxes, the print dialog); a save dialog saves as saveAs.
+    ' boxes, the print dialog); a save dialog saves as saveAs, an open dialog opens saveAs.
     Public Sub AnsweringYes(run As Action, Optional saveAs As String = Nothing)
         Dim t As New Timer With {.Interval = 300}
         AddHandler t.Tick, Sub()
@@ -37,7 +37,7 @@ Friend Module Ui
                                        Dim all = AllControls(f)
                                        Dim name = all.OfType(Of ComboBox).FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
                                        If name IsNot Nothing AndAlso saveAs IsNot Nothing Then name.Text = saveAs
-                                       Dim answers = {"Yes", "Ja", "Save", "&Save", "OK"}
+                                       Dim answers = {"Yes", "Ja", "Save", "&Save", "Open", "OK"}
                                        Dim b = all.OfType(Of Button).Where(Function(x) answers.Contains(x.Text)).OrderBy(Function(x) Array.IndexOf(answers, x.Text)).FirstOrDefault()
                                        If b IsNot Nothing Then b.PerformClick()
                                    End If
