@@ -1,5 +1,5 @@
 ' Jobs whose every path opens a message box, run through the program's own handlers while a timer answers each
-' box with Yes (or OK): the address label (K7), deleting a contract (K15), queueing quotes, orders and delivery
+' box with Yes (or OK): the address label (K7), queueing quotes, orders and delivery
 ' notes (A8, A13, A16), a delivery note and an order from a quote (A10) and deleting an order (A12).
 Imports System.Windows.Forms
 Imports Xunit
@@ -85,19 +85,6 @@ Public Class AnsweredJobTests
         Dim items = CType(PrintQueueTests.Field(f, "_lineItems"), String(,))
         Assert.Equal("Muehlweg 3", items(1, 3))
         Assert.EndsWith("Kornstadt", items(1, 4))
-    End Sub
-
-    ' K15: "Löschen" on the contracts page, answered Yes, marks the contract deleted and drops it from the list.
-    <Fact>
-    Public Sub K15_a_contract_is_deleted_after_yes()
-        db.Execute("antworten", "INSERT INTO vertrag (kundenr, artikelnummer, artikelname, artikelbeschreibung, vertragspreis, anzahl, versand, bemerkung, altzaehler, neuzaehler, art_id, beginnmonat, endemonat, beginnjahr, endejahr, gekuendigt, lrwzAuto, aktiv, menge1, menge2) VALUES (8008, 'A-1', 'Heft', 'Heft A5', 10, 1, 0, '', 0, 0, 0, 1, 12, 2026, 2026, '0', 'Nein', 'Nein', '', '')")
-        Dim id = CLng(Value("SELECT MAX(vertrag_id) FROM vertrag"))
-        main.ContractNumber = "8008"
-        FormDataLoader.LoadContractRows()
-        main.vertragsgrid.Rows(0).Selected = True
-        AnsweringYes(Sub() Click("SaveContract2"))
-        Assert.Equal("Ja", CStr(Value("SELECT geloescht FROM vertrag WHERE vertrag_id = " & id)))
-        Assert.Equal(0, main.vertragsgrid.RowCount)
     End Sub
 
     ' A8: "Drucken" on the quote page queues the quote on the tab Preislisten.

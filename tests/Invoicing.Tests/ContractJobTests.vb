@@ -73,6 +73,22 @@ Public Class ContractJobTests
         Assert.NotEqual("Speichern", main.vneubutton.Text)
     End Sub
 
+    ' K15: "Löschen" on the contracts page, answered Yes, marks the contract deleted and drops it from the list.
+    <Fact>
+    Public Sub K15_a_contract_is_deleted_after_yes()
+        ThreeCustomers()
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        Dim id = ContractOfCurrentCustomer()
+        FormDataLoader.LoadContractRows()
+        For Each r As System.Windows.Forms.DataGridViewRow In main.vertragsgrid.Rows
+            r.Selected = CStr(r.Cells(0).Value) = CStr(id)
+        Next
+        Dim listed = main.vertragsgrid.RowCount
+        AnsweringYes(Sub() Click("SaveContract2"))
+        Assert.Equal("Ja", CStr(Vertraege("SELECT geloescht FROM vertrag WHERE vertrag_id = " & id)))
+        Assert.Equal(listed - 1, main.vertragsgrid.RowCount)
+    End Sub
+
     ' The contract check (ribbon "Vertragsprüfung", button "Prüflauf").
     Private Sub ContractCheck()
         Click("ShowContractCheckPanel")
