@@ -41,7 +41,7 @@ Partial Friend Module FormDataLoader
             command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne' and geschaeft = 'Büromaterial'", cnStr)
             reader = command.ExecuteReader()
             While reader.Read()
-                My.Forms.ContractForm.versandlistengrid.Rows.Add(reader("Kunde").ToString, reader("strasse") + "!" + reader("plz") + ".ġ" + reader("ort") + ".ġ" + reader("telefon"), reader("ps"))
+                My.Forms.ContractForm.versandlistengrid.Rows.Add(reader("Kunde").ToString, reader("strasse") + StringDecoder.Decode("!") + reader("plz") + StringDecoder.Decode(".ġ") + reader("ort") + StringDecoder.Decode(".ġ") + reader("telefon"), reader("ps"))
             End While
             reader.Close()
 
@@ -49,7 +49,7 @@ Partial Friend Module FormDataLoader
             command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne' and geschaeft = 'Etiketten'", cnStr)
             reader = command.ExecuteReader()
             While reader.Read()
-                My.Forms.ContractForm.etikettengrid.Rows.Add(reader("Kunde").ToString, reader("strasse") + "!" + reader("plz") + ".ġ" + reader("ort") + ".ġ" + reader("telefon"), reader("ps"))
+                My.Forms.ContractForm.etikettengrid.Rows.Add(reader("Kunde").ToString, reader("strasse") + StringDecoder.Decode("!") + reader("plz") + StringDecoder.Decode(".ġ") + reader("ort") + StringDecoder.Decode(".ġ") + reader("telefon"), reader("ps"))
             End While
             reader.Close()
 
@@ -57,7 +57,7 @@ Partial Friend Module FormDataLoader
             command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne' and geschaeft = 'Bundzettel'", cnStr)
             reader = command.ExecuteReader()
             While reader.Read()
-                My.Forms.ContractForm.bundzettelgrid.Rows.Add(reader("Kunde").ToString, reader("strasse") + "!" + reader("plz") + ".ġ" + reader("ort") + ".ġ" + reader("telefon"), reader("ps"))
+                My.Forms.ContractForm.bundzettelgrid.Rows.Add(reader("Kunde").ToString, reader("strasse") + StringDecoder.Decode("!") + reader("plz") + StringDecoder.Decode(".ġ") + reader("ort") + StringDecoder.Decode(".ġ") + reader("telefon"), reader("ps"))
             End While
             reader.Close()
 

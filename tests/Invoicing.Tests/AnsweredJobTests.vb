@@ -80,6 +80,7 @@ Public Class AnsweredJobTests
         QueueLabel()
         FormDataLoader.LoadDocumentGrids()
         SelectOnly(main.etikettengrid, 7007)
+        Assert.DoesNotContain("!", CStr(main.etikettengrid.SelectedRows(0).Cells(1).Value))
         Dim f As New PrintableInvoiceForm()
         AnsweringYes(Sub() f.PrintAndClose(1))
         Dim items = CType(PrintQueueTests.Field(f, "_lineItems"), String(,))
