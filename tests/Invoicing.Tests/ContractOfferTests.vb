@@ -35,11 +35,7 @@ Public Class ContractOfferTests
         CustomerTests.NewCustomer("Schulz", "Bernd")
         Using f As New SearchForm
             f.Show()
-            f.KryptonTextBox1.Text = "Schulz"
-            Dim t = Now.AddSeconds(5)
-            Do While f.ResultGrid.RowCount = 0 AndAlso Now < t
-                System.Windows.Forms.Application.DoEvents()
-            Loop
+            Search(f.KryptonTextBox1, f.ResultGrid, "Schulz")
             f.ResultGrid.CurrentCell = f.ResultGrid.Rows(0).Cells(0)
             GetType(SearchForm).GetMethod("ResultGrid_MouseDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {Nothing, New System.Windows.Forms.MouseEventArgs(System.Windows.Forms.MouseButtons.Left, 2, 5, f.ResultGrid.ColumnHeadersHeight + 5, 0)})
         End Using

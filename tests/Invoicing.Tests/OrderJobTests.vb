@@ -136,11 +136,7 @@ Public Class OrderJobTests
         CustomerTests.NewCustomer("Krause", "Karl")
         Using f As New CustomerSearchForm4
             f.Show()
-            f.KryptonTextBox1.Text = "Krause"
-            Dim t = Now.AddSeconds(5)
-            Do While f.kdgv1.RowCount = 0 AndAlso Now < t
-                Application.DoEvents()
-            Loop
+            Search(f.KryptonTextBox1, f.kdgv1, "Krause")
             Assert.Equal("Krause", f.kdgv1.Rows(0).Cells(1).Value.ToString)
         End Using
     End Sub

@@ -90,6 +90,15 @@ Friend Module Ui
         AnsweringYes(Sub() Click("SaveContract"))
     End Sub
 
+    ' Types into a search window's box and waits (its timer runs the search) until its grid lists rows, 5 s at most.
+    Public Sub Search(box As Control, grid As DataGridView, text As String)
+        box.Text = text
+        Dim t = Now.AddSeconds(5)
+        Do While grid.RowCount = 0 AndAlso Now < t
+            Application.DoEvents()
+        Loop
+    End Sub
+
     Private Function AllControls(c As Control) As List(Of Control)
         Dim all As New List(Of Control)
         For Each child As Control In c.Controls
