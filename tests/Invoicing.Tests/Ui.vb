@@ -30,6 +30,8 @@ Friend Module Ui
     ' Runs a handler whose modal boxes are answered with Yes (or Save, or OK where that is the only answer: message
     ' boxes, the print dialog); a save dialog saves as saveAs, an open dialog opens saveAs.
     Public Sub AnsweringYes(run As Action, Optional saveAs As String = Nothing)
+        ' Mono's file dialogs open in the user's Desktop folder and stop on a box of their own where a new machine has none.
+        IO.Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop))
         Dim t As New Timer With {.Interval = 300}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
