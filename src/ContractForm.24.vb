@@ -343,13 +343,16 @@ Partial Public Class ContractForm
                     artkstring = artkstring & ", gruppe_id=" & sqlcmd.ExecuteScalar().ToString
                     sqlcmd = New SqlCommand(getVKarzid + artikelneuversandgruppecb.SelectedItem + nextfeld, conn)
                     artkstring = artkstring & ", versandgruppe_id=" & sqlcmd.ExecuteScalar().ToString
-                    If artikelneunettoradio.Checked Then artkstring = artkstring & ", nettobrutto='n'" Else artkstring = artkstring & ", nettobrutto='b'"
+                    If artikelneunettoradio.Checked Then artkstring = artkstring & ", nettobrutto='" & StringDecoder.Decode("Pűɷͤ") & "'" Else artkstring = artkstring & ", nettobrutto='b'"
                     artkstring = artkstring & ", menge=" & FormDataLoader.ReplaceDashesWithSlash(artikelneumengetb.Text)
                     artkstring = artkstring & ", standart=" & (artikelneustdrglegungscombo.SelectedIndex + 1).ToString & ", zahlungsweise=" & (artikelneustdzahlweisecombo.SelectedIndex + 1).ToString
                     artkstring = artkstring & " WHERE ID=" & rows.ToString
 
                     sqlcmd = New SqlCommand(artkstring, conn)
                     artkstring = sqlcmd.ExecuteNonQuery()
+                    sqlcmd = New SqlCommand("UPDATE artikel SET mwst = (SELECT m.mwst FROM mwst m WHERE m.id = artikel.mwst_id) WHERE ID = @id", conn) ' the readers take the rate from artikel.mwst
+                    sqlcmd.Parameters.AddWithValue("@id", rows)
+                    sqlcmd.ExecuteNonQuery()
                     If artikelneubildpb.AccessibleDescription = keinBildLiteral Then
                         sqlcmd = New SqlCommand("update artikel set bild =null where ID=" & rows.ToString, conn)
                     ElseIf Not artikelneubildpb.AccessibleDescription = "" Then

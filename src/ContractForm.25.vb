@@ -110,7 +110,7 @@ Partial Class ContractForm
                     Dim CmdLookUp4 As New SqlClient.SqlCommand("SELECT id FROM versandgruppe WHERE name='" + artikelneuversandgruppecb.SelectedItem + StringDecoder.Decode("&"), conn)
                     neueid = neueid & CmdLookUp4.ExecuteScalar.ToString & StringDecoder.Decode("-")
                     If artikelneunettoradio.Checked = True Then
-                        neueid = neueid & "'n',"
+                        neueid = neueid & "'" & StringDecoder.Decode("Pűɷͤ") & "',"
                     Else
                         neueid = neueid & "'b',"
                     End If
@@ -122,6 +122,9 @@ Partial Class ContractForm
                     Dim cmdlastid As New SqlClient.SqlCommand("SELECT MAX(ID) FROM artikel", conn)
                     Dim lastid As Long
                     lastid = cmdlastid.ExecuteScalar
+                    cmd = New SqlClient.SqlCommand("UPDATE artikel SET mwst = (SELECT m.mwst FROM mwst m WHERE m.id = artikel.mwst_id) WHERE ID = @id", conn) ' the readers take the rate from artikel.mwst
+                    cmd.Parameters.AddWithValue("@id", lastid)
+                    cmd.ExecuteNonQuery()
                     If artikelneubildpb.AccessibleDescription = StringDecoder.Decode("JŖɎ͍") Then
                         cmd = New SqlClient.SqlCommand("UPDATE artikel SET bild = NULL WHERE ID=" & lastid.ToString, conn)
                     Else

@@ -129,7 +129,7 @@ Partial Public Class ContractForm
             If fakrgmanposgrid.Rows.Count >= 200 Then
                 KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.OK)
             Else
-                Dim cmd As New SqlCommand("SELECT TOP 1 *, CASE WHEN artikel.nettobrutto = 'n' THEN @netto ELSE '' END AS netto FROM artikel LEFT JOIN mwst ON mwst.id = artikel.mwst_id WHERE artikel.aktiv = 1 ORDER BY artikel.artikelnummer", conia)
+                Dim cmd As New SqlCommand("SELECT TOP 1 *, CASE WHEN artikel.nettobrutto = @netto THEN @netto ELSE '' END AS netto FROM artikel LEFT JOIN mwst ON mwst.id = artikel.mwst_id WHERE artikel.aktiv = 1 ORDER BY artikel.artikelnummer", conia)
                 cmd.Parameters.AddWithValue("@netto", StringDecoder.Decode("Pűɷͤ"))
                 Dim reader As SqlDataReader = cmd.ExecuteReader()
                 Do While (reader.Read())

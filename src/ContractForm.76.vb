@@ -331,14 +331,15 @@ Partial Public Class ContractForm
                 Dim lieferscheinrabattp As Decimal = CDec(PositionGrid.SelectedCells.Item(11).Value) / 100
                 Dim siTotalMwst As Decimal = CDec(PositionGrid.SelectedCells.Item(9).Value) / 100
 
-                sqlcommand = New SqlCommand("SELECT *, preis AS vk, name AS kurzbeschreibung FROM artikel WHERE artikelnummer = '" + agkposartikelnummercombo.SelectedItem + "'", myConnection)
+                sqlcommand = New SqlCommand("SELECT *, preis AS vk, name AS kurzbeschreibung, CASE WHEN nettobrutto = @netto THEN '0' ELSE '' END AS netto FROM artikel WHERE artikelnummer = '" + agkposartikelnummercombo.SelectedItem + "'", myConnection)
+                sqlcommand.Parameters.AddWithValue("@netto", StringDecoder.Decode("Pűɷͤ"))
 
                 sqlreader = sqlcommand.ExecuteReader
 
                 While sqlreader.Read
                     Dim artikelmwst As Decimal = CDec(sqlreader.Item("mwst"))
                     Dim vk As Decimal
-                    If sqlreader.Item("nettobrutto") = "0" Then
+                    If sqlreader.Item("netto") = "0" Then
                         vk = CDec(sqlreader.Item("vk"))
                     Else
                         Dim vkvv As Decimal = CDec(sqlreader.Item("vk"))

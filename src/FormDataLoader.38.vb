@@ -122,7 +122,8 @@ Partial Module FormDataLoader
             builder.Password = My.Forms.ContractForm.Password
             connection.ConnectionString = builder.ConnectionString
             connection.Open()
-            Dim command As New SqlClient.SqlCommand("SELECT a.*, CASE WHEN a.nettobrutto = 'n' THEN 1 ELSE 0 END AS brutto, g.name AS gruppe, m.name AS mwstsatz, v.name AS versandgruppe, l.name AS versandlaufzeit, a.bild AS image FROM artikel a LEFT JOIN artikelgruppe g ON g.id = a.gruppe_id LEFT JOIN mwst m ON m.id = a.mwst_id LEFT JOIN versandgruppe v ON v.id = a.versandgruppe_id LEFT JOIN altlaufzeitartikel l ON l.ID = a.laufzeit_id WHERE a.ID=" & id, connection)
+            Dim command As New SqlClient.SqlCommand("SELECT a.*, CASE WHEN a.nettobrutto = @netto THEN 1 ELSE 0 END AS brutto, g.name AS gruppe, m.name AS mwstsatz, v.name AS versandgruppe, l.name AS versandlaufzeit, a.bild AS image FROM artikel a LEFT JOIN artikelgruppe g ON g.id = a.gruppe_id LEFT JOIN mwst m ON m.id = a.mwst_id LEFT JOIN versandgruppe v ON v.id = a.versandgruppe_id LEFT JOIN altlaufzeitartikel l ON l.ID = a.laufzeit_id WHERE a.ID=" & id, connection)
+            command.Parameters.AddWithValue("@netto", StringDecoder.Decode("Pűɷͤ"))
             Dim reader As SqlClient.SqlDataReader
 
             reader = command.ExecuteReader

@@ -77,7 +77,7 @@ Partial Module FormDataLoader
             If ContractForm.diagsrvertraegecb.CheckState = CheckState.Unchecked Then
                 where = " and vertrag=0"
             End If
-            Dim summebefehl As New SqlCommand("SELECT SUM(betrag) FROM Ausgangsrechnungen WHERE 1 = 1 and datum >'" & datum.ToString.Substring(0, 10) & "' and datum<'" & datum2.AddDays(1).ToString.Substring(0, 10) & "'" & where, conn)
+            Dim summebefehl As New SqlCommand("SELECT SUM(betrag) FROM Ausgangsrechnungen WHERE 1 = 1 and datum >='" & datum.ToString.Substring(0, 10) & "' and datum<'" & datum2.AddDays(1).ToString.Substring(0, 10) & "'" & where, conn)
 
             If IsDBNull(summebefehl.ExecuteScalar) Then
                 summe = 0

@@ -88,7 +88,7 @@ Partial Friend Module FormDataLoader
                     rechnungsnummer = ("1") + rechnungsnummer
                 End If
                 rechnungsnummer = CStr(reader("rechnungsjahr")) + rechnungsnummer
-                rechnungsdatum = CStr(reader("tag") + (".ġ") + reader("monat") + (".ġ") + reader("jahr") + (".ġ") + reader("oũɻ") + (",") + reader("stunden") + ("!") + reader("minuten"))
+                rechnungsdatum = CStr(reader("tag") + StringDecoder.Decode(".ġ") + reader("monat") + StringDecoder.Decode(".ġ") + reader("jahr") + StringDecoder.Decode(".ġ") + reader("oũɻ") + StringDecoder.Decode(",") + reader("stunden") + StringDecoder.Decode("!") + reader("minuten"))
                 My.Forms.ContractForm.rechnungsdruckgrid.Rows.Add(reader("Kunde").ToString, rechnungsnummer, reader("ps"), rechnungsdatum, CDbl(Round(CalculateBalance(CLng(reader("Kunde"))), 2)))
             End While
             reader.Close()
@@ -106,7 +106,7 @@ Partial Friend Module FormDataLoader
                     rechnungsnummer = ("1") + rechnungsnummer
                 End If
                 rechnungsnummer = CStr(reader("rechnungsjahr")) + rechnungsnummer
-                rechnungsdatum = CStr(reader("tag") + (".ġ") + reader("monat") + (".ġ") + reader("jahr") + (".ġ") + reader("oũɻ") + (",") + reader("stunden") + ("!") + reader("minuten"))
+                rechnungsdatum = CStr(reader("tag") + StringDecoder.Decode(".ġ") + reader("monat") + StringDecoder.Decode(".ġ") + reader("jahr") + StringDecoder.Decode(".ġ") + reader("oũɻ") + StringDecoder.Decode(",") + reader("stunden") + StringDecoder.Decode("!") + reader("minuten"))
                 My.Forms.ContractForm.mahnungsdruckgrid.Rows.Add(reader("Kunde").ToString, rechnungsnummer, reader("ps"), rechnungsdatum, CDbl(Round(CalculateBalance(CLng(reader("Kunde"))), 2)), CDbl(reader("mahnstufe")))
             End While
             reader.Close()
@@ -122,7 +122,7 @@ Partial Friend Module FormDataLoader
             command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne' and geschaeft = 'Klarsichthüllen'", cnStr)
             reader = command.ExecuteReader()
             While reader.Read()
-                rechnungsdatum = CStr(reader("tag") + (".ġ") + reader("monat") + (".ġ") + reader("jahr") + (".ġ") + reader("oũɻ") + (",") + reader("stunden") + ("!") + reader("minuten"))
+                rechnungsdatum = CStr(reader("tag") + StringDecoder.Decode(".ġ") + reader("monat") + StringDecoder.Decode(".ġ") + reader("jahr") + StringDecoder.Decode(".ġ") + reader("oũɻ") + StringDecoder.Decode(",") + reader("stunden") + StringDecoder.Decode("!") + reader("minuten"))
                 My.Forms.ContractForm.lieferscheindruckgrid.Rows.Add(reader("Kunde").ToString, CDbl(reader("Kunde")), reader("ps"), rechnungsdatum)
             End While
             reader.Close()
@@ -131,7 +131,7 @@ Partial Friend Module FormDataLoader
             command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne' and geschaeft = 'Laufzettel'", cnStr)
             reader = command.ExecuteReader()
             While reader.Read()
-                rechnungsdatum = CStr(reader("tag") + (".ġ") + reader("monat") + (".ġ") + reader("jahr") + (".ġ") + reader("oũɻ") + (",") + reader("stunden") + ("!") + reader("minuten"))
+                rechnungsdatum = CStr(reader("tag") + StringDecoder.Decode(".ġ") + reader("monat") + StringDecoder.Decode(".ġ") + reader("jahr") + StringDecoder.Decode(".ġ") + reader("oũɻ") + StringDecoder.Decode(",") + reader("stunden") + StringDecoder.Decode("!") + reader("minuten"))
                 My.Forms.ContractForm.auftragsdruckgrid.Rows.Add(reader("Kunde").ToString, CDbl(reader("Kunde")), reader("ps"), rechnungsdatum)
             End While
             reader.Close()
@@ -141,7 +141,7 @@ Partial Friend Module FormDataLoader
             command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne' and geschaeft = 'Preislisten'", cnStr)
             reader = command.ExecuteReader()
             While reader.Read()
-                rechnungsdatum = CStr(reader("tag") + (".ġ") + reader("monat") + (".ġ") + reader("jahr") + (".ġ") + reader("oũɻ") + (",") + reader("stunden") + ("!") + reader("minuten"))
+                rechnungsdatum = CStr(reader("tag") + StringDecoder.Decode(".ġ") + reader("monat") + StringDecoder.Decode(".ġ") + reader("jahr") + StringDecoder.Decode(".ġ") + reader("oũɻ") + StringDecoder.Decode(",") + reader("stunden") + StringDecoder.Decode("!") + reader("minuten"))
                 My.Forms.ContractForm.agkdruckgrid.Rows.Add(reader("Kunde").ToString, CDbl(reader("Kunde")), reader("ps"), rechnungsdatum)
             End While
             reader.Close()
@@ -150,7 +150,7 @@ Partial Friend Module FormDataLoader
             command = New SqlCommand("SELECT * FROM [dbo].[rechnung] where versandfertig = 'false' and bezahlt = '0' and bezahltebox = 'Ne' and geschaeft = 'Vario-Flex'", cnStr)
             reader = command.ExecuteReader()
             While reader.Read()
-                rechnungsdatum = CStr(reader("tag") + (".ġ") + reader("monat") + (".ġ") + reader("jahr") + (".ġ") + reader("oũɻ") + (",") + reader("stunden") + ("!") + reader("minuten"))
+                rechnungsdatum = CStr(reader("tag") + StringDecoder.Decode(".ġ") + reader("monat") + StringDecoder.Decode(".ġ") + reader("jahr") + StringDecoder.Decode(".ġ") + reader("oũɻ") + StringDecoder.Decode(",") + reader("stunden") + StringDecoder.Decode("!") + reader("minuten"))
                 My.Forms.ContractForm.agvdruckgrid.Rows.Add(reader("Kunde").ToString, CDbl(reader("Kunde")), reader("ps"), rechnungsdatum)
             End While
             reader.Close()

@@ -647,7 +647,7 @@ Public Class InvoicePrintForm9
 
             For gdh = 1 To _pageCount
                 cont = rowcountarray(gdh)
-                objCmd = New SqlCommand("SELECT ISNULL(k.zusatz, '') AS zusatz, ISNULL(k.anrede, '') AS anrede, k.name AS name, ISNULL(r.vorname, k.VORNAME) AS vorname, ISNULL(r.strasse, k.strasse) AS strasse, ISNULL(r.plz, k.plz) AS plz, ISNULL(r.ort, k.ort) AS ort, * FROM rechnung r INNER JOIN Kunden k ON k.nr = r.Kunde WHERE r.Kunde = " & cont, objConnection)
+                objCmd = New SqlCommand("SELECT h.RgkID AS id, ISNULL(h.RgSkontoProzent, 0) AS skonto, ISNULL(h.RgSkontoTage, 0) AS skontotage, h.RgDatum AS Datum, ISNULL(h.RgBemerkungen, '') AS text, '' AS vertreter, ISNULL(k.zusatz, '') AS zusatz, ISNULL(k.anrede, '') AS anrede, ISNULL(k.name, '') AS name, ISNULL(k.strasse, '') AS strasse, ISNULL(k.plz, '') AS plz, ISNULL(k.ort, '') AS ort, ISNULL(k.lkz, '') AS lkz, k.* FROM AgghRgKopf h INNER JOIN Kunden k ON k.nr = h.RgkKundenID WHERE h.RgkID = " & cont, objConnection) ' the queued quote (A8 queues its number) and its customer
                 objReader = objCmd.ExecuteReader()
                 While objReader.Read()
                     gesamtrabatt = objReader("skonto")
@@ -767,7 +767,7 @@ Public Class InvoicePrintForm9
                 summenetto(gdh) = 0
                 nettosumme = 0
 
-                objCmd = New SqlCommand("SELECT * FROM Positionen WHERE ISNULL(Gruppe, '') <> 'Gebühr' AND Kunde = " & cont, objConnection)
+                objCmd = New SqlCommand("SELECT AhPostFaktor AS Preis, AhPostSteuerSatz AS MwSt, AhPostRabatt1Prozent AS Rabatt1, AhPostRabatt2Prozent AS Rabatt2, AhPostRabatt3Prozent AS Rabatt3, ISNULL(AhPostRabattPosProzent, '') AS Artikel, ISNULL(KunNachname, '') AS name, ISNULL(Gebäudenummer, '') AS Zusatztext, AhPostPreisProZaehler AS menge FROM AgghRgPos WHERE AhPostRgkID = " & cont & " ORDER BY id", objConnection) ' its positions (A6)
                 objReader = objCmd.ExecuteReader()
 
                 While objReader.Read()
@@ -841,7 +841,7 @@ Public Class InvoicePrintForm9
                 End While
                 objReader.Close()
 
-                objCmd = New SqlCommand("SELECT * FROM Positionen WHERE Gruppe = 'Gebühr' AND Kunde = " & cont & " ORDER BY PosNr", objConnection)
+                objCmd = New SqlCommand("SELECT * FROM Positionen WHERE Gruppe = 'Gebühr' AND Kunde = (SELECT RgkKundenID FROM AgghRgKopf WHERE RgkID = " & cont & ") ORDER BY PosNr", objConnection)
                 objReader = objCmd.ExecuteReader()
 
                 While objReader.Read()

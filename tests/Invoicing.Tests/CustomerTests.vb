@@ -24,7 +24,7 @@ Public Class CustomerTests
     End Function
 
     ' Ribbon "Kunden", then "new" (empty form) unless the panel opened on one, fields, then "save".
-    Friend Shared Sub NewCustomer(name1 As String, name2 As String)
+    Friend Shared Sub NewCustomer(name1 As String, name2 As String, Optional street As String = "")
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
         ' The salutation the form's Load (ContractForm.3) puts first; the form is not loaded here.
         If main.raanredebox.Items.Count = 0 Then main.raanredebox.Items.Add(StringDecoder.Decode("LŦɰͳ"))
@@ -32,6 +32,7 @@ Public Class CustomerTests
         If Not main.IsRecording Then Click("OnSaveClick")
         main.rbox1.Text = name1
         main.rbox2.Text = name2
+        main.rbox3.Text = street
         Click("OnSaveClick")
     End Sub
 

@@ -38,7 +38,7 @@ Public Class EvaluationTests
 
     <Fact>
     Public Sub The_invoice_sum_diagram_adds_the_invoices_of_the_period()
-        AddInvoice(901, "03.02.2026", 100D)
+        AddInvoice(901, "01.02.2026", 100D) ' the first day of the month counts
         AddInvoice(902, "20.02.2026", 50D)
         AddInvoice(903, "10.03.2026", 25D)
         OpenDiagram(0)

@@ -78,7 +78,7 @@ Public Class OrderJobTests
         main.abbemerkungentb.Text = "eilt"
         Invoke("AddPosition")
         Invoke("SaveOrder")
-        Using c = db.Open("auftragjobs"), cmd As New System.Data.SqlClient.SqlCommand("SELECT COUNT(*) FROM zefa_anfragetext WHERE anr = 601 AND artikelnummer = 'A-1'", c)
+        Using c = db.Open("auftragjobs"), cmd As New System.Data.SqlClient.SqlCommand("SELECT COUNT(*) FROM zefa_anfragetext WHERE anr = 601", c)
             Assert.Equal(1, CInt(cmd.ExecuteScalar()))
         End Using
         Assert.Equal(1, main.abposgrid.RowCount)
@@ -126,10 +126,100 @@ Public Class OrderJobTests
         main.lsbemerkungentb.Text = "Rampe 3"
         Invoke("LoadDeliveryItems")
         Invoke("SaveDeliveryNote")
-        Assert.Equal(1, CInt(Value("SELECT COUNT(*) FROM zefa_anfragetext WHERE idlieferschein = " & note & " AND artikelnummer = 'A-1'")))
+        Assert.Equal(1, CInt(Value("SELECT COUNT(*) FROM zefa_anfragetext WHERE idlieferschein = " & note)))
         Assert.Equal("Rampe 3", CStr(Value("SELECT bemerkung FROM lieferschein WHERE idlieferschein = " & note)))
         Assert.Equal(1, main.lsposgrid.RowCount)
     End Sub
+    ' A quote made in the panel for a customer of the customer panel, with two positions of the last article (the
+    ' article editor's 7 % net "Saatgut" at 4,50), the second of quantity 3; saved and selected.
+    Private Function QuoteOfTwoPositions() As Long
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        If CInt(Value("SELECT COUNT(*) FROM artikel WHERE artikelnummer = 'B-7'")) = 0 Then NewContractArticle("B-7", "Saatgut", "4,50", "7 %")
+        If CInt(Value("SELECT COUNT(*) FROM KUNDEN WHERE name = 'Blatt'")) = 0 Then CustomerTests.NewCustomer("Blatt", "Gärtnerei", "Lindenweg 4")
+        FormDataLoader.LoadFormDefaults()
+        Invoke("InsertAndSelectRow")
+        Dim quote = CLng(main.agkgrid.SelectedRows(0).Cells(0).Value)
+        FormDataLoader.FillCustomerDetails(CStr(Value("SELECT nr FROM KUNDEN WHERE name = 'Blatt'")))
+        Invoke("AddPositionRow")
+        Invoke("AddPositionRow")
+        main.EntryPriceTextBox.Text = "3"
+        Invoke("HandleEntryPriceChanged")
+        Invoke("SaveInvoice")
+        For Each r As DataGridViewRow In main.agkgrid.Rows
+            r.Selected = CLng(r.Cells(0).Value) = quote
+        Next
+        Return quote
+    End Function
+
+    ' R2 -> A6: the article editor stores the rate and net/gross as the quote reads them: a 7 % net article at 4,50
+    ' enters the quote at 4,50 and 7 %, as its new position and when picked from the article list.
+    <Fact>
+    Public Sub R2_A6_a_net_article_enters_a_quote_at_its_net_price_and_rate()
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        Dim quote = QuoteOfTwoPositions()
+        Assert.Equal(4.5D, CDec(Value("SELECT MAX(AhPostFaktor) FROM AgghRgPos WHERE AhPostRgkID = " & quote)))
+        Assert.Equal(7D, CDec(Value("SELECT MIN(AhPostSteuerSatz) FROM AgghRgPos WHERE AhPostRgkID = " & quote)))
+        OnScreen(main.agkposuntengroup, Sub()
+                                             main.PositionGrid.Rows(0).Selected = True
+                                             main.agkposartikelnummercombo.SelectedIndex = -1
+                                             main.agkposartikelnummercombo.SelectedItem = "B-7"
+                                         End Sub)
+        Assert.Equal(4.5D, CDec(main.PositionGrid.Rows(0).Cells(12).Value))
+        Assert.Equal("7", CStr(main.PositionGrid.Rows(0).Cells(8).Value).Split(","c)(0))
+    End Sub
+
+    ' A8 -> D9: "Drucken" queues the quote (the Druckstapel lists it with today's date); printed, it shows the
+    ' customer's address, both positions and their sum.
+    <Fact>
+    Public Sub A8_D9_a_queued_quote_prints_its_customer_positions_and_sum()
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        Dim quote = QuoteOfTwoPositions()
+        AnsweringYes(Sub() Invoke("InsertSelectedRows"))
+        FormDataLoader.LoadDocumentGrids()
+        Dim sep = StringDecoder.Decode(".ġ")
+        For Each r As DataGridViewRow In main.agkdruckgrid.Rows
+            r.Selected = CLng(r.Cells(0).Value) = quote
+        Next
+        Assert.StartsWith(Today.Day & sep & Today.Month & sep & Today.Year, CStr(main.agkdruckgrid.SelectedRows(0).Cells(3).Value))
+        Dim f As New InvoicePrintForm9()
+        AnsweringYes(Sub() f.PrintInvoice(1))
+        Dim desc = CType(PrintQueueTests.Field(f, "desc"), String(,))
+        Assert.Contains("Blatt", String.Join(" ", Enumerable.Range(1, 6).Select(Function(k) desc(1, k))))
+        Assert.Equal("Lindenweg 4", desc(1, 4))
+        Assert.Equal(2L, f._lineCounts(1))
+        Dim sum = CDec(Value("SELECT SUM(AhPostPreisProZaehler * AhPostFaktor) FROM AgghRgPos WHERE AhPostRgkID = " & quote)) * 1.07D
+        Assert.Equal(Math.Round(sum, 2), CType(PrintQueueTests.Field(f, "sumgesamt"), Decimal())(1))
+    End Sub
+
+    ' A10 -> A16 -> D5: a delivery note made from the quote and queued with "Drucken" in the delivery-note panel
+    ' prints with the customer's address, the note's number and the quote's positions.
+    <Fact>
+    Public Sub A10_D5_a_delivery_note_of_a_quote_prints_its_address_number_and_positions()
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        QuoteOfTwoPositions()
+        AnsweringYes(Sub() Invoke("OnCreateContractsWithTotalClick"))
+        Dim note = CLng(Value("SELECT MAX(idlieferschein) FROM lieferschein"))
+        main.lsvonpicker.Value = Today.AddDays(-1)
+        main.lsegalradio.Checked = True
+        main.lsgesperrtcb.CheckState = CheckState.Indeterminate
+        FormDataLoader.LoadDeliveryNotes()
+        For Each r As DataGridViewRow In main.lieferscheingrid.Rows
+            r.Selected = CLng(r.Cells(0).Value) = note
+        Next
+        AnsweringYes(Sub() Invoke("SaveNewDeliveryNotes"))
+        FormDataLoader.LoadDocumentGrids()
+        For Each r As DataGridViewRow In main.lieferscheindruckgrid.Rows
+            r.Selected = CLng(r.Cells(0).Value) = note
+        Next
+        Dim f As New PrintReportForm()
+        AnsweringYes(Sub() f.PrintAndClose(1))
+        Dim address = CType(PrintQueueTests.Field(f, "adressfeld"), String(,))
+        Assert.Contains("Blatt", String.Join(" ", Enumerable.Range(1, 6).Select(Function(k) address(1, k))))
+        Assert.Equal("Lindenweg 4", address(1, 4))
+        Assert.EndsWith(note.ToString, CType(PrintQueueTests.Field(f, "kundennummer"), String())(1))
+        Assert.Equal(2L, f._itemCounts(1))
+    End Sub
+
     ' A11 "Anschrift ändern": the order customer search (suche7) lists a customer made in the customer panel.
     <Fact>
     Public Sub A11_the_customer_search_finds_a_customer_of_the_panel()

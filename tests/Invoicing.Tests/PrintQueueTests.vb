@@ -14,10 +14,10 @@ Public Class PrintQueueTests
     Public Sub New(fixture As SqlServerFixture)
         db = fixture
         If db.UseProgramDatabase("druckstapel") Then
-            Dim rows = "INSERT INTO rechnung (id, Kunde, Datum, lieferdatum, faellig, rechnungsnummer, rechnungsjahr, artikelnummer, gesamtpreis, versandfertig, bezahlt, bezahltebox, geschaeft, strasse, plz, ort, telefon, ps, tag, monat, jahr, [oũɻ], stunden, minuten, mahnstufe, mahngebuehr) VALUES " &
-                "(1, 1001, '15.12.2026', '15.12.2026', '29.12.2026', '42', '2026', '1234', 119.00, 0, 0, 'Ne', '{0}', 'Hauptstr. 1', '10115', 'Berlin', '030 123', '1', '15', '12', '2026', 'DE', '10', '30', 1, 5), " &
-                "(2, 1002, '15.12.2026', '15.12.2026', '29.12.2026', '43', '2026', '2345', 59.50, 0, 0, 'Ne', '{1}', 'Nebenweg 2', '80331', 'München', '089 456', '1', '15', '12', '2026', 'DE', '11', '05', 2, 5), " &
-                "(3, 1003, '15.12.2026', '15.12.2026', '29.12.2026', '44', '2026', '3456', 10.00, 0, 0, 'Ne', '{2}', 'Ring 3', '50667', 'Köln', '0221 789', '1', '15', '12', '2026', 'DE', '12', '00', 0, 0)"
+            Dim rows = "INSERT INTO rechnung (id, Kunde, Datum, lieferdatum, faellig, rechnungsnummer, rechnungsjahr, artikelnummer, gesamtpreis, versandfertig, bezahlt, bezahltebox, geschaeft, strasse, plz, ort, telefon, ps, [oũɻ], mahnstufe, mahngebuehr) VALUES " &
+                "(1, 1001, '15.12.2026', '15.12.2026', '29.12.2026', '42', '2026', '1234', 119.00, 0, 0, 'Ne', '{0}', 'Hauptstr. 1', '10115', 'Berlin', '030 123', '1', 'DE', 1, 5), " &
+                "(2, 1002, '15.12.2026', '15.12.2026', '29.12.2026', '43', '2026', '2345', 59.50, 0, 0, 'Ne', '{1}', 'Nebenweg 2', '80331', 'München', '089 456', '1', 'DE', 2, 5), " &
+                "(3, 1003, '15.12.2026', '15.12.2026', '29.12.2026', '44', '2026', '3456', 10.00, 0, 0, 'Ne', '{2}', 'Ring 3', '50667', 'Köln', '0221 789', '1', 'DE', 0, 0)"
             ' Each tab's rows for the three customers, then a label, a bundle and an order row as K7 and A13 queue them (a label has no invoice number).
             For Each kind In {"GS3-P und 5-L", "GS-Register", "Klarsichthüllen", "Laufzettel", "Preislisten", "Vario-Flex", "Büromaterial"}
                 Sql(String.Format(rows, kind, kind, kind))
@@ -30,8 +30,6 @@ Public Class PrintQueueTests
             Sql("INSERT INTO Positionen (Gruppe, PosNr, Artikel, Kunde, Preis, MwSt, name, menge) VALUES ('', 1, '1234', 1001, 100, 19, 'Ordner A4', 1)")
             Sql("UPDATE Positionen SET m1 = (SELECT TOP 1 aktiv FROM tblbediener), m2 = (SELECT TOP 1 aktiv FROM tblbediener)")
             Sql("INSERT INTO [1] (aExemplarID, oSortiment, oBundwert, pBundwert) VALUES ('8000', 'Bund A', 10, 5)")
-            Sql("INSERT INTO eaddresse (Allecouchtableid_E, Anrede, Straße, Anschrift, Datum, name, plz, ort, id, text) VALUES ('1001', 'Herr', 'Hauptstr. 1', 'Max Mustermann', '15.12.2026', 'Mustermann GmbH', '10115', 'Berlin', '1001', 'Bitte klingeln')")
-            Sql("INSERT INTO Lieferscheinarchiv (lieferscheinnummer, artikelnummer, Bereich, name, menge) VALUES ('1001', '1234', 'Lager', 'Ordner A4', 3)")
             Sql("INSERT INTO auftrag (auftragnummer, name, strasse, plz, ort, bestellnummer, id, datum, text) VALUES ('1001', 'Mustermann GmbH', 'Hauptstr. 1', '10115', 'Berlin', 'B-77', 1001, '15.12.2026', '')")
         End If
         FormDataLoader.LoadDocumentGrids()
@@ -54,15 +52,6 @@ Public Class PrintQueueTests
         For Each r As Windows.Forms.DataGridViewRow In grid.Rows
             If r.Cells(0).Value.ToString() = kunde Then r.Selected = True
         Next
-    End Sub
-
-    ' D5: the delivery notes of the queue print with the customer of each note.
-    <Fact>
-    Public Sub D5_the_delivery_notes_print()
-        SelectOnly(main.lieferscheindruckgrid, "1001")
-        Dim f As New PrintReportForm()
-        AnsweringYes(Sub() f.PrintAndClose(1))
-        Assert.Equal("Max Mustermann", CType(Field(f, "kundenname"), String())(1))
     End Sub
 
     ' D7: the order confirmations of the queue print with the address of each order.
@@ -154,16 +143,6 @@ Public Class PrintQueueTests
         main.auftragsdruckgrid.ClearSelection()
         GetType(ContractForm).GetMethod("ExecuteOrderPrintForAllRows", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, New Object() {Nothing, EventArgs.Empty})
         Assert.Equal(0, CInt(Scalar("SELECT count(*) FROM versandliste WHERE status = 'auftrag fertig'")))
-    End Sub
-
-    ' D9: the queued quotes print with the customer's address and their positions.
-    <Fact>
-    Public Sub D9_the_queued_quotes_print()
-        SelectOnly(main.agkdruckgrid, "1001")
-        Dim f As New InvoicePrintForm9()
-        AnsweringYes(Sub() f.PrintInvoice(1))
-        Assert.True(Shows(CType(Field(f, "desc"), String(,)), 1, "Mustermann GmbH"))
-        Assert.Equal(1L, f._lineCounts(1))
     End Sub
 
     ' D10: the queued contract offers print with the billed months of each position.

@@ -1,7 +1,6 @@
 ' The queue rows that the queueing jobs write (A8 quotes, A13 orders, W6 invoice copies, A10/A16 delivery notes) as
-' the print-queue panel and its print forms read them. The jobs themselves end in (or start with) a message box, so
+' the print-queue panel lists them. The jobs themselves end in (or start with) a message box, so
 ' the rows are written here by SQL with the column list and values of the jobs' statements.
-Imports System.Reflection
 Imports Xunit
 
 <Collection("SqlServer")>
@@ -15,7 +14,6 @@ Public Class QueueTests
             For Each q In {"'Preislisten'", "'Laufzettel'", "'GS3-P und 5-L'", "'Klarsichthüllen'"}
                 db.Execute("queue", "INSERT INTO rechnung (geschaeft, versandfertig, bezahlt, bezahltebox, rechnungsnummer, rechnungsjahr, ps, Datum, Kunde) VALUES (" & q & ", 'false', 0, 'Ne', '', '', '', '15.12.2026', 5001)")
             Next
-            db.Execute("queue", "INSERT INTO Kunden (nr, name, anrede, strasse, plz, ort, lkz) VALUES (5001, 'Quelle AG', 'Firma', 'Allee 5', '04109', 'Leipzig', '')")
         End If
         FormDataLoader.LoadDocumentGrids()
     End Sub
@@ -28,18 +26,6 @@ Public Class QueueTests
         Assert.StartsWith("GS3-P und 5-L - 1 ", main.KryptonPage47.Text)
         Assert.StartsWith("Klarsichthüllen - 1 ", main.KryptonPage17.Text)
         Assert.Equal("5001", main.agkdruckgrid.Rows.Cast(Of Windows.Forms.DataGridViewRow).Single().Cells(0).Value.ToString())
-    End Sub
-
-    ' A8 -> D9: a queued quote (no address on the queue row) prints with the name and street of its customer.
-    <Fact>
-    Public Sub A_queued_quote_prints_with_the_customers_address()
-        main.agkdruckgrid.ClearSelection()
-        main.agkdruckgrid.Rows(0).Selected = True
-        Dim f As New InvoicePrintForm9()
-        AnsweringYes(Sub() f.PrintInvoice(1))
-        Dim desc = CType(f.GetType().GetField("desc", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), String(,))
-        Assert.Contains("Quelle AG", Enumerable.Range(1, 6).Select(Function(k) desc(1, k)))
-        Assert.Equal("Allee 5", desc(1, 4))
     End Sub
 
 End Class

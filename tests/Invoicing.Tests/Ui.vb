@@ -56,7 +56,7 @@ Friend Module Ui
 
     ' An article of the group "Abos" running "Jahr" (12 months), made in the article panel as a user makes it (R2);
     ' the group (R6) and the run-time group (R8) are made there first where the database has none.
-    Public Sub NewContractArticle(number As String, name As String, price As String)
+    Public Sub NewContractArticle(number As String, name As String, price As String, Optional vat As String = Nothing)
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
         FormDataLoader.LoadArticleLists()
         If Not main.artikelneuartikelgruppecb.Items.Contains("Abos") Then
@@ -78,6 +78,7 @@ Friend Module Ui
         main.artikelneuartikelgruppecb.SelectedItem = "Abos"
         main.artikelneulaufzeitgruppecb.SelectedItem = "Jahr"
         main.artikelneuversandgruppecb.SelectedIndex = 0
+        If vat IsNot Nothing Then main.NewArticleVatGroupComboBox.SelectedItem = vat
         Click("SaveArticle2")
     End Sub
 
