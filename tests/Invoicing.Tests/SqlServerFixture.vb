@@ -26,7 +26,7 @@ Public Class SqlServerFixture
     End Sub
 
     Private Shared Function ServerDll() As String
-        Dim dir = New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        Dim dir = New DirectoryInfo(Path.GetDirectoryName(GetType(SqlServerFixture).Assembly.Location))
         While dir IsNot Nothing
             Dim found = {"Release", "Debug"}.Select(Function(c) Path.Combine(dir.FullName, "stubs", "SqlServer", "bin", c, "net10.0", "SqlServer.dll")).Where(AddressOf File.Exists).OrderByDescending(AddressOf File.GetLastWriteTimeUtc).FirstOrDefault()
             If found IsNot Nothing Then Return found
