@@ -116,13 +116,7 @@ Public Class OrderJobTests
         db.Execute("auftragjobs", "INSERT INTO lieferschein (abgelegt, idkunde) VALUES ('13.12.2026', 801)")
         Dim note = CLng(Value("SELECT MAX(idlieferschein) FROM lieferschein"))
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
-        main.lsvonpicker.Value = New Date(2026, 12, 1)
-        main.lsegalradio.Checked = True
-        main.lsgesperrtcb.CheckState = CheckState.Indeterminate
-        FormDataLoader.LoadDeliveryNotes()
-        For Each r As DataGridViewRow In main.lieferscheingrid.Rows
-            r.Selected = CLng(r.Cells(0).Value) = note
-        Next
+        SelectDeliveryNote(note, New Date(2026, 12, 1))
         main.lsbemerkungentb.Text = "Rampe 3"
         Invoke("LoadDeliveryItems")
         Invoke("SaveDeliveryNote")
@@ -130,6 +124,16 @@ Public Class OrderJobTests
         Assert.Equal("Rampe 3", CStr(Value("SELECT bemerkung FROM lieferschein WHERE idlieferschein = " & note)))
         Assert.Equal(1, main.lsposgrid.RowCount)
     End Sub
+    ' The delivery-note list (locked or not) from the given day on, with only the given note selected.
+    Private Shared Sub SelectDeliveryNote(note As Long, from As Date)
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        main.lsvonpicker.Value = from
+        main.lsegalradio.Checked = True
+        main.lsgesperrtcb.CheckState = CheckState.Indeterminate
+        FormDataLoader.LoadDeliveryNotes()
+        PrintQueueTests.SelectOnly(main.lieferscheingrid, CStr(note))
+    End Sub
+
     ' A quote made in the panel for a customer of the customer panel, with two positions of the last article (the
     ' article editor's 7 % net "Saatgut" at 4,50), the second of quantity 3; saved and selected.
     Private Function QuoteOfTwoPositions() As Long
@@ -145,9 +149,7 @@ Public Class OrderJobTests
         main.EntryPriceTextBox.Text = "3"
         Invoke("HandleEntryPriceChanged")
         Invoke("SaveInvoice")
-        For Each r As DataGridViewRow In main.agkgrid.Rows
-            r.Selected = CLng(r.Cells(0).Value) = quote
-        Next
+        PrintQueueTests.SelectOnly(main.agkgrid, CStr(quote))
         Return quote
     End Function
 
@@ -177,9 +179,7 @@ Public Class OrderJobTests
         AnsweringYes(Sub() Invoke("InsertSelectedRows"))
         FormDataLoader.LoadDocumentGrids()
         Dim sep = StringDecoder.Decode(".ġ")
-        For Each r As DataGridViewRow In main.agkdruckgrid.Rows
-            r.Selected = CLng(r.Cells(0).Value) = quote
-        Next
+        PrintQueueTests.SelectOnly(main.agkdruckgrid, CStr(quote))
         Assert.StartsWith(Today.Day & sep & Today.Month & sep & Today.Year, CStr(main.agkdruckgrid.SelectedRows(0).Cells(3).Value))
         Dim f As New InvoicePrintForm9()
         AnsweringYes(Sub() f.PrintInvoice(1))
@@ -199,18 +199,10 @@ Public Class OrderJobTests
         QuoteOfTwoPositions()
         AnsweringYes(Sub() Invoke("OnCreateContractsWithTotalClick"))
         Dim note = CLng(Value("SELECT MAX(idlieferschein) FROM lieferschein"))
-        main.lsvonpicker.Value = Today.AddDays(-1)
-        main.lsegalradio.Checked = True
-        main.lsgesperrtcb.CheckState = CheckState.Indeterminate
-        FormDataLoader.LoadDeliveryNotes()
-        For Each r As DataGridViewRow In main.lieferscheingrid.Rows
-            r.Selected = CLng(r.Cells(0).Value) = note
-        Next
+        SelectDeliveryNote(note, Today.AddDays(-1))
         AnsweringYes(Sub() Invoke("SaveNewDeliveryNotes"))
         FormDataLoader.LoadDocumentGrids()
-        For Each r As DataGridViewRow In main.lieferscheindruckgrid.Rows
-            r.Selected = CLng(r.Cells(0).Value) = note
-        Next
+        PrintQueueTests.SelectOnly(main.lieferscheindruckgrid, CStr(note))
         Dim f As New PrintReportForm()
         AnsweringYes(Sub() f.PrintAndClose(1))
         Dim address = CType(PrintQueueTests.Field(f, "adressfeld"), String(,))

@@ -47,7 +47,7 @@ Public Class PrintQueueTests
         Return o.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(o)
     End Function
 
-    Private Sub SelectOnly(grid As Windows.Forms.DataGridView, kunde As String)
+    Friend Shared Sub SelectOnly(grid As Windows.Forms.DataGridView, kunde As String)
         grid.ClearSelection()
         For Each r As Windows.Forms.DataGridViewRow In grid.Rows
             If r.Cells(0).Value.ToString() = kunde Then r.Selected = True
