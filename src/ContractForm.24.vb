@@ -350,7 +350,7 @@ Partial Public Class ContractForm
 
                     sqlcmd = New SqlCommand(artkstring, conn)
                     artkstring = sqlcmd.ExecuteNonQuery()
-                    sqlcmd = New SqlCommand("UPDATE artikel SET mwst = (SELECT m.mwst FROM mwst m WHERE m.id = artikel.mwst_id) WHERE ID = @id", conn) ' the readers take the rate from artikel.mwst
+                    sqlcmd = New SqlCommand(updateArtikelMwst, conn)
                     sqlcmd.Parameters.AddWithValue("@id", rows)
                     sqlcmd.ExecuteNonQuery()
                     If artikelneubildpb.AccessibleDescription = keinBildLiteral Then

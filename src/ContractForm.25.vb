@@ -122,7 +122,7 @@ Partial Class ContractForm
                     Dim cmdlastid As New SqlClient.SqlCommand("SELECT MAX(ID) FROM artikel", conn)
                     Dim lastid As Long
                     lastid = cmdlastid.ExecuteScalar
-                    cmd = New SqlClient.SqlCommand("UPDATE artikel SET mwst = (SELECT m.mwst FROM mwst m WHERE m.id = artikel.mwst_id) WHERE ID = @id", conn) ' the readers take the rate from artikel.mwst
+                    cmd = New SqlClient.SqlCommand(updateArtikelMwst, conn)
                     cmd.Parameters.AddWithValue("@id", lastid)
                     cmd.ExecuteNonQuery()
                     If artikelneubildpb.AccessibleDescription = StringDecoder.Decode("JŖɎ͍") Then

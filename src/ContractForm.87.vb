@@ -124,6 +124,7 @@ Partial Public Class ContractForm
     Private Const nextfeld As String = "'"
     Private Const updateArtGruppeID As String = "UPDATE artikel SET firma = ISNULL(firma, 0) WHERE artikelnummer='"
     Private Const updateArtikel As String = "UPDATE artikel SET artikelnummer='"
+    Private Const updateArtikelMwst As String = "UPDATE artikel SET mwst = (SELECT m.mwst FROM mwst m WHERE m.id = artikel.mwst_id) WHERE ID = @id" ' the readers take the rate from artikel.mwst (R2 and R3)
 
     ' Dispatch (ContractForm.42).
     Private Const nvp As String = ""
