@@ -25,10 +25,10 @@ Partial Public Class ContractForm
                     diagnvbispicker.Value = CDate(StringDecoder.Decode("3ĳȯ") & (diagnvvonpicker.Value.Month + 1).ToString & StringDecoder.Decode("/") & diagnvvonpicker.Value.Year.ToString).AddDays(-1)
                 End If
             End If
-            ' Only the year parts are compared, and only one year is removed per change. With a
-            ' from year of Y and a to year of Y + 11, the to date moves to Y + 10.
+            ' Only the year parts are compared, and the to date is moved back to ten years after
+            ' the from year. With a from year of Y and a to year of Y + 11, the to date moves to Y + 10.
             If diagnvbispicker.Value.Year - diagnvvonpicker.Value.Year > 10 Then
-                diagnvbispicker.Value = diagnvbispicker.Value.AddYears(-1)
+                diagnvbispicker.Value = diagnvbispicker.Value.AddYears(10 - (diagnvbispicker.Value.Year - diagnvvonpicker.Value.Year))
             End If
             ' A from date that is not the first of January cannot start a year range, so the month
             ' view is switched on. That radio's CheckedChanged handler sees AutoRefresh off and
@@ -65,9 +65,9 @@ Partial Public Class ContractForm
                 diagnvvonpicker.Value = CDate(StringDecoder.Decode("3ĳȯ") & diagnvbispicker.Value.Month.ToString & StringDecoder.Decode("/") & diagnvbispicker.Value.Year.ToString)
             End If
             If diagnvbispicker.Value.Year - diagnvvonpicker.Value.Year > 10 Then
-                ' Mirrors the from handler, except that the from end moves one year forward
-                ' instead of the to end moving back.
-                diagnvvonpicker.Value = diagnvvonpicker.Value.AddYears(1)
+                ' Mirrors the from handler, except that the from end moves forward to ten years
+                ' before the to year instead of the to end moving back.
+                diagnvvonpicker.Value = diagnvvonpicker.Value.AddYears((diagnvbispicker.Value.Year - diagnvvonpicker.Value.Year) - 10)
             End If
             ' The to date counts as a year end only if the next day is the first of a month and
             ' the month is December. Anything else forces the month view.
@@ -321,7 +321,7 @@ Partial Public Class ContractForm
                 End If
             End If
             If diagavbispicker.Value.Year - diagavvonpicker.Value.Year > 10 Then
-                diagavbispicker.Value = diagavbispicker.Value.AddYears(-1)
+                diagavbispicker.Value = diagavbispicker.Value.AddYears(10 - (diagavbispicker.Value.Year - diagavvonpicker.Value.Year))
             End If
             ' A from date that is not the first of January switches the comparison to the month
             ' view, with no redraw of its own.
@@ -351,7 +351,7 @@ Partial Public Class ContractForm
                 diagavvonpicker.Value = CDate(StringDecoder.Decode("3ĳȯ") & diagavbispicker.Value.Month.ToString & StringDecoder.Decode("/") & diagavbispicker.Value.Year.ToString)
             End If
             If diagavbispicker.Value.Year - diagavvonpicker.Value.Year > 10 Then
-                diagavvonpicker.Value = diagavvonpicker.Value.AddYears(1)
+                diagavvonpicker.Value = diagavvonpicker.Value.AddYears((diagavbispicker.Value.Year - diagavvonpicker.Value.Year) - 10)
             End If
             ' A to date that is not the last day of December forces the comparison month view.
             If (diagavbispicker.Value.AddDays(1)).Day <> 1 Or diagavbispicker.Value.Month <> 12 Then
@@ -608,9 +608,9 @@ Partial Public Class ContractForm
                     diagavabispicker.Value = CDate(StringDecoder.Decode("3ĳȯ") & (diagavavonpicker.Value.Month + 1).ToString & StringDecoder.Decode("/") & diagavavonpicker.Value.Year.ToString).AddDays(-1)
                 End If
             End If
-            ' One year is removed per change, as in the other from handlers.
+            ' The to date is moved back to ten years after the from year, as in the other from handlers.
             If diagavabispicker.Value.Year - diagavavonpicker.Value.Year > 10 Then
-                diagavabispicker.Value = diagavabispicker.Value.AddYears(-1)
+                diagavabispicker.Value = diagavabispicker.Value.AddYears(10 - (diagavabispicker.Value.Year - diagavavonpicker.Value.Year))
             End If
             If diagavavonpicker.Value.Day <> 1 Or diagavavonpicker.Value.Month <> 1 Then
                 diagavamonatradio.Checked = True
@@ -637,7 +637,7 @@ Partial Public Class ContractForm
                 diagavavonpicker.Value = CDate(StringDecoder.Decode("3ĳȯ") & diagavabispicker.Value.Month.ToString & StringDecoder.Decode("/") & diagavabispicker.Value.Year.ToString)
             End If
             If diagavabispicker.Value.Year - diagavavonpicker.Value.Year > 10 Then
-                diagavavonpicker.Value = diagavavonpicker.Value.AddYears(1)
+                diagavavonpicker.Value = diagavavonpicker.Value.AddYears((diagavabispicker.Value.Year - diagavavonpicker.Value.Year) - 10)
             End If
             ' A to date that is not the last day of December forces this view back to months.
             If (diagavabispicker.Value.AddDays(1)).Day <> 1 Or diagavabispicker.Value.Month <> 12 Then
