@@ -131,9 +131,14 @@ Partial Public Class ContractForm
             discount3 = CDec(fakrgautoposgrid.SelectedCells.Item(9).Value)
             markup = CDec(fakrgautoposgrid.SelectedCells.Item(8).Value)
             Dim quantity As Decimal = CDec(fakrgautoposgrid.SelectedCells.Item(1).Value)
+            ' A quantity of zero or any discount of 100 gives no unit price, so the typed amount
+            ' is not applied.
+            If quantity = 0 OrElse (1 - discount3 / 100) * (1 - discount1 / 100) * (1 - discount2 / 100) = 0 Then
+                IsReady = True
+                Exit Sub
+            End If
             ' This undoes the forward steps in reverse. 102.60 / 2 = 51.30, then / 1.20 = 42.75,
-            ' then / (0.90 × 0.95 × 1) = 50. A quantity of zero or any discount of 100 makes a
-            ' divisor zero, and Decimal division then throws.
+            ' then / (0.90 × 0.95 × 1) = 50.
             amount = CDec(autofakpostb7.Text) / quantity
             Dim price As Decimal = CDec(amount / (1 + markup / 100))
             ' The order of the discount factors does not change the product.
