@@ -222,10 +222,14 @@ Partial Public Class ContractForm
             Dim disk3 As Decimal = fakrgmanposgrid.SelectedCells.Item(8).Value
             Dim ppn As Decimal = fakrgmanposgrid.SelectedCells.Item(7).Value
             Dim karton As Decimal = fakrgmanposgrid.SelectedCells.Item(1).Value
-            ' A karton of zero makes Decimal.Divide throw DivideByZeroException.
+            ' A karton of zero, or a discount of exactly 100, would make Decimal.Divide throw
+            ' DivideByZeroException, so such a row keeps its current unit price.
+            If karton = 0 OrElse ((1 - (disk3 / 100)) * (1 - (disk1 / 100)) * (1 - (disk2 / 100))) = 0 Then
+                IsActive = True
+                Exit Sub
+            End If
             Dim hrgkar As Decimal = Decimal.Divide(CType(manfakpostb7.Text, Decimal), karton)
             hrgkat = Decimal.Divide(hrgkar, (1 + (ppn / 100)))
-            ' A discount of exactly 100 makes this divisor zero and throws the same way.
             hrgkat = Decimal.Divide((hrgkat), ((1 - (disk3 / 100)) * (1 - (disk1 / 100)) * (1 - (disk2 / 100))))
             ' The unit price is stored unrounded, and the forward pass below recomputes net and
             ' gross from it. So manfakpostb7 ends up showing the recomputed, rounded gross, not
