@@ -236,12 +236,16 @@ Partial Public Class ContractForm
             Dim sk As Decimal = abposgrid.SelectedCells(9).Value
             Dim mw As Decimal = abposgrid.SelectedCells(8).Value
             Dim menge As Decimal = abposgrid.SelectedCells(1).Value
-            ' A quantity of 0 makes this division throw DivideByZeroException.
+            ' A quantity of 0, or a discount of exactly 100, gives no unit price, so the typed
+            ' total is not applied.
+            If menge = 0 OrElse (1 - sk / 100) * (1 - gn / 100) * (1 - rb / 100) = 0 Then
+                IsReady = True
+                Exit Sub
+            End If
             Dim rbetrag As Decimal = CDec(abpostb7.Text) / menge
             rbetrag = rbetrag / (1 + mw / 100)
             ' Dividing by the product of the three factors reverses the chained discounts, because
-            ' the order of the multiplications does not matter. Any discount of exactly 100 makes
-            ' the divisor 0 and throws.
+            ' the order of the multiplications does not matter.
             rbetrag = rbetrag / ((1 - sk / 100) * (1 - gn / 100) * (1 - rb / 100))
             ' CStr keeps the full precision of the derived unit price in the grid. Only the
             ' textbox shows two decimals. Example: a total of 100.00 with quantity 3, 19% and no

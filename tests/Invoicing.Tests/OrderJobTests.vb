@@ -85,6 +85,27 @@ Public Class OrderJobTests
         Assert.Equal("eilt", main.abbemerkungentb.Text)
     End Sub
 
+    ' A11: a total typed for a position with a discount of 100 is not applied; the position boxes keep working after it.
+    <Fact>
+    Public Sub A11_a_total_typed_on_a_full_discount_leaves_the_position_editable()
+        db.Execute("auftragjobs", "INSERT INTO zefa_anfragekopf (anr, id, ebene0, abtim, nr, name, name2, ort, plz, lkz, lnummer) VALUES (602, 602, 'Pű', '11.12.2026', 2, 'Schulz', '', 'Hamburg', '20095', 'D', 'AB-602')")
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        main.abvonpicker.Value = New Date(2026, 12, 1)
+        main.abegalradio.Checked = True
+        FormDataLoader.LoadOrderGrid()
+        For Each r As DataGridViewRow In main.auftragsgrid.Rows
+            r.Selected = CLng(r.Cells(0).Value) = 602
+        Next
+        Invoke("AddPosition")
+        main.abpostb3.Text = "100"
+        Invoke("RecalculateFromDiscount1")
+        main.abpostb7.Text = "10"
+        Invoke("RecalculateFromTotal")
+        main.abpostb1.Text = "2"
+        Invoke("RecalculatePositionOnQuantityLeave")
+        Assert.StartsWith("2", CStr(main.abposgrid.SelectedCells(1).Value))
+    End Sub
+
     ' A15/A16: a delivery note (table lieferschein) is listed with its customer and positions, and "Sperren" locks it.
     <Fact>
     Public Sub A15_A16_a_delivery_note_is_listed_and_locked()
