@@ -353,18 +353,22 @@ Partial Public Class ContractForm
             Dim be As Decimal = PositionGrid.SelectedCells(9).Value
             Dim bi As Decimal = PositionGrid.SelectedCells(8).Value
             d = PositionGrid.SelectedCells(1).Value
+            ' A zero in cell 1, or a deduction of exactly 100 %, gives no unit price, so the typed
+            ' gross is not applied.
+            If d = 0 OrElse (New Decimal(1) - (be / 100)) * (New Decimal(1) - (a / 100)) * (New Decimal(1) - (ba / 100)) = 0 Then
+                IsReady = True
+                Exit Sub
+            End If
 
 
-            ' Dividing by cell 1 gives the gross for one unit of cell 1. A zero in cell 1 makes
-            ' this Decimal division throw DivideByZeroException.
+            ' Dividing by cell 1 gives the gross for one unit of cell 1.
             netto = CDec(NetTotalTextBox.Text) / d
 
             ' This undoes the gross factor. For example 101.74 / 2 = 50.87, and 50.87 / 1.19 ≈
             ' 42.748.
             b = netto / (New Decimal(1) + (bi / 100))
             ' This undoes the three compounding deductions by dividing by their product. With 10
-            ' %, 5 % and 0 %: 0.9 × 0.95 × 1 = 0.855, so 42.748 / 0.855 ≈ 49.998. If any deduction
-            ' is 100 %, the divisor is zero and this throws.
+            ' %, 5 % and 0 %: 0.9 × 0.95 × 1 = 0.855, so 42.748 / 0.855 ≈ 49.998.
             b = b / ((New Decimal(1) - (be / 100)) * (New Decimal(1) - (a / 100)) * (New Decimal(1) - (ba / 100)))
 
 

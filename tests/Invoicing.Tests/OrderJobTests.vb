@@ -48,6 +48,23 @@ Public Class OrderJobTests
         Assert.Equal(2, main.PositionGrid.RowCount)
     End Sub
 
+    ' A6: a total typed for a position of quantity 0 is not applied; the position boxes keep working after it.
+    <Fact>
+    Public Sub A6_a_total_typed_on_quantity_zero_leaves_the_position_editable()
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        FormDataLoader.LoadFormDefaults()
+        Invoke("InsertAndSelectRow")
+        FormDataLoader.FillCustomerDetails("2")
+        Invoke("AddPositionRow")
+        main.EntryPriceTextBox.Text = "0"
+        Invoke("HandleEntryPriceChanged")
+        main.NetTotalTextBox.Text = "10"
+        Invoke("HandleNetTotalChanged")
+        main.EntryPriceTextBox.Text = "3"
+        Invoke("HandleEntryPriceChanged")
+        Assert.StartsWith("3", CStr(main.PositionGrid.SelectedCells(1).Value))
+    End Sub
+
     ' A11: the order list shows an order confirmation with its customer and total; its positions load.
     <Fact>
     Public Sub A11_an_order_is_listed_with_its_positions()
