@@ -180,7 +180,7 @@ Partial Public Class ContractForm
 
             End If
             If diagsrbispicker.Value.Year - diagsrvonpicker.Value.Year > 10 Then
-                diagsrbispicker.Value = diagsrbispicker.Value.AddYears(-1)
+                diagsrbispicker.Value = diagsrbispicker.Value.AddYears(10 - (diagsrbispicker.Value.Year - diagsrvonpicker.Value.Year))
             End If
 
             If diagsrvonpicker.Value.Day <> 1 Or diagsrvonpicker.Value.Month <> 1 Then
@@ -205,7 +205,7 @@ Partial Public Class ContractForm
                 diagsrvonpicker.Value = "01/" + diagsrbispicker.Value.Month.ToString + "/" + diagsrbispicker.Value.Year.ToString
             End If
             If diagsrbispicker.Value.Year - diagsrvonpicker.Value.Year > 10 Then
-                diagsrvonpicker.Value = diagsrvonpicker.Value.AddYears(1)
+                diagsrvonpicker.Value = diagsrvonpicker.Value.AddYears((diagsrbispicker.Value.Year - diagsrvonpicker.Value.Year) - 10)
             End If
             If diagsrbispicker.Value.AddDays(1).Day <> 1 Or diagsrbispicker.Value.Month <> 12 Then
                 diagsrmonatradio.Checked = True

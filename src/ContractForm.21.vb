@@ -69,7 +69,7 @@ Partial Class ContractForm
 
             End If
             If diagazbispicker.Value.Year - diagazvonpicker.Value.Year > 10 Then
-                diagazbispicker.Value = diagazbispicker.Value.AddYears(-1)
+                diagazbispicker.Value = diagazbispicker.Value.AddYears(10 - (diagazbispicker.Value.Year - diagazvonpicker.Value.Year))
             End If
             If diagazvonpicker.Value.Day <> 1 Or diagazvonpicker.Value.Month <> 1 Then
                 diagazmonatradio.Checked = True
@@ -93,7 +93,7 @@ Partial Class ContractForm
                 diagazvonpicker.Value = CDate(StringDecoder.Decode("3ĳȯ") & diagazbispicker.Value.Month.ToString & StringDecoder.Decode("/") & diagazbispicker.Value.Year.ToString)
             End If
             If diagazbispicker.Value.Year - diagazvonpicker.Value.Year > 10 Then
-                diagazvonpicker.Value = diagazvonpicker.Value.AddYears(1)
+                diagazvonpicker.Value = diagazvonpicker.Value.AddYears((diagazbispicker.Value.Year - diagazvonpicker.Value.Year) - 10)
             End If
             If diagazbispicker.Value.AddDays(1).Day <> 1 Or diagazbispicker.Value.Month <> 12 Then
                 diagazmonatradio.Checked = True

@@ -72,6 +72,21 @@ Public Class EvaluationTests
         main.DiagramYearRadio.Checked = True
     End Sub
 
+    ' E1: a from date typed twenty years before the to date brings the period back to ten years, which the month view can draw.
+    <Fact>
+    Public Sub A_period_of_more_than_ten_years_is_cut_to_ten()
+        OpenDiagram(0)
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        main.diagsrbispicker.Value = New Date(2026, 12, 31)
+        main.diagsrvonpicker.Value = New Date(2006, 1, 1)
+        Assert.Equal(10, main.diagsrbispicker.Value.Year - main.diagsrvonpicker.Value.Year)
+        main.diagsrbispicker.Value = New Date(2036, 12, 31)
+        Assert.Equal(10, main.diagsrbispicker.Value.Year - main.diagsrvonpicker.Value.Year)
+        main.diagsrvonpicker.Value = New Date(2026, 1, 1)
+        main.diagsrbispicker.Value = New Date(2026, 12, 31)
+        main.DiagramYearRadio.Checked = True
+    End Sub
+
     ' "Drucken" of the invoice-sum diagram: the print form draws the diagram onto the default printer
     ' (cups-pdf); the print dialog in front of it is left out here.
     <Fact>
