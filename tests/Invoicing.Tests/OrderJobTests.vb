@@ -1,4 +1,4 @@
-' Order-processing jobs (issue 10) through the program's own code against the SQL Server stand-in:
+' Order-processing jobs through the program's own code against the SQL Server stand-in:
 ' quotes (AGK), order confirmations (AB), delivery notes (LS) and contract offers (AGV).
 Imports System.Windows.Forms
 Imports Xunit

@@ -1,4 +1,4 @@
-' Parts that no job started (issue 17): ImportForm is the developer tool that the ribbon button
+' Parts that no job started: ImportForm is the developer tool that the ribbon button
 ' "Bastelhilfe" opens. TextConverterForm, DatePickerForm, PrintForm2, InvoicePrintForm8 and the
 ' foreign-schema routine FormDataLoader.RefreshSelectedPositions have nothing in the code that starts
 ' them (README).

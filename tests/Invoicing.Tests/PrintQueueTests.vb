@@ -1,6 +1,6 @@
-' The print queue (Druckstapel, issue 13: D1-D13) through the program's own code against the SQL Server stand-in.
+' The print queue (Druckstapel, D1-D13) through the program's own code against the SQL Server stand-in.
 ' The queue rows (rechnung, versandliste and the rows each print form reads) are written here by SQL; the jobs that
-' fill the queue in the program belong to other issues. Printing goes to the default CUPS printer (cups-pdf, started by
+' fill the queue in the program have their own tests. Printing goes to the default CUPS printer (cups-pdf, started by
 ' .ci/run); the print dialog that each print form opens is answered with its OK button.
 Imports System.Data.SqlClient
 Imports System.Reflection
