@@ -28,31 +28,31 @@ Partial Class ContractForm
     Friend WithEvents agkposartikelgruppecombo As ComponentFactory.Krypton.Toolkit.KryptonComboBox
     Friend WithEvents KryptonLabel374 As ComponentFactory.Krypton.Toolkit.KryptonLabel
     Friend WithEvents PositionPictureBox As System.Windows.Forms.PictureBox
-    Friend WithEvents EntryPriceTextBox As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents PositionQuantityTextBox As ComponentFactory.Krypton.Toolkit.KryptonTextBox
     Friend WithEvents KryptonLabel375 As ComponentFactory.Krypton.Toolkit.KryptonLabel
     Friend WithEvents KryptonLabel376 As ComponentFactory.Krypton.Toolkit.KryptonLabel
     Friend WithEvents agkposbeschreibungtb As ComponentFactory.Krypton.Toolkit.KryptonTextBox
-    Friend WithEvents PositionTextBox2 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents PositionUnitPriceTextBox As ComponentFactory.Krypton.Toolkit.KryptonTextBox
     Friend WithEvents KryptonLabel377 As ComponentFactory.Krypton.Toolkit.KryptonLabel
     Friend WithEvents KryptonLabel378 As ComponentFactory.Krypton.Toolkit.KryptonLabel
     Friend WithEvents NameTextBox As ComponentFactory.Krypton.Toolkit.KryptonTextBox
     Friend WithEvents DiscountPercentTextBox As ComponentFactory.Krypton.Toolkit.KryptonTextBox
     Friend WithEvents agkposloeschenbutton As ComponentFactory.Krypton.Toolkit.KryptonButton
     Friend WithEvents KryptonLabel379 As ComponentFactory.Krypton.Toolkit.KryptonLabel
-    Friend WithEvents PositionTextBox4 As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents OrderDiscountPercentTextBox As ComponentFactory.Krypton.Toolkit.KryptonTextBox
     Friend WithEvents KryptonLabel380 As ComponentFactory.Krypton.Toolkit.KryptonLabel
     Friend WithEvents KryptonLabel381 As ComponentFactory.Krypton.Toolkit.KryptonLabel
     Friend WithEvents agkposartikelnummercombo As ComponentFactory.Krypton.Toolkit.KryptonComboBox
     Friend WithEvents KryptonLabel382 As ComponentFactory.Krypton.Toolkit.KryptonLabel
     Friend WithEvents KryptonLabel383 As ComponentFactory.Krypton.Toolkit.KryptonLabel
-    Friend WithEvents FeePercentTextBox As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents DeliveryDiscountPercentTextBox As ComponentFactory.Krypton.Toolkit.KryptonTextBox
     Friend WithEvents KryptonLabel384 As ComponentFactory.Krypton.Toolkit.KryptonLabel
     Friend WithEvents KryptonLabel385 As ComponentFactory.Krypton.Toolkit.KryptonLabel
     Friend WithEvents KryptonLabel386 As ComponentFactory.Krypton.Toolkit.KryptonLabel
-    Friend WithEvents MarginPercentTextBox As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents VatPercentTextBox As ComponentFactory.Krypton.Toolkit.KryptonTextBox
     Friend WithEvents KryptonLabel387 As ComponentFactory.Krypton.Toolkit.KryptonLabel
     Friend WithEvents KryptonLabel388 As ComponentFactory.Krypton.Toolkit.KryptonLabel
-    Friend WithEvents NetTotalTextBox As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents GrossTotalTextBox As ComponentFactory.Krypton.Toolkit.KryptonTextBox
     Friend WithEvents KryptonLabel389 As ComponentFactory.Krypton.Toolkit.KryptonLabel
     Friend WithEvents agkaberzeugenbutton As ComponentFactory.Krypton.Toolkit.KryptonButton
 
@@ -254,31 +254,31 @@ Partial Class ContractForm
         Me.agkposuntengroup.Panel.Controls.Add(Me.agkposartikelgruppecombo)
         Me.agkposuntengroup.Panel.Controls.Add(Me.KryptonLabel374)
         Me.agkposuntengroup.Panel.Controls.Add(Me.PositionPictureBox)
-        Me.agkposuntengroup.Panel.Controls.Add(Me.EntryPriceTextBox)
+        Me.agkposuntengroup.Panel.Controls.Add(Me.PositionQuantityTextBox)
         Me.agkposuntengroup.Panel.Controls.Add(Me.KryptonLabel375)
         Me.agkposuntengroup.Panel.Controls.Add(Me.KryptonLabel376)
         Me.agkposuntengroup.Panel.Controls.Add(Me.agkposbeschreibungtb)
-        Me.agkposuntengroup.Panel.Controls.Add(Me.PositionTextBox2)
+        Me.agkposuntengroup.Panel.Controls.Add(Me.PositionUnitPriceTextBox)
         Me.agkposuntengroup.Panel.Controls.Add(Me.KryptonLabel377)
         Me.agkposuntengroup.Panel.Controls.Add(Me.KryptonLabel378)
         Me.agkposuntengroup.Panel.Controls.Add(Me.NameTextBox)
         Me.agkposuntengroup.Panel.Controls.Add(Me.KryptonLabel355)
         Me.agkposuntengroup.Panel.Controls.Add(Me.DiscountPercentTextBox)
         Me.agkposuntengroup.Panel.Controls.Add(Me.KryptonLabel379)
-        Me.agkposuntengroup.Panel.Controls.Add(Me.PositionTextBox4)
+        Me.agkposuntengroup.Panel.Controls.Add(Me.OrderDiscountPercentTextBox)
         Me.agkposuntengroup.Panel.Controls.Add(Me.KryptonLabel380)
         Me.agkposuntengroup.Panel.Controls.Add(Me.KryptonLabel381)
         Me.agkposuntengroup.Panel.Controls.Add(Me.agkposartikelnummercombo)
         Me.agkposuntengroup.Panel.Controls.Add(Me.KryptonLabel382)
         Me.agkposuntengroup.Panel.Controls.Add(Me.KryptonLabel383)
-        Me.agkposuntengroup.Panel.Controls.Add(Me.FeePercentTextBox)
+        Me.agkposuntengroup.Panel.Controls.Add(Me.DeliveryDiscountPercentTextBox)
         Me.agkposuntengroup.Panel.Controls.Add(Me.KryptonLabel384)
         Me.agkposuntengroup.Panel.Controls.Add(Me.KryptonLabel385)
         Me.agkposuntengroup.Panel.Controls.Add(Me.KryptonLabel386)
-        Me.agkposuntengroup.Panel.Controls.Add(Me.MarginPercentTextBox)
+        Me.agkposuntengroup.Panel.Controls.Add(Me.VatPercentTextBox)
         Me.agkposuntengroup.Panel.Controls.Add(Me.KryptonLabel387)
         Me.agkposuntengroup.Panel.Controls.Add(Me.KryptonLabel388)
-        Me.agkposuntengroup.Panel.Controls.Add(Me.NetTotalTextBox)
+        Me.agkposuntengroup.Panel.Controls.Add(Me.GrossTotalTextBox)
         Me.agkposuntengroup.Panel.Controls.Add(Me.KryptonLabel389)
         Me.agkposuntengroup.Location = New System.Drawing.Point(6, 38)
         Me.agkposuntengroup.Name = "agkposuntengroup"
@@ -298,10 +298,10 @@ Partial Class ContractForm
         Me.PositionPictureBox.Name = "PositionPictureBox"
         Me.PositionPictureBox.Size = New System.Drawing.Size(100, 100)
         Me.PositionPictureBox.Image = Global.App.Resources.Resources2.keinbild
-        'EntryPriceTextBox
-        Me.EntryPriceTextBox.Location = New System.Drawing.Point(107, 112)
-        Me.EntryPriceTextBox.Name = "EntryPriceTextBox"
-        Me.EntryPriceTextBox.Size = New System.Drawing.Size(260, 20)
+        'PositionQuantityTextBox
+        Me.PositionQuantityTextBox.Location = New System.Drawing.Point(107, 112)
+        Me.PositionQuantityTextBox.Name = "PositionQuantityTextBox"
+        Me.PositionQuantityTextBox.Size = New System.Drawing.Size(260, 20)
         'KryptonLabel375
         Me.KryptonLabel375.Location = New System.Drawing.Point(6, 115)
         Me.KryptonLabel375.Name = "KryptonLabel375"
@@ -314,10 +314,10 @@ Partial Class ContractForm
         Me.agkposbeschreibungtb.Location = New System.Drawing.Point(107, 138)
         Me.agkposbeschreibungtb.Name = "agkposbeschreibungtb"
         Me.agkposbeschreibungtb.Size = New System.Drawing.Size(260, 20)
-        'PositionTextBox2
-        Me.PositionTextBox2.Location = New System.Drawing.Point(107, 164)
-        Me.PositionTextBox2.Name = "PositionTextBox2"
-        Me.PositionTextBox2.Size = New System.Drawing.Size(260, 20)
+        'PositionUnitPriceTextBox
+        Me.PositionUnitPriceTextBox.Location = New System.Drawing.Point(107, 164)
+        Me.PositionUnitPriceTextBox.Name = "PositionUnitPriceTextBox"
+        Me.PositionUnitPriceTextBox.Size = New System.Drawing.Size(260, 20)
         'KryptonLabel377
         Me.KryptonLabel377.Location = New System.Drawing.Point(6, 167)
         Me.KryptonLabel377.Name = "KryptonLabel377"
@@ -343,10 +343,10 @@ Partial Class ContractForm
         Me.KryptonLabel379.Name = "KryptonLabel379"
         Me.KryptonLabel379.AutoSize = False
         Me.KryptonLabel379.Size = New System.Drawing.Size(220, 20)
-        'PositionTextBox4
-        Me.PositionTextBox4.Location = New System.Drawing.Point(107, 268)
-        Me.PositionTextBox4.Name = "PositionTextBox4"
-        Me.PositionTextBox4.Size = New System.Drawing.Size(260, 20)
+        'OrderDiscountPercentTextBox
+        Me.OrderDiscountPercentTextBox.Location = New System.Drawing.Point(107, 268)
+        Me.OrderDiscountPercentTextBox.Name = "OrderDiscountPercentTextBox"
+        Me.OrderDiscountPercentTextBox.Size = New System.Drawing.Size(260, 20)
         'KryptonLabel380
         Me.KryptonLabel380.Location = New System.Drawing.Point(6, 271)
         Me.KryptonLabel380.Name = "KryptonLabel380"
@@ -367,10 +367,10 @@ Partial Class ContractForm
         'KryptonLabel383
         Me.KryptonLabel383.Name = "KryptonLabel383"
         Me.KryptonLabel383.Visible = False
-        'FeePercentTextBox
-        Me.FeePercentTextBox.Location = New System.Drawing.Point(107, 321)
-        Me.FeePercentTextBox.Name = "FeePercentTextBox"
-        Me.FeePercentTextBox.Size = New System.Drawing.Size(260, 20)
+        'DeliveryDiscountPercentTextBox
+        Me.DeliveryDiscountPercentTextBox.Location = New System.Drawing.Point(107, 321)
+        Me.DeliveryDiscountPercentTextBox.Name = "DeliveryDiscountPercentTextBox"
+        Me.DeliveryDiscountPercentTextBox.Size = New System.Drawing.Size(260, 20)
         'KryptonLabel384
         Me.KryptonLabel384.Location = New System.Drawing.Point(6, 350)
         Me.KryptonLabel384.Name = "KryptonLabel384"
@@ -381,10 +381,10 @@ Partial Class ContractForm
         'KryptonLabel386
         Me.KryptonLabel386.Name = "KryptonLabel386"
         Me.KryptonLabel386.Visible = False
-        'MarginPercentTextBox
-        Me.MarginPercentTextBox.Location = New System.Drawing.Point(107, 347)
-        Me.MarginPercentTextBox.Name = "MarginPercentTextBox"
-        Me.MarginPercentTextBox.Size = New System.Drawing.Size(260, 20)
+        'VatPercentTextBox
+        Me.VatPercentTextBox.Location = New System.Drawing.Point(107, 347)
+        Me.VatPercentTextBox.Name = "VatPercentTextBox"
+        Me.VatPercentTextBox.Size = New System.Drawing.Size(260, 20)
         'KryptonLabel387
         Me.KryptonLabel387.Location = New System.Drawing.Point(6, 376)
         Me.KryptonLabel387.Name = "KryptonLabel387"
@@ -392,10 +392,10 @@ Partial Class ContractForm
         'KryptonLabel388
         Me.KryptonLabel388.Name = "KryptonLabel388"
         Me.KryptonLabel388.Visible = False
-        'NetTotalTextBox
-        Me.NetTotalTextBox.Location = New System.Drawing.Point(107, 373)
-        Me.NetTotalTextBox.Name = "NetTotalTextBox"
-        Me.NetTotalTextBox.Size = New System.Drawing.Size(260, 20)
+        'GrossTotalTextBox
+        Me.GrossTotalTextBox.Location = New System.Drawing.Point(107, 373)
+        Me.GrossTotalTextBox.Name = "GrossTotalTextBox"
+        Me.GrossTotalTextBox.Size = New System.Drawing.Size(260, 20)
         'KryptonLabel389
         Me.KryptonLabel389.Name = "KryptonLabel389"
         Me.KryptonLabel389.Visible = False

@@ -232,27 +232,27 @@ Partial Public Class ContractForm
 
                 Dim Menge As Decimal = CDec(PositionGrid.SelectedCells.Item(1).Value)
 
-                EntryPriceTextBox.Text = FormatCodeTrimmed(CStr(Menge), 5, 3)
+                PositionQuantityTextBox.Text = FormatCodeTrimmed(CStr(Menge), 5, 3)
 
 
                 NameTextBox.Text = PositionGrid.SelectedCells.Item(3).Value.ToString
                 agkposbeschreibungtb.Text = PositionGrid.SelectedCells.Item(7).Value.ToString
 
                 Dim Einzelpreis As Decimal = CDec(PositionGrid.SelectedCells.Item(12).Value)
-                PositionTextBox2.Text = FormatCodeWithComma(CStr(Einzelpreis), 5, 2)
+                PositionUnitPriceTextBox.Text = FormatCodeWithComma(CStr(Einzelpreis), 5, 2)
 
 
                 Dim rechnungsrabatt As Decimal = CDec(PositionGrid.SelectedCells.Item(10).Value)
                 DiscountPercentTextBox.Text = FormatCodeWithComma(CStr(rechnungsrabatt), 5, 2)
 
                 Dim auftragsrabatt As Decimal = CDec(PositionGrid.SelectedCells.Item(11).Value)
-                PositionTextBox4.Text = FormatCodeWithComma(CStr(auftragsrabatt), 5, 2)
+                OrderDiscountPercentTextBox.Text = FormatCodeWithComma(CStr(auftragsrabatt), 5, 2)
 
                 Dim lieferscheinrabatt As Decimal = CDec(PositionGrid.SelectedCells.Item(9).Value)
-                FeePercentTextBox.Text = FormatCodeWithComma(CStr(lieferscheinrabatt), 5, 2)
+                DeliveryDiscountPercentTextBox.Text = FormatCodeWithComma(CStr(lieferscheinrabatt), 5, 2)
 
                 Dim mwst As Decimal = CDec(PositionGrid.SelectedCells.Item(8).Value)
-                MarginPercentTextBox.Text = FormatCodeWithComma(CStr(mwst), 5, 2)
+                VatPercentTextBox.Text = FormatCodeWithComma(CStr(mwst), 5, 2)
 
 
                 Einzelpreis = Menge * Einzelpreis
@@ -262,7 +262,7 @@ Partial Public Class ContractForm
 
                 Dim gesamtpreis As Decimal = Einzelpreis * (1 + (mwst / 100))
                 gesamtpreis = Round(gesamtpreis, 2)
-                NetTotalTextBox.Text = FormatCodeWithComma(CStr(gesamtpreis), 5, 2)
+                GrossTotalTextBox.Text = FormatCodeWithComma(CStr(gesamtpreis), 5, 2)
 
                 sqlcommand = New SqlCommand("SELECT (SELECT name FROM artikelgruppe WHERE id = gruppe_id) FROM artikel WHERE artikelnummer = '" & PositionGrid.SelectedCells.Item(2).Value.ToString & "'", myConnection)
                 agkposartikelgruppecombo.SelectedItem = sqlcommand.ExecuteScalar
@@ -370,22 +370,22 @@ Partial Public Class ContractForm
                 agkposbeschreibungtb.Text = PositionGrid.SelectedCells.Item(7).Value.ToString
 
                 Dim Menge As Decimal = CDec(PositionGrid.SelectedCells.Item(1).Value)
-                EntryPriceTextBox.Text = FormatCodeTrimmed(CStr(Menge), 5, 3)
+                PositionQuantityTextBox.Text = FormatCodeTrimmed(CStr(Menge), 5, 3)
 
                 Dim Einzelpreis As Decimal = CDec(PositionGrid.SelectedCells.Item(12).Value)
-                PositionTextBox2.Text = FormatCodeWithComma(CStr(Einzelpreis), 5, 2)
+                PositionUnitPriceTextBox.Text = FormatCodeWithComma(CStr(Einzelpreis), 5, 2)
 
                 Dim rechnungsrabatt As Decimal = CDec(PositionGrid.SelectedCells.Item(10).Value)
                 DiscountPercentTextBox.Text = FormatCodeWithComma(CStr(rechnungsrabatt), 5, 2)
 
                 Dim auftragsrabatt As Decimal = CDec(PositionGrid.SelectedCells.Item(11).Value)
-                PositionTextBox4.Text = FormatCodeWithComma(CStr(auftragsrabatt), 5, 2)
+                OrderDiscountPercentTextBox.Text = FormatCodeWithComma(CStr(auftragsrabatt), 5, 2)
 
                 Dim lieferscheinrabatt As Decimal = CDec(PositionGrid.SelectedCells.Item(9).Value)
-                FeePercentTextBox.Text = FormatCodeWithComma(CStr(lieferscheinrabatt), 5, 2)
+                DeliveryDiscountPercentTextBox.Text = FormatCodeWithComma(CStr(lieferscheinrabatt), 5, 2)
 
                 Dim mwst As Decimal = CDec(PositionGrid.SelectedCells.Item(8).Value)
-                MarginPercentTextBox.Text = FormatCodeWithComma(CStr(mwst), 5, 2)
+                VatPercentTextBox.Text = FormatCodeWithComma(CStr(mwst), 5, 2)
 
 
                 Einzelpreis = Menge * Einzelpreis
@@ -395,7 +395,7 @@ Partial Public Class ContractForm
 
                 Dim gesamtpreis As Decimal = Einzelpreis * (1 + (mwst / 100))
                 gesamtpreis = Round(gesamtpreis, 2)
-                NetTotalTextBox.Text = FormatCodeWithComma(CStr(gesamtpreis), 5, 2)
+                GrossTotalTextBox.Text = FormatCodeWithComma(CStr(gesamtpreis), 5, 2)
 
 
                 PositionGrid.SelectedCells.Item(4).Value = FormatCodeWithComma(CStr(Round(Einzelpreis, 2)), 6, 2)
@@ -410,7 +410,7 @@ Partial Public Class ContractForm
         End If
     End Sub
 
-    Private Sub ShowSaveButtonIfReady(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EntryPriceTextBox.TextChanged
+    Private Sub ShowSaveButtonIfReady(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PositionQuantityTextBox.TextChanged
         If IsReady = True Then
             agkspeichernbutton.Visible = True
         End If

@@ -13,26 +13,26 @@ Partial Public Class ContractForm
     ''' from the grid, then recalculates cells 4 and 5. The other Leave handlers below use the same
     ''' steps and differ only in which box and cell they write first.
     ''' </summary>
-    Private Sub HandleEntryPriceChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles EntryPriceTextBox.Leave
+    Private Sub HandleQuantityChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles PositionQuantityTextBox.Leave
         ' IsReady is the re-entry guard. Setting it False stops the rewrites below from firing the
         ' TextChanged handlers, so reformatting alone never shows the save button. If a step
         ' throws before the last line, the flag stays False and every handler here stays inactive.
         If IsReady = True Then
             IsReady = False
-            EntryPriceTextBox.Text = FormDataLoader.FormatCodeTrimmed(EntryPriceTextBox.Text, 5, 3)
+            PositionQuantityTextBox.Text = FormDataLoader.FormatCodeTrimmed(PositionQuantityTextBox.Text, 5, 3)
             ' SelectedCells is indexed by position in the collection, not by column index, so all
             ' reads and writes assume one whole row is selected in a fixed cell order.
-            PositionGrid.SelectedCells(1).Value = EntryPriceTextBox.Text
+            PositionGrid.SelectedCells(1).Value = PositionQuantityTextBox.Text
 
             ' The value is read back from the cell rather than from the box, so later steps use
             ' what the grid actually holds after the implicit string-to-Decimal conversion.
             Dim b As Decimal = PositionGrid.SelectedCells(1).Value
 
-            EntryPriceTextBox.Text = FormDataLoader.FormatCodeTrimmed(b, 5, 3)
+            PositionQuantityTextBox.Text = FormDataLoader.FormatCodeTrimmed(b, 5, 3)
 
             Dim d As Decimal = PositionGrid.SelectedCells(12).Value
             Dim b2 As String = FormDataLoader.FormatCodeWithComma(d, 5, 2)
-            PositionTextBox2.Text = b2
+            PositionUnitPriceTextBox.Text = b2
 
 
             Dim a As Decimal = PositionGrid.SelectedCells(10).Value
@@ -40,13 +40,13 @@ Partial Public Class ContractForm
 
             Dim ba As Decimal = PositionGrid.SelectedCells(11).Value
 
-            PositionTextBox4.Text = FormDataLoader.FormatCodeWithComma(ba, 5, 2)
+            OrderDiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(ba, 5, 2)
 
             Dim be As Decimal = PositionGrid.SelectedCells(9).Value
-            FeePercentTextBox.Text = FormDataLoader.FormatCodeWithComma(be, 5, 2)
+            DeliveryDiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(be, 5, 2)
 
             Dim bi As Decimal = PositionGrid.SelectedCells(8).Value
-            MarginPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(bi, 5, 2)
+            VatPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(bi, 5, 2)
 
 
             ' Net = cell 1 × cell 12, for example 2 × 50 = 100.
@@ -63,7 +63,7 @@ Partial Public Class ContractForm
             ' Math.Round with no mode rounds a midpoint to the even digit, so 101.745 becomes
             ' 101.74, not 101.75.
             c = Math.Round(c, 2)
-            NetTotalTextBox.Text = FormDataLoader.FormatCodeWithComma(c, 6, 2)
+            GrossTotalTextBox.Text = FormDataLoader.FormatCodeWithComma(c, 6, 2)
 
             ' Cell 4 is the net rounded to 2 places. Cell 5 is computed from the unrounded net, so
             ' it need not equal cell 4 × (1 + cell 8 / 100) exactly.
@@ -77,25 +77,25 @@ Partial Public Class ContractForm
     ''' A typed change arrives while IsReady is True and shows the save button. The handler's own
     ''' rewrites happen while IsReady is False and do not show it.
     ''' </summary>
-    Private Sub ShowSaveOnEntryPriceChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles PositionTextBox2.TextChanged
+    Private Sub ShowSaveOnUnitPriceChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles PositionUnitPriceTextBox.TextChanged
         If IsReady = True Then agkspeichernbutton.Visible = True
     End Sub
     ''' <summary>
-    ''' Same steps as HandleEntryPriceChanged, except that this box is written to cell 12 first.
+    ''' Same steps as HandleQuantityChanged, except that this box is written to cell 12 first.
     ''' </summary>
-    Private Sub HandleValueChanged2(ByVal sender As Object, ByVal e As System.EventArgs) Handles PositionTextBox2.Leave
+    Private Sub HandleUnitPriceChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles PositionUnitPriceTextBox.Leave
         If IsReady = True Then
             IsReady = False
             Dim d As Decimal
-            PositionTextBox2.Text = FormDataLoader.FormatCodeTrimmed(PositionTextBox2.Text, 6, 2)
-            PositionGrid.SelectedCells(12).Value = PositionTextBox2.Text
+            PositionUnitPriceTextBox.Text = FormDataLoader.FormatCodeTrimmed(PositionUnitPriceTextBox.Text, 6, 2)
+            PositionGrid.SelectedCells(12).Value = PositionUnitPriceTextBox.Text
 
             Dim b As Decimal = PositionGrid.SelectedCells(1).Value
-            EntryPriceTextBox.Text = FormDataLoader.FormatCodeTrimmed(b, 5, 3)
+            PositionQuantityTextBox.Text = FormDataLoader.FormatCodeTrimmed(b, 5, 3)
 
             d = PositionGrid.SelectedCells(12).Value
             Dim b2 As String = FormDataLoader.FormatCodeWithComma(d, 5, 2)
-            PositionTextBox2.Text = b2
+            PositionUnitPriceTextBox.Text = b2
 
 
             Dim a As Decimal = PositionGrid.SelectedCells(10).Value
@@ -103,13 +103,13 @@ Partial Public Class ContractForm
 
             Dim ba As Decimal = PositionGrid.SelectedCells(11).Value
 
-            PositionTextBox4.Text = FormDataLoader.FormatCodeWithComma(ba, 5, 2)
+            OrderDiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(ba, 5, 2)
 
             Dim be As Decimal = PositionGrid.SelectedCells(9).Value
-            FeePercentTextBox.Text = FormDataLoader.FormatCodeWithComma(be, 5, 2)
+            DeliveryDiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(be, 5, 2)
 
             Dim bi As Decimal = PositionGrid.SelectedCells(8).Value
-            MarginPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(bi, 5, 2)
+            VatPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(bi, 5, 2)
 
 
             d = b * d
@@ -120,7 +120,7 @@ Partial Public Class ContractForm
             Dim c As Decimal
             c = d * (New Decimal(1) + (bi / 100))
             c = Math.Round(c, 2)
-            NetTotalTextBox.Text = FormDataLoader.FormatCodeWithComma(c, 6, 2)
+            GrossTotalTextBox.Text = FormDataLoader.FormatCodeWithComma(c, 6, 2)
 
             PositionGrid.SelectedCells(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(d, 2), 6, 2)
             PositionGrid.SelectedCells(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(c, 2), 6, 2)
@@ -128,11 +128,11 @@ Partial Public Class ContractForm
 
         End If
     End Sub
-    Private Sub ShowSaveOnValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DiscountPercentTextBox.TextChanged
+    Private Sub ShowSaveOnDiscountChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DiscountPercentTextBox.TextChanged
         If IsReady = True Then agkspeichernbutton.Visible = True
     End Sub
     ''' <summary>
-    ''' Same steps as HandleEntryPriceChanged, except that this box is written to cell 10 first.
+    ''' Same steps as HandleQuantityChanged, except that this box is written to cell 10 first.
     ''' </summary>
     Private Sub HandleDiscountChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DiscountPercentTextBox.Leave
         If IsReady = True Then
@@ -142,11 +142,11 @@ Partial Public Class ContractForm
             PositionGrid.SelectedCells(10).Value = DiscountPercentTextBox.Text
 
             Dim b As Decimal = PositionGrid.SelectedCells(1).Value
-            EntryPriceTextBox.Text = FormDataLoader.FormatCodeTrimmed(b, 5, 3)
+            PositionQuantityTextBox.Text = FormDataLoader.FormatCodeTrimmed(b, 5, 3)
 
             d = PositionGrid.SelectedCells(12).Value
             Dim b2 As String = FormDataLoader.FormatCodeWithComma(d, 5, 2)
-            PositionTextBox2.Text = b2
+            PositionUnitPriceTextBox.Text = b2
 
 
             Dim a As Decimal = PositionGrid.SelectedCells(10).Value
@@ -154,13 +154,13 @@ Partial Public Class ContractForm
 
             Dim ba As Decimal = PositionGrid.SelectedCells(11).Value
 
-            PositionTextBox4.Text = FormDataLoader.FormatCodeWithComma(ba, 5, 2)
+            OrderDiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(ba, 5, 2)
 
             Dim be As Decimal = PositionGrid.SelectedCells(9).Value
-            FeePercentTextBox.Text = FormDataLoader.FormatCodeWithComma(be, 5, 2)
+            DeliveryDiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(be, 5, 2)
 
             Dim bi As Decimal = PositionGrid.SelectedCells(8).Value
-            MarginPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(bi, 5, 2)
+            VatPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(bi, 5, 2)
 
 
             d = b * d
@@ -171,7 +171,7 @@ Partial Public Class ContractForm
             Dim c As Decimal
             c = d * (New Decimal(1) + (bi / 100))
             c = Math.Round(c, 2)
-            NetTotalTextBox.Text = FormDataLoader.FormatCodeWithComma(c, 6, 2)
+            GrossTotalTextBox.Text = FormDataLoader.FormatCodeWithComma(c, 6, 2)
 
             PositionGrid.SelectedCells(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(d, 2), 6, 2)
             PositionGrid.SelectedCells(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(c, 2), 6, 2)
@@ -179,25 +179,25 @@ Partial Public Class ContractForm
 
         End If
     End Sub
-    Private Sub ShowSaveOnDiscountChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles PositionTextBox4.TextChanged
+    Private Sub ShowSaveOnOrderDiscountChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles OrderDiscountPercentTextBox.TextChanged
         If IsReady = True Then agkspeichernbutton.Visible = True
     End Sub
     ''' <summary>
-    ''' Same steps as HandleEntryPriceChanged, except that this box is written to cell 11 first.
+    ''' Same steps as HandleQuantityChanged, except that this box is written to cell 11 first.
     ''' </summary>
-    Private Sub HandleTaxChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles PositionTextBox4.Leave
+    Private Sub HandleOrderDiscountChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles OrderDiscountPercentTextBox.Leave
         If IsReady = True Then
             IsReady = False
             Dim d As Decimal
-            PositionTextBox4.Text = FormDataLoader.FormatCodeTrimmed(PositionTextBox4.Text, 3, 2)
-            PositionGrid.SelectedCells(11).Value = PositionTextBox4.Text
+            OrderDiscountPercentTextBox.Text = FormDataLoader.FormatCodeTrimmed(OrderDiscountPercentTextBox.Text, 3, 2)
+            PositionGrid.SelectedCells(11).Value = OrderDiscountPercentTextBox.Text
 
             Dim b As Decimal = PositionGrid.SelectedCells(1).Value
-            EntryPriceTextBox.Text = FormDataLoader.FormatCodeTrimmed(b, 5, 3)
+            PositionQuantityTextBox.Text = FormDataLoader.FormatCodeTrimmed(b, 5, 3)
 
             d = PositionGrid.SelectedCells(12).Value
             Dim b2 As String = FormDataLoader.FormatCodeWithComma(d, 5, 2)
-            PositionTextBox2.Text = b2
+            PositionUnitPriceTextBox.Text = b2
 
 
             Dim a As Decimal = PositionGrid.SelectedCells(10).Value
@@ -205,13 +205,13 @@ Partial Public Class ContractForm
 
             Dim ba As Decimal = PositionGrid.SelectedCells(11).Value
 
-            PositionTextBox4.Text = FormDataLoader.FormatCodeWithComma(ba, 5, 2)
+            OrderDiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(ba, 5, 2)
 
             Dim be As Decimal = PositionGrid.SelectedCells(9).Value
-            FeePercentTextBox.Text = FormDataLoader.FormatCodeWithComma(be, 5, 2)
+            DeliveryDiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(be, 5, 2)
 
             Dim bi As Decimal = PositionGrid.SelectedCells(8).Value
-            MarginPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(bi, 5, 2)
+            VatPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(bi, 5, 2)
 
 
             d = b * d
@@ -222,7 +222,7 @@ Partial Public Class ContractForm
             Dim c As Decimal
             c = d * (New Decimal(1) + (bi / 100))
             c = Math.Round(c, 2)
-            NetTotalTextBox.Text = FormDataLoader.FormatCodeWithComma(c, 6, 2)
+            GrossTotalTextBox.Text = FormDataLoader.FormatCodeWithComma(c, 6, 2)
 
             PositionGrid.SelectedCells(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(d, 2), 6, 2)
             PositionGrid.SelectedCells(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(c, 2), 6, 2)
@@ -230,25 +230,25 @@ Partial Public Class ContractForm
 
         End If
     End Sub
-    Private Sub ShowSaveOnTaxChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles FeePercentTextBox.TextChanged
+    Private Sub ShowSaveOnDeliveryDiscountChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DeliveryDiscountPercentTextBox.TextChanged
         If IsReady = True Then agkspeichernbutton.Visible = True
     End Sub
     ''' <summary>
-    ''' Same steps as HandleEntryPriceChanged, except that this box is written to cell 9 first.
+    ''' Same steps as HandleQuantityChanged, except that this box is written to cell 9 first.
     ''' </summary>
-    Private Sub HandleFeeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles FeePercentTextBox.Leave
+    Private Sub HandleDeliveryDiscountChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DeliveryDiscountPercentTextBox.Leave
         If IsReady = True Then
             IsReady = False
             Dim d As Decimal
-            FeePercentTextBox.Text = FormDataLoader.FormatCodeTrimmed(FeePercentTextBox.Text, 3, 2)
-            PositionGrid.SelectedCells(9).Value = FeePercentTextBox.Text
+            DeliveryDiscountPercentTextBox.Text = FormDataLoader.FormatCodeTrimmed(DeliveryDiscountPercentTextBox.Text, 3, 2)
+            PositionGrid.SelectedCells(9).Value = DeliveryDiscountPercentTextBox.Text
 
             Dim b As Decimal = PositionGrid.SelectedCells(1).Value
-            EntryPriceTextBox.Text = FormDataLoader.FormatCodeTrimmed(b, 5, 3)
+            PositionQuantityTextBox.Text = FormDataLoader.FormatCodeTrimmed(b, 5, 3)
 
             d = PositionGrid.SelectedCells(12).Value
             Dim b2 As String = FormDataLoader.FormatCodeWithComma(d, 5, 2)
-            PositionTextBox2.Text = b2
+            PositionUnitPriceTextBox.Text = b2
 
 
             Dim a As Decimal = PositionGrid.SelectedCells(10).Value
@@ -256,13 +256,13 @@ Partial Public Class ContractForm
 
             Dim ba As Decimal = PositionGrid.SelectedCells(11).Value
 
-            PositionTextBox4.Text = FormDataLoader.FormatCodeWithComma(ba, 5, 2)
+            OrderDiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(ba, 5, 2)
 
             Dim be As Decimal = PositionGrid.SelectedCells(9).Value
-            FeePercentTextBox.Text = FormDataLoader.FormatCodeWithComma(be, 5, 2)
+            DeliveryDiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(be, 5, 2)
 
             Dim bi As Decimal = PositionGrid.SelectedCells(8).Value
-            MarginPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(bi, 5, 2)
+            VatPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(bi, 5, 2)
 
 
             d = b * d
@@ -273,7 +273,7 @@ Partial Public Class ContractForm
             Dim c As Decimal
             c = d * (New Decimal(1) + (bi / 100))
             c = Math.Round(c, 2)
-            NetTotalTextBox.Text = FormDataLoader.FormatCodeWithComma(c, 6, 2)
+            GrossTotalTextBox.Text = FormDataLoader.FormatCodeWithComma(c, 6, 2)
 
             PositionGrid.SelectedCells(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(d, 2), 6, 2)
             PositionGrid.SelectedCells(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(c, 2), 6, 2)
@@ -281,26 +281,26 @@ Partial Public Class ContractForm
 
         End If
     End Sub
-    Private Sub ShowSaveOnFeeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MarginPercentTextBox.TextChanged
+    Private Sub ShowSaveOnVatChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles VatPercentTextBox.TextChanged
         If IsReady = True Then agkspeichernbutton.Visible = True
     End Sub
 
     ''' <summary>
-    ''' Same steps as HandleEntryPriceChanged, except that this box is written to cell 8 first.
+    ''' Same steps as HandleQuantityChanged, except that this box is written to cell 8 first.
     ''' </summary>
-    Private Sub HandleMarginChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MarginPercentTextBox.Leave
+    Private Sub HandleVatChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles VatPercentTextBox.Leave
         If IsReady = True Then
             IsReady = False
             Dim d As Decimal
-            MarginPercentTextBox.Text = FormDataLoader.FormatCodeTrimmed(MarginPercentTextBox.Text, 3, 2)
-            PositionGrid.SelectedCells(8).Value = MarginPercentTextBox.Text
+            VatPercentTextBox.Text = FormDataLoader.FormatCodeTrimmed(VatPercentTextBox.Text, 3, 2)
+            PositionGrid.SelectedCells(8).Value = VatPercentTextBox.Text
 
             Dim b As Decimal = PositionGrid.SelectedCells(1).Value
-            EntryPriceTextBox.Text = FormDataLoader.FormatCodeTrimmed(b, 5, 3)
+            PositionQuantityTextBox.Text = FormDataLoader.FormatCodeTrimmed(b, 5, 3)
 
             d = PositionGrid.SelectedCells(12).Value
             Dim b2 As String = FormDataLoader.FormatCodeWithComma(d, 5, 2)
-            PositionTextBox2.Text = b2
+            PositionUnitPriceTextBox.Text = b2
 
 
             Dim a As Decimal = PositionGrid.SelectedCells(10).Value
@@ -308,13 +308,13 @@ Partial Public Class ContractForm
 
             Dim ba As Decimal = PositionGrid.SelectedCells(11).Value
 
-            PositionTextBox4.Text = FormDataLoader.FormatCodeWithComma(ba, 5, 2)
+            OrderDiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(ba, 5, 2)
 
             Dim be As Decimal = PositionGrid.SelectedCells(9).Value
-            FeePercentTextBox.Text = FormDataLoader.FormatCodeWithComma(be, 5, 2)
+            DeliveryDiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(be, 5, 2)
 
             Dim bi As Decimal = PositionGrid.SelectedCells(8).Value
-            MarginPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(bi, 5, 2)
+            VatPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(bi, 5, 2)
 
 
             d = b * d
@@ -325,7 +325,7 @@ Partial Public Class ContractForm
             Dim c As Decimal
             c = d * (New Decimal(1) + (bi / 100))
             c = Math.Round(c, 2)
-            NetTotalTextBox.Text = FormDataLoader.FormatCodeWithComma(c, 6, 2)
+            GrossTotalTextBox.Text = FormDataLoader.FormatCodeWithComma(c, 6, 2)
 
             PositionGrid.SelectedCells(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(d, 2), 6, 2)
             PositionGrid.SelectedCells(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(c, 2), 6, 2)
@@ -333,7 +333,7 @@ Partial Public Class ContractForm
 
         End If
     End Sub
-    Private Sub ShowSaveOnMarginChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NetTotalTextBox.TextChanged
+    Private Sub ShowSaveOnGrossTotalChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles GrossTotalTextBox.TextChanged
         If IsReady = True Then agkspeichernbutton.Visible = True
     End Sub
 
@@ -341,10 +341,10 @@ Partial Public Class ContractForm
     ''' Works backwards from a typed gross to the cell-12 value, then runs the forward calculation
     ''' so every box and cells 4 and 5 agree with the new cell 12.
     ''' </summary>
-    Private Sub HandleNetTotalChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NetTotalTextBox.Leave
+    Private Sub HandleGrossTotalChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles GrossTotalTextBox.Leave
         If IsReady = True Then
             IsReady = False
-            NetTotalTextBox.Text = FormDataLoader.FormatCodeTrimmed(NetTotalTextBox.Text, 7, 2)
+            GrossTotalTextBox.Text = FormDataLoader.FormatCodeTrimmed(GrossTotalTextBox.Text, 7, 2)
 
             Dim d, netto, b As Decimal
             Dim a As Decimal = PositionGrid.SelectedCells(10).Value
@@ -362,7 +362,7 @@ Partial Public Class ContractForm
 
 
             ' Dividing by cell 1 gives the gross for one unit of cell 1.
-            netto = CDec(NetTotalTextBox.Text) / d
+            netto = CDec(GrossTotalTextBox.Text) / d
 
             ' This undoes the gross factor. For example 101.74 / 2 = 50.87, and 50.87 / 1.19 ≈
             ' 42.748.
@@ -380,11 +380,11 @@ Partial Public Class ContractForm
             ' From here on, d holds cell 1 and b holds cell 12, which is the reverse of their
             ' roles in the other handlers.
             d = PositionGrid.SelectedCells(1).Value
-            EntryPriceTextBox.Text = FormDataLoader.FormatCodeTrimmed(d, 5, 3)
+            PositionQuantityTextBox.Text = FormDataLoader.FormatCodeTrimmed(d, 5, 3)
 
             b = PositionGrid.SelectedCells(12).Value
             Dim b2 As String = FormDataLoader.FormatCodeWithComma(b, 5, 2)
-            PositionTextBox2.Text = b2
+            PositionUnitPriceTextBox.Text = b2
 
 
             a = PositionGrid.SelectedCells(10).Value
@@ -392,13 +392,13 @@ Partial Public Class ContractForm
 
             ba = PositionGrid.SelectedCells(11).Value
 
-            PositionTextBox4.Text = FormDataLoader.FormatCodeWithComma(ba, 5, 2)
+            OrderDiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(ba, 5, 2)
 
             be = PositionGrid.SelectedCells(9).Value
-            FeePercentTextBox.Text = FormDataLoader.FormatCodeWithComma(be, 5, 2)
+            DeliveryDiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(be, 5, 2)
 
             bi = PositionGrid.SelectedCells(8).Value
-            MarginPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(bi, 5, 2)
+            VatPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(bi, 5, 2)
 
 
             b = d * b
@@ -410,7 +410,7 @@ Partial Public Class ContractForm
             c = b * (New Decimal(1) + (bi / 100))
             c = Math.Round(c, 2)
             ' The typed gross is replaced by the recomputed and rounded one.
-            NetTotalTextBox.Text = FormDataLoader.FormatCodeWithComma(c, 6, 2)
+            GrossTotalTextBox.Text = FormDataLoader.FormatCodeWithComma(c, 6, 2)
 
             PositionGrid.SelectedCells(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(b, 2), 6, 2)
             PositionGrid.SelectedCells(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(c, 2), 6, 2)

@@ -33,8 +33,8 @@ Public Class OrderJobTests
         FormDataLoader.FillCustomerDetails("2")
         Invoke("AddPositionRow")
         Invoke("AddPositionRow")
-        main.EntryPriceTextBox.Text = "3"
-        Invoke("HandleEntryPriceChanged") ' "Menge" of the new, second position
+        main.PositionQuantityTextBox.Text = "3"
+        Invoke("HandleQuantityChanged") ' "Menge" of the new, second position
         Assert.StartsWith("3", CStr(main.PositionGrid.Rows(1).Cells(1).Value))
         Assert.False(CStr(main.PositionGrid.Rows(0).Cells(1).Value).StartsWith("3"))
         Invoke("SaveInvoice")
@@ -56,12 +56,12 @@ Public Class OrderJobTests
         Invoke("InsertAndSelectRow")
         FormDataLoader.FillCustomerDetails("2")
         Invoke("AddPositionRow")
-        main.EntryPriceTextBox.Text = "0"
-        Invoke("HandleEntryPriceChanged")
-        main.NetTotalTextBox.Text = "10"
-        Invoke("HandleNetTotalChanged")
-        main.EntryPriceTextBox.Text = "3"
-        Invoke("HandleEntryPriceChanged")
+        main.PositionQuantityTextBox.Text = "0"
+        Invoke("HandleQuantityChanged")
+        main.GrossTotalTextBox.Text = "10"
+        Invoke("HandleGrossTotalChanged")
+        main.PositionQuantityTextBox.Text = "3"
+        Invoke("HandleQuantityChanged")
         Assert.StartsWith("3", CStr(main.PositionGrid.SelectedCells(1).Value))
     End Sub
 
@@ -184,8 +184,8 @@ Public Class OrderJobTests
         FormDataLoader.FillCustomerDetails(CStr(Value("SELECT nr FROM KUNDEN WHERE name = 'Blatt'")))
         Invoke("AddPositionRow")
         Invoke("AddPositionRow")
-        main.EntryPriceTextBox.Text = "3"
-        Invoke("HandleEntryPriceChanged")
+        main.PositionQuantityTextBox.Text = "3"
+        Invoke("HandleQuantityChanged")
         Invoke("SaveInvoice")
         PrintQueueTests.SelectOnly(main.agkgrid, CStr(quote))
         Return quote
