@@ -31,24 +31,24 @@ Partial Public Class ContractForm
 
             Dim ka As Decimal
             ka = CDec(fakrgautoposgrid.SelectedCells.Item(1).Value)
-            autofakpostb1.Text = FormDataLoader.FormatCodeTrimmed(ka, 5, 3)
+            autofakpostb1.Text = FormDataLoader.FormatDecimalTrimmed(ka, 5, 3)
             Dim ki As Decimal
             ki = CDec(fakrgautoposgrid.SelectedCells.Item(12).Value)
-            autofakpostb2.Text = FormDataLoader.FormatCodeWithComma(ki, 5, 2)
+            autofakpostb2.Text = FormDataLoader.FormatDecimal(ki, 5, 2)
             Dim kk As Decimal
             kk = CDec(fakrgautoposgrid.SelectedCells.Item(10).Value)
-            autofakpostb3.Text = FormDataLoader.FormatCodeWithComma(kk, 5, 2)
+            autofakpostb3.Text = FormDataLoader.FormatDecimal(kk, 5, 2)
             Dim ko As Decimal
             ko = CDec(fakrgautoposgrid.SelectedCells.Item(11).Value)
-            autofakpostb4.Text = FormDataLoader.FormatCodeWithComma(ko, 5, 2)
+            autofakpostb4.Text = FormDataLoader.FormatDecimal(ko, 5, 2)
             Dim ku As Decimal
             ku = CDec(fakrgautoposgrid.SelectedCells.Item(9).Value)
-            autofakpostb5.Text = FormDataLoader.FormatCodeWithComma(ku, 5, 2)
+            autofakpostb5.Text = FormDataLoader.FormatDecimal(ku, 5, 2)
 
 
             Dim kz As Decimal
             kz = CDec(fakrgautoposgrid.SelectedCells.Item(8).Value)
-            autofakpostb6.Text = FormDataLoader.FormatCodeWithComma(kz, 5, 2)
+            autofakpostb6.Text = FormDataLoader.FormatDecimal(kz, 5, 2)
 
             ki = ka * ki
 
@@ -60,7 +60,7 @@ Partial Public Class ContractForm
             grossTotal = Math.Round(grossTotal, 2)
 
 
-            autofakpostb7.Text = FormDataLoader.FormatCodeWithComma(grossTotal, 5, 2)
+            autofakpostb7.Text = FormDataLoader.FormatDecimal(grossTotal, 5, 2)
             Dim mscbla5 As New SqlCommand("SELECT Gruppe FROM Positionen WHERE Artikel = '" + fakrgautoposgrid.SelectedCells.Item(2).Value.ToString + StringDecoder.Decode("&"), mscneu)
             autofakposgruppecombo.SelectedItem = mscbla5.ExecuteScalar
             autofakposartikelcombo.SelectedItem = fakrgautoposgrid.SelectedCells.Item(2).Value.ToString
@@ -203,26 +203,26 @@ Partial Public Class ContractForm
 
                 Dim ka As Decimal
                 ka = CDec(fakrgautoposgrid.SelectedCells.Item(1).Value)
-                autofakpostb1.Text = FormDataLoader.FormatCodeTrimmed(ka, 5, 3)
+                autofakpostb1.Text = FormDataLoader.FormatDecimalTrimmed(ka, 5, 3)
                 Dim ki As Decimal
                 ki = CDec(fakrgautoposgrid.SelectedCells.Item(12).Value)
-                autofakpostb2.Text = FormDataLoader.FormatCodeWithComma(ki, 5, 2)
+                autofakpostb2.Text = FormDataLoader.FormatDecimal(ki, 5, 2)
                 Dim kk As Decimal
                 kk = CDec(fakrgautoposgrid.SelectedCells.Item(10).Value)
-                autofakpostb3.Text = FormDataLoader.FormatCodeWithComma(kk, 5, 2)
+                autofakpostb3.Text = FormDataLoader.FormatDecimal(kk, 5, 2)
                 Dim ko As Decimal
                 ko = CDec(fakrgautoposgrid.SelectedCells.Item(11).Value)
-                autofakpostb4.Text = FormDataLoader.FormatCodeWithComma(ko, 5, 2)
+                autofakpostb4.Text = FormDataLoader.FormatDecimal(ko, 5, 2)
                 Dim ku As Decimal
                 ku = CDec(fakrgautoposgrid.SelectedCells.Item(9).Value)
-                autofakpostb5.Text = FormDataLoader.FormatCodeWithComma(ku, 5, 2)
+                autofakpostb5.Text = FormDataLoader.FormatDecimal(ku, 5, 2)
 
 
                 Dim kz As Decimal
                 kz = CDec(fakrgautoposgrid.SelectedCells.Item(8).Value)
 
 
-                autofakpostb6.Text = FormDataLoader.FormatCodeWithComma(kz, 5, 2)
+                autofakpostb6.Text = FormDataLoader.FormatDecimal(kz, 5, 2)
 
                 ki = ka * ki
 
@@ -234,11 +234,11 @@ Partial Public Class ContractForm
                 grossTotal = Math.Round(grossTotal, 2)
 
 
-                autofakpostb7.Text = FormDataLoader.FormatCodeWithComma(grossTotal, 5, 2)
+                autofakpostb7.Text = FormDataLoader.FormatDecimal(grossTotal, 5, 2)
 
-                fakrgautoposgrid.SelectedCells.Item(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(ki, 2), 6, 2)
+                fakrgautoposgrid.SelectedCells.Item(4).Value = FormDataLoader.FormatDecimal(Math.Round(ki, 2), 6, 2)
 
-                fakrgautoposgrid.SelectedCells.Item(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(grossTotal, 2), 6, 2)
+                fakrgautoposgrid.SelectedCells.Item(5).Value = FormDataLoader.FormatDecimal(Math.Round(grossTotal, 2), 6, 2)
 
                 mscneu.Close()
 
@@ -262,29 +262,29 @@ Partial Public Class ContractForm
             Dim ak As Decimal
             Dim zim As Decimal
 
-            autofakpostb1.Text = FormDataLoader.FormatCodeTrimmed(autofakpostb1.Text, 5, 3)
+            autofakpostb1.Text = FormDataLoader.FormatDecimalTrimmed(autofakpostb1.Text, 5, 3)
 
             fakrgautoposgrid.SelectedCells.Item(1).Value = autofakpostb1.Text
             ak = CDec(fakrgautoposgrid.SelectedCells.Item(1).Value)
-            autofakpostb1.Text = FormDataLoader.FormatCodeTrimmed(ak, 5, 3)
+            autofakpostb1.Text = FormDataLoader.FormatDecimalTrimmed(ak, 5, 3)
 
             Dim ka As Decimal
             ka = CDec(fakrgautoposgrid.SelectedCells.Item(12).Value)
-            autofakpostb2.Text = FormDataLoader.FormatCodeWithComma(ka, 5, 2)
+            autofakpostb2.Text = FormDataLoader.FormatDecimal(ka, 5, 2)
             Dim ki As Decimal
             ki = CDec(fakrgautoposgrid.SelectedCells.Item(10).Value)
-            autofakpostb3.Text = FormDataLoader.FormatCodeWithComma(ki, 5, 2)
+            autofakpostb3.Text = FormDataLoader.FormatDecimal(ki, 5, 2)
             Dim kk As Decimal
             kk = CDec(fakrgautoposgrid.SelectedCells.Item(11).Value)
-            autofakpostb4.Text = FormDataLoader.FormatCodeWithComma(kk, 5, 2)
+            autofakpostb4.Text = FormDataLoader.FormatDecimal(kk, 5, 2)
             Dim ko As Decimal
             ko = CDec(fakrgautoposgrid.SelectedCells.Item(9).Value)
-            autofakpostb5.Text = FormDataLoader.FormatCodeWithComma(ko, 5, 2)
+            autofakpostb5.Text = FormDataLoader.FormatDecimal(ko, 5, 2)
 
 
             Dim ku As Decimal
             ku = CDec(fakrgautoposgrid.SelectedCells.Item(8).Value)
-            autofakpostb6.Text = FormDataLoader.FormatCodeWithComma(ku, 5, 2)
+            autofakpostb6.Text = FormDataLoader.FormatDecimal(ku, 5, 2)
 
             ka = ak * ka
 
@@ -294,11 +294,11 @@ Partial Public Class ContractForm
 
             zim = ka * (1 + (ku / 100))
             zim = Math.Round(zim, 2)
-            autofakpostb7.Text = FormDataLoader.FormatCodeWithComma(zim, 6, 2)
+            autofakpostb7.Text = FormDataLoader.FormatDecimal(zim, 6, 2)
 
-            fakrgautoposgrid.SelectedCells.Item(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(ka, 2), 6, 2)
+            fakrgautoposgrid.SelectedCells.Item(4).Value = FormDataLoader.FormatDecimal(Math.Round(ka, 2), 6, 2)
 
-            fakrgautoposgrid.SelectedCells.Item(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(zim, 2), 6, 2)
+            fakrgautoposgrid.SelectedCells.Item(5).Value = FormDataLoader.FormatDecimal(Math.Round(zim, 2), 6, 2)
 
             IsReady = True
             Exit Sub
@@ -318,32 +318,32 @@ Partial Public Class ContractForm
             Dim zim As Decimal
 
 
-            autofakpostb2.Text = FormDataLoader.FormatCodeTrimmed(autofakpostb2.Text, 6, 2)
+            autofakpostb2.Text = FormDataLoader.FormatDecimalTrimmed(autofakpostb2.Text, 6, 2)
 
 
             fakrgautoposgrid.SelectedCells.Item(12).Value = autofakpostb2.Text
 
             ak = CDec(fakrgautoposgrid.SelectedCells.Item(1).Value)
-            autofakpostb1.Text = FormDataLoader.FormatCodeTrimmed(ak, 5, 3)
+            autofakpostb1.Text = FormDataLoader.FormatDecimalTrimmed(ak, 5, 3)
 
 
             Dim ka As Decimal
             ka = CDec(fakrgautoposgrid.SelectedCells.Item(12).Value)
-            autofakpostb2.Text = FormDataLoader.FormatCodeWithComma(ka, 5, 2)
+            autofakpostb2.Text = FormDataLoader.FormatDecimal(ka, 5, 2)
             Dim ki As Decimal
             ki = CDec(fakrgautoposgrid.SelectedCells.Item(10).Value)
-            autofakpostb3.Text = FormDataLoader.FormatCodeWithComma(ki, 5, 2)
+            autofakpostb3.Text = FormDataLoader.FormatDecimal(ki, 5, 2)
             Dim kk As Decimal
             kk = CDec(fakrgautoposgrid.SelectedCells.Item(11).Value)
-            autofakpostb4.Text = FormDataLoader.FormatCodeWithComma(kk, 5, 2)
+            autofakpostb4.Text = FormDataLoader.FormatDecimal(kk, 5, 2)
             Dim ko As Decimal
             ko = CDec(fakrgautoposgrid.SelectedCells.Item(9).Value)
-            autofakpostb5.Text = FormDataLoader.FormatCodeWithComma(ko, 5, 2)
+            autofakpostb5.Text = FormDataLoader.FormatDecimal(ko, 5, 2)
 
 
             Dim ku As Decimal
             ku = CDec(fakrgautoposgrid.SelectedCells.Item(8).Value)
-            autofakpostb6.Text = FormDataLoader.FormatCodeWithComma(ku, 5, 2)
+            autofakpostb6.Text = FormDataLoader.FormatDecimal(ku, 5, 2)
 
             ka = ak * ka
 
@@ -353,12 +353,12 @@ Partial Public Class ContractForm
 
             zim = ka * (1 + (ku / 100))
             zim = Math.Round(zim, 2)
-            autofakpostb7.Text = FormDataLoader.FormatCodeWithComma(zim, 6, 2)
+            autofakpostb7.Text = FormDataLoader.FormatDecimal(zim, 6, 2)
 
 
-            fakrgautoposgrid.SelectedCells.Item(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(ka, 2), 6, 2)
+            fakrgautoposgrid.SelectedCells.Item(4).Value = FormDataLoader.FormatDecimal(Math.Round(ka, 2), 6, 2)
 
-            fakrgautoposgrid.SelectedCells.Item(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(zim, 2), 6, 2)
+            fakrgautoposgrid.SelectedCells.Item(5).Value = FormDataLoader.FormatDecimal(Math.Round(zim, 2), 6, 2)
 
             IsReady = True
             Exit Sub
@@ -372,31 +372,31 @@ Partial Public Class ContractForm
             Dim ak As Decimal
             Dim zim As Decimal
 
-            autofakpostb3.Text = FormDataLoader.FormatCodeTrimmed(autofakpostb3.Text, 3, 2)
+            autofakpostb3.Text = FormDataLoader.FormatDecimalTrimmed(autofakpostb3.Text, 3, 2)
 
             fakrgautoposgrid.SelectedCells.Item(10).Value = autofakpostb3.Text
 
             ak = CDec(fakrgautoposgrid.SelectedCells.Item(1).Value)
-            autofakpostb1.Text = FormDataLoader.FormatCodeTrimmed(ak, 5, 3)
+            autofakpostb1.Text = FormDataLoader.FormatDecimalTrimmed(ak, 5, 3)
 
 
             Dim ka As Decimal
             ka = CDec(fakrgautoposgrid.SelectedCells.Item(12).Value)
-            autofakpostb2.Text = FormDataLoader.FormatCodeWithComma(ka, 5, 2)
+            autofakpostb2.Text = FormDataLoader.FormatDecimal(ka, 5, 2)
             Dim ki As Decimal
             ki = CDec(fakrgautoposgrid.SelectedCells.Item(10).Value)
-            autofakpostb3.Text = FormDataLoader.FormatCodeWithComma(ki, 5, 2)
+            autofakpostb3.Text = FormDataLoader.FormatDecimal(ki, 5, 2)
             Dim kk As Decimal
             kk = CDec(fakrgautoposgrid.SelectedCells.Item(11).Value)
-            autofakpostb4.Text = FormDataLoader.FormatCodeWithComma(kk, 5, 2)
+            autofakpostb4.Text = FormDataLoader.FormatDecimal(kk, 5, 2)
             Dim ko As Decimal
             ko = CDec(fakrgautoposgrid.SelectedCells.Item(9).Value)
-            autofakpostb5.Text = FormDataLoader.FormatCodeWithComma(ko, 5, 2)
+            autofakpostb5.Text = FormDataLoader.FormatDecimal(ko, 5, 2)
 
 
             Dim ku As Decimal
             ku = CDec(fakrgautoposgrid.SelectedCells.Item(8).Value)
-            autofakpostb6.Text = FormDataLoader.FormatCodeWithComma(ku, 5, 2)
+            autofakpostb6.Text = FormDataLoader.FormatDecimal(ku, 5, 2)
 
             ka = ak * ka
 
@@ -406,12 +406,12 @@ Partial Public Class ContractForm
 
             zim = ka * (1 + (ku / 100))
             zim = Math.Round(zim, 2)
-            autofakpostb7.Text = FormDataLoader.FormatCodeWithComma(zim, 6, 2)
+            autofakpostb7.Text = FormDataLoader.FormatDecimal(zim, 6, 2)
 
 
-            fakrgautoposgrid.SelectedCells.Item(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(ka, 2), 6, 2)
+            fakrgautoposgrid.SelectedCells.Item(4).Value = FormDataLoader.FormatDecimal(Math.Round(ka, 2), 6, 2)
 
-            fakrgautoposgrid.SelectedCells.Item(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(zim, 2), 6, 2)
+            fakrgautoposgrid.SelectedCells.Item(5).Value = FormDataLoader.FormatDecimal(Math.Round(zim, 2), 6, 2)
             IsReady = True
             Exit Sub
         End If

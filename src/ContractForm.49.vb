@@ -8,24 +8,24 @@ Partial Public Class ContractForm
     Private Sub OnSecondDiscountChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles autofakpostb4.Leave
         If IsReady = True Then
             IsReady = False
-            autofakpostb4.Text = FormDataLoader.FormatCodeTrimmed(autofakpostb4.Text, 3, 2)
+            autofakpostb4.Text = FormDataLoader.FormatDecimalTrimmed(autofakpostb4.Text, 3, 2)
             ' The row is updated before it is read back below, so the calculation uses the new
             ' discount.
             fakrgautoposgrid.SelectedCells.Item(11).Value = autofakpostb4.Text
             Dim quantity As Decimal = CDec(fakrgautoposgrid.SelectedCells.Item(1).Value)
-            autofakpostb1.Text = FormDataLoader.FormatCodeTrimmed(CStr(quantity), 5, 3)
+            autofakpostb1.Text = FormDataLoader.FormatDecimalTrimmed(CStr(quantity), 5, 3)
 
             Dim net, discount1, discount2, discount3 As Decimal
             net = CDec(fakrgautoposgrid.SelectedCells.Item(12).Value)
-            autofakpostb2.Text = FormDataLoader.FormatCodeWithComma(CStr(net), 5, 2)
+            autofakpostb2.Text = FormDataLoader.FormatDecimal(CStr(net), 5, 2)
             discount1 = CDec(fakrgautoposgrid.SelectedCells.Item(10).Value)
-            autofakpostb3.Text = FormDataLoader.FormatCodeWithComma(CStr(discount1), 5, 2)
+            autofakpostb3.Text = FormDataLoader.FormatDecimal(CStr(discount1), 5, 2)
             discount2 = CDec(fakrgautoposgrid.SelectedCells.Item(11).Value)
-            autofakpostb4.Text = FormDataLoader.FormatCodeWithComma(CStr(discount2), 5, 2)
+            autofakpostb4.Text = FormDataLoader.FormatDecimal(CStr(discount2), 5, 2)
             discount3 = CDec(fakrgautoposgrid.SelectedCells.Item(9).Value)
-            autofakpostb5.Text = FormDataLoader.FormatCodeWithComma(CStr(discount3), 5, 2)
+            autofakpostb5.Text = FormDataLoader.FormatDecimal(CStr(discount3), 5, 2)
             Dim markup As Decimal = CDec(fakrgautoposgrid.SelectedCells.Item(8).Value)
-            autofakpostb6.Text = FormDataLoader.FormatCodeWithComma(CStr(markup), 5, 2)
+            autofakpostb6.Text = FormDataLoader.FormatDecimal(CStr(markup), 5, 2)
 
             ' Discounts compound rather than add. Quantity 2 at 50 gives 100, a 10% discount
             ' leaves 90, 5% leaves 85.5 and 0% leaves 85.5. A 20% markup then gives 102.60.
@@ -36,11 +36,11 @@ Partial Public Class ContractForm
             ' From here on, discount1 holds the gross amount, not a discount.
             discount1 = CDec(net * (1 + markup / 100))
             discount1 = Math.Round(discount1, 2)
-            autofakpostb7.Text = FormDataLoader.FormatCodeWithComma(CStr(discount1), 6, 2)
+            autofakpostb7.Text = FormDataLoader.FormatDecimal(CStr(discount1), 6, 2)
             ' The net total is rounded only for display. The gross total is computed from the
             ' unrounded net.
-            fakrgautoposgrid.SelectedCells.Item(4).Value = FormDataLoader.FormatCodeWithComma(CStr(Math.Round(net, 2)), 6, 2)
-            fakrgautoposgrid.SelectedCells.Item(5).Value = FormDataLoader.FormatCodeWithComma(CStr(Math.Round(discount1, 2)), 6, 2)
+            fakrgautoposgrid.SelectedCells.Item(4).Value = FormDataLoader.FormatDecimal(CStr(Math.Round(net, 2)), 6, 2)
+            fakrgautoposgrid.SelectedCells.Item(5).Value = FormDataLoader.FormatDecimal(CStr(Math.Round(discount1, 2)), 6, 2)
             IsReady = True
         End If
     End Sub
@@ -51,22 +51,22 @@ Partial Public Class ContractForm
     Private Sub OnThirdDiscountChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles autofakpostb5.Leave
         If IsReady = True Then
             IsReady = False
-            autofakpostb5.Text = FormDataLoader.FormatCodeTrimmed(autofakpostb5.Text, 3, 2)
+            autofakpostb5.Text = FormDataLoader.FormatDecimalTrimmed(autofakpostb5.Text, 3, 2)
             fakrgautoposgrid.SelectedCells.Item(9).Value = autofakpostb5.Text
             Dim quantity As Decimal = CDec(fakrgautoposgrid.SelectedCells.Item(1).Value)
-            autofakpostb1.Text = FormDataLoader.FormatCodeTrimmed(CStr(quantity), 5, 3)
+            autofakpostb1.Text = FormDataLoader.FormatDecimalTrimmed(CStr(quantity), 5, 3)
 
             Dim net, discount1, discount2, discount3 As Decimal
             net = CDec(fakrgautoposgrid.SelectedCells.Item(12).Value)
-            autofakpostb2.Text = FormDataLoader.FormatCodeWithComma(CStr(net), 5, 2)
+            autofakpostb2.Text = FormDataLoader.FormatDecimal(CStr(net), 5, 2)
             discount1 = CDec(fakrgautoposgrid.SelectedCells.Item(10).Value)
-            autofakpostb3.Text = FormDataLoader.FormatCodeWithComma(CStr(discount1), 5, 2)
+            autofakpostb3.Text = FormDataLoader.FormatDecimal(CStr(discount1), 5, 2)
             discount2 = CDec(fakrgautoposgrid.SelectedCells.Item(11).Value)
-            autofakpostb4.Text = FormDataLoader.FormatCodeWithComma(CStr(discount2), 5, 2)
+            autofakpostb4.Text = FormDataLoader.FormatDecimal(CStr(discount2), 5, 2)
             discount3 = CDec(fakrgautoposgrid.SelectedCells.Item(9).Value)
-            autofakpostb5.Text = FormDataLoader.FormatCodeWithComma(CStr(discount3), 5, 2)
+            autofakpostb5.Text = FormDataLoader.FormatDecimal(CStr(discount3), 5, 2)
             Dim markup As Decimal = CDec(fakrgautoposgrid.SelectedCells.Item(8).Value)
-            autofakpostb6.Text = FormDataLoader.FormatCodeWithComma(CStr(markup), 5, 2)
+            autofakpostb6.Text = FormDataLoader.FormatDecimal(CStr(markup), 5, 2)
 
             net = CDec(quantity * net)
             net = CDec(net - (net * discount1) / 100)
@@ -74,9 +74,9 @@ Partial Public Class ContractForm
             net = CDec(net - (net * discount3 / 100))
             discount1 = CDec(net * (1 + markup / 100))
             discount1 = Math.Round(discount1, 2)
-            autofakpostb7.Text = FormDataLoader.FormatCodeWithComma(CStr(discount1), 6, 2)
-            fakrgautoposgrid.SelectedCells.Item(4).Value = FormDataLoader.FormatCodeWithComma(CStr(Math.Round(net, 2)), 6, 2)
-            fakrgautoposgrid.SelectedCells.Item(5).Value = FormDataLoader.FormatCodeWithComma(CStr(Math.Round(discount1, 2)), 6, 2)
+            autofakpostb7.Text = FormDataLoader.FormatDecimal(CStr(discount1), 6, 2)
+            fakrgautoposgrid.SelectedCells.Item(4).Value = FormDataLoader.FormatDecimal(CStr(Math.Round(net, 2)), 6, 2)
+            fakrgautoposgrid.SelectedCells.Item(5).Value = FormDataLoader.FormatDecimal(CStr(Math.Round(discount1, 2)), 6, 2)
             IsReady = True
         End If
     End Sub
@@ -87,22 +87,22 @@ Partial Public Class ContractForm
     Private Sub OnMarkupChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles autofakpostb6.Leave
         If IsReady = True Then
             IsReady = False
-            autofakpostb6.Text = FormDataLoader.FormatCodeTrimmed(autofakpostb6.Text, 3, 2)
+            autofakpostb6.Text = FormDataLoader.FormatDecimalTrimmed(autofakpostb6.Text, 3, 2)
             fakrgautoposgrid.SelectedCells.Item(8).Value = autofakpostb6.Text
             Dim quantity As Decimal = CDec(fakrgautoposgrid.SelectedCells.Item(1).Value)
-            autofakpostb1.Text = FormDataLoader.FormatCodeTrimmed(CStr(quantity), 5, 3)
+            autofakpostb1.Text = FormDataLoader.FormatDecimalTrimmed(CStr(quantity), 5, 3)
 
             Dim net, discount1, discount2, discount3 As Decimal
             net = CDec(fakrgautoposgrid.SelectedCells.Item(12).Value)
-            autofakpostb2.Text = FormDataLoader.FormatCodeWithComma(CStr(net), 5, 2)
+            autofakpostb2.Text = FormDataLoader.FormatDecimal(CStr(net), 5, 2)
             discount1 = CDec(fakrgautoposgrid.SelectedCells.Item(10).Value)
-            autofakpostb3.Text = FormDataLoader.FormatCodeWithComma(CStr(discount1), 5, 2)
+            autofakpostb3.Text = FormDataLoader.FormatDecimal(CStr(discount1), 5, 2)
             discount2 = CDec(fakrgautoposgrid.SelectedCells.Item(11).Value)
-            autofakpostb4.Text = FormDataLoader.FormatCodeWithComma(CStr(discount2), 5, 2)
+            autofakpostb4.Text = FormDataLoader.FormatDecimal(CStr(discount2), 5, 2)
             discount3 = CDec(fakrgautoposgrid.SelectedCells.Item(9).Value)
-            autofakpostb5.Text = FormDataLoader.FormatCodeWithComma(CStr(discount3), 5, 2)
+            autofakpostb5.Text = FormDataLoader.FormatDecimal(CStr(discount3), 5, 2)
             Dim markup As Decimal = CDec(fakrgautoposgrid.SelectedCells.Item(8).Value)
-            autofakpostb6.Text = FormDataLoader.FormatCodeWithComma(CStr(markup), 5, 2)
+            autofakpostb6.Text = FormDataLoader.FormatDecimal(CStr(markup), 5, 2)
 
             net = CDec(quantity * net)
             net = CDec(net - (net * discount1) / 100)
@@ -110,9 +110,9 @@ Partial Public Class ContractForm
             net = CDec(net - (net * discount3 / 100))
             discount1 = CDec(net * (1 + markup / 100))
             discount1 = Math.Round(discount1, 2)
-            autofakpostb7.Text = FormDataLoader.FormatCodeWithComma(CStr(discount1), 6, 2)
-            fakrgautoposgrid.SelectedCells.Item(4).Value = FormDataLoader.FormatCodeWithComma(CStr(Math.Round(net, 2)), 6, 2)
-            fakrgautoposgrid.SelectedCells.Item(5).Value = FormDataLoader.FormatCodeWithComma(CStr(Math.Round(discount1, 2)), 6, 2)
+            autofakpostb7.Text = FormDataLoader.FormatDecimal(CStr(discount1), 6, 2)
+            fakrgautoposgrid.SelectedCells.Item(4).Value = FormDataLoader.FormatDecimal(CStr(Math.Round(net, 2)), 6, 2)
+            fakrgautoposgrid.SelectedCells.Item(5).Value = FormDataLoader.FormatDecimal(CStr(Math.Round(discount1, 2)), 6, 2)
             IsReady = True
         End If
     End Sub
@@ -124,7 +124,7 @@ Partial Public Class ContractForm
     Private Sub OnFinalAmountChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles autofakpostb7.Leave
         If IsReady = True Then
             IsReady = False
-            autofakpostb7.Text = FormDataLoader.FormatCodeTrimmed(autofakpostb7.Text, 7, 2)
+            autofakpostb7.Text = FormDataLoader.FormatDecimalTrimmed(autofakpostb7.Text, 7, 2)
             Dim amount, discount2, discount3, markup As Decimal
             Dim discount1 As Decimal = CDec(fakrgautoposgrid.SelectedCells.Item(10).Value)
             discount2 = CDec(fakrgautoposgrid.SelectedCells.Item(11).Value)
@@ -147,18 +147,18 @@ Partial Public Class ContractForm
             ' final amount away from the typed one.
             fakrgautoposgrid.SelectedCells.Item(12).Value = CStr(price)
             Dim currentQuantity As Decimal = CDec(fakrgautoposgrid.SelectedCells.Item(1).Value)
-            autofakpostb1.Text = FormDataLoader.FormatCodeTrimmed(CStr(currentQuantity), 5, 3)
+            autofakpostb1.Text = FormDataLoader.FormatDecimalTrimmed(CStr(currentQuantity), 5, 3)
             Dim net, currentDiscount1, currentDiscount2, currentDiscount3 As Decimal
             net = CDec(fakrgautoposgrid.SelectedCells.Item(12).Value)
-            autofakpostb2.Text = FormDataLoader.FormatCodeWithComma(CStr(net), 5, 2)
+            autofakpostb2.Text = FormDataLoader.FormatDecimal(CStr(net), 5, 2)
             currentDiscount1 = CDec(fakrgautoposgrid.SelectedCells.Item(10).Value)
-            autofakpostb3.Text = FormDataLoader.FormatCodeWithComma(CStr(currentDiscount1), 5, 2)
+            autofakpostb3.Text = FormDataLoader.FormatDecimal(CStr(currentDiscount1), 5, 2)
             currentDiscount2 = CDec(fakrgautoposgrid.SelectedCells.Item(11).Value)
-            autofakpostb4.Text = FormDataLoader.FormatCodeWithComma(CStr(currentDiscount2), 5, 2)
+            autofakpostb4.Text = FormDataLoader.FormatDecimal(CStr(currentDiscount2), 5, 2)
             currentDiscount3 = CDec(fakrgautoposgrid.SelectedCells.Item(9).Value)
-            autofakpostb5.Text = FormDataLoader.FormatCodeWithComma(CStr(currentDiscount3), 5, 2)
+            autofakpostb5.Text = FormDataLoader.FormatDecimal(CStr(currentDiscount3), 5, 2)
             Dim currentMarkup As Decimal = CDec(fakrgautoposgrid.SelectedCells.Item(8).Value)
-            autofakpostb6.Text = FormDataLoader.FormatCodeWithComma(CStr(currentMarkup), 5, 2)
+            autofakpostb6.Text = FormDataLoader.FormatDecimal(CStr(currentMarkup), 5, 2)
 
             net = CDec(currentQuantity * net)
             net = CDec(net - (net * currentDiscount1) / 100)
@@ -166,9 +166,9 @@ Partial Public Class ContractForm
             net = CDec(net - (net * currentDiscount3 / 100))
             amount = CDec(net * (1 + currentMarkup / 100))
             amount = Math.Round(amount, 2)
-            autofakpostb7.Text = FormDataLoader.FormatCodeWithComma(CStr(amount), 6, 2)
-            fakrgautoposgrid.SelectedCells.Item(4).Value = FormDataLoader.FormatCodeWithComma(CStr(Math.Round(net, 2)), 6, 2)
-            fakrgautoposgrid.SelectedCells.Item(5).Value = FormDataLoader.FormatCodeWithComma(CStr(Math.Round(amount, 2)), 6, 2)
+            autofakpostb7.Text = FormDataLoader.FormatDecimal(CStr(amount), 6, 2)
+            fakrgautoposgrid.SelectedCells.Item(4).Value = FormDataLoader.FormatDecimal(CStr(Math.Round(net, 2)), 6, 2)
+            fakrgautoposgrid.SelectedCells.Item(5).Value = FormDataLoader.FormatDecimal(CStr(Math.Round(amount, 2)), 6, 2)
             IsReady = True
         End If
     End Sub

@@ -52,7 +52,7 @@ Partial Public Class ContractForm
                     End If
                 Loop
                 Daten.Close()
-                Me.fakrgautoposgrid.Rows.Add(StringDecoder.Decode("/İ"), StringDecoder.Decode("0"), nummer, artikelname, FormDataLoader.FormatCodeWithComma(netto.ToString, 6, 2), brutto.ToString, StringDecoder.Decode(""), artnr, mwst.ToString, StringDecoder.Decode("1"), StringDecoder.Decode("1"), StringDecoder.Decode("1"), netto.ToString)
+                Me.fakrgautoposgrid.Rows.Add(StringDecoder.Decode("/İ"), StringDecoder.Decode("0"), nummer, artikelname, FormDataLoader.FormatDecimal(netto.ToString, 6, 2), brutto.ToString, StringDecoder.Decode(""), artnr, mwst.ToString, StringDecoder.Decode("1"), StringDecoder.Decode("1"), StringDecoder.Decode("1"), netto.ToString)
                 autofakposartikelcombo.Select()
 
             End If

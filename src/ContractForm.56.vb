@@ -38,20 +38,20 @@ Partial Public Class ContractForm
             manfakpostb9.Text = fakrgmanposgrid.SelectedCells(6).Value.ToString
 
             Dim manmenge As Decimal = fakrgmanposgrid.SelectedCells(1).Value
-            manfakpostb1.Text = FormDataLoader.FormatCodeTrimmed(manmenge, 5, 3)
+            manfakpostb1.Text = FormDataLoader.FormatDecimalTrimmed(manmenge, 5, 3)
             Dim manstpre As Decimal = fakrgmanposgrid.SelectedCells(11).Value
-            manfakpostb2.Text = FormDataLoader.FormatCodeWithComma(manstpre, 5, 2)
+            manfakpostb2.Text = FormDataLoader.FormatDecimal(manstpre, 5, 2)
             Dim manrab1 As Decimal = fakrgmanposgrid.SelectedCells(9).Value
-            manfakpostb3.Text = FormDataLoader.FormatCodeWithComma(manrab1, 5, 2)
+            manfakpostb3.Text = FormDataLoader.FormatDecimal(manrab1, 5, 2)
             Dim manrab2 As Decimal = fakrgmanposgrid.SelectedCells(10).Value
-            manfakpostb4.Text = FormDataLoader.FormatCodeWithComma(manrab2, 5, 2)
+            manfakpostb4.Text = FormDataLoader.FormatDecimal(manrab2, 5, 2)
             Dim manrab3 As Decimal = fakrgmanposgrid.SelectedCells(8).Value
-            manfakpostb5.Text = FormDataLoader.FormatCodeWithComma(manrab3, 5, 2)
+            manfakpostb5.Text = FormDataLoader.FormatDecimal(manrab3, 5, 2)
             Dim manmwst As Decimal = fakrgmanposgrid.SelectedCells(7).Value
-            manfakpostb6.Text = FormDataLoader.FormatCodeWithComma(manmwst, 5, 2)
+            manfakpostb6.Text = FormDataLoader.FormatDecimal(manmwst, 5, 2)
             manstpre = manmenge * manstpre : manstpre = manstpre - (manstpre * manrab1 / 100) : manstpre = manstpre - (manstpre * manrab2 / 100) : manstpre = manstpre - (manstpre * manrab3 / 100) : Dim manbrutto As Decimal = manstpre * (1 + (manmwst / 100))
             manbrutto = Math.Round(manbrutto, 2)
-            manfakpostb7.Text = FormDataLoader.FormatCodeWithComma(manbrutto, 5, 2)
+            manfakpostb7.Text = FormDataLoader.FormatDecimal(manbrutto, 5, 2)
 
             cmd = New SqlCommand(StringDecoder.Decode("") & fakrgmanposgrid.SelectedCells(2).Value.ToString & StringDecoder.Decode("&"), conia)
             manfakposgruppecombo.SelectedItem = cmd.ExecuteScalar
@@ -152,7 +152,7 @@ Partial Public Class ContractForm
                     manewk = FormDataLoader.QueryDecimalValue(FormDataLoader.ExecuteScalarLong(mweing))
                 End If
 
-                fakrgmanposgrid.Rows.Add(StringDecoder.Decode("/İ"), StringDecoder.Decode("0"), mweing, artbez, FormDataLoader.FormatCodeWithComma((yinpr * (1 - (manewk / 100))).ToString, 6, 2), FormDataLoader.FormatCodeWithComma((manewe * (1 - (manewk / 100))).ToString, 6, 2), manart, manmenge.ToString, StringDecoder.Decode("1"), manewk.ToString, StringDecoder.Decode("1"), yinpr.ToString())
+                fakrgmanposgrid.Rows.Add(StringDecoder.Decode("/İ"), StringDecoder.Decode("0"), mweing, artbez, FormDataLoader.FormatDecimal((yinpr * (1 - (manewk / 100))).ToString, 6, 2), FormDataLoader.FormatDecimal((manewe * (1 - (manewk / 100))).ToString, 6, 2), manart, manmenge.ToString, StringDecoder.Decode("1"), manewk.ToString, StringDecoder.Decode("1"), yinpr.ToString())
                 manfakposartikelcombo.Select()
             End If
 
@@ -240,20 +240,20 @@ Partial Public Class ContractForm
                 manfakpostb8.Text = fakrgmanposgrid.SelectedCells(3).Value.ToString
                 manfakpostb9.Text = fakrgmanposgrid.SelectedCells(6).Value.ToString
                 erlmeng = fakrgmanposgrid.SelectedCells(1).Value
-                manfakpostb1.Text = FormDataLoader.FormatCodeTrimmed(erlmeng, 5, 3)
+                manfakpostb1.Text = FormDataLoader.FormatDecimalTrimmed(erlmeng, 5, 3)
                 manewe = fakrgmanposgrid.SelectedCells(11).Value
-                manfakpostb2.Text = FormDataLoader.FormatCodeWithComma(manewe, 5, 2)
+                manfakpostb2.Text = FormDataLoader.FormatDecimal(manewe, 5, 2)
                 rab1 = fakrgmanposgrid.SelectedCells(9).Value
-                manfakpostb3.Text = FormDataLoader.FormatCodeWithComma(rab1, 5, 2)
+                manfakpostb3.Text = FormDataLoader.FormatDecimal(rab1, 5, 2)
                 rab2 = fakrgmanposgrid.SelectedCells(10).Value
-                manfakpostb4.Text = FormDataLoader.FormatCodeWithComma(rab2, 5, 2)
+                manfakpostb4.Text = FormDataLoader.FormatDecimal(rab2, 5, 2)
                 rab3 = fakrgmanposgrid.SelectedCells(8).Value
-                manfakpostb5.Text = FormDataLoader.FormatCodeWithComma(rab3, 5, 2)
-                Dim manmwst As Decimal = fakrgmanposgrid.SelectedCells(7).Value : manfakpostb6.Text = FormDataLoader.FormatCodeWithComma(manmwst, 5, 2) : manewe = erlmeng * manewe : manewe = manewe - (manewe * rab1 / 100) : manewe = manewe - (manewe * rab2 / 100) : manewe = manewe - (manewe * rab3 / 100) : Dim manbrutto As Decimal = manewe * (1 + (manmwst / 100)) : manbrutto = Math.Round(manbrutto, 2)
+                manfakpostb5.Text = FormDataLoader.FormatDecimal(rab3, 5, 2)
+                Dim manmwst As Decimal = fakrgmanposgrid.SelectedCells(7).Value : manfakpostb6.Text = FormDataLoader.FormatDecimal(manmwst, 5, 2) : manewe = erlmeng * manewe : manewe = manewe - (manewe * rab1 / 100) : manewe = manewe - (manewe * rab2 / 100) : manewe = manewe - (manewe * rab3 / 100) : Dim manbrutto As Decimal = manewe * (1 + (manmwst / 100)) : manbrutto = Math.Round(manbrutto, 2)
 
-                manfakpostb7.Text = FormDataLoader.FormatCodeWithComma(manbrutto, 5, 2)
-                fakrgmanposgrid.SelectedCells(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(manewe, 2), 6, 2)
-                fakrgmanposgrid.SelectedCells(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(manbrutto, 2), 6, 2)
+                manfakpostb7.Text = FormDataLoader.FormatDecimal(manbrutto, 5, 2)
+                fakrgmanposgrid.SelectedCells(4).Value = FormDataLoader.FormatDecimal(Math.Round(manewe, 2), 6, 2)
+                fakrgmanposgrid.SelectedCells(5).Value = FormDataLoader.FormatDecimal(Math.Round(manbrutto, 2), 6, 2)
                 conia.Close()
             Catch ex As Exception
                 FormDataLoader.ReportError(ex)

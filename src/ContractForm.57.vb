@@ -10,22 +10,22 @@ Partial Public Class ContractForm
     Private Sub HandlePriceChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles manfakpostb1.Leave
         If IsActive = True Then
             IsActive = False
-            manfakpostb1.Text = FormDataLoader.FormatCodeTrimmed(manfakpostb1.Text, 5, 3)
+            manfakpostb1.Text = FormDataLoader.FormatDecimalTrimmed(manfakpostb1.Text, 5, 3)
             fakrgmanposgrid.SelectedCells.Item(1).Value = manfakpostb1.Text
             ' Reading the value back from the cell rather than the text box makes the calculation
             ' use exactly what the grid holds after formatting.
             Dim karton As Decimal = fakrgmanposgrid.SelectedCells.Item(1).Value
-            manfakpostb1.Text = FormDataLoader.FormatCodeTrimmed(karton, 5, 3)
+            manfakpostb1.Text = FormDataLoader.FormatDecimalTrimmed(karton, 5, 3)
             Dim hrgkar As Decimal = fakrgmanposgrid.SelectedCells.Item(11).Value
-            manfakpostb2.Text = FormDataLoader.FormatCodeWithComma(hrgkar, 5, 2)
+            manfakpostb2.Text = FormDataLoader.FormatDecimal(hrgkar, 5, 2)
             Dim disk1 As Decimal = fakrgmanposgrid.SelectedCells.Item(9).Value
-            manfakpostb3.Text = FormDataLoader.FormatCodeWithComma(disk1, 5, 2)
+            manfakpostb3.Text = FormDataLoader.FormatDecimal(disk1, 5, 2)
             Dim disk2 As Decimal = fakrgmanposgrid.SelectedCells.Item(10).Value
-            manfakpostb4.Text = FormDataLoader.FormatCodeWithComma(disk2, 5, 2)
+            manfakpostb4.Text = FormDataLoader.FormatDecimal(disk2, 5, 2)
             Dim disk3 As Decimal = fakrgmanposgrid.SelectedCells.Item(8).Value
-            manfakpostb5.Text = FormDataLoader.FormatCodeWithComma(disk3, 5, 2)
+            manfakpostb5.Text = FormDataLoader.FormatDecimal(disk3, 5, 2)
             Dim ppn As Decimal = fakrgmanposgrid.SelectedCells.Item(7).Value
-            manfakpostb6.Text = FormDataLoader.FormatCodeWithComma(ppn, 5, 2)
+            manfakpostb6.Text = FormDataLoader.FormatDecimal(ppn, 5, 2)
             ' Discounts compound, each applying to what the previous one left. Example: karton 2,
             ' price 100, discounts 10, 5 and 0, tax 10 give 200, 180, 171, 171, then a gross of
             ' 188.10. Each step is a multiplication, so changing the discount order gives the same
@@ -38,9 +38,9 @@ Partial Public Class ContractForm
             ' calculation and is only rounded when written to cell 4.
             Dim totperitem As Decimal = hrgkar * (1 + (ppn / 100))
             totperitem = Math.Round(totperitem, 2)
-            manfakpostb7.Text = FormDataLoader.FormatCodeWithComma(totperitem, 6, 2)
-            fakrgmanposgrid.SelectedCells(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(hrgkar, 2), 6, 2)
-            fakrgmanposgrid.SelectedCells(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(totperitem, 2), 6, 2)
+            manfakpostb7.Text = FormDataLoader.FormatDecimal(totperitem, 6, 2)
+            fakrgmanposgrid.SelectedCells(4).Value = FormDataLoader.FormatDecimal(Math.Round(hrgkar, 2), 6, 2)
+            fakrgmanposgrid.SelectedCells(5).Value = FormDataLoader.FormatDecimal(Math.Round(totperitem, 2), 6, 2)
             IsActive = True
         End If
     End Sub
@@ -50,29 +50,29 @@ Partial Public Class ContractForm
     Private Sub HandleValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles manfakpostb2.Leave
         If IsActive = True Then
             IsActive = False
-            manfakpostb2.Text = FormDataLoader.FormatCodeTrimmed(manfakpostb2.Text, 6, 2)
+            manfakpostb2.Text = FormDataLoader.FormatDecimalTrimmed(manfakpostb2.Text, 6, 2)
             fakrgmanposgrid.SelectedCells.Item(11).Value = manfakpostb2.Text
             Dim karton As Decimal = fakrgmanposgrid.SelectedCells.Item(1).Value
-            manfakpostb1.Text = FormDataLoader.FormatCodeTrimmed(karton, 5, 3)
+            manfakpostb1.Text = FormDataLoader.FormatDecimalTrimmed(karton, 5, 3)
             Dim hrgkar As Decimal = fakrgmanposgrid.SelectedCells.Item(11).Value
-            manfakpostb2.Text = FormDataLoader.FormatCodeWithComma(hrgkar, 5, 2)
+            manfakpostb2.Text = FormDataLoader.FormatDecimal(hrgkar, 5, 2)
             Dim disk1 As Decimal = fakrgmanposgrid.SelectedCells.Item(9).Value
-            manfakpostb3.Text = FormDataLoader.FormatCodeWithComma(disk1, 5, 2)
+            manfakpostb3.Text = FormDataLoader.FormatDecimal(disk1, 5, 2)
             Dim disk2 As Decimal = fakrgmanposgrid.SelectedCells.Item(10).Value
-            manfakpostb4.Text = FormDataLoader.FormatCodeWithComma(disk2, 5, 2)
+            manfakpostb4.Text = FormDataLoader.FormatDecimal(disk2, 5, 2)
             Dim disk3 As Decimal = fakrgmanposgrid.SelectedCells.Item(8).Value
-            manfakpostb5.Text = FormDataLoader.FormatCodeWithComma(disk3, 5, 2)
+            manfakpostb5.Text = FormDataLoader.FormatDecimal(disk3, 5, 2)
             Dim ppn As Decimal = fakrgmanposgrid.SelectedCells.Item(7).Value
-            manfakpostb6.Text = FormDataLoader.FormatCodeWithComma(ppn, 5, 2)
+            manfakpostb6.Text = FormDataLoader.FormatDecimal(ppn, 5, 2)
             hrgkar = karton * hrgkar
             hrgkar = hrgkar - ((hrgkar * disk1) / 100)
             hrgkar = hrgkar - ((hrgkar * disk2) / 100)
             hrgkar = hrgkar - ((hrgkar * disk3) / 100)
             Dim totperitem As Decimal = hrgkar * (1 + (ppn / 100))
             totperitem = Math.Round(totperitem, 2)
-            manfakpostb7.Text = FormDataLoader.FormatCodeWithComma(totperitem, 6, 2)
-            fakrgmanposgrid.SelectedCells(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(hrgkar, 2), 6, 2)
-            fakrgmanposgrid.SelectedCells(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(totperitem, 2), 6, 2)
+            manfakpostb7.Text = FormDataLoader.FormatDecimal(totperitem, 6, 2)
+            fakrgmanposgrid.SelectedCells(4).Value = FormDataLoader.FormatDecimal(Math.Round(hrgkar, 2), 6, 2)
+            fakrgmanposgrid.SelectedCells(5).Value = FormDataLoader.FormatDecimal(Math.Round(totperitem, 2), 6, 2)
             IsActive = True
         End If
     End Sub
@@ -83,29 +83,29 @@ Partial Public Class ContractForm
     Private Sub HandleRate1Changed(ByVal sender As Object, ByVal e As System.EventArgs) Handles manfakpostb3.Leave
         If IsActive = True Then
             IsActive = False
-            manfakpostb3.Text = FormDataLoader.FormatCodeTrimmed(manfakpostb3.Text, 3, 2)
+            manfakpostb3.Text = FormDataLoader.FormatDecimalTrimmed(manfakpostb3.Text, 3, 2)
             fakrgmanposgrid.SelectedCells.Item(9).Value = manfakpostb3.Text
             Dim karton As Decimal = fakrgmanposgrid.SelectedCells.Item(1).Value
-            manfakpostb1.Text = FormDataLoader.FormatCodeTrimmed(karton, 5, 3)
+            manfakpostb1.Text = FormDataLoader.FormatDecimalTrimmed(karton, 5, 3)
             Dim hrgkar As Decimal = fakrgmanposgrid.SelectedCells.Item(11).Value
-            manfakpostb2.Text = FormDataLoader.FormatCodeWithComma(hrgkar, 5, 2)
+            manfakpostb2.Text = FormDataLoader.FormatDecimal(hrgkar, 5, 2)
             Dim disk1 As Decimal = fakrgmanposgrid.SelectedCells.Item(9).Value
-            manfakpostb3.Text = FormDataLoader.FormatCodeWithComma(disk1, 5, 2)
+            manfakpostb3.Text = FormDataLoader.FormatDecimal(disk1, 5, 2)
             Dim disk2 As Decimal = fakrgmanposgrid.SelectedCells.Item(10).Value
-            manfakpostb4.Text = FormDataLoader.FormatCodeWithComma(disk2, 5, 2)
+            manfakpostb4.Text = FormDataLoader.FormatDecimal(disk2, 5, 2)
             Dim disk3 As Decimal = fakrgmanposgrid.SelectedCells.Item(8).Value
-            manfakpostb5.Text = FormDataLoader.FormatCodeWithComma(disk3, 5, 2)
+            manfakpostb5.Text = FormDataLoader.FormatDecimal(disk3, 5, 2)
             Dim ppn As Decimal = fakrgmanposgrid.SelectedCells.Item(7).Value
-            manfakpostb6.Text = FormDataLoader.FormatCodeWithComma(ppn, 5, 2)
+            manfakpostb6.Text = FormDataLoader.FormatDecimal(ppn, 5, 2)
             hrgkar = karton * hrgkar
             hrgkar = hrgkar - ((hrgkar * disk1) / 100)
             hrgkar = hrgkar - ((hrgkar * disk2) / 100)
             hrgkar = hrgkar - ((hrgkar * disk3) / 100)
             Dim totperitem As Decimal = hrgkar * (1 + (ppn / 100))
             totperitem = Math.Round(totperitem, 2)
-            manfakpostb7.Text = FormDataLoader.FormatCodeWithComma(totperitem, 6, 2)
-            fakrgmanposgrid.SelectedCells(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(hrgkar, 2), 6, 2)
-            fakrgmanposgrid.SelectedCells(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(totperitem, 2), 6, 2)
+            manfakpostb7.Text = FormDataLoader.FormatDecimal(totperitem, 6, 2)
+            fakrgmanposgrid.SelectedCells(4).Value = FormDataLoader.FormatDecimal(Math.Round(hrgkar, 2), 6, 2)
+            fakrgmanposgrid.SelectedCells(5).Value = FormDataLoader.FormatDecimal(Math.Round(totperitem, 2), 6, 2)
             IsActive = True
         End If
     End Sub
@@ -115,29 +115,29 @@ Partial Public Class ContractForm
     Private Sub HandleRate2Changed(ByVal sender As Object, ByVal e As System.EventArgs) Handles manfakpostb4.Leave
         If IsActive = True Then
             IsActive = False
-            manfakpostb4.Text = FormDataLoader.FormatCodeTrimmed(manfakpostb4.Text, 3, 2)
+            manfakpostb4.Text = FormDataLoader.FormatDecimalTrimmed(manfakpostb4.Text, 3, 2)
             fakrgmanposgrid.SelectedCells.Item(10).Value = manfakpostb4.Text
             Dim karton As Decimal = fakrgmanposgrid.SelectedCells.Item(1).Value
-            manfakpostb1.Text = FormDataLoader.FormatCodeTrimmed(karton, 5, 3)
+            manfakpostb1.Text = FormDataLoader.FormatDecimalTrimmed(karton, 5, 3)
             Dim hrgkar As Decimal = fakrgmanposgrid.SelectedCells.Item(11).Value
-            manfakpostb2.Text = FormDataLoader.FormatCodeWithComma(hrgkar, 5, 2)
+            manfakpostb2.Text = FormDataLoader.FormatDecimal(hrgkar, 5, 2)
             Dim disk1 As Decimal = fakrgmanposgrid.SelectedCells.Item(9).Value
-            manfakpostb3.Text = FormDataLoader.FormatCodeWithComma(disk1, 5, 2)
+            manfakpostb3.Text = FormDataLoader.FormatDecimal(disk1, 5, 2)
             Dim disk2 As Decimal = fakrgmanposgrid.SelectedCells.Item(10).Value
-            manfakpostb4.Text = FormDataLoader.FormatCodeWithComma(disk2, 5, 2)
+            manfakpostb4.Text = FormDataLoader.FormatDecimal(disk2, 5, 2)
             Dim disk3 As Decimal = fakrgmanposgrid.SelectedCells.Item(8).Value
-            manfakpostb5.Text = FormDataLoader.FormatCodeWithComma(disk3, 5, 2)
+            manfakpostb5.Text = FormDataLoader.FormatDecimal(disk3, 5, 2)
             Dim ppn As Decimal = fakrgmanposgrid.SelectedCells.Item(7).Value
-            manfakpostb6.Text = FormDataLoader.FormatCodeWithComma(ppn, 5, 2)
+            manfakpostb6.Text = FormDataLoader.FormatDecimal(ppn, 5, 2)
             hrgkar = karton * hrgkar
             hrgkar = hrgkar - ((hrgkar * disk1) / 100)
             hrgkar = hrgkar - ((hrgkar * disk2) / 100)
             hrgkar = hrgkar - ((hrgkar * disk3) / 100)
             Dim totperitem As Decimal = hrgkar * (1 + (ppn / 100))
             totperitem = Math.Round(totperitem, 2)
-            manfakpostb7.Text = FormDataLoader.FormatCodeWithComma(totperitem, 6, 2)
-            fakrgmanposgrid.SelectedCells(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(hrgkar, 2), 6, 2)
-            fakrgmanposgrid.SelectedCells(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(totperitem, 2), 6, 2)
+            manfakpostb7.Text = FormDataLoader.FormatDecimal(totperitem, 6, 2)
+            fakrgmanposgrid.SelectedCells(4).Value = FormDataLoader.FormatDecimal(Math.Round(hrgkar, 2), 6, 2)
+            fakrgmanposgrid.SelectedCells(5).Value = FormDataLoader.FormatDecimal(Math.Round(totperitem, 2), 6, 2)
             IsActive = True
         End If
     End Sub
@@ -148,29 +148,29 @@ Partial Public Class ContractForm
     Private Sub HandleRate3Changed(ByVal sender As Object, ByVal e As System.EventArgs) Handles manfakpostb5.Leave
         If IsActive = True Then
             IsActive = False
-            manfakpostb5.Text = FormDataLoader.FormatCodeTrimmed(manfakpostb5.Text, 3, 2)
+            manfakpostb5.Text = FormDataLoader.FormatDecimalTrimmed(manfakpostb5.Text, 3, 2)
             fakrgmanposgrid.SelectedCells.Item(8).Value = manfakpostb5.Text
             Dim karton As Decimal = fakrgmanposgrid.SelectedCells.Item(1).Value
-            manfakpostb1.Text = FormDataLoader.FormatCodeTrimmed(karton, 5, 3)
+            manfakpostb1.Text = FormDataLoader.FormatDecimalTrimmed(karton, 5, 3)
             Dim hrgkar As Decimal = fakrgmanposgrid.SelectedCells.Item(11).Value
-            manfakpostb2.Text = FormDataLoader.FormatCodeWithComma(hrgkar, 5, 2)
+            manfakpostb2.Text = FormDataLoader.FormatDecimal(hrgkar, 5, 2)
             Dim disk1 As Decimal = fakrgmanposgrid.SelectedCells.Item(9).Value
-            manfakpostb3.Text = FormDataLoader.FormatCodeWithComma(disk1, 5, 2)
+            manfakpostb3.Text = FormDataLoader.FormatDecimal(disk1, 5, 2)
             Dim disk2 As Decimal = fakrgmanposgrid.SelectedCells.Item(10).Value
-            manfakpostb4.Text = FormDataLoader.FormatCodeWithComma(disk2, 5, 2)
+            manfakpostb4.Text = FormDataLoader.FormatDecimal(disk2, 5, 2)
             Dim disk3 As Decimal = fakrgmanposgrid.SelectedCells.Item(8).Value
-            manfakpostb5.Text = FormDataLoader.FormatCodeWithComma(disk3, 5, 2)
+            manfakpostb5.Text = FormDataLoader.FormatDecimal(disk3, 5, 2)
             Dim ppn As Decimal = fakrgmanposgrid.SelectedCells.Item(7).Value
-            manfakpostb6.Text = FormDataLoader.FormatCodeWithComma(ppn, 5, 2)
+            manfakpostb6.Text = FormDataLoader.FormatDecimal(ppn, 5, 2)
             hrgkar = karton * hrgkar
             hrgkar = hrgkar - ((hrgkar * disk1) / 100)
             hrgkar = hrgkar - ((hrgkar * disk2) / 100)
             hrgkar = hrgkar - ((hrgkar * disk3) / 100)
             Dim totperitem As Decimal = hrgkar * (1 + (ppn / 100))
             totperitem = Math.Round(totperitem, 2)
-            manfakpostb7.Text = FormDataLoader.FormatCodeWithComma(totperitem, 6, 2)
-            fakrgmanposgrid.SelectedCells(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(hrgkar, 2), 6, 2)
-            fakrgmanposgrid.SelectedCells(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(totperitem, 2), 6, 2)
+            manfakpostb7.Text = FormDataLoader.FormatDecimal(totperitem, 6, 2)
+            fakrgmanposgrid.SelectedCells(4).Value = FormDataLoader.FormatDecimal(Math.Round(hrgkar, 2), 6, 2)
+            fakrgmanposgrid.SelectedCells(5).Value = FormDataLoader.FormatDecimal(Math.Round(totperitem, 2), 6, 2)
             IsActive = True
         End If
     End Sub
@@ -180,29 +180,29 @@ Partial Public Class ContractForm
     Private Sub HandleRate4Changed(ByVal sender As Object, ByVal e As System.EventArgs) Handles manfakpostb6.Leave
         If IsActive = True Then
             IsActive = False
-            manfakpostb6.Text = FormDataLoader.FormatCodeTrimmed(manfakpostb6.Text, 3, 2)
+            manfakpostb6.Text = FormDataLoader.FormatDecimalTrimmed(manfakpostb6.Text, 3, 2)
             fakrgmanposgrid.SelectedCells.Item(7).Value = manfakpostb6.Text
             Dim karton As Decimal = fakrgmanposgrid.SelectedCells.Item(1).Value
-            manfakpostb1.Text = FormDataLoader.FormatCodeTrimmed(karton, 5, 3)
+            manfakpostb1.Text = FormDataLoader.FormatDecimalTrimmed(karton, 5, 3)
             Dim hrgkar As Decimal = fakrgmanposgrid.SelectedCells.Item(11).Value
-            manfakpostb2.Text = FormDataLoader.FormatCodeWithComma(hrgkar, 5, 2)
+            manfakpostb2.Text = FormDataLoader.FormatDecimal(hrgkar, 5, 2)
             Dim disk1 As Decimal = fakrgmanposgrid.SelectedCells.Item(9).Value
-            manfakpostb3.Text = FormDataLoader.FormatCodeWithComma(disk1, 5, 2)
+            manfakpostb3.Text = FormDataLoader.FormatDecimal(disk1, 5, 2)
             Dim disk2 As Decimal = fakrgmanposgrid.SelectedCells.Item(10).Value
-            manfakpostb4.Text = FormDataLoader.FormatCodeWithComma(disk2, 5, 2)
+            manfakpostb4.Text = FormDataLoader.FormatDecimal(disk2, 5, 2)
             Dim disk3 As Decimal = fakrgmanposgrid.SelectedCells.Item(8).Value
-            manfakpostb5.Text = FormDataLoader.FormatCodeWithComma(disk3, 5, 2)
+            manfakpostb5.Text = FormDataLoader.FormatDecimal(disk3, 5, 2)
             Dim ppn As Decimal = fakrgmanposgrid.SelectedCells.Item(7).Value
-            manfakpostb6.Text = FormDataLoader.FormatCodeWithComma(ppn, 5, 2)
+            manfakpostb6.Text = FormDataLoader.FormatDecimal(ppn, 5, 2)
             hrgkar = karton * hrgkar
             hrgkar = hrgkar - ((hrgkar * disk1) / 100)
             hrgkar = hrgkar - ((hrgkar * disk2) / 100)
             hrgkar = hrgkar - ((hrgkar * disk3) / 100)
             Dim totperitem As Decimal = hrgkar * (1 + (ppn / 100))
             totperitem = Math.Round(totperitem, 2)
-            manfakpostb7.Text = FormDataLoader.FormatCodeWithComma(totperitem, 6, 2)
-            fakrgmanposgrid.SelectedCells(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(hrgkar, 2), 6, 2)
-            fakrgmanposgrid.SelectedCells(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(totperitem, 2), 6, 2)
+            manfakpostb7.Text = FormDataLoader.FormatDecimal(totperitem, 6, 2)
+            fakrgmanposgrid.SelectedCells(4).Value = FormDataLoader.FormatDecimal(Math.Round(hrgkar, 2), 6, 2)
+            fakrgmanposgrid.SelectedCells(5).Value = FormDataLoader.FormatDecimal(Math.Round(totperitem, 2), 6, 2)
             IsActive = True
         End If
     End Sub
@@ -216,7 +216,7 @@ Partial Public Class ContractForm
         If IsActive = True Then
             IsActive = False
             Dim hrgkat As Decimal
-            manfakpostb7.Text = FormDataLoader.FormatCodeTrimmed(manfakpostb7.Text, 7, 2)
+            manfakpostb7.Text = FormDataLoader.FormatDecimalTrimmed(manfakpostb7.Text, 7, 2)
             Dim disk1 As Decimal = fakrgmanposgrid.SelectedCells.Item(9).Value
             Dim disk2 As Decimal = fakrgmanposgrid.SelectedCells.Item(10).Value
             Dim disk3 As Decimal = fakrgmanposgrid.SelectedCells.Item(8).Value
@@ -236,26 +236,26 @@ Partial Public Class ContractForm
             ' the text as typed.
             fakrgmanposgrid.SelectedCells.Item(11).Value = CType(hrgkat, String)
             karton = fakrgmanposgrid.SelectedCells.Item(1).Value
-            manfakpostb1.Text = FormDataLoader.FormatCodeTrimmed(karton, 5, 3)
+            manfakpostb1.Text = FormDataLoader.FormatDecimalTrimmed(karton, 5, 3)
             hrgkar = fakrgmanposgrid.SelectedCells.Item(11).Value
-            manfakpostb2.Text = FormDataLoader.FormatCodeWithComma(hrgkar, 5, 2)
+            manfakpostb2.Text = FormDataLoader.FormatDecimal(hrgkar, 5, 2)
             disk1 = fakrgmanposgrid.SelectedCells.Item(9).Value
-            manfakpostb3.Text = FormDataLoader.FormatCodeWithComma(disk1, 5, 2)
+            manfakpostb3.Text = FormDataLoader.FormatDecimal(disk1, 5, 2)
             disk2 = fakrgmanposgrid.SelectedCells.Item(10).Value
-            manfakpostb4.Text = FormDataLoader.FormatCodeWithComma(disk2, 5, 2)
+            manfakpostb4.Text = FormDataLoader.FormatDecimal(disk2, 5, 2)
             disk3 = fakrgmanposgrid.SelectedCells.Item(8).Value
-            manfakpostb5.Text = FormDataLoader.FormatCodeWithComma(disk3, 5, 2)
+            manfakpostb5.Text = FormDataLoader.FormatDecimal(disk3, 5, 2)
             ppn = fakrgmanposgrid.SelectedCells.Item(7).Value
-            manfakpostb6.Text = FormDataLoader.FormatCodeWithComma(ppn, 5, 2)
+            manfakpostb6.Text = FormDataLoader.FormatDecimal(ppn, 5, 2)
             hrgkar = karton * hrgkar
             hrgkar = hrgkar - ((hrgkar * disk1) / 100)
             hrgkar = hrgkar - ((hrgkar * disk2) / 100)
             hrgkar = hrgkar - ((hrgkar * disk3) / 100)
             Dim totperitem As Decimal = hrgkar * (1 + (ppn / 100))
             totperitem = Math.Round(totperitem, 2)
-            manfakpostb7.Text = FormDataLoader.FormatCodeWithComma(totperitem, 6, 2)
-            fakrgmanposgrid.SelectedCells(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(hrgkar, 2), 6, 2)
-            fakrgmanposgrid.SelectedCells(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(totperitem, 2), 6, 2)
+            manfakpostb7.Text = FormDataLoader.FormatDecimal(totperitem, 6, 2)
+            fakrgmanposgrid.SelectedCells(4).Value = FormDataLoader.FormatDecimal(Math.Round(hrgkar, 2), 6, 2)
+            fakrgmanposgrid.SelectedCells(5).Value = FormDataLoader.FormatDecimal(Math.Round(totperitem, 2), 6, 2)
             IsActive = True
         End If
     End Sub

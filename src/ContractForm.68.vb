@@ -236,7 +236,7 @@ Partial Public Class ContractForm
                 conn2.Open()
                 AutoRefresh = False
                 anzahl = lsposgrid.SelectedCells(1).Value
-                PositionQuantityBox.Text = FormDataLoader.FormatCodeTrimmed(anzahl, 5, 3)
+                PositionQuantityBox.Text = FormDataLoader.FormatDecimalTrimmed(anzahl, 5, 3)
                 lsposnametb.Text = lsposgrid.SelectedCells(3).Value.ToString
                 lsposbeschreibungtb.Text = lsposgrid.SelectedCells(5).Value.ToString
                 cmd = New SqlCommand("SELECT (SELECT name FROM artikelgruppe WHERE id = gruppe_id) FROM artikel WHERE artikelnummer = @wert", conn2)
@@ -329,7 +329,7 @@ Partial Public Class ContractForm
 
     Private Sub FormatPositionQuantity(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PositionQuantityBox.Leave
         If IsReady = True Then
-            PositionQuantityBox.Text = FormDataLoader.FormatCodeTrimmed(PositionQuantityBox.Text, 5, 3)
+            PositionQuantityBox.Text = FormDataLoader.FormatDecimalTrimmed(PositionQuantityBox.Text, 5, 3)
             lsposgrid.SelectedCells(1).Value = PositionQuantityBox.Text
         End If
     End Sub

@@ -112,20 +112,20 @@ Partial Public Class ContractForm
                 conn.Open()
                 IsReady = False
                 Dim menge7 As Decimal = abposgrid.SelectedCells(1).Value
-                abpostb1.Text = FormDataLoader.FormatCodeTrimmed(menge7, 5, 3)
+                abpostb1.Text = FormDataLoader.FormatDecimalTrimmed(menge7, 5, 3)
                 abposnametb.Text = abposgrid.SelectedCells(3).Value.ToString
                 abposbeschreibungtb.Text = abposgrid.SelectedCells(7).Value.ToString
                 Dim preis8 As Decimal = abposgrid.SelectedCells(12).Value
-                abpostb2.Text = FormDataLoader.FormatCodeWithComma(preis8, 5, 2)
+                abpostb2.Text = FormDataLoader.FormatDecimal(preis8, 5, 2)
                 Dim rabattb12 As Decimal = abposgrid.SelectedCells(10).Value
-                abpostb3.Text = FormDataLoader.FormatCodeWithComma(rabattb12, 5, 2)
+                abpostb3.Text = FormDataLoader.FormatDecimal(rabattb12, 5, 2)
                 Dim rabatta13 As Decimal = abposgrid.SelectedCells(11).Value
-                abpostb4.Text = FormDataLoader.FormatCodeWithComma(rabatta13, 5, 2)
+                abpostb4.Text = FormDataLoader.FormatDecimal(rabatta13, 5, 2)
 
                 Dim rabatt14 As Decimal = abposgrid.SelectedCells(9).Value
-                abpostb5.Text = FormDataLoader.FormatCodeWithComma(rabatt14, 5, 2)
+                abpostb5.Text = FormDataLoader.FormatDecimal(rabatt14, 5, 2)
                 Dim mwst As Decimal = abposgrid.SelectedCells(8).Value
-                abpostb6.Text = FormDataLoader.FormatCodeWithComma(mwst, 5, 2)
+                abpostb6.Text = FormDataLoader.FormatDecimal(mwst, 5, 2)
 
                 preis8 = menge7 * preis8
                 preis8 = preis8 - preis8 * rabattb12 / 100
@@ -135,7 +135,7 @@ Partial Public Class ContractForm
 
                 Dim gesamt9 As Decimal = preis8 * (1 + (mwst / 100))
                 gesamt9 = Math.Round(gesamt9, 2)
-                abpostb7.Text = FormDataLoader.FormatCodeWithComma(gesamt9, 5, 2)
+                abpostb7.Text = FormDataLoader.FormatDecimal(gesamt9, 5, 2)
                 Dim comma As New SqlCommand("select istlager from artikeltabelle where " + App2.dateinummer + " = '" + abposgrid.SelectedCells(2).Value.ToString.Replace("'", "''") + StringDecoder.Decode("&"), conn)
                 abposartikelgruppecombo.SelectedItem = comma.ExecuteScalar
                 abposartikelnummercombo.SelectedItem = abposgrid.SelectedCells(2).Value.ToString
@@ -288,17 +288,17 @@ Partial Public Class ContractForm
                 abposnametb.Text = abposgrid.SelectedCells(3).Value.ToString
                 abposbeschreibungtb.Text = abposgrid.SelectedCells(7).Value.ToString
                 tb1 = abposgrid.SelectedCells(1).Value
-                abpostb1.Text = FormDataLoader.FormatCodeTrimmed(tb1, 5, 3)
+                abpostb1.Text = FormDataLoader.FormatDecimalTrimmed(tb1, 5, 3)
                 Dim tb2b As Decimal = abposgrid.SelectedCells(12).Value
-                abpostb2.Text = FormDataLoader.FormatCodeWithComma(tb2b, 5, 2)
+                abpostb2.Text = FormDataLoader.FormatDecimal(tb2b, 5, 2)
                 rabattb12 = abposgrid.SelectedCells(10).Value
-                abpostb3.Text = FormDataLoader.FormatCodeWithComma(rabattb12, 5, 2)
+                abpostb3.Text = FormDataLoader.FormatDecimal(rabattb12, 5, 2)
                 rabatta13 = abposgrid.SelectedCells(11).Value
-                abpostb4.Text = FormDataLoader.FormatCodeWithComma(rabatta13, 5, 2)
+                abpostb4.Text = FormDataLoader.FormatDecimal(rabatta13, 5, 2)
                 rabatt14 = abposgrid.SelectedCells(9).Value
-                abpostb5.Text = FormDataLoader.FormatCodeWithComma(rabatt14, 5, 2)
+                abpostb5.Text = FormDataLoader.FormatDecimal(rabatt14, 5, 2)
                 Dim mwst8 As Decimal = abposgrid.SelectedCells(8).Value
-                abpostb6.Text = FormDataLoader.FormatCodeWithComma(mwst8, 5, 2)
+                abpostb6.Text = FormDataLoader.FormatDecimal(mwst8, 5, 2)
 
                 tb2b = tb1 * tb2b
                 tb2b = tb2b - tb2b * rabattb12 / 100
@@ -306,10 +306,10 @@ Partial Public Class ContractForm
                 tb2b = tb2b - tb2b * rabatt14 / 100
                 Dim gesamt9 As Decimal = tb2b * (1 + (mwst8 / 100))
                 gesamt9 = Math.Round(gesamt9, 2)
-                abpostb7.Text = FormDataLoader.FormatCodeWithComma(gesamt9, 5, 2)
+                abpostb7.Text = FormDataLoader.FormatDecimal(gesamt9, 5, 2)
 
-                abposgrid.SelectedCells(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(tb2b, 2), 6, 2)
-                abposgrid.SelectedCells(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(gesamt9, 2), 6, 2)
+                abposgrid.SelectedCells(4).Value = FormDataLoader.FormatDecimal(Math.Round(tb2b, 2), 6, 2)
+                abposgrid.SelectedCells(5).Value = FormDataLoader.FormatDecimal(Math.Round(gesamt9, 2), 6, 2)
 
                 conn.Close()
             Catch exc As Exception
@@ -328,20 +328,20 @@ Partial Public Class ContractForm
     Private Sub RecalculatePositionOnQuantityLeave(sender As Object, e As EventArgs) Handles abpostb1.Leave
         If IsReady = True Then
             IsReady = False
-            abpostb1.Text = FormDataLoader.FormatCodeTrimmed(abpostb1.Text, 5, 3)
+            abpostb1.Text = FormDataLoader.FormatDecimalTrimmed(abpostb1.Text, 5, 3)
             abposgrid.SelectedCells(1).Value = abpostb1.Text
             Dim tb1 As Decimal = abposgrid.SelectedCells(1).Value
-            abpostb1.Text = FormDataLoader.FormatCodeTrimmed(tb1, 5, 3)
+            abpostb1.Text = FormDataLoader.FormatDecimalTrimmed(tb1, 5, 3)
             Dim preis8 As Decimal = abposgrid.SelectedCells(12).Value
-            abpostb2.Text = FormDataLoader.FormatCodeWithComma(preis8, 5, 2)
+            abpostb2.Text = FormDataLoader.FormatDecimal(preis8, 5, 2)
             Dim rabattb12 As Decimal = abposgrid.SelectedCells(10).Value
-            abpostb3.Text = FormDataLoader.FormatCodeWithComma(rabattb12, 5, 2)
+            abpostb3.Text = FormDataLoader.FormatDecimal(rabattb12, 5, 2)
             Dim rabatta13 As Decimal = abposgrid.SelectedCells(11).Value
-            abpostb4.Text = FormDataLoader.FormatCodeWithComma(rabatta13, 5, 2)
+            abpostb4.Text = FormDataLoader.FormatDecimal(rabatta13, 5, 2)
             Dim rabatt14 As Decimal = abposgrid.SelectedCells(9).Value
-            abpostb5.Text = FormDataLoader.FormatCodeWithComma(rabatt14, 5, 2)
+            abpostb5.Text = FormDataLoader.FormatDecimal(rabatt14, 5, 2)
             Dim mwst As Decimal = abposgrid.SelectedCells(8).Value
-            abpostb6.Text = FormDataLoader.FormatCodeWithComma(mwst, 5, 2)
+            abpostb6.Text = FormDataLoader.FormatDecimal(mwst, 5, 2)
 
             preis8 = tb1 * preis8
             preis8 = preis8 - preis8 * rabattb12 / 100
@@ -350,10 +350,10 @@ Partial Public Class ContractForm
 
             Dim gesamt9 As Decimal = preis8 * (1 + (mwst / 100))
             gesamt9 = Math.Round(gesamt9, 2)
-            abpostb7.Text = FormDataLoader.FormatCodeWithComma(gesamt9, 6, 2)
+            abpostb7.Text = FormDataLoader.FormatDecimal(gesamt9, 6, 2)
 
-            abposgrid.SelectedCells(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(preis8, 2), 6, 2)
-            abposgrid.SelectedCells(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(gesamt9, 2), 6, 2)
+            abposgrid.SelectedCells(4).Value = FormDataLoader.FormatDecimal(Math.Round(preis8, 2), 6, 2)
+            abposgrid.SelectedCells(5).Value = FormDataLoader.FormatDecimal(Math.Round(gesamt9, 2), 6, 2)
             IsReady = True
         End If
 

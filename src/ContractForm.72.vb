@@ -9,24 +9,24 @@ Partial Public Class ContractForm
     Private Sub RecalculateFromUnitPrice(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles abpostb2.Leave
         If IsReady = True Then
             IsReady = False
-            abpostb2.Text = FormDataLoader.FormatCodeTrimmed(abpostb2.Text, 6, 2)
+            abpostb2.Text = FormDataLoader.FormatDecimalTrimmed(abpostb2.Text, 6, 2)
             ' The edited value goes into the grid first and is then read back with the other
             ' values, so all inputs take the same path from cell to Decimal.
             abposgrid.SelectedCells(12).Value = abpostb2.Text
             ' The cells hold strings here. Assigning them to Decimal parses with the current
             ' culture and throws InvalidCastException on text that is not a number.
             Dim mz As Decimal = abposgrid.SelectedCells(1).Value
-            abpostb1.Text = FormDataLoader.FormatCodeTrimmed(mz, 5, 3)
+            abpostb1.Text = FormDataLoader.FormatDecimalTrimmed(mz, 5, 3)
             Dim gb As Decimal = abposgrid.SelectedCells(12).Value
-            abpostb2.Text = FormDataLoader.FormatCodeWithComma(gb, 5, 2)
+            abpostb2.Text = FormDataLoader.FormatDecimal(gb, 5, 2)
             Dim gn As Decimal = abposgrid.SelectedCells(10).Value
-            abpostb3.Text = FormDataLoader.FormatCodeWithComma(gn, 5, 2)
+            abpostb3.Text = FormDataLoader.FormatDecimal(gn, 5, 2)
             Dim rb As Decimal = abposgrid.SelectedCells(11).Value
-            abpostb4.Text = FormDataLoader.FormatCodeWithComma(rb, 5, 2)
+            abpostb4.Text = FormDataLoader.FormatDecimal(rb, 5, 2)
             Dim sk As Decimal = abposgrid.SelectedCells(9).Value
-            abpostb5.Text = FormDataLoader.FormatCodeWithComma(sk, 5, 2)
+            abpostb5.Text = FormDataLoader.FormatDecimal(sk, 5, 2)
             Dim mw As Decimal = abposgrid.SelectedCells(8).Value
-            abpostb6.Text = FormDataLoader.FormatCodeWithComma(mw, 5, 2)
+            abpostb6.Text = FormDataLoader.FormatDecimal(mw, 5, 2)
             Dim rbetrag As Decimal
             ' The discounts compound, each applied to the amount left by the one before. Example:
             ' 10 x 5.00 = 50.00, less 10% = 45.00, less 5% = 42.75, less 2% = 41.895, plus 19% =
@@ -43,9 +43,9 @@ Partial Public Class ContractForm
             ' Math.Round on Decimal rounds a midpoint to the even digit, so 41.895 becomes 41.90
             ' and 0.125 becomes 0.12.
             gesamt = Math.Round(gesamt, 2)
-            abpostb7.Text = FormDataLoader.FormatCodeWithComma(gesamt, 6, 2)
-            abposgrid.SelectedCells(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(rbetrag, 2), 6, 2)
-            abposgrid.SelectedCells(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(gesamt, 2), 6, 2)
+            abpostb7.Text = FormDataLoader.FormatDecimal(gesamt, 6, 2)
+            abposgrid.SelectedCells(4).Value = FormDataLoader.FormatDecimal(Math.Round(rbetrag, 2), 6, 2)
+            abposgrid.SelectedCells(5).Value = FormDataLoader.FormatDecimal(Math.Round(gesamt, 2), 6, 2)
             IsReady = True
         End If
     End Sub
@@ -67,20 +67,20 @@ Partial Public Class ContractForm
     Private Sub RecalculateFromDiscount1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles abpostb3.Leave
         If IsReady = True Then
             IsReady = False
-            abpostb3.Text = FormDataLoader.FormatCodeTrimmed(abpostb3.Text, 3, 2)
+            abpostb3.Text = FormDataLoader.FormatDecimalTrimmed(abpostb3.Text, 3, 2)
             abposgrid.SelectedCells(10).Value = abpostb3.Text
             Dim mz As Decimal = abposgrid.SelectedCells(1).Value
-            abpostb1.Text = FormDataLoader.FormatCodeTrimmed(mz, 5, 3)
+            abpostb1.Text = FormDataLoader.FormatDecimalTrimmed(mz, 5, 3)
             Dim gb As Decimal = abposgrid.SelectedCells(12).Value
-            abpostb2.Text = FormDataLoader.FormatCodeWithComma(gb, 5, 2)
+            abpostb2.Text = FormDataLoader.FormatDecimal(gb, 5, 2)
             Dim gn As Decimal = abposgrid.SelectedCells(10).Value
-            abpostb3.Text = FormDataLoader.FormatCodeWithComma(gn, 5, 2)
+            abpostb3.Text = FormDataLoader.FormatDecimal(gn, 5, 2)
             Dim rb As Decimal = abposgrid.SelectedCells(11).Value
-            abpostb4.Text = FormDataLoader.FormatCodeWithComma(rb, 5, 2)
+            abpostb4.Text = FormDataLoader.FormatDecimal(rb, 5, 2)
             Dim sk As Decimal = abposgrid.SelectedCells(9).Value
-            abpostb5.Text = FormDataLoader.FormatCodeWithComma(sk, 5, 2)
+            abpostb5.Text = FormDataLoader.FormatDecimal(sk, 5, 2)
             Dim mw As Decimal = abposgrid.SelectedCells(8).Value
-            abpostb6.Text = FormDataLoader.FormatCodeWithComma(mw, 5, 2)
+            abpostb6.Text = FormDataLoader.FormatDecimal(mw, 5, 2)
             Dim rbetrag As Decimal
             rbetrag = mz * gb
             rbetrag = rbetrag - (rbetrag * gn / 100)
@@ -88,9 +88,9 @@ Partial Public Class ContractForm
             rbetrag = rbetrag - (rbetrag * sk / 100)
             Dim gesamt As Decimal = (rbetrag * (1 + mw / 100))
             gesamt = Math.Round(gesamt, 2)
-            abpostb7.Text = FormDataLoader.FormatCodeWithComma(gesamt, 6, 2)
-            abposgrid.SelectedCells(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(rbetrag, 2), 6, 2)
-            abposgrid.SelectedCells(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(gesamt, 2), 6, 2)
+            abpostb7.Text = FormDataLoader.FormatDecimal(gesamt, 6, 2)
+            abposgrid.SelectedCells(4).Value = FormDataLoader.FormatDecimal(Math.Round(rbetrag, 2), 6, 2)
+            abposgrid.SelectedCells(5).Value = FormDataLoader.FormatDecimal(Math.Round(gesamt, 2), 6, 2)
             IsReady = True
         End If
     End Sub
@@ -107,20 +107,20 @@ Partial Public Class ContractForm
     Private Sub RecalculateFromDiscount2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles abpostb4.Leave
         If IsReady = True Then
             IsReady = False
-            abpostb4.Text = FormDataLoader.FormatCodeTrimmed(abpostb4.Text, 3, 2)
+            abpostb4.Text = FormDataLoader.FormatDecimalTrimmed(abpostb4.Text, 3, 2)
             abposgrid.SelectedCells(11).Value = abpostb4.Text
             Dim mz As Decimal = abposgrid.SelectedCells(1).Value
-            abpostb1.Text = FormDataLoader.FormatCodeTrimmed(mz, 5, 3)
+            abpostb1.Text = FormDataLoader.FormatDecimalTrimmed(mz, 5, 3)
             Dim gb As Decimal = abposgrid.SelectedCells(12).Value
-            abpostb2.Text = FormDataLoader.FormatCodeWithComma(gb, 5, 2)
+            abpostb2.Text = FormDataLoader.FormatDecimal(gb, 5, 2)
             Dim gn As Decimal = abposgrid.SelectedCells(10).Value
-            abpostb3.Text = FormDataLoader.FormatCodeWithComma(gn, 5, 2)
+            abpostb3.Text = FormDataLoader.FormatDecimal(gn, 5, 2)
             Dim rb As Decimal = abposgrid.SelectedCells(11).Value
-            abpostb4.Text = FormDataLoader.FormatCodeWithComma(rb, 5, 2)
+            abpostb4.Text = FormDataLoader.FormatDecimal(rb, 5, 2)
             Dim sk As Decimal = abposgrid.SelectedCells(9).Value
-            abpostb5.Text = FormDataLoader.FormatCodeWithComma(sk, 5, 2)
+            abpostb5.Text = FormDataLoader.FormatDecimal(sk, 5, 2)
             Dim mw As Decimal = abposgrid.SelectedCells(8).Value
-            abpostb6.Text = FormDataLoader.FormatCodeWithComma(mw, 5, 2)
+            abpostb6.Text = FormDataLoader.FormatDecimal(mw, 5, 2)
             Dim rbetrag As Decimal
             rbetrag = mz * gb
             rbetrag = rbetrag - (rbetrag * gn / 100)
@@ -128,9 +128,9 @@ Partial Public Class ContractForm
             rbetrag = rbetrag - (rbetrag * sk / 100)
             Dim gesamt As Decimal = (rbetrag * (1 + mw / 100))
             gesamt = Math.Round(gesamt, 2)
-            abpostb7.Text = FormDataLoader.FormatCodeWithComma(gesamt, 6, 2)
-            abposgrid.SelectedCells(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(rbetrag, 2), 6, 2)
-            abposgrid.SelectedCells(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(gesamt, 2), 6, 2)
+            abpostb7.Text = FormDataLoader.FormatDecimal(gesamt, 6, 2)
+            abposgrid.SelectedCells(4).Value = FormDataLoader.FormatDecimal(Math.Round(rbetrag, 2), 6, 2)
+            abposgrid.SelectedCells(5).Value = FormDataLoader.FormatDecimal(Math.Round(gesamt, 2), 6, 2)
             IsReady = True
         End If
     End Sub
@@ -147,20 +147,20 @@ Partial Public Class ContractForm
     Private Sub RecalculateFromDiscount3(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles abpostb5.Leave
         If IsReady = True Then
             IsReady = False
-            abpostb5.Text = FormDataLoader.FormatCodeTrimmed(abpostb5.Text, 3, 2)
+            abpostb5.Text = FormDataLoader.FormatDecimalTrimmed(abpostb5.Text, 3, 2)
             abposgrid.SelectedCells(9).Value = abpostb5.Text
             Dim mz As Decimal = abposgrid.SelectedCells(1).Value
-            abpostb1.Text = FormDataLoader.FormatCodeTrimmed(mz, 5, 3)
+            abpostb1.Text = FormDataLoader.FormatDecimalTrimmed(mz, 5, 3)
             Dim gb As Decimal = abposgrid.SelectedCells(12).Value
-            abpostb2.Text = FormDataLoader.FormatCodeWithComma(gb, 5, 2)
+            abpostb2.Text = FormDataLoader.FormatDecimal(gb, 5, 2)
             Dim gn As Decimal = abposgrid.SelectedCells(10).Value
-            abpostb3.Text = FormDataLoader.FormatCodeWithComma(gn, 5, 2)
+            abpostb3.Text = FormDataLoader.FormatDecimal(gn, 5, 2)
             Dim rb As Decimal = abposgrid.SelectedCells(11).Value
-            abpostb4.Text = FormDataLoader.FormatCodeWithComma(rb, 5, 2)
+            abpostb4.Text = FormDataLoader.FormatDecimal(rb, 5, 2)
             Dim sk As Decimal = abposgrid.SelectedCells(9).Value
-            abpostb5.Text = FormDataLoader.FormatCodeWithComma(sk, 5, 2)
+            abpostb5.Text = FormDataLoader.FormatDecimal(sk, 5, 2)
             Dim mw As Decimal = abposgrid.SelectedCells(8).Value
-            abpostb6.Text = FormDataLoader.FormatCodeWithComma(mw, 5, 2)
+            abpostb6.Text = FormDataLoader.FormatDecimal(mw, 5, 2)
             Dim rbetrag As Decimal
             rbetrag = mz * gb
             rbetrag = rbetrag - (rbetrag * gn / 100)
@@ -168,9 +168,9 @@ Partial Public Class ContractForm
             rbetrag = rbetrag - (rbetrag * sk / 100)
             Dim gesamt As Decimal = (rbetrag * (1 + mw / 100))
             gesamt = Math.Round(gesamt, 2)
-            abpostb7.Text = FormDataLoader.FormatCodeWithComma(gesamt, 6, 2)
-            abposgrid.SelectedCells(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(rbetrag, 2), 6, 2)
-            abposgrid.SelectedCells(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(gesamt, 2), 6, 2)
+            abpostb7.Text = FormDataLoader.FormatDecimal(gesamt, 6, 2)
+            abposgrid.SelectedCells(4).Value = FormDataLoader.FormatDecimal(Math.Round(rbetrag, 2), 6, 2)
+            abposgrid.SelectedCells(5).Value = FormDataLoader.FormatDecimal(Math.Round(gesamt, 2), 6, 2)
             IsReady = True
         End If
     End Sub
@@ -188,20 +188,20 @@ Partial Public Class ContractForm
     Private Sub RecalculateFromSurcharge(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles abpostb6.Leave
         If IsReady = True Then
             IsReady = False
-            abpostb6.Text = FormDataLoader.FormatCodeTrimmed(abpostb6.Text, 3, 2)
+            abpostb6.Text = FormDataLoader.FormatDecimalTrimmed(abpostb6.Text, 3, 2)
             abposgrid.SelectedCells(8).Value = abpostb6.Text
             Dim mz As Decimal = abposgrid.SelectedCells(1).Value
-            abpostb1.Text = FormDataLoader.FormatCodeTrimmed(mz, 5, 3) 'menge
+            abpostb1.Text = FormDataLoader.FormatDecimalTrimmed(mz, 5, 3) 'menge
             Dim gb As Decimal = abposgrid.SelectedCells(12).Value
-            abpostb2.Text = FormDataLoader.FormatCodeWithComma(gb, 5, 2)
+            abpostb2.Text = FormDataLoader.FormatDecimal(gb, 5, 2)
             Dim gn As Decimal = abposgrid.SelectedCells(10).Value
-            abpostb3.Text = FormDataLoader.FormatCodeWithComma(gn, 5, 2)
+            abpostb3.Text = FormDataLoader.FormatDecimal(gn, 5, 2)
             Dim rb As Decimal = abposgrid.SelectedCells(11).Value
-            abpostb4.Text = FormDataLoader.FormatCodeWithComma(rb, 5, 2)
+            abpostb4.Text = FormDataLoader.FormatDecimal(rb, 5, 2)
             Dim sk As Decimal = abposgrid.SelectedCells(9).Value
-            abpostb5.Text = FormDataLoader.FormatCodeWithComma(sk, 5, 2)
+            abpostb5.Text = FormDataLoader.FormatDecimal(sk, 5, 2)
             Dim mw As Decimal = abposgrid.SelectedCells(8).Value
-            abpostb6.Text = FormDataLoader.FormatCodeWithComma(mw, 5, 2)
+            abpostb6.Text = FormDataLoader.FormatDecimal(mw, 5, 2)
             Dim rbetrag As Decimal
             rbetrag = mz * gb
             rbetrag = rbetrag - (rbetrag * gn / 100)
@@ -209,9 +209,9 @@ Partial Public Class ContractForm
             rbetrag = rbetrag - (rbetrag * sk / 100)
             Dim gesamt As Decimal = (rbetrag * (1 + mw / 100))
             gesamt = Math.Round(gesamt, 2)
-            abpostb7.Text = FormDataLoader.FormatCodeWithComma(gesamt, 6, 2)
-            abposgrid.SelectedCells(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(rbetrag, 2), 6, 2)
-            abposgrid.SelectedCells(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(gesamt, 2), 6, 2)
+            abpostb7.Text = FormDataLoader.FormatDecimal(gesamt, 6, 2)
+            abposgrid.SelectedCells(4).Value = FormDataLoader.FormatDecimal(Math.Round(rbetrag, 2), 6, 2)
+            abposgrid.SelectedCells(5).Value = FormDataLoader.FormatDecimal(Math.Round(gesamt, 2), 6, 2)
             IsReady = True
         End If
     End Sub
@@ -229,7 +229,7 @@ Partial Public Class ContractForm
     Private Sub RecalculateFromTotal(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles abpostb7.Leave
         If IsReady = True Then
             IsReady = False
-            abpostb7.Text = FormDataLoader.FormatCodeTrimmed(abpostb7.Text, 7, 2)
+            abpostb7.Text = FormDataLoader.FormatDecimalTrimmed(abpostb7.Text, 7, 2)
 
             Dim gn As Decimal = abposgrid.SelectedCells(10).Value
             Dim rb As Decimal = abposgrid.SelectedCells(11).Value
@@ -257,17 +257,17 @@ Partial Public Class ContractForm
             ' The unit price is read back from the grid so that the forward pass below uses the
             ' stored string and not the intermediate Decimal.
             Dim mz As Decimal = abposgrid.SelectedCells(1).Value
-            abpostb1.Text = FormDataLoader.FormatCodeTrimmed(mz, 5, 3)
+            abpostb1.Text = FormDataLoader.FormatDecimalTrimmed(mz, 5, 3)
             Dim gb As Decimal = abposgrid.SelectedCells(12).Value
-            abpostb2.Text = FormDataLoader.FormatCodeWithComma(gb, 5, 2)
+            abpostb2.Text = FormDataLoader.FormatDecimal(gb, 5, 2)
             gn = abposgrid.SelectedCells(10).Value
-            abpostb3.Text = FormDataLoader.FormatCodeWithComma(gn, 5, 2)
+            abpostb3.Text = FormDataLoader.FormatDecimal(gn, 5, 2)
             rb = abposgrid.SelectedCells(11).Value
-            abpostb4.Text = FormDataLoader.FormatCodeWithComma(rb, 5, 2)
+            abpostb4.Text = FormDataLoader.FormatDecimal(rb, 5, 2)
             sk = abposgrid.SelectedCells(9).Value
-            abpostb5.Text = FormDataLoader.FormatCodeWithComma(sk, 5, 2)
+            abpostb5.Text = FormDataLoader.FormatDecimal(sk, 5, 2)
             mw = abposgrid.SelectedCells(8).Value
-            abpostb6.Text = FormDataLoader.FormatCodeWithComma(mw, 5, 2)
+            abpostb6.Text = FormDataLoader.FormatDecimal(mw, 5, 2)
             rbetrag = mz * gb
             rbetrag = rbetrag - (rbetrag * gn / 100)
             rbetrag = rbetrag - (rbetrag * rb / 100)
@@ -276,9 +276,9 @@ Partial Public Class ContractForm
             gesamt = Math.Round(gesamt, 2)
             ' The recomputed total replaces the typed one, so after rounding it may differ from
             ' what was entered.
-            abpostb7.Text = FormDataLoader.FormatCodeWithComma(gesamt, 6, 2)
-            abposgrid.SelectedCells(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(rbetrag, 2), 6, 2)
-            abposgrid.SelectedCells(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(gesamt, 2), 6, 2)
+            abpostb7.Text = FormDataLoader.FormatDecimal(gesamt, 6, 2)
+            abposgrid.SelectedCells(4).Value = FormDataLoader.FormatDecimal(Math.Round(rbetrag, 2), 6, 2)
+            abposgrid.SelectedCells(5).Value = FormDataLoader.FormatDecimal(Math.Round(gesamt, 2), 6, 2)
             IsReady = True
         End If
     End Sub

@@ -56,7 +56,7 @@ Partial Public Class ContractForm
                 ' rabattierter Bruttopreis einzeln
                 Dim bruttorabattiertpreis As Decimal = brutto * (1 - (rabatt / 100))
                 With abposgrid.Rows
-                    .Add(New Object() {StringDecoder.Decode("/İ"), StringDecoder.Decode("0"), artikelnummer, positionstext, FormDataLoader.FormatCodeWithComma(nettorabattiertpreis.ToString(), 6, 2), FormDataLoader.FormatCodeWithComma(bruttorabattiertpreis.ToString(), 6, 2), StringDecoder.Decode(""), einheit, steuer.ToString(), StringDecoder.Decode("1"), rabatt.ToString(), StringDecoder.Decode("1"), netto.ToString()})
+                    .Add(New Object() {StringDecoder.Decode("/İ"), StringDecoder.Decode("0"), artikelnummer, positionstext, FormDataLoader.FormatDecimal(nettorabattiertpreis.ToString(), 6, 2), FormDataLoader.FormatDecimal(bruttorabattiertpreis.ToString(), 6, 2), StringDecoder.Decode(""), einheit, steuer.ToString(), StringDecoder.Decode("1"), rabatt.ToString(), StringDecoder.Decode("1"), netto.ToString()})
                 End With
                 abposartikelnummercombo.Select()
             End If

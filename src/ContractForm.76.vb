@@ -232,27 +232,27 @@ Partial Public Class ContractForm
 
                 Dim Menge As Decimal = CDec(PositionGrid.SelectedCells.Item(1).Value)
 
-                PositionQuantityTextBox.Text = FormatCodeTrimmed(CStr(Menge), 5, 3)
+                PositionQuantityTextBox.Text = FormatDecimalTrimmed(CStr(Menge), 5, 3)
 
 
                 NameTextBox.Text = PositionGrid.SelectedCells.Item(3).Value.ToString
                 agkposbeschreibungtb.Text = PositionGrid.SelectedCells.Item(7).Value.ToString
 
                 Dim Einzelpreis As Decimal = CDec(PositionGrid.SelectedCells.Item(12).Value)
-                PositionUnitPriceTextBox.Text = FormatCodeWithComma(CStr(Einzelpreis), 5, 2)
+                PositionUnitPriceTextBox.Text = FormatDecimal(CStr(Einzelpreis), 5, 2)
 
 
                 Dim rechnungsrabatt As Decimal = CDec(PositionGrid.SelectedCells.Item(10).Value)
-                DiscountPercentTextBox.Text = FormatCodeWithComma(CStr(rechnungsrabatt), 5, 2)
+                DiscountPercentTextBox.Text = FormatDecimal(CStr(rechnungsrabatt), 5, 2)
 
                 Dim auftragsrabatt As Decimal = CDec(PositionGrid.SelectedCells.Item(11).Value)
-                OrderDiscountPercentTextBox.Text = FormatCodeWithComma(CStr(auftragsrabatt), 5, 2)
+                OrderDiscountPercentTextBox.Text = FormatDecimal(CStr(auftragsrabatt), 5, 2)
 
                 Dim lieferscheinrabatt As Decimal = CDec(PositionGrid.SelectedCells.Item(9).Value)
-                DeliveryDiscountPercentTextBox.Text = FormatCodeWithComma(CStr(lieferscheinrabatt), 5, 2)
+                DeliveryDiscountPercentTextBox.Text = FormatDecimal(CStr(lieferscheinrabatt), 5, 2)
 
                 Dim mwst As Decimal = CDec(PositionGrid.SelectedCells.Item(8).Value)
-                VatPercentTextBox.Text = FormatCodeWithComma(CStr(mwst), 5, 2)
+                VatPercentTextBox.Text = FormatDecimal(CStr(mwst), 5, 2)
 
 
                 Einzelpreis = Menge * Einzelpreis
@@ -262,7 +262,7 @@ Partial Public Class ContractForm
 
                 Dim gesamtpreis As Decimal = Einzelpreis * (1 + (mwst / 100))
                 gesamtpreis = Round(gesamtpreis, 2)
-                GrossTotalTextBox.Text = FormatCodeWithComma(CStr(gesamtpreis), 5, 2)
+                GrossTotalTextBox.Text = FormatDecimal(CStr(gesamtpreis), 5, 2)
 
                 sqlcommand = New SqlCommand("SELECT (SELECT name FROM artikelgruppe WHERE id = gruppe_id) FROM artikel WHERE artikelnummer = '" & PositionGrid.SelectedCells.Item(2).Value.ToString & "'", myConnection)
                 agkposartikelgruppecombo.SelectedItem = sqlcommand.ExecuteScalar
@@ -370,22 +370,22 @@ Partial Public Class ContractForm
                 agkposbeschreibungtb.Text = PositionGrid.SelectedCells.Item(7).Value.ToString
 
                 Dim Menge As Decimal = CDec(PositionGrid.SelectedCells.Item(1).Value)
-                PositionQuantityTextBox.Text = FormatCodeTrimmed(CStr(Menge), 5, 3)
+                PositionQuantityTextBox.Text = FormatDecimalTrimmed(CStr(Menge), 5, 3)
 
                 Dim Einzelpreis As Decimal = CDec(PositionGrid.SelectedCells.Item(12).Value)
-                PositionUnitPriceTextBox.Text = FormatCodeWithComma(CStr(Einzelpreis), 5, 2)
+                PositionUnitPriceTextBox.Text = FormatDecimal(CStr(Einzelpreis), 5, 2)
 
                 Dim rechnungsrabatt As Decimal = CDec(PositionGrid.SelectedCells.Item(10).Value)
-                DiscountPercentTextBox.Text = FormatCodeWithComma(CStr(rechnungsrabatt), 5, 2)
+                DiscountPercentTextBox.Text = FormatDecimal(CStr(rechnungsrabatt), 5, 2)
 
                 Dim auftragsrabatt As Decimal = CDec(PositionGrid.SelectedCells.Item(11).Value)
-                OrderDiscountPercentTextBox.Text = FormatCodeWithComma(CStr(auftragsrabatt), 5, 2)
+                OrderDiscountPercentTextBox.Text = FormatDecimal(CStr(auftragsrabatt), 5, 2)
 
                 Dim lieferscheinrabatt As Decimal = CDec(PositionGrid.SelectedCells.Item(9).Value)
-                DeliveryDiscountPercentTextBox.Text = FormatCodeWithComma(CStr(lieferscheinrabatt), 5, 2)
+                DeliveryDiscountPercentTextBox.Text = FormatDecimal(CStr(lieferscheinrabatt), 5, 2)
 
                 Dim mwst As Decimal = CDec(PositionGrid.SelectedCells.Item(8).Value)
-                VatPercentTextBox.Text = FormatCodeWithComma(CStr(mwst), 5, 2)
+                VatPercentTextBox.Text = FormatDecimal(CStr(mwst), 5, 2)
 
 
                 Einzelpreis = Menge * Einzelpreis
@@ -395,11 +395,11 @@ Partial Public Class ContractForm
 
                 Dim gesamtpreis As Decimal = Einzelpreis * (1 + (mwst / 100))
                 gesamtpreis = Round(gesamtpreis, 2)
-                GrossTotalTextBox.Text = FormatCodeWithComma(CStr(gesamtpreis), 5, 2)
+                GrossTotalTextBox.Text = FormatDecimal(CStr(gesamtpreis), 5, 2)
 
 
-                PositionGrid.SelectedCells.Item(4).Value = FormatCodeWithComma(CStr(Round(Einzelpreis, 2)), 6, 2)
-                PositionGrid.SelectedCells.Item(5).Value = FormatCodeWithComma(CStr(Round(gesamtpreis, 2)), 6, 2)
+                PositionGrid.SelectedCells.Item(4).Value = FormatDecimal(CStr(Round(Einzelpreis, 2)), 6, 2)
+                PositionGrid.SelectedCells.Item(5).Value = FormatDecimal(CStr(Round(gesamtpreis, 2)), 6, 2)
 
                 myConnection.Close()
 

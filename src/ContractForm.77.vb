@@ -19,7 +19,7 @@ Partial Public Class ContractForm
         ' throws before the last line, the flag stays False and every handler here stays inactive.
         If IsReady = True Then
             IsReady = False
-            PositionQuantityTextBox.Text = FormDataLoader.FormatCodeTrimmed(PositionQuantityTextBox.Text, 5, 3)
+            PositionQuantityTextBox.Text = FormDataLoader.FormatDecimalTrimmed(PositionQuantityTextBox.Text, 5, 3)
             ' SelectedCells is indexed by position in the collection, not by column index, so all
             ' reads and writes assume one whole row is selected in a fixed cell order.
             PositionGrid.SelectedCells(1).Value = PositionQuantityTextBox.Text
@@ -28,25 +28,25 @@ Partial Public Class ContractForm
             ' what the grid actually holds after the implicit string-to-Decimal conversion.
             Dim b As Decimal = PositionGrid.SelectedCells(1).Value
 
-            PositionQuantityTextBox.Text = FormDataLoader.FormatCodeTrimmed(b, 5, 3)
+            PositionQuantityTextBox.Text = FormDataLoader.FormatDecimalTrimmed(b, 5, 3)
 
             Dim d As Decimal = PositionGrid.SelectedCells(12).Value
-            Dim b2 As String = FormDataLoader.FormatCodeWithComma(d, 5, 2)
+            Dim b2 As String = FormDataLoader.FormatDecimal(d, 5, 2)
             PositionUnitPriceTextBox.Text = b2
 
 
             Dim a As Decimal = PositionGrid.SelectedCells(10).Value
-            DiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(a, 5, 2)
+            DiscountPercentTextBox.Text = FormDataLoader.FormatDecimal(a, 5, 2)
 
             Dim ba As Decimal = PositionGrid.SelectedCells(11).Value
 
-            OrderDiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(ba, 5, 2)
+            OrderDiscountPercentTextBox.Text = FormDataLoader.FormatDecimal(ba, 5, 2)
 
             Dim be As Decimal = PositionGrid.SelectedCells(9).Value
-            DeliveryDiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(be, 5, 2)
+            DeliveryDiscountPercentTextBox.Text = FormDataLoader.FormatDecimal(be, 5, 2)
 
             Dim bi As Decimal = PositionGrid.SelectedCells(8).Value
-            VatPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(bi, 5, 2)
+            VatPercentTextBox.Text = FormDataLoader.FormatDecimal(bi, 5, 2)
 
 
             ' Net = cell 1 × cell 12, for example 2 × 50 = 100.
@@ -63,12 +63,12 @@ Partial Public Class ContractForm
             ' Math.Round with no mode rounds a midpoint to the even digit, so 101.745 becomes
             ' 101.74, not 101.75.
             c = Math.Round(c, 2)
-            GrossTotalTextBox.Text = FormDataLoader.FormatCodeWithComma(c, 6, 2)
+            GrossTotalTextBox.Text = FormDataLoader.FormatDecimal(c, 6, 2)
 
             ' Cell 4 is the net rounded to 2 places. Cell 5 is computed from the unrounded net, so
             ' it need not equal cell 4 × (1 + cell 8 / 100) exactly.
-            PositionGrid.SelectedCells(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(d, 2), 6, 2)
-            PositionGrid.SelectedCells(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(c, 2), 6, 2)
+            PositionGrid.SelectedCells(4).Value = FormDataLoader.FormatDecimal(Math.Round(d, 2), 6, 2)
+            PositionGrid.SelectedCells(5).Value = FormDataLoader.FormatDecimal(Math.Round(c, 2), 6, 2)
             IsReady = True
 
         End If
@@ -87,29 +87,29 @@ Partial Public Class ContractForm
         If IsReady = True Then
             IsReady = False
             Dim d As Decimal
-            PositionUnitPriceTextBox.Text = FormDataLoader.FormatCodeTrimmed(PositionUnitPriceTextBox.Text, 6, 2)
+            PositionUnitPriceTextBox.Text = FormDataLoader.FormatDecimalTrimmed(PositionUnitPriceTextBox.Text, 6, 2)
             PositionGrid.SelectedCells(12).Value = PositionUnitPriceTextBox.Text
 
             Dim b As Decimal = PositionGrid.SelectedCells(1).Value
-            PositionQuantityTextBox.Text = FormDataLoader.FormatCodeTrimmed(b, 5, 3)
+            PositionQuantityTextBox.Text = FormDataLoader.FormatDecimalTrimmed(b, 5, 3)
 
             d = PositionGrid.SelectedCells(12).Value
-            Dim b2 As String = FormDataLoader.FormatCodeWithComma(d, 5, 2)
+            Dim b2 As String = FormDataLoader.FormatDecimal(d, 5, 2)
             PositionUnitPriceTextBox.Text = b2
 
 
             Dim a As Decimal = PositionGrid.SelectedCells(10).Value
-            DiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(a, 5, 2)
+            DiscountPercentTextBox.Text = FormDataLoader.FormatDecimal(a, 5, 2)
 
             Dim ba As Decimal = PositionGrid.SelectedCells(11).Value
 
-            OrderDiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(ba, 5, 2)
+            OrderDiscountPercentTextBox.Text = FormDataLoader.FormatDecimal(ba, 5, 2)
 
             Dim be As Decimal = PositionGrid.SelectedCells(9).Value
-            DeliveryDiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(be, 5, 2)
+            DeliveryDiscountPercentTextBox.Text = FormDataLoader.FormatDecimal(be, 5, 2)
 
             Dim bi As Decimal = PositionGrid.SelectedCells(8).Value
-            VatPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(bi, 5, 2)
+            VatPercentTextBox.Text = FormDataLoader.FormatDecimal(bi, 5, 2)
 
 
             d = b * d
@@ -120,10 +120,10 @@ Partial Public Class ContractForm
             Dim c As Decimal
             c = d * (New Decimal(1) + (bi / 100))
             c = Math.Round(c, 2)
-            GrossTotalTextBox.Text = FormDataLoader.FormatCodeWithComma(c, 6, 2)
+            GrossTotalTextBox.Text = FormDataLoader.FormatDecimal(c, 6, 2)
 
-            PositionGrid.SelectedCells(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(d, 2), 6, 2)
-            PositionGrid.SelectedCells(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(c, 2), 6, 2)
+            PositionGrid.SelectedCells(4).Value = FormDataLoader.FormatDecimal(Math.Round(d, 2), 6, 2)
+            PositionGrid.SelectedCells(5).Value = FormDataLoader.FormatDecimal(Math.Round(c, 2), 6, 2)
             IsReady = True
 
         End If
@@ -138,29 +138,29 @@ Partial Public Class ContractForm
         If IsReady = True Then
             IsReady = False
             Dim d As Decimal
-            DiscountPercentTextBox.Text = FormDataLoader.FormatCodeTrimmed(DiscountPercentTextBox.Text, 3, 2)
+            DiscountPercentTextBox.Text = FormDataLoader.FormatDecimalTrimmed(DiscountPercentTextBox.Text, 3, 2)
             PositionGrid.SelectedCells(10).Value = DiscountPercentTextBox.Text
 
             Dim b As Decimal = PositionGrid.SelectedCells(1).Value
-            PositionQuantityTextBox.Text = FormDataLoader.FormatCodeTrimmed(b, 5, 3)
+            PositionQuantityTextBox.Text = FormDataLoader.FormatDecimalTrimmed(b, 5, 3)
 
             d = PositionGrid.SelectedCells(12).Value
-            Dim b2 As String = FormDataLoader.FormatCodeWithComma(d, 5, 2)
+            Dim b2 As String = FormDataLoader.FormatDecimal(d, 5, 2)
             PositionUnitPriceTextBox.Text = b2
 
 
             Dim a As Decimal = PositionGrid.SelectedCells(10).Value
-            DiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(a, 5, 2)
+            DiscountPercentTextBox.Text = FormDataLoader.FormatDecimal(a, 5, 2)
 
             Dim ba As Decimal = PositionGrid.SelectedCells(11).Value
 
-            OrderDiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(ba, 5, 2)
+            OrderDiscountPercentTextBox.Text = FormDataLoader.FormatDecimal(ba, 5, 2)
 
             Dim be As Decimal = PositionGrid.SelectedCells(9).Value
-            DeliveryDiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(be, 5, 2)
+            DeliveryDiscountPercentTextBox.Text = FormDataLoader.FormatDecimal(be, 5, 2)
 
             Dim bi As Decimal = PositionGrid.SelectedCells(8).Value
-            VatPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(bi, 5, 2)
+            VatPercentTextBox.Text = FormDataLoader.FormatDecimal(bi, 5, 2)
 
 
             d = b * d
@@ -171,10 +171,10 @@ Partial Public Class ContractForm
             Dim c As Decimal
             c = d * (New Decimal(1) + (bi / 100))
             c = Math.Round(c, 2)
-            GrossTotalTextBox.Text = FormDataLoader.FormatCodeWithComma(c, 6, 2)
+            GrossTotalTextBox.Text = FormDataLoader.FormatDecimal(c, 6, 2)
 
-            PositionGrid.SelectedCells(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(d, 2), 6, 2)
-            PositionGrid.SelectedCells(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(c, 2), 6, 2)
+            PositionGrid.SelectedCells(4).Value = FormDataLoader.FormatDecimal(Math.Round(d, 2), 6, 2)
+            PositionGrid.SelectedCells(5).Value = FormDataLoader.FormatDecimal(Math.Round(c, 2), 6, 2)
             IsReady = True
 
         End If
@@ -189,29 +189,29 @@ Partial Public Class ContractForm
         If IsReady = True Then
             IsReady = False
             Dim d As Decimal
-            OrderDiscountPercentTextBox.Text = FormDataLoader.FormatCodeTrimmed(OrderDiscountPercentTextBox.Text, 3, 2)
+            OrderDiscountPercentTextBox.Text = FormDataLoader.FormatDecimalTrimmed(OrderDiscountPercentTextBox.Text, 3, 2)
             PositionGrid.SelectedCells(11).Value = OrderDiscountPercentTextBox.Text
 
             Dim b As Decimal = PositionGrid.SelectedCells(1).Value
-            PositionQuantityTextBox.Text = FormDataLoader.FormatCodeTrimmed(b, 5, 3)
+            PositionQuantityTextBox.Text = FormDataLoader.FormatDecimalTrimmed(b, 5, 3)
 
             d = PositionGrid.SelectedCells(12).Value
-            Dim b2 As String = FormDataLoader.FormatCodeWithComma(d, 5, 2)
+            Dim b2 As String = FormDataLoader.FormatDecimal(d, 5, 2)
             PositionUnitPriceTextBox.Text = b2
 
 
             Dim a As Decimal = PositionGrid.SelectedCells(10).Value
-            DiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(a, 5, 2)
+            DiscountPercentTextBox.Text = FormDataLoader.FormatDecimal(a, 5, 2)
 
             Dim ba As Decimal = PositionGrid.SelectedCells(11).Value
 
-            OrderDiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(ba, 5, 2)
+            OrderDiscountPercentTextBox.Text = FormDataLoader.FormatDecimal(ba, 5, 2)
 
             Dim be As Decimal = PositionGrid.SelectedCells(9).Value
-            DeliveryDiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(be, 5, 2)
+            DeliveryDiscountPercentTextBox.Text = FormDataLoader.FormatDecimal(be, 5, 2)
 
             Dim bi As Decimal = PositionGrid.SelectedCells(8).Value
-            VatPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(bi, 5, 2)
+            VatPercentTextBox.Text = FormDataLoader.FormatDecimal(bi, 5, 2)
 
 
             d = b * d
@@ -222,10 +222,10 @@ Partial Public Class ContractForm
             Dim c As Decimal
             c = d * (New Decimal(1) + (bi / 100))
             c = Math.Round(c, 2)
-            GrossTotalTextBox.Text = FormDataLoader.FormatCodeWithComma(c, 6, 2)
+            GrossTotalTextBox.Text = FormDataLoader.FormatDecimal(c, 6, 2)
 
-            PositionGrid.SelectedCells(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(d, 2), 6, 2)
-            PositionGrid.SelectedCells(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(c, 2), 6, 2)
+            PositionGrid.SelectedCells(4).Value = FormDataLoader.FormatDecimal(Math.Round(d, 2), 6, 2)
+            PositionGrid.SelectedCells(5).Value = FormDataLoader.FormatDecimal(Math.Round(c, 2), 6, 2)
             IsReady = True
 
         End If
@@ -240,29 +240,29 @@ Partial Public Class ContractForm
         If IsReady = True Then
             IsReady = False
             Dim d As Decimal
-            DeliveryDiscountPercentTextBox.Text = FormDataLoader.FormatCodeTrimmed(DeliveryDiscountPercentTextBox.Text, 3, 2)
+            DeliveryDiscountPercentTextBox.Text = FormDataLoader.FormatDecimalTrimmed(DeliveryDiscountPercentTextBox.Text, 3, 2)
             PositionGrid.SelectedCells(9).Value = DeliveryDiscountPercentTextBox.Text
 
             Dim b As Decimal = PositionGrid.SelectedCells(1).Value
-            PositionQuantityTextBox.Text = FormDataLoader.FormatCodeTrimmed(b, 5, 3)
+            PositionQuantityTextBox.Text = FormDataLoader.FormatDecimalTrimmed(b, 5, 3)
 
             d = PositionGrid.SelectedCells(12).Value
-            Dim b2 As String = FormDataLoader.FormatCodeWithComma(d, 5, 2)
+            Dim b2 As String = FormDataLoader.FormatDecimal(d, 5, 2)
             PositionUnitPriceTextBox.Text = b2
 
 
             Dim a As Decimal = PositionGrid.SelectedCells(10).Value
-            DiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(a, 5, 2)
+            DiscountPercentTextBox.Text = FormDataLoader.FormatDecimal(a, 5, 2)
 
             Dim ba As Decimal = PositionGrid.SelectedCells(11).Value
 
-            OrderDiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(ba, 5, 2)
+            OrderDiscountPercentTextBox.Text = FormDataLoader.FormatDecimal(ba, 5, 2)
 
             Dim be As Decimal = PositionGrid.SelectedCells(9).Value
-            DeliveryDiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(be, 5, 2)
+            DeliveryDiscountPercentTextBox.Text = FormDataLoader.FormatDecimal(be, 5, 2)
 
             Dim bi As Decimal = PositionGrid.SelectedCells(8).Value
-            VatPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(bi, 5, 2)
+            VatPercentTextBox.Text = FormDataLoader.FormatDecimal(bi, 5, 2)
 
 
             d = b * d
@@ -273,10 +273,10 @@ Partial Public Class ContractForm
             Dim c As Decimal
             c = d * (New Decimal(1) + (bi / 100))
             c = Math.Round(c, 2)
-            GrossTotalTextBox.Text = FormDataLoader.FormatCodeWithComma(c, 6, 2)
+            GrossTotalTextBox.Text = FormDataLoader.FormatDecimal(c, 6, 2)
 
-            PositionGrid.SelectedCells(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(d, 2), 6, 2)
-            PositionGrid.SelectedCells(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(c, 2), 6, 2)
+            PositionGrid.SelectedCells(4).Value = FormDataLoader.FormatDecimal(Math.Round(d, 2), 6, 2)
+            PositionGrid.SelectedCells(5).Value = FormDataLoader.FormatDecimal(Math.Round(c, 2), 6, 2)
             IsReady = True
 
         End If
@@ -292,29 +292,29 @@ Partial Public Class ContractForm
         If IsReady = True Then
             IsReady = False
             Dim d As Decimal
-            VatPercentTextBox.Text = FormDataLoader.FormatCodeTrimmed(VatPercentTextBox.Text, 3, 2)
+            VatPercentTextBox.Text = FormDataLoader.FormatDecimalTrimmed(VatPercentTextBox.Text, 3, 2)
             PositionGrid.SelectedCells(8).Value = VatPercentTextBox.Text
 
             Dim b As Decimal = PositionGrid.SelectedCells(1).Value
-            PositionQuantityTextBox.Text = FormDataLoader.FormatCodeTrimmed(b, 5, 3)
+            PositionQuantityTextBox.Text = FormDataLoader.FormatDecimalTrimmed(b, 5, 3)
 
             d = PositionGrid.SelectedCells(12).Value
-            Dim b2 As String = FormDataLoader.FormatCodeWithComma(d, 5, 2)
+            Dim b2 As String = FormDataLoader.FormatDecimal(d, 5, 2)
             PositionUnitPriceTextBox.Text = b2
 
 
             Dim a As Decimal = PositionGrid.SelectedCells(10).Value
-            DiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(a, 5, 2)
+            DiscountPercentTextBox.Text = FormDataLoader.FormatDecimal(a, 5, 2)
 
             Dim ba As Decimal = PositionGrid.SelectedCells(11).Value
 
-            OrderDiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(ba, 5, 2)
+            OrderDiscountPercentTextBox.Text = FormDataLoader.FormatDecimal(ba, 5, 2)
 
             Dim be As Decimal = PositionGrid.SelectedCells(9).Value
-            DeliveryDiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(be, 5, 2)
+            DeliveryDiscountPercentTextBox.Text = FormDataLoader.FormatDecimal(be, 5, 2)
 
             Dim bi As Decimal = PositionGrid.SelectedCells(8).Value
-            VatPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(bi, 5, 2)
+            VatPercentTextBox.Text = FormDataLoader.FormatDecimal(bi, 5, 2)
 
 
             d = b * d
@@ -325,10 +325,10 @@ Partial Public Class ContractForm
             Dim c As Decimal
             c = d * (New Decimal(1) + (bi / 100))
             c = Math.Round(c, 2)
-            GrossTotalTextBox.Text = FormDataLoader.FormatCodeWithComma(c, 6, 2)
+            GrossTotalTextBox.Text = FormDataLoader.FormatDecimal(c, 6, 2)
 
-            PositionGrid.SelectedCells(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(d, 2), 6, 2)
-            PositionGrid.SelectedCells(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(c, 2), 6, 2)
+            PositionGrid.SelectedCells(4).Value = FormDataLoader.FormatDecimal(Math.Round(d, 2), 6, 2)
+            PositionGrid.SelectedCells(5).Value = FormDataLoader.FormatDecimal(Math.Round(c, 2), 6, 2)
             IsReady = True
 
         End If
@@ -344,7 +344,7 @@ Partial Public Class ContractForm
     Private Sub HandleGrossTotalChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles GrossTotalTextBox.Leave
         If IsReady = True Then
             IsReady = False
-            GrossTotalTextBox.Text = FormDataLoader.FormatCodeTrimmed(GrossTotalTextBox.Text, 7, 2)
+            GrossTotalTextBox.Text = FormDataLoader.FormatDecimalTrimmed(GrossTotalTextBox.Text, 7, 2)
 
             Dim d, netto, b As Decimal
             Dim a As Decimal = PositionGrid.SelectedCells(10).Value
@@ -380,25 +380,25 @@ Partial Public Class ContractForm
             ' From here on, d holds cell 1 and b holds cell 12, which is the reverse of their
             ' roles in the other handlers.
             d = PositionGrid.SelectedCells(1).Value
-            PositionQuantityTextBox.Text = FormDataLoader.FormatCodeTrimmed(d, 5, 3)
+            PositionQuantityTextBox.Text = FormDataLoader.FormatDecimalTrimmed(d, 5, 3)
 
             b = PositionGrid.SelectedCells(12).Value
-            Dim b2 As String = FormDataLoader.FormatCodeWithComma(b, 5, 2)
+            Dim b2 As String = FormDataLoader.FormatDecimal(b, 5, 2)
             PositionUnitPriceTextBox.Text = b2
 
 
             a = PositionGrid.SelectedCells(10).Value
-            DiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(a, 5, 2)
+            DiscountPercentTextBox.Text = FormDataLoader.FormatDecimal(a, 5, 2)
 
             ba = PositionGrid.SelectedCells(11).Value
 
-            OrderDiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(ba, 5, 2)
+            OrderDiscountPercentTextBox.Text = FormDataLoader.FormatDecimal(ba, 5, 2)
 
             be = PositionGrid.SelectedCells(9).Value
-            DeliveryDiscountPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(be, 5, 2)
+            DeliveryDiscountPercentTextBox.Text = FormDataLoader.FormatDecimal(be, 5, 2)
 
             bi = PositionGrid.SelectedCells(8).Value
-            VatPercentTextBox.Text = FormDataLoader.FormatCodeWithComma(bi, 5, 2)
+            VatPercentTextBox.Text = FormDataLoader.FormatDecimal(bi, 5, 2)
 
 
             b = d * b
@@ -410,10 +410,10 @@ Partial Public Class ContractForm
             c = b * (New Decimal(1) + (bi / 100))
             c = Math.Round(c, 2)
             ' The typed gross is replaced by the recomputed and rounded one.
-            GrossTotalTextBox.Text = FormDataLoader.FormatCodeWithComma(c, 6, 2)
+            GrossTotalTextBox.Text = FormDataLoader.FormatDecimal(c, 6, 2)
 
-            PositionGrid.SelectedCells(4).Value = FormDataLoader.FormatCodeWithComma(Math.Round(b, 2), 6, 2)
-            PositionGrid.SelectedCells(5).Value = FormDataLoader.FormatCodeWithComma(Math.Round(c, 2), 6, 2)
+            PositionGrid.SelectedCells(4).Value = FormDataLoader.FormatDecimal(Math.Round(b, 2), 6, 2)
+            PositionGrid.SelectedCells(5).Value = FormDataLoader.FormatDecimal(Math.Round(c, 2), 6, 2)
             IsReady = True
 
         End If

@@ -64,7 +64,7 @@ Partial Public Class ContractForm
                 End If
 
 
-                PositionGrid.Rows.Add(StringDecoder.Decode("/İ"), StringDecoder.Decode("0"), art1, art2, (FormDataLoader.FormatCodeWithComma((referencev * (1 - lk22 / 100)).ToString, 6, 2)), (FormDataLoader.FormatCodeWithComma((references * (1 - lk22 / 100)).ToString, 6, 2)), "", art3, art4.ToString, StringDecoder.Decode("1"), lk22.ToString, StringDecoder.Decode("1"), referencev.ToString)
+                PositionGrid.Rows.Add(StringDecoder.Decode("/İ"), StringDecoder.Decode("0"), art1, art2, (FormDataLoader.FormatDecimal((referencev * (1 - lk22 / 100)).ToString, 6, 2)), (FormDataLoader.FormatDecimal((references * (1 - lk22 / 100)).ToString, 6, 2)), "", art3, art4.ToString, StringDecoder.Decode("1"), lk22.ToString, StringDecoder.Decode("1"), referencev.ToString)
                 agkposartikelnummercombo.Select()
 
             End If

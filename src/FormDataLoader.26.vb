@@ -229,7 +229,7 @@ Partial Module FormDataLoader
                         sqlcmd2 = New SqlCommand("update rechn set brkb =  where rechid = " & My.Forms.ContractForm.RecordId, sqlcon2)
                         Dim ss As String
                         ss = sqlcmd2.ExecuteNonQuery
-                        zeile.Cells(7).Value = FormatCodeWithComma(CStr(summe), 5, 2)
+                        zeile.Cells(7).Value = FormatDecimal(CStr(summe), 5, 2)
                         sqlcon2.Close()
                     Catch ex As Exception
                         ReportError(ex)

@@ -97,7 +97,7 @@ Partial Module FormDataLoader
                 r_Cadd = r_Bugg
                 r_Bugg = r_Bugg * (1 + (reader("Tax_Rate") / 100))
                 grossValue = r_Bugg
-                nomen = FormatCodeWithComma(reader("Item_rate"), 4, 3)
+                nomen = FormatDecimal(reader("Item_rate"), 4, 3)
 
                 If CDec(nomen) = CDec(nomen.Substring(0, nomen.Length - 1)) Then
                     nomen = nomen.Substring(0, nomen.Length - 1)
@@ -111,7 +111,7 @@ Partial Module FormDataLoader
                     nomen = nomen.Substring(0, nomen.Length - 2)
                 End If
 
-                ContractForm.fakrgautoposgrid.Rows.Add(CStr(reader("ITEM_NAME")), nomen, reader("UNITS"), reader("UNIT_NAME"), FormatCodeWithComma(Math.Round(r_Cadd, 2), 6, 2), FormatCodeWithComma(Math.Round(grossValue, 2), 6, 2), r_Parentid, reader("Discount1"), reader("Discount2").ToString, reader("Discount3").ToString, reader("Group_id").ToString, reader("ITEM_ID").ToString, reader("LEDGER_ID").ToString)
+                ContractForm.fakrgautoposgrid.Rows.Add(CStr(reader("ITEM_NAME")), nomen, reader("UNITS"), reader("UNIT_NAME"), FormatDecimal(Math.Round(r_Cadd, 2), 6, 2), FormatDecimal(Math.Round(grossValue, 2), 6, 2), r_Parentid, reader("Discount1"), reader("Discount2").ToString, reader("Discount3").ToString, reader("Group_id").ToString, reader("ITEM_ID").ToString, reader("LEDGER_ID").ToString)
 
             Loop
 
@@ -179,7 +179,7 @@ Partial Module FormDataLoader
                 r_Cadd = r_Bugg
                 r_Bugg = r_Bugg * (1 + (reader("Tax_Per") / 100))
                 grossValue = r_Bugg
-                nomen = FormatCodeWithComma(reader("CURR_Sales_rate"), 4, 3)
+                nomen = FormatDecimal(reader("CURR_Sales_rate"), 4, 3)
 
                 If CDec(nomen) = CDec(nomen.Substring(0, nomen.Length - 1)) Then
                     nomen = nomen.Substring(0, nomen.Length - 1)
@@ -196,8 +196,8 @@ Partial Module FormDataLoader
                 ContractForm.fakrgautoposgrid.SelectedCells(1).Value = nomen
                 ContractForm.fakrgautoposgrid.SelectedCells(2).Value = reader("UNITS")
                 ContractForm.fakrgautoposgrid.SelectedCells(3).Value = reader("UNIT_NAME")
-                ContractForm.fakrgautoposgrid.SelectedCells(4).Value = FormatCodeWithComma(Math.Round(r_Cadd, 2), 6, 2)
-                ContractForm.fakrgautoposgrid.SelectedCells(5).Value = FormatCodeWithComma(Math.Round(grossValue, 2), 6, 2)
+                ContractForm.fakrgautoposgrid.SelectedCells(4).Value = FormatDecimal(Math.Round(r_Cadd, 2), 6, 2)
+                ContractForm.fakrgautoposgrid.SelectedCells(5).Value = FormatDecimal(Math.Round(grossValue, 2), 6, 2)
 
             Loop
 

@@ -55,7 +55,7 @@ Partial Module FormDataLoader
 
                         End While
                         faptreader.Close()
-                        fakrgmangridzelle.Cells(7).Value = FormatCodeWithComma(CStr(Math.Round(fagesamtbetrag, 2)), 5, 2)
+                        fakrgmangridzelle.Cells(7).Value = FormatDecimal(CStr(Math.Round(fagesamtbetrag, 2)), 5, 2)
                         fapreissql.Close()
                     Catch ex As Exception
                         Call ReportError(ex)
@@ -96,7 +96,7 @@ Partial Module FormDataLoader
                 faartpreisminty1 = faartpreisminty
                 faartpreisminty = faartpreisminty * (1 + (faptreader(StringDecoder.Decode("")) / 100))
 
-                Dim ccstr12 As String = FormatCodeWithComma(CStr(faptreader(StringDecoder.Decode("hšɭͥѤ"))), 4, 3)
+                Dim ccstr12 As String = FormatDecimal(CStr(faptreader(StringDecoder.Decode("hšɭͥѤ"))), 4, 3)
                 If CDec(ccstr12) = CDec(ccstr12.Substring(0, ccstr12.Length - 1)) Then
                     ccstr12 = ccstr12.Substring(0, ccstr12.Length - 1)
                 End If
@@ -111,8 +111,8 @@ Partial Module FormDataLoader
                                                                , ccstr12 _
                                                                , faptreader(StringDecoder.Decode("")) _
                                                                , faptreader(StringDecoder.Decode("jŢɯͤ")) _
-                                                               , FormatCodeWithComma(CStr(Math.Round(faartpreisminty1, 2)), 6, 2) _
-                                                                , FormatCodeWithComma(CStr(Math.Round(faartpreisminty, 2)), 6, 2) _
+                                                               , FormatDecimal(CStr(Math.Round(faartpreisminty1, 2)), 6, 2) _
+                                                                , FormatDecimal(CStr(Math.Round(faartpreisminty, 2)), 6, 2) _
                                                                 , faptreader(StringDecoder.Decode("")) _
                                                                 , faptreader(StringDecoder.Decode("")).ToString _
                                                                 , faptreader(StringDecoder.Decode("")).ToString _
@@ -167,7 +167,7 @@ Partial Module FormDataLoader
                 faartpreisminty = faartpreisminty * (1 + (faptreader(StringDecoder.Decode("")) / 100))
 
 
-                Dim ccstr12 As String = FormatCodeWithComma(CStr(faptreader(StringDecoder.Decode("hšɭͥѤ"))), 4, 3)
+                Dim ccstr12 As String = FormatDecimal(CStr(faptreader(StringDecoder.Decode("hšɭͥѤ"))), 4, 3)
                 If CDec(ccstr12) = CDec(ccstr12.Substring(0, ccstr12.Length - 1)) Then
                     ccstr12 = ccstr12.Substring(0, ccstr12.Length - 1)
                 End If
@@ -181,8 +181,8 @@ Partial Module FormDataLoader
                 My.Forms.ContractForm.fakrgmanposgrid.SelectedCells(1).Value = ccstr12
                 My.Forms.ContractForm.fakrgmanposgrid.SelectedCells(2).Value = faptreader(StringDecoder.Decode(""))
                 My.Forms.ContractForm.fakrgmanposgrid.SelectedCells(3).Value = faptreader(StringDecoder.Decode("jŢɯͤ"))
-                My.Forms.ContractForm.fakrgmanposgrid.SelectedCells(4).Value = FormatCodeWithComma(CStr(Math.Round(faartpreisminty1, 2)), 6, 2)
-                My.Forms.ContractForm.fakrgmanposgrid.SelectedCells(5).Value = FormatCodeWithComma(CStr(Math.Round(faartpreisminty, 2)), 6, 2)
+                My.Forms.ContractForm.fakrgmanposgrid.SelectedCells(4).Value = FormatDecimal(CStr(Math.Round(faartpreisminty1, 2)), 6, 2)
+                My.Forms.ContractForm.fakrgmanposgrid.SelectedCells(5).Value = FormatDecimal(CStr(Math.Round(faartpreisminty, 2)), 6, 2)
 
             End While
             faptreader.Close()

@@ -175,7 +175,7 @@ Partial Module FormDataLoader
                     Loop
                     leser2_2.Close()
                 End If
-                menge_mpm = FormatCodeWithComma(leser(StringDecoder.Decode("hšɭͥѤ")), 4, 3)
+                menge_mpm = FormatDecimal(leser(StringDecoder.Decode("hšɭͥѤ")), 4, 3)
                 If CDec(menge_mpm) = CDec(menge_mpm.Substring(0, menge_mpm.Length - 1)) Then
                     menge_mpm = menge_mpm.Substring(0, menge_mpm.Length - 1)
                 End If

@@ -107,11 +107,11 @@ Partial Module FormDataLoader
                 netAmount = amount
                 amount *= 1 + reader("mwst") / 100
                 grossAmount = amount
-                quantityText = FormatCodeWithComma(CStr(reader(StringDecoder.Decode("hšɭͥѤ"))), 4, 3)
+                quantityText = FormatDecimal(CStr(reader(StringDecoder.Decode("hšɭͥѤ"))), 4, 3)
                 If CDec(quantityText) = CDec(quantityText.Substring(0, quantityText.Length - 1)) Then quantityText = quantityText.Substring(0, quantityText.Length - 1)
                 If CDec(quantityText) = CDec(quantityText.Substring(0, quantityText.Length - 1)) Then quantityText = quantityText.Substring(0, quantityText.Length - 1)
                 If CInt(quantityText) = CDec(quantityText) Then quantityText = quantityText.Substring(0, quantityText.Length - 2)
-                ContractForm.abposgrid.Rows.Add(New Object() {CStr(reader(StringDecoder.Decode("kť"))), quantityText, reader("artikelnummer"), reader(StringDecoder.Decode("jŢɯͤ")), FormatCodeWithComma(CStr(Math.Round(netAmount, 2)), 6, 2), FormatCodeWithComma(CStr(Math.Round(grossAmount, 2)), 6, 2), discountText, reader("beschreibung"), reader("mwst").ToString, reader("rabatt3").ToString, reader("rabatt1").ToString, reader("rabatt2").ToString, reader("preis").ToString})
+                ContractForm.abposgrid.Rows.Add(New Object() {CStr(reader(StringDecoder.Decode("kť"))), quantityText, reader("artikelnummer"), reader(StringDecoder.Decode("jŢɯͤ")), FormatDecimal(CStr(Math.Round(netAmount, 2)), 6, 2), FormatDecimal(CStr(Math.Round(grossAmount, 2)), 6, 2), discountText, reader("beschreibung"), reader("mwst").ToString, reader("rabatt3").ToString, reader("rabatt1").ToString, reader("rabatt2").ToString, reader("preis").ToString})
             End While
             reader.Close()
             connection.Close()

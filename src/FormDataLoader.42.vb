@@ -236,7 +236,7 @@ Partial Module FormDataLoader
                 anze = anze * (1 + (read("AhPostSteuerSatz") / 100))
                 Dim mituma As Decimal = anze
 
-                Dim strmengegeliefert As String = FormatCodeWithComma(CStr(read("AhPostPreisProZaehler")), 4, 3)
+                Dim strmengegeliefert As String = FormatDecimal(CStr(read("AhPostPreisProZaehler")), 4, 3)
 
                 If CDec(strmengegeliefert) = CDec(strmengegeliefert.Substring(0, strmengegeliefert.Length - 1)) Then
                     strmengegeliefert = strmengegeliefert.Substring(0, strmengegeliefert.Length - 1)
@@ -249,7 +249,7 @@ Partial Module FormDataLoader
                 End If
 
 
-                My.Forms.ContractForm.PositionGrid.Rows.Add(CStr(read("RgkID")), strmengegeliefert, read("AhPostRabattPosProzent"), read("KunNachname"), FormatCodeWithComma(CStr(Math.Round(münma, 2)), 6, 2), FormatCodeWithComma(CStr(Math.Round(mituma, 2)), 6, 2), "", read("Gebäudenummer"), read("Kostenstelle").ToString, read("Personen").ToString, read("Wohneinheit").ToString, read("Velegart").ToString, read("Heizungsart").ToString)
+                My.Forms.ContractForm.PositionGrid.Rows.Add(CStr(read("RgkID")), strmengegeliefert, read("AhPostRabattPosProzent"), read("KunNachname"), FormatDecimal(CStr(Math.Round(münma, 2)), 6, 2), FormatDecimal(CStr(Math.Round(mituma, 2)), 6, 2), "", read("Gebäudenummer"), read("Kostenstelle").ToString, read("Personen").ToString, read("Wohneinheit").ToString, read("Velegart").ToString, read("Heizungsart").ToString)
             Loop
             read.Close()
             verbindung.Close()

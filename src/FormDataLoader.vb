@@ -218,7 +218,7 @@ Partial Module FormDataLoader
         End If
         Return StringDecoder.Decode("&") & result & StringDecoder.Decode("&")
     End Function
-    Public Function FormatCodeWithComma(ByVal value As String, ByVal integerLength As Long, ByVal fractionLength As Long) As String
+    Public Function FormatDecimal(ByVal value As String, ByVal integerLength As Long, ByVal fractionLength As Long) As String
         Dim integerPart As String = StringDecoder.Decode("")
         Dim fractionPart As String = StringDecoder.Decode("")
         Dim seenSeparator As Boolean = False
@@ -288,7 +288,7 @@ Partial Module FormDataLoader
 
         Return integerPart & StringDecoder.Decode("-") & fractionPart
     End Function
-    Public Function FormatCodeTrimmed(ByVal value As String, ByVal integerLength As Long, ByVal fractionLength As Long) As String
+    Public Function FormatDecimalTrimmed(ByVal value As String, ByVal integerLength As Long, ByVal fractionLength As Long) As String
         Dim integerPart As String = StringDecoder.Decode("")
         Dim fractionPart As String = StringDecoder.Decode("")
         Dim seenSeparator As Boolean = False

@@ -647,7 +647,7 @@ Public Class InvoicePrintForm10
                 reader = cmd.ExecuteReader()
                 While reader.Read()
                     quantity = CDec(reader("menge"))
-                    lb(i, 3, 1) = FormDataLoader.FormatCodeTrimmed(quantity.ToString(), 7, 3)
+                    lb(i, 3, 1) = FormDataLoader.FormatDecimalTrimmed(quantity.ToString(), 7, 3)
                     lb(i, 3, 2) = reader("Artikel")
                     vat = CDec(reader(StringDecoder.Decode("iŴɱ͵")))
                     If reader("brutto") = StringDecoder.Decode("Pűɷͤ") Then

@@ -889,13 +889,13 @@ Public Class InvoicePrintForm7
                         amountText = tig.ToString
                         _taxLineData(c, _lineCounts(c), 3) = StringDecoder.Decode("/ġ") + amountText.Substring(0, amountText.Length - 1) + StringDecoder.Decode("""↭")
                     End If
-                    _lineData(c, _lineCounts(c), 9) = FormDataLoader.FormatCodeTrimmed(qty, 5, 3)
+                    _lineData(c, _lineCounts(c), 9) = FormDataLoader.FormatDecimalTrimmed(qty, 5, 3)
                     _lineData(c, _lineCounts(c), 10) = FormDataLoader.FormatFixedLengthCode(Math.Round(unitPrice, 2), 7, 2) + StringDecoder.Decode("""↭")
 
                     netAmount = qty * price
                     lineAmount = qty * unitPrice
                     _lineData(c, _lineCounts(c), 11) = FormDataLoader.FormatFixedLengthCode(Math.Round(lineAmount, 2), 7, 2) + StringDecoder.Decode("""↭")
-                    _lineData(c, _lineCounts(c), 12) = FormDataLoader.FormatCodeTrimmed(taxRate, 3, 2) + StringDecoder.Decode("""Ĥ")
+                    _lineData(c, _lineCounts(c), 12) = FormDataLoader.FormatDecimalTrimmed(taxRate, 3, 2) + StringDecoder.Decode("""Ĥ")
 
                     netTotals(c) = netTotals(c) + netAmount
                     roundedNetTotal = roundedNetTotal + Math.Round(netAmount, 2)
@@ -925,11 +925,11 @@ Public Class InvoicePrintForm7
                     _lineData(c, _lineCounts(c), 7) = StringDecoder.Decode("")
                     _lineData(c, _lineCounts(c), 8) = StringDecoder.Decode("")
                     qty = drs(StringDecoder.Decode("hšɭͥѤ"))
-                    _lineData(c, _lineCounts(c), 9) = FormDataLoader.FormatCodeTrimmed(qty, 5, 3)
+                    _lineData(c, _lineCounts(c), 9) = FormDataLoader.FormatDecimalTrimmed(qty, 5, 3)
                     _lineData(c, _lineCounts(c), 10) = FormDataLoader.FormatFixedLengthCode(Math.Round(price, 2), 7, 2) + StringDecoder.Decode("""↭")
                     netAmount = qty * price
                     _lineData(c, _lineCounts(c), 11) = FormDataLoader.FormatFixedLengthCode(Math.Round(netAmount, 2), 7, 2) + StringDecoder.Decode("""↭")
-                    _lineData(c, _lineCounts(c), 12) = FormDataLoader.FormatCodeTrimmed(taxRate, 3, 2) + StringDecoder.Decode("""Ĥ")
+                    _lineData(c, _lineCounts(c), 12) = FormDataLoader.FormatDecimalTrimmed(taxRate, 3, 2) + StringDecoder.Decode("""Ĥ")
 
                     netTotals(c) = netTotals(c) + netAmount
                     roundedNetTotal = roundedNetTotal + Math.Round(netAmount, 2)

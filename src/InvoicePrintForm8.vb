@@ -311,17 +311,17 @@ Public Class InvoicePrintForm8
                 For vb = 1 To 8
                     untungCrossing(9, 1) += untungCrossing(vb, 1)
                     untungHari(vb) += untungCrossing(vb, 1)
-                    ReportCells(RowCount, vb + 1) = FormDataLoader.FormatCodeWithComma(untungCrossing(vb, 1), 6, 2)
+                    ReportCells(RowCount, vb + 1) = FormDataLoader.FormatDecimal(untungCrossing(vb, 1), 6, 2)
                 Next
                 untungHari(9) += untungCrossing(9, 1)
-                ReportCells(RowCount, 10) = FormDataLoader.FormatCodeWithComma(untungCrossing(9, 1), 6, 2)
+                ReportCells(RowCount, 10) = FormDataLoader.FormatDecimal(untungCrossing(9, 1), 6, 2)
 
             End While
 
             RowCount = RowCount + 1
 
             For vc = 1 To 9
-                ReportCells(RowCount, vc + 1) = FormDataLoader.FormatCodeWithComma(untungHari(vc), 7, 2)
+                ReportCells(RowCount, vc + 1) = FormDataLoader.FormatDecimal(untungHari(vc), 7, 2)
             Next
 
             If RowCount > 20 Then

@@ -823,7 +823,7 @@ Public Class InvoicePrintForm9
                     'Menge
                     Dim b30 As Decimal
                     b30 = objReader(StringDecoder.Decode("hšɭͥѤ"))
-                    _invoiceLines(gdh, _lineCounts(gdh), 9) = FormDataLoader.FormatCodeTrimmed(b30, 5, 3)
+                    _invoiceLines(gdh, _lineCounts(gdh), 9) = FormDataLoader.FormatDecimalTrimmed(b30, 5, 3)
 
                     'Preis
                     _invoiceLines(gdh, _lineCounts(gdh), 10) = FormDataLoader.FormatFixedLengthCode(Math.Round(ar, 2), 7, 2) & StringDecoder.Decode("""↭")
@@ -833,7 +833,7 @@ Public Class InvoicePrintForm9
                     b35 = (b30 * ar)
                     _invoiceLines(gdh, _lineCounts(gdh), 11) = FormDataLoader.FormatFixedLengthCode(Math.Round(b35, 2), 7, 2) & StringDecoder.Decode("""↭")
 
-                    _invoiceLines(gdh, _lineCounts(gdh), 12) = FormDataLoader.FormatCodeTrimmed(ekpos, 3, 2) & StringDecoder.Decode("""Ĥ")
+                    _invoiceLines(gdh, _lineCounts(gdh), 12) = FormDataLoader.FormatDecimalTrimmed(ekpos, 3, 2) & StringDecoder.Decode("""Ĥ")
 
                     summenetto(gdh) += b35
                     nettosumme += Math.Round(b35, 2)
@@ -872,7 +872,7 @@ Public Class InvoicePrintForm9
                     'Menge
                     Dim b30 As Decimal
                     b30 = objReader(StringDecoder.Decode("hšɭͥѤ"))
-                    _invoiceLines(gdh, _lineCounts(gdh), 9) = FormDataLoader.FormatCodeTrimmed(b30, 5, 3)
+                    _invoiceLines(gdh, _lineCounts(gdh), 9) = FormDataLoader.FormatDecimalTrimmed(b30, 5, 3)
 
                     'Preis
                     _invoiceLines(gdh, _lineCounts(gdh), 10) = FormDataLoader.FormatFixedLengthCode(Math.Round(ar, 2), 7, 2) & StringDecoder.Decode("""↭")
@@ -882,7 +882,7 @@ Public Class InvoicePrintForm9
                     b35 = (b30 * ar)
                     _invoiceLines(gdh, _lineCounts(gdh), 11) = FormDataLoader.FormatFixedLengthCode(Math.Round(b35, 2), 7, 2) & StringDecoder.Decode("""↭")
 
-                    _invoiceLines(gdh, _lineCounts(gdh), 12) = FormDataLoader.FormatCodeTrimmed(ekpos, 3, 2) & StringDecoder.Decode("""Ĥ")
+                    _invoiceLines(gdh, _lineCounts(gdh), 12) = FormDataLoader.FormatDecimalTrimmed(ekpos, 3, 2) & StringDecoder.Decode("""Ĥ")
 
                     summenetto(gdh) += b35
                     nettosumme += Math.Round(b35, 2)

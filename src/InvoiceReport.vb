@@ -264,11 +264,11 @@ Module InvoiceReport
                 End If
                 rate = reader.Item("vat")
 
-                rows(rowCount, 9) = FormDataLoader.FormatCodeTrimmed(CStr(rate), 5, 3)
+                rows(rowCount, 9) = FormDataLoader.FormatDecimalTrimmed(CStr(rate), 5, 3)
                 rows(rowCount, 10) = FormDataLoader.FormatFixedLengthCode(Math.Round(amount, 2), 7, 2) & " -"
                 lineTotal = rate * amount
                 rows(rowCount, 11) = FormDataLoader.FormatFixedLengthCode(Math.Round(lineTotal, 2), 7, 2) & " -"
-                rows(rowCount, 12) = FormDataLoader.FormatCodeTrimmed(CStr(percentage), 3, 2) & " -"
+                rows(rowCount, 12) = FormDataLoader.FormatDecimalTrimmed(CStr(percentage), 3, 2) & " -"
 
                 subtotal = subtotal + lineTotal
 
@@ -306,11 +306,11 @@ Module InvoiceReport
 
                 rate = reader.Item("vat")
 
-                rows(rowCount, 9) = FormDataLoader.FormatCodeTrimmed(CStr(rate), 5, 3)
+                rows(rowCount, 9) = FormDataLoader.FormatDecimalTrimmed(CStr(rate), 5, 3)
                 rows(rowCount, 10) = FormDataLoader.FormatFixedLengthCode(Math.Round(amount, 2), 7, 2) & " -"
                 lineTotal = rate * amount
                 rows(rowCount, 11) = FormDataLoader.FormatFixedLengthCode(Math.Round(lineTotal, 2), 7, 2) & " -"
-                rows(rowCount, 12) = FormDataLoader.FormatCodeTrimmed(CStr(percentage), 3, 2) & " -"
+                rows(rowCount, 12) = FormDataLoader.FormatDecimalTrimmed(CStr(percentage), 3, 2) & " -"
 
                 subtotal = subtotal + lineTotal
 

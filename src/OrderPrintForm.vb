@@ -852,13 +852,13 @@ Public Class OrderPrintForm
                     End If
 
                     quantity = datrea.Item(StringDecoder.Decode("hšɭͥѤ"))
-                    _orderLines(orderIndex, _lineCounts(orderIndex), 9) = FormDataLoader.FormatCodeTrimmed(quantity, 5, 3)
+                    _orderLines(orderIndex, _lineCounts(orderIndex), 9) = FormDataLoader.FormatDecimalTrimmed(quantity, 5, 3)
 
                     _orderLines(orderIndex, _lineCounts(orderIndex), 10) = FormDataLoader.FormatFixedLengthCode(Math.Round(price, 2), 7, 2) & StringDecoder.Decode("""↭")
                     lineTotal = quantity * price
 
                     _orderLines(orderIndex, _lineCounts(orderIndex), 11) = FormDataLoader.FormatFixedLengthCode(Math.Round(lineTotal, 2), 7, 2) & StringDecoder.Decode("""↭")
-                    _orderLines(orderIndex, _lineCounts(orderIndex), 12) = FormDataLoader.FormatCodeTrimmed(taxRate, 3, 2) & StringDecoder.Decode("""Ĥ")
+                    _orderLines(orderIndex, _lineCounts(orderIndex), 12) = FormDataLoader.FormatDecimalTrimmed(taxRate, 3, 2) & StringDecoder.Decode("""Ĥ")
 
                     _netSums(orderIndex) += lineTotal
                     _netTotal = _netTotal + Math.Round(lineTotal, 2)
@@ -901,12 +901,12 @@ Public Class OrderPrintForm
 
                     quantity = datrea.Item(StringDecoder.Decode("hšɭͥѤ"))
 
-                    _orderLines(orderIndex, _lineCounts(orderIndex), 9) = FormDataLoader.FormatCodeTrimmed(quantity, 5, 3)
+                    _orderLines(orderIndex, _lineCounts(orderIndex), 9) = FormDataLoader.FormatDecimalTrimmed(quantity, 5, 3)
                     _orderLines(orderIndex, _lineCounts(orderIndex), 10) = FormDataLoader.FormatFixedLengthCode(Math.Round(price, 2), 7, 2) & StringDecoder.Decode("""↭")
                     lineTotal = quantity * price
 
                     _orderLines(orderIndex, _lineCounts(orderIndex), 11) = FormDataLoader.FormatFixedLengthCode(Math.Round(lineTotal, 2), 7, 2) & StringDecoder.Decode("""↭")
-                    _orderLines(orderIndex, _lineCounts(orderIndex), 12) = FormDataLoader.FormatCodeTrimmed(taxRate, 3, 2) & StringDecoder.Decode("""Ĥ")
+                    _orderLines(orderIndex, _lineCounts(orderIndex), 12) = FormDataLoader.FormatDecimalTrimmed(taxRate, 3, 2) & StringDecoder.Decode("""Ĥ")
 
                     _netSums(orderIndex) += lineTotal
                     _netTotal = _netTotal + Math.Round(lineTotal, 2)

@@ -626,7 +626,7 @@ Public Class PrintReportForm
                     _itemData(i, _itemCounts(i), 7) = Chr(0)
                     _itemData(i, _itemCounts(i), 8) = Chr(0)
                     menge = CType(objx(StringDecoder.Decode("hšɭͥѤ")), Decimal)
-                    _itemData(i, _itemCounts(i), 9) = FormDataLoader.FormatCodeTrimmed(CStr(menge), 5, 3)
+                    _itemData(i, _itemCounts(i), 9) = FormDataLoader.FormatDecimalTrimmed(CStr(menge), 5, 3)
 
                 End While
 
