@@ -51,179 +51,179 @@ Partial Public Class ContractForm
         End If
     End Sub
 
-    Private Sub RefreshArticleList1(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox1.Leave
+    Private Sub NormalizeFieldsOnLeave1(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox1.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList2(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox2.Leave
+    Private Sub NormalizeFieldsOnLeave2(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox2.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList3(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox3.Leave
+    Private Sub NormalizeFieldsOnLeave3(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox3.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList4(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox4.Leave
+    Private Sub NormalizeFieldsOnLeave4(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox4.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList5(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox5.Leave
+    Private Sub NormalizeFieldsOnLeave5(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox5.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList6(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox6.Leave
+    Private Sub NormalizeFieldsOnLeave6(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox6.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList7(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox13.Leave
+    Private Sub NormalizeFieldsOnLeave7(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox13.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList8(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox14.Leave
+    Private Sub NormalizeFieldsOnLeave8(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox14.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList9(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox15.Leave
+    Private Sub NormalizeFieldsOnLeave9(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox15.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList10(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub NormalizeFieldsOnLeave10(ByVal sender As Object, ByVal e As System.EventArgs)
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList11(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub NormalizeFieldsOnLeave11(ByVal sender As Object, ByVal e As System.EventArgs)
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList12(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub NormalizeFieldsOnLeave12(ByVal sender As Object, ByVal e As System.EventArgs)
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList13(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox25.Leave
+    Private Sub NormalizeFieldsOnLeave13(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox25.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList14(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox26.Leave
+    Private Sub NormalizeFieldsOnLeave14(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox26.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList15(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox27.Leave
+    Private Sub NormalizeFieldsOnLeave15(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox27.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList16(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox28.Leave
+    Private Sub NormalizeFieldsOnLeave16(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox28.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList17(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox29.Leave
+    Private Sub NormalizeFieldsOnLeave17(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox29.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList18(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox39.Leave
+    Private Sub NormalizeFieldsOnLeave18(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox39.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList19(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox69.Leave
+    Private Sub NormalizeFieldsOnLeave19(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox69.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList20(ByVal sender As Object, ByVal e As System.EventArgs) Handles mahntextbox1.Leave
+    Private Sub NormalizeFieldsOnLeave20(ByVal sender As Object, ByVal e As System.EventArgs) Handles mahntextbox1.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList21(ByVal sender As Object, ByVal e As System.EventArgs) Handles mahntextbox2.Leave
+    Private Sub NormalizeFieldsOnLeave21(ByVal sender As Object, ByVal e As System.EventArgs) Handles mahntextbox2.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList22(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox44.Leave
+    Private Sub NormalizeFieldsOnLeave22(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox44.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList23(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox67.Leave
+    Private Sub NormalizeFieldsOnLeave23(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox67.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList24(ByVal sender As Object, ByVal e As System.EventArgs) Handles stammskontoprozenttb.Leave
+    Private Sub NormalizeFieldsOnLeave24(ByVal sender As Object, ByVal e As System.EventArgs) Handles stammskontoprozenttb.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList25(ByVal sender As Object, ByVal e As System.EventArgs) Handles stammskontotagetb.Leave
+    Private Sub NormalizeFieldsOnLeave25(ByVal sender As Object, ByVal e As System.EventArgs) Handles stammskontotagetb.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList26(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox60.Leave
+    Private Sub NormalizeFieldsOnLeave26(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox60.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList27(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox46.Leave
+    Private Sub NormalizeFieldsOnLeave27(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox46.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList28(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox45.Leave
+    Private Sub NormalizeFieldsOnLeave28(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox45.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList29(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox68.Leave
+    Private Sub NormalizeFieldsOnLeave29(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox68.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList30(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox57.Leave
+    Private Sub NormalizeFieldsOnLeave30(ByVal sender As Object, ByVal e As System.EventArgs) Handles KryptonTextBox57.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList31(ByVal sender As Object, ByVal e As System.EventArgs) Handles stammdatenruecklasttb.Leave
+    Private Sub NormalizeFieldsOnLeave31(ByVal sender As Object, ByVal e As System.EventArgs) Handles stammdatenruecklasttb.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList32(ByVal sender As Object, ByVal e As System.EventArgs) Handles stammdatenruecklastzztb.Leave
+    Private Sub NormalizeFieldsOnLeave32(ByVal sender As Object, ByVal e As System.EventArgs) Handles stammdatenruecklastzztb.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList33(ByVal sender As Object, ByVal e As System.EventArgs) Handles rgneutextobenrtb.Leave
+    Private Sub NormalizeFieldsOnLeave33(ByVal sender As Object, ByVal e As System.EventArgs) Handles rgneutextobenrtb.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList34(ByVal sender As Object, ByVal e As System.EventArgs) Handles rgneutextuntenrtb.Leave
+    Private Sub NormalizeFieldsOnLeave34(ByVal sender As Object, ByVal e As System.EventArgs) Handles rgneutextuntenrtb.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList35(ByVal sender As Object, ByVal e As System.EventArgs) Handles rglstextobenrtb.Leave
+    Private Sub NormalizeFieldsOnLeave35(ByVal sender As Object, ByVal e As System.EventArgs) Handles rglstextobenrtb.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList36(ByVal sender As Object, ByVal e As System.EventArgs) Handles rglstextuntenrtb.Leave
+    Private Sub NormalizeFieldsOnLeave36(ByVal sender As Object, ByVal e As System.EventArgs) Handles rglstextuntenrtb.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList37(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListRbTopRichBox.Leave
+    Private Sub NormalizeFieldsOnLeave37(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListRbTopRichBox.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList38(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListRbBottomRichBox.Leave
+    Private Sub NormalizeFieldsOnLeave38(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListRbBottomRichBox.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList39(ByVal sender As Object, ByVal e As System.EventArgs) Handles TopNoteTextBox.Leave
+    Private Sub NormalizeFieldsOnLeave39(ByVal sender As Object, ByVal e As System.EventArgs) Handles TopNoteTextBox.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList40(ByVal sender As Object, ByVal e As System.EventArgs) Handles BottomNoteTextBox.Leave
+    Private Sub NormalizeFieldsOnLeave40(ByVal sender As Object, ByVal e As System.EventArgs) Handles BottomNoteTextBox.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList41(ByVal sender As Object, ByVal e As System.EventArgs) Handles sdlstextuntentb.Leave
+    Private Sub NormalizeFieldsOnLeave41(ByVal sender As Object, ByVal e As System.EventArgs) Handles sdlstextuntentb.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList42(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub NormalizeFieldsOnLeave42(ByVal sender As Object, ByVal e As System.EventArgs)
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList43(ByVal sender As Object, ByVal e As System.EventArgs) Handles sdagtextobentb.Leave
+    Private Sub NormalizeFieldsOnLeave43(ByVal sender As Object, ByVal e As System.EventArgs) Handles sdagtextobentb.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 
-    Private Sub RefreshArticleList44(ByVal sender As Object, ByVal e As System.EventArgs) Handles sdabtextobentb.Leave
+    Private Sub NormalizeFieldsOnLeave44(ByVal sender As Object, ByVal e As System.EventArgs) Handles sdabtextobentb.Leave
         FormDataLoader.NormalizeInvoiceFields()
     End Sub
 

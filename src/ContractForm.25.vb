@@ -31,13 +31,13 @@ Partial Class ContractForm
         AutoRefresh = True
     End Sub
 
-    Private Sub OnSearchTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles artikelneugaleriegruppecb.SelectedIndexChanged
+    Private Sub OnGalleryGroupChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles artikelneugaleriegruppecb.SelectedIndexChanged
         If AutoRefresh = True Then
             FormDataLoader.RefreshArticleGallery()
         End If
     End Sub
 
-    Private Sub OnSearchRefresh(ByVal sender As Object, ByVal e As System.EventArgs) Handles artikelneugalerieaktivcb.CheckStateChanged
+    Private Sub OnGalleryActiveChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles artikelneugalerieaktivcb.CheckStateChanged
         If AutoRefresh = True Then
             FormDataLoader.RefreshArticleGallery()
         End If
@@ -254,55 +254,55 @@ Partial Class ContractForm
         artikelneuartikelnummertb.Text = FormDataLoader.IntersectUpperCase(artikelneuartikelnummertb.Text)
     End Sub
 
-    Private Sub OnArticleNameChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles artikelneuaktivcb.CheckedChanged
+    Private Sub OnArticleActiveChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles artikelneuaktivcb.CheckedChanged
         If AutoRefresh = True Then
             artikelneuaendernbutton.Visible = True
         End If
     End Sub
 
-    Private Sub OnDescriptionChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles artikelneunettoradio.CheckedChanged
+    Private Sub OnArticleNetChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles artikelneunettoradio.CheckedChanged
         If AutoRefresh = True Then
             artikelneuaendernbutton.Visible = True
         End If
     End Sub
 
-    Private Sub OnPriceChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles artikelneubruttoradio.CheckedChanged
+    Private Sub OnArticleGrossChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles artikelneubruttoradio.CheckedChanged
         If AutoRefresh = True Then
             artikelneuaendernbutton.Visible = True
         End If
     End Sub
 
-    Private Sub OnShippingChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles artikelneuartikelgruppecb.SelectedIndexChanged
+    Private Sub OnArticleGroupChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles artikelneuartikelgruppecb.SelectedIndexChanged
         If AutoRefresh = True Then
             artikelneuaendernbutton.Visible = True
         End If
     End Sub
 
-    Private Sub OnQuantityChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewArticleVatGroupComboBox.SelectedIndexChanged
+    Private Sub OnArticleVatGroupChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewArticleVatGroupComboBox.SelectedIndexChanged
         If AutoRefresh = True Then
             artikelneuaendernbutton.Visible = True
         End If
     End Sub
 
-    Private Sub OnActiveToggled(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles artikelneuversandgruppecb.SelectedIndexChanged
+    Private Sub OnArticleShippingGroupChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles artikelneuversandgruppecb.SelectedIndexChanged
         If AutoRefresh = True Then
             artikelneuaendernbutton.Visible = True
         End If
     End Sub
 
-    Private Sub OnNetToggled(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles artikelneulaufzeitgruppecb.SelectedIndexChanged
+    Private Sub OnArticleRuntimeGroupChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles artikelneulaufzeitgruppecb.SelectedIndexChanged
         If AutoRefresh = True Then
             artikelneuaendernbutton.Visible = True
         End If
     End Sub
 
-    Private Sub OnCategoryChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles artikelneunametb.TextChanged
+    Private Sub OnArticleNameChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles artikelneunametb.TextChanged
         If AutoRefresh = True Then
             artikelneuaendernbutton.Visible = True
         End If
     End Sub
 
-    Private Sub OnStockGroupChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles artikelneubeschreibungtb.TextChanged
+    Private Sub OnArticleDescriptionChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles artikelneubeschreibungtb.TextChanged
         If AutoRefresh = True Then
             artikelneuaendernbutton.Visible = True
         End If

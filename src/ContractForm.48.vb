@@ -256,7 +256,7 @@ Partial Public Class ContractForm
 
     End Sub
 
-    Private Sub OnUnitPriceChanged(sender As Object, e As EventArgs) Handles autofakpostb1.Leave
+    Private Sub OnQuantityChanged(sender As Object, e As EventArgs) Handles autofakpostb1.Leave
         If IsReady Then
             IsReady = False
             Dim ak As Decimal
@@ -311,7 +311,7 @@ Partial Public Class ContractForm
 
 
 
-    Private Sub OnNetPriceChanged(sender As Object, e As EventArgs) Handles autofakpostb2.Leave
+    Private Sub OnUnitPriceChanged(sender As Object, e As EventArgs) Handles autofakpostb2.Leave
         If IsReady Then
             IsReady = False
             Dim ak As Decimal

@@ -7,7 +7,7 @@ Partial Public Class ContractForm
     ''' and 8 the three discounts, 7 tax, 4 net, 5 gross, 3 note and 6 remark. Changing the column
     ''' layout means changing every handler.
     ''' </summary>
-    Private Sub HandlePriceChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles manfakpostb1.Leave
+    Private Sub HandleManualQuantityChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles manfakpostb1.Leave
         If IsActive = True Then
             IsActive = False
             manfakpostb1.Text = FormDataLoader.FormatDecimalTrimmed(manfakpostb1.Text, 5, 3)
@@ -47,7 +47,7 @@ Partial Public Class ContractForm
     ''' <summary>
     ''' Unit price handler: same recalculation as for quantity, but it writes cell 11 first.
     ''' </summary>
-    Private Sub HandleValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles manfakpostb2.Leave
+    Private Sub HandleManualUnitPriceChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles manfakpostb2.Leave
         If IsActive = True Then
             IsActive = False
             manfakpostb2.Text = FormDataLoader.FormatDecimalTrimmed(manfakpostb2.Text, 6, 2)

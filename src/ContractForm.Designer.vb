@@ -313,14 +313,14 @@ Partial Class ContractForm
         AddHandler Me.laanredeBox.SelectedIndexChanged, AddressOf Me.UpdatePageHeadingOnFocus
         AddHandler Me.kdstammdatenspeichernbutton.VisibleChanged, AddressOf Me.UpdatePageHeadingOnActivate
         AddHandler Me.raanredebox.Leave, AddressOf Me.RefreshDisplayStep14
-        AddHandler Me.KryptonTextBox83.Leave, AddressOf Me.RefreshArticleList10
-        AddHandler Me.KryptonTextBox84.Leave, AddressOf Me.RefreshArticleList10
-        AddHandler Me.KryptonTextBox85.Leave, AddressOf Me.RefreshArticleList10
-        AddHandler Me.KryptonTextBox86.Leave, AddressOf Me.RefreshArticleList11
-        AddHandler Me.KryptonTextBox87.Leave, AddressOf Me.RefreshArticleList11
-        AddHandler Me.KryptonTextBox89.Leave, AddressOf Me.RefreshArticleList12
-        AddHandler Me.KryptonTextBox91.Leave, AddressOf Me.RefreshArticleList12
-        AddHandler Me.KryptonTextBox88.Leave, AddressOf Me.RefreshArticleList42
+        AddHandler Me.KryptonTextBox83.Leave, AddressOf Me.NormalizeFieldsOnLeave10
+        AddHandler Me.KryptonTextBox84.Leave, AddressOf Me.NormalizeFieldsOnLeave10
+        AddHandler Me.KryptonTextBox85.Leave, AddressOf Me.NormalizeFieldsOnLeave10
+        AddHandler Me.KryptonTextBox86.Leave, AddressOf Me.NormalizeFieldsOnLeave11
+        AddHandler Me.KryptonTextBox87.Leave, AddressOf Me.NormalizeFieldsOnLeave11
+        AddHandler Me.KryptonTextBox89.Leave, AddressOf Me.NormalizeFieldsOnLeave12
+        AddHandler Me.KryptonTextBox91.Leave, AddressOf Me.NormalizeFieldsOnLeave12
+        AddHandler Me.KryptonTextBox88.Leave, AddressOf Me.NormalizeFieldsOnLeave42
         AddHandler Me.KryptonTextBox1.TextChanged, AddressOf Me.AppendHeadingSuffixOne
         AddHandler Me.KryptonTextBox2.TextChanged, AddressOf Me.AppendHeadingSuffixOne
         AddHandler Me.KryptonTextBox3.TextChanged, AddressOf Me.AppendHeadingSuffixOne
