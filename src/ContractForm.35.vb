@@ -4,7 +4,7 @@ Imports ComponentFactory.Krypton.Toolkit
 Partial Public Class ContractForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub SaveContract2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles vloeschenbutton.Click
+    Private Sub DeleteContract(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles vloeschenbutton.Click
         FormDataLoader.ResetSearchBox()
         Try
             Dim loeschen As New SqlConnection

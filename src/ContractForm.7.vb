@@ -258,7 +258,7 @@ Partial Public Class ContractForm
 
     End Sub
 
-    Private Sub CreateReminders(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles kdagkbutton.Click
+    Private Sub CreateCustomerQuote(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles kdagkbutton.Click
 
 
         FormDataLoader.ResetSearchBox()

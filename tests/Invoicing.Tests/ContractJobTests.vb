@@ -84,7 +84,7 @@ Public Class ContractJobTests
             r.Selected = CStr(r.Cells(0).Value) = CStr(id)
         Next
         Dim listed = main.vertragsgrid.RowCount
-        AnsweringYes(Sub() Click("SaveContract2"))
+        AnsweringYes(Sub() Click("DeleteContract"))
         Assert.Equal("Ja", CStr(Vertraege("SELECT geloescht FROM vertrag WHERE vertrag_id = " & id)))
         Assert.Equal(listed - 1, main.vertragsgrid.RowCount)
     End Sub
