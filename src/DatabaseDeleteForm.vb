@@ -1,6 +1,6 @@
 Imports ComponentFactory.Krypton.Toolkit
 
-' Asks the master password before the selected database is deleted (ContractForm.68, dbkloeschenbutton);
+' Asks the master password before the selected database is deleted (ContractForm.DatabaseSettingsAndDeliveryNotes, dbkloeschenbutton);
 ' the counterpart of DatabaseUpdateForm.
 Public Class dbdeletepwenter
     Inherits System.Windows.Forms.Form

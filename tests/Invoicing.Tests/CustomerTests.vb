@@ -26,7 +26,7 @@ Public Class CustomerTests
     ' Ribbon "Kunden", then "new" (empty form) unless the panel opened on one, fields, then "save".
     Friend Shared Sub NewCustomer(name1 As String, name2 As String, Optional street As String = "")
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
-        ' The salutation the form's Load (ContractForm.3) puts first; the form is not loaded here.
+        ' The salutation the form's Load (ContractForm.StartupSplashAndTitleBar) puts first; the form is not loaded here.
         If main.raanredebox.Items.Count = 0 Then main.raanredebox.Items.Add(StringDecoder.Decode("LŦɰͳ"))
         Click("ShowCustomerPanel")
         If Not main.IsRecording Then Click("OnSaveClick")

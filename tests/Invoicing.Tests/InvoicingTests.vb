@@ -11,7 +11,7 @@ Public Class InvoicingTests
         db.UseProgramDatabase("faktur")
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
         main.HasPendingChanges = False
-        ' The salutation the form's Load (ContractForm.3) puts first; the form is not loaded here.
+        ' The salutation the form's Load (ContractForm.StartupSplashAndTitleBar) puts first; the form is not loaded here.
         If main.raanredebox.Items.Count = 0 Then main.raanredebox.Items.Add(StringDecoder.Decode("LŦɰͳ"))
     End Sub
 

@@ -1,6 +1,6 @@
 Namespace Global.App.Resources
 
-    ' Column and text resources of the contract-offer loader (FormDataLoader.45-48).
+    ' Column and text resources of the contract-offer loader (FormDataLoader.ContractOfferDetails, ContractOfferDiscounts, ContractOfferCalculation, OfferTermsLabelRowTemplates).
     <Global.Microsoft.VisualBasic.HideModuleNameAttribute()> _
     Friend Module Language
         Friend ReadOnly Property eBDHxIxMnsrI As String = ""

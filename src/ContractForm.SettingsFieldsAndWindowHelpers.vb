@@ -2,7 +2,7 @@ Imports ComponentFactory.Krypton.Toolkit
 Imports ComponentFactory.Krypton.Navigator
 Imports ComponentFactory.Krypton.Ribbon
 
-' Members of the main form that the other parts read and that no file declared.
+' Option check boxes, settings fields and window helpers of the main form that the other parts read.
 Partial Public Class ContractForm
     Inherits System.Windows.Forms.Form
 
@@ -88,7 +88,7 @@ Partial Public Class ContractForm
     Public Shared ReadOnly xuser As String = StringDecoder.Decode("qŰɧͳ")
     Private Const xeinsystemjanein As String = "ja"
 
-    ' Print-template settings (ContractForm.12).
+    ' Print-template settings (ContractForm.OrderDeliveryInvoiceTemplates).
     Private Shared ReadOnly fld15 As String = StringDecoder.Decode("`Ĳ")
     Private Shared ReadOnly fld16 As String = StringDecoder.Decode("`İ")
     Private Shared ReadOnly fld17 As String = StringDecoder.Decode("`ĳ")
@@ -102,7 +102,7 @@ Partial Public Class ContractForm
     Private Const lvidlv As String = "lvidlv"
     Private Const sein As String = "sein"
 
-    ' Article editor (ContractForm.24).
+    ' Article editor (ContractForm.MasterDataLeaveAndArticleSave).
     Private Const BIFilter As String = "Bilder (*.jpg;*.png;*.bmp;*.gif)|*.jpg;*.png;*.bmp;*.gif"
     Private Const BITitle As String = "Bild laden"
     Private Const andArikelOhneID As String = "' AND ID<>"
@@ -126,7 +126,7 @@ Partial Public Class ContractForm
     Private Const updateArtikel As String = "UPDATE artikel SET artikelnummer='"
     Private Const updateArtikelMwst As String = "UPDATE artikel SET mwst = (SELECT m.mwst FROM mwst m WHERE m.id = artikel.mwst_id) WHERE ID = @id" ' the readers take the rate from artikel.mwst (R2 and R3)
 
-    ' Dispatch (ContractForm.42).
+    ' Dispatch (ContractForm.SingleAndBundleShipmentSend).
     Private Const nvp As String = ""
     Private Const nvx As String = ""
     Private Const nvy As String = ""
@@ -146,7 +146,7 @@ Partial Public Class ContractForm
     Private Const nxz As String = ""
     Private Const nya As String = ""
 
-    ' Article combos of the contract offer (ContractForm.82).
+    ' Article combos of the contract offer (ContractForm.ContractOfferArticleInputs).
     Private Const agl As String = ""
     Private Const art As String = ""
     Private Const brd As String = ""
@@ -168,7 +168,7 @@ Partial Public Class ContractForm
         End If
     End Sub
 
-    ' Drags the borderless window by its header (ContractForm.3): the window is moved here, no Windows DLL being at hand.
+    ' Drags the borderless window by its header (ContractForm.StartupSplashAndTitleBar): the window is moved here, no Windows DLL being at hand.
     Private Sub ReleaseCapture()
         Capture = False
     End Sub

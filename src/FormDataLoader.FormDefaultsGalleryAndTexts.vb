@@ -1,7 +1,7 @@
-' Routines of FormDataLoader that the main form calls and no file held.
+' Form defaults, the article gallery and the texts of the error report.
 Partial Module FormDataLoader
 
-    ' Best-customers chart (FormDataLoader.53).
+    ' Best-customers chart (FormDataLoader.BestCustomersChart).
     Private Const sqlstr_kundenschnittbetrag As String = ""
     Private Const sqlstr_kundenumsatz As String = ""
     Private Const sqlstr_rangliste As String = ""

@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 
 Partial Module InvoiceDatabase
 
-    ' Creates the tables of a new database (ContractForm.68: between creating the database and seeding it).
+    ' Creates the tables of a new database (ContractForm.DatabaseSettingsAndDeliveryNotes: between creating the database and seeding it).
     ' Not created here: [System] (SeedDatabase creates it) and the tables the program names at run time
     ' (rechnungenauto1<kundenr>, ZwischeninfosForm<BatchId>, advSQL<filtertabelle>, Einstellungen_Liste_<name>, #temp).
     Public Sub PrepareDatabase()
