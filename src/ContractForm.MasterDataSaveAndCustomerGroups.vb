@@ -95,14 +95,14 @@ Partial Public Class ContractForm
     Private Sub SaveDiscountData(sender As Object, e As EventArgs) Handles sdrabattespeichernbutton.Click
         ResetSearchBox()
         NormalizeInvoiceFields()
-        SaveInvoiceSimple()
+        SaveDiscountsAndAccounts()
         sdrabattespeichernbutton.Visible = False
     End Sub
 
     Private Sub SaveTextData(sender As Object, e As EventArgs) Handles sdtextespeichernbutton.Click
         ResetSearchBox()
         NormalizeInvoiceFields()
-        SaveRegionTotals()
+        SaveStandardTexts()
         sdtextespeichernbutton.Visible = False
     End Sub
 

@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 
 Partial Module FormDataLoader
 
-    Public Sub SaveInvoiceData()
+    Public Sub SaveCompanyAccountAndTexts()
 
         Try
 
@@ -126,7 +126,7 @@ Partial Module FormDataLoader
     End Sub
 
 
-    Public Sub SaveRegionTotals()
+    Public Sub SaveStandardTexts()
 
         Try
 
@@ -203,7 +203,7 @@ Partial Module FormDataLoader
     End Sub
 
 
-    Public Sub SaveInvoiceSimple()
+    Public Sub SaveDiscountsAndAccounts()
 
 
         Try
