@@ -16,22 +16,22 @@ Public NotInheritable Class c
 End Class
 
 Public NotInheritable Class impex
-    Public Shared aa As String = "skontotage"
-    Public Shared ao As String = "preis"
-    Public Shared ar As String = "rabatt1"
-    Public Shared at As String = "rabatt2"
-    Public Shared av As String = "rabatt3"
-    Public Shared ax As String = "mwst"
-    Public Shared bd As String = "SELECT COUNT(*) FROM zefa_anfragetext WHERE lsnr IS NOT NULL AND anr = "
-    Public Shared be As String = "SELECT COUNT(*) FROM zefa_anfragetext WHERE rgnr IS NOT NULL AND anr = "
-    Public Shared bs As String = "SELECT * FROM Kunden WHERE kundennummer = '"
-    Public Shared c As String = "SELECT * FROM zefa_auftragsicht WHERE anr = "
-    Public Shared d As String = "nr"
-    Public Shared f As String = "VORNAME"
-    Public Shared g As String = "strasse"
-    Public Shared h As String = "abtim"
-    Public Shared i As String = "bemerkung"
-    Public Shared z As String = "skontoprozent"
+    Public Shared CashDiscountDaysColumn As String = "skontotage"
+    Public Shared PriceColumn As String = "preis"
+    Public Shared Discount1Column As String = "rabatt1"
+    Public Shared Discount2Column As String = "rabatt2"
+    Public Shared Discount3Column As String = "rabatt3"
+    Public Shared VatColumn As String = "mwst"
+    Public Shared CountDeliveredPositionsSql As String = "SELECT COUNT(*) FROM zefa_anfragetext WHERE lsnr IS NOT NULL AND anr = "
+    Public Shared CountInvoicedPositionsSql As String = "SELECT COUNT(*) FROM zefa_anfragetext WHERE rgnr IS NOT NULL AND anr = "
+    Public Shared SelectCustomerSql As String = "SELECT * FROM Kunden WHERE kundennummer = '"
+    Public Shared SelectOrderViewSql As String = "SELECT * FROM zefa_auftragsicht WHERE anr = "
+    Public Shared CustomerNumberColumn As String = "nr"
+    Public Shared FirstNameColumn As String = "VORNAME"
+    Public Shared StreetColumn As String = "strasse"
+    Public Shared OrderDateColumn As String = "abtim"
+    Public Shared RemarkColumn As String = "bemerkung"
+    Public Shared CashDiscountPercentColumn As String = "skontoprozent"
 End Class
 
 Public NotInheritable Class App2

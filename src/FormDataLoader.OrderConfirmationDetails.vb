@@ -12,9 +12,9 @@ Partial Module FormDataLoader
             builder.Password = ContractForm.Password
             connection.ConnectionString = builder.ConnectionString
             connection.Open()
-            Dim command As New SqlClient.SqlCommand(impex.bd & documentId, connection)
+            Dim command As New SqlClient.SqlCommand(impex.CountDeliveredPositionsSql & documentId, connection)
             If command.ExecuteScalar > 0 Then flags = StringDecoder.Decode("M")
-            command = New SqlClient.SqlCommand(impex.be & documentId, connection)
+            command = New SqlClient.SqlCommand(impex.CountInvoicedPositionsSql & documentId, connection)
             If command.ExecuteScalar > 0 Then flags &= StringDecoder.Decode("S")
             connection.Close()
         Catch ex As Exception
@@ -37,19 +37,19 @@ Partial Module FormDataLoader
             builder.Password = ContractForm.Password
             connection.ConnectionString = builder.ConnectionString
             connection.Open()
-            query = impex.c & documentId.ToString()
+            query = impex.SelectOrderViewSql & documentId.ToString()
             Dim command As New SqlClient.SqlCommand(query, connection)
             Dim reader As SqlClient.SqlDataReader = command.ExecuteReader
             While reader.Read
-                ContractForm.abkundennummerlab.Text = CStr(reader(impex.d))
+                ContractForm.abkundennummerlab.Text = CStr(reader(impex.CustomerNumberColumn))
                 ContractForm.abnamelab.Text = reader(StringDecoder.Decode("jŢɯͤ"))
-                ContractForm.abvornamelab.Text = reader(impex.f)
-                ContractForm.abanschriftlab.Text = reader(impex.g)
+                ContractForm.abvornamelab.Text = reader(impex.FirstNameColumn)
+                ContractForm.abanschriftlab.Text = reader(impex.StreetColumn)
                 ContractForm.abortlab.Text = reader(StringDecoder.Decode("oũɻ")) + StringDecoder.Decode(",") + reader(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + reader(StringDecoder.Decode("lŰɵ"))
-                ContractForm.abdatumpicker.Value = CDate(reader(impex.h))
-                ContractForm.abbemerkungentb.Text = reader(impex.i)
+                ContractForm.abdatumpicker.Value = CDate(reader(impex.OrderDateColumn))
+                ContractForm.abbemerkungentb.Text = reader(impex.RemarkColumn)
                 ContractForm.abtexttb.Text = CStr(reader(StringDecoder.Decode("pŦɺ͵")))
-                If CDec(reader(impex.z)) = 0 Then
+                If CDec(reader(impex.CashDiscountPercentColumn)) = 0 Then
                     ContractForm.abkeinskontoradio.Checked = True
                     ContractForm.abskontoprozenttb.Visible = False
                     ContractForm.abskontotagetb.Visible = False
@@ -65,8 +65,8 @@ Partial Module FormDataLoader
                     ContractForm.abskontolab1.Visible = True
                     ContractForm.abskontolab2.Visible = True
                     ContractForm.abskontolab3.Visible = True
-                    ContractForm.abskontoprozenttb.Text = reader(impex.z).ToString
-                    ContractForm.abskontotagetb.Text = reader(impex.aa).ToString
+                    ContractForm.abskontoprozenttb.Text = reader(impex.CashDiscountPercentColumn).ToString
+                    ContractForm.abskontotagetb.Text = reader(impex.CashDiscountDaysColumn).ToString
                 End If
             End While
             reader.Close()
@@ -137,17 +137,17 @@ Partial Module FormDataLoader
             builder.Password = ContractForm.Password
             connection.ConnectionString = builder.ConnectionString
             connection.Open()
-            Dim command As New SqlClient.SqlCommand(impex.bs & customerNumber & StringDecoder.Decode("&"), connection)
+            Dim command As New SqlClient.SqlCommand(impex.SelectCustomerSql & customerNumber & StringDecoder.Decode("&"), connection)
             Dim reader As SqlClient.SqlDataReader = command.ExecuteReader
             While reader.Read
-                ContractForm.abkundennummerlab.Text = CStr(reader(impex.d))
+                ContractForm.abkundennummerlab.Text = CStr(reader(impex.CustomerNumberColumn))
                 ContractForm.abnamelab.Text = reader(StringDecoder.Decode("jŢɯͤ"))
-                ContractForm.abvornamelab.Text = reader(impex.f)
-                ContractForm.abanschriftlab.Text = reader(impex.g)
+                ContractForm.abvornamelab.Text = reader(impex.FirstNameColumn)
+                ContractForm.abanschriftlab.Text = reader(impex.StreetColumn)
                 ContractForm.abortlab.Text = reader(StringDecoder.Decode("oũɻ")) + StringDecoder.Decode(",") + reader(StringDecoder.Decode("sŮɻ")) + StringDecoder.Decode("!") + reader(StringDecoder.Decode("lŰɵ"))
             End While
             reader.Close()
-            command = New SqlClient.SqlCommand(impex.bs & customerNumber & StringDecoder.Decode("&"), connection)
+            command = New SqlClient.SqlCommand(impex.SelectCustomerSql & customerNumber & StringDecoder.Decode("&"), connection)
             If command.ExecuteScalar = StringDecoder.Decode("Pűɷͤ") Then
                 For Each row As DataGridViewRow In ContractForm.abposgrid.Rows
                     Dim rowDiscount As Decimal = QueryDecimalValue(ExecuteScalarLong(row.Cells(2).Value.ToString))
@@ -185,14 +185,14 @@ Partial Module FormDataLoader
             builder.Password = ContractForm.Password
             connection.ConnectionString = builder.ConnectionString
             connection.Open()
-            Dim command As New SqlClient.SqlCommand(impex.c & documentId, connection)
+            Dim command As New SqlClient.SqlCommand(impex.SelectOrderViewSql & documentId, connection)
             Dim reader As SqlClient.SqlDataReader = command.ExecuteReader
             Do While reader.Read
-                Dim lineAmount As Decimal = CDec(reader.Item(StringDecoder.Decode("hšɭͥѤ")) * reader.Item(impex.ao))
-                lineAmount -= (lineAmount / 100) * reader.Item(impex.ar)
-                lineAmount -= (lineAmount / 100) * reader.Item(impex.at)
-                lineAmount -= (lineAmount / 100) * reader.Item(impex.av)
-                lineAmount *= 1 + reader.Item(impex.ax) / 100
+                Dim lineAmount As Decimal = CDec(reader.Item(StringDecoder.Decode("hšɭͥѤ")) * reader.Item(impex.PriceColumn))
+                lineAmount -= (lineAmount / 100) * reader.Item(impex.Discount1Column)
+                lineAmount -= (lineAmount / 100) * reader.Item(impex.Discount2Column)
+                lineAmount -= (lineAmount / 100) * reader.Item(impex.Discount3Column)
+                lineAmount *= 1 + reader.Item(impex.VatColumn) / 100
                 lineAmount = Math.Round(lineAmount, 2)
                 total += lineAmount
             Loop
