@@ -84,14 +84,8 @@ Public Class OrderJobTests
     ' A11: a position added to an order confirmation is saved with it.
     <Fact>
     Public Sub A11_an_order_gets_a_position_and_is_saved()
-        db.Execute("auftragjobs", "INSERT INTO zefa_anfragekopf (anr, id, ebene0, abtim, nr, name, name2, ort, plz, lkz, lnummer) VALUES (601, 601, 'Pű', '11.12.2026', 2, 'Schulz', '', 'Hamburg', '20095', 'D', 'AB-601')")
+        SelectNewOrder(601)
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
-        main.abvonpicker.Value = New Date(2026, 12, 1)
-        main.abegalradio.Checked = True
-        FormDataLoader.LoadOrderGrid()
-        For Each r As DataGridViewRow In main.auftragsgrid.Rows
-            r.Selected = CLng(r.Cells(0).Value) = 601
-        Next
         main.abbemerkungentb.Text = "eilt"
         Invoke("AddPosition")
         Invoke("SaveOrder")
@@ -105,14 +99,8 @@ Public Class OrderJobTests
     ' A11: a total typed for a position with a discount of 100 is not applied; the position boxes keep working after it.
     <Fact>
     Public Sub A11_a_total_typed_on_a_full_discount_leaves_the_position_editable()
-        db.Execute("auftragjobs", "INSERT INTO zefa_anfragekopf (anr, id, ebene0, abtim, nr, name, name2, ort, plz, lkz, lnummer) VALUES (602, 602, 'Pű', '11.12.2026', 2, 'Schulz', '', 'Hamburg', '20095', 'D', 'AB-602')")
+        SelectNewOrder(602)
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
-        main.abvonpicker.Value = New Date(2026, 12, 1)
-        main.abegalradio.Checked = True
-        FormDataLoader.LoadOrderGrid()
-        For Each r As DataGridViewRow In main.auftragsgrid.Rows
-            r.Selected = CLng(r.Cells(0).Value) = 602
-        Next
         Invoke("AddPosition")
         main.abpostb3.Text = "100"
         Invoke("RecalculateFromDiscount1")
@@ -121,6 +109,18 @@ Public Class OrderJobTests
         main.abpostb1.Text = "2"
         Invoke("RecalculatePositionOnQuantityLeave")
         Assert.StartsWith("2", CStr(main.abposgrid.SelectedCells(1).Value))
+    End Sub
+
+    ' An order confirmation of customer 2 (Schulz) with the given number, listed and selected on the orders page.
+    Private Sub SelectNewOrder(number As Integer)
+        db.Execute("auftragjobs", "INSERT INTO zefa_anfragekopf (anr, id, ebene0, abtim, nr, name, name2, ort, plz, lkz, lnummer) VALUES (" & number & ", " & number & ", 'Pű', '11.12.2026', 2, 'Schulz', '', 'Hamburg', '20095', 'D', 'AB-" & number & "')")
+        Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
+        main.abvonpicker.Value = New Date(2026, 12, 1)
+        main.abegalradio.Checked = True
+        FormDataLoader.LoadOrderGrid()
+        For Each r As DataGridViewRow In main.auftragsgrid.Rows
+            r.Selected = CLng(r.Cells(0).Value) = number
+        Next
     End Sub
 
     ' A15/A16: a delivery note (table lieferschein) is listed with its customer and positions, and "Sperren" locks it.
