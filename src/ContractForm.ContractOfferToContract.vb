@@ -127,8 +127,8 @@ Partial Public Class ContractForm
                         Else
                             stringgenerator = stringgenerator + StringDecoder.Decode("Īƚ")
                         End If
-                        stringgenerator += StringDecoder.Decode("&") + FormDataLoader.QueryStringById(CLng(auftragsschreiberdatenleser(StringDecoder.Decode("Ŭƞ")))) + StringDecoder.Decode("$ĮȦ") + auftragsschreiberdatenleser(StringDecoder.Decode("ŴƝ")) + StringDecoder.Decode("%ĭ")
-                        stringgenerator += StringDecoder.Decode("&") + auftragsschreiberdatenleser(StringDecoder.Decode("Ľǽ")) + StringDecoder.Decode("%ĭ")
+                        stringgenerator += StringDecoder.Decode("&") + FormDataLoader.QueryStringById(CLng(auftragsschreiberdatenleser(StringDecoder.Decode("Ŭƞ")))).Replace("'", "''") + StringDecoder.Decode("$ĮȦ") + auftragsschreiberdatenleser(StringDecoder.Decode("ŴƝ")).ToString.Replace("'", "''") + StringDecoder.Decode("%ĭ")
+                        stringgenerator += StringDecoder.Decode("&") + auftragsschreiberdatenleser(StringDecoder.Decode("Ľǽ")).ToString.Replace("'", "''") + StringDecoder.Decode("%ĭ")
                         stringgenerator = stringgenerator + FormDataLoader.ReplaceDashesWithSlash(auftragsschreiberdatenleser(StringDecoder.Decode("ŷƚ")).ToString) + StringDecoder.Decode("-")
                         stringgenerator = stringgenerator + FormDataLoader.ReplaceDashesWithSlash(auftragsschreiberdatenleser(StringDecoder.Decode("ţƣ")).ToString) + StringDecoder.Decode("-")
                         stringgenerator = stringgenerator + FormDataLoader.ReplaceDashesWithSlash(auftragsschreiberdatenleser(StringDecoder.Decode("ŗƋ")).ToString) + StringDecoder.Decode("-")
@@ -142,7 +142,7 @@ Partial Public Class ContractForm
                         stringgenerator += StringDecoder.Decode("")
                         stringgenerator += StringDecoder.Decode("&") + DateTime.Now.Date.ToString.Substring(0, 10) + StringDecoder.Decode("%ĭ")
                         If Not IsDBNull(auftragsschreiberdatenleser(StringDecoder.Decode("Ŵƕ"))) Then
-                            stringgenerator += StringDecoder.Decode("&") + auftragsschreiberdatenleser(StringDecoder.Decode("ŴƝ")) + StringDecoder.Decode("$ĮȦ") + auftragsschreiberdatenleser(StringDecoder.Decode("ŴƝ")) + StringDecoder.Decode("%ĭ")
+                            stringgenerator += StringDecoder.Decode("&") + auftragsschreiberdatenleser(StringDecoder.Decode("ŴƝ")).ToString.Replace("'", "''") + StringDecoder.Decode("$ĮȦ") + auftragsschreiberdatenleser(StringDecoder.Decode("ŴƝ")).ToString.Replace("'", "''") + StringDecoder.Decode("%ĭ")
                         Else
                             stringgenerator += StringDecoder.Decode("ˎȭӆ♶Ѵܩऌ")
                         End If

@@ -74,7 +74,7 @@ Partial Public Class ContractForm
                     Else
                         txt = txt & "aktiv = 'Nein', "
                     End If
-                    txt = txt & "bemerkung = '" & vertragbemerkungsbox.Text & StringDecoder.Decode("%ĭ")
+                    txt = txt & "bemerkung = '" & vertragbemerkungsbox.Text.Replace("'", "''") & StringDecoder.Decode("%ĭ")
                     txt = txt & "art_id = " & artnumberlänge & StringDecoder.Decode("-")
                     txt = txt & "laufzeit_id = " & lzgnummer & StringDecoder.Decode("-")
                     txt = txt & "endemonat = " & lzgmonat & StringDecoder.Decode("-")

@@ -198,7 +198,7 @@ Partial Public Class ContractForm
                     End If
 
                     sqlzeile += FormDataLoader.ReplaceDashesWithSlash(vertragartikelversandbox.Text) & StringDecoder.Decode("-")
-                    sqlzeile += StringDecoder.Decode("&") & vertragbemerkungsbox.Text & StringDecoder.Decode("%ĭ")
+                    sqlzeile += StringDecoder.Decode("&") & vertragbemerkungsbox.Text.Replace("'", "''") & StringDecoder.Decode("%ĭ")
 
                     sqlzeile += lastid & StringDecoder.Decode("-")
                     sqlzeile += test & StringDecoder.Decode("-")

@@ -45,16 +45,18 @@ Public Class CustomerSearchForm5
                     End If
                     I += 1
                 End While
-                PStringData = PStringData & "%'"
+                PStringData = "%" & PStringData & "%"
 
                 Dim test1 As String
-                test1 = "Select Count (*) From Kunden WHERE CONCAT(kundennummer, Nachname, Vorname, Adresse, Ort) like '%" & PStringData
+                test1 = "Select Count (*) From Kunden WHERE CONCAT(kundennummer, Nachname, Vorname, Adresse, Ort) like @search"
                 Dim CommandAnzahlZeilen As New SqlCommand(test1, Connection1)
+                CommandAnzahlZeilen.Parameters.AddWithValue("@search", PStringData)
                 KryptonLabel1.Values.Text = CommandAnzahlZeilen.ExecuteScalar.ToString
 
                 Dim test As String
-                test = "Select * From Kunden WHERE CONCAT(kundennummer, Nachname, Vorname, Adresse, Ort) like '%" & PStringData
+                test = "Select * From Kunden WHERE CONCAT(kundennummer, Nachname, Vorname, Adresse, Ort) like @search"
                 Dim Command1 As New SqlCommand(test, Connection1)
+                Command1.Parameters.AddWithValue("@search", PStringData)
                 Dim Reader1 As SqlDataReader = Command1.ExecuteReader
 
                 _hasResults = False

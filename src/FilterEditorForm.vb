@@ -565,9 +565,9 @@ Public Class FilterEditorForm
 
             If valbox(anzreihe).Visible = True Then
                 If sqltext(anzreihe, 3) = "Personenanzahl" Then
-                    sqltext(anzreihe, 4) = "'" & Chr(37) & valbox(anzreihe).Text & "%'"
+                    sqltext(anzreihe, 4) = "'" & Chr(37) & valbox(anzreihe).Text.Replace("'", "''") & "%'"
                 Else
-                    sqltext(anzreihe, 4) = """" & valbox(anzreihe).Text & """"
+                    sqltext(anzreihe, 4) = """" & valbox(anzreihe).Text.Replace("""", """""") & """"
                 End If
             End If
 

@@ -317,9 +317,9 @@ Partial Module FormDataLoader
             End If
             tabelle = tabelle + ", aggueltigkeit = " + My.Forms.ContractForm.aggueltigkeittb.Text
             tabelle = tabelle + ", maxbereich = " + My.Forms.ContractForm.MaxRangeTextBox.Text
-            tabelle = tabelle + ", doku_pfad = '" + My.Forms.ContractForm.PathTextBox.Text + StringDecoder.Decode("&")
+            tabelle = tabelle + ", doku_pfad = '" + My.Forms.ContractForm.PathTextBox.Text.Replace("'", "''") + StringDecoder.Decode("&")
             tabelle = tabelle + ", sicherungspfad = '" + My.Forms.ContractForm.BackupPathTextBox.Text + StringDecoder.Decode("&")
-            tabelle = tabelle + ", wordvorlage = '" + My.Forms.ContractForm.cwordvorlagetb.Text + StringDecoder.Decode("&")
+            tabelle = tabelle + ", wordvorlage = '" + My.Forms.ContractForm.cwordvorlagetb.Text.Replace("'", "''") + StringDecoder.Decode("&")
             tabelle = tabelle + ", mailserver = '" + My.Forms.ContractForm.cmailservertb.Text + StringDecoder.Decode("&")
             tabelle = tabelle + ", mailbenutzer = '" + My.Forms.ContractForm.cmailusertb.Text + StringDecoder.Decode("&")
             tabelle = tabelle + ", mailpasswort = '" + MapAndReverse(My.Forms.ContractForm.cmailpasswordtb.Text, True) + StringDecoder.Decode("&")
@@ -343,7 +343,7 @@ Partial Module FormDataLoader
 
             tabelle = CType(kalk.ExecuteNonQuery, String)
 
-            kalk = New SqlCommand("UPDATE allgdaten SET tempverzeichnis = '" + My.Forms.ContractForm.ctempdirtb.Text + StringDecoder.Decode("&"), objConnExists)
+            kalk = New SqlCommand("UPDATE allgdaten SET tempverzeichnis = '" + My.Forms.ContractForm.ctempdirtb.Text.Replace("'", "''") + StringDecoder.Decode("&"), objConnExists)
             tabelle = CType(kalk.ExecuteNonQuery, String)
 
             My.Forms.ContractForm.TempDirectory = My.Forms.ContractForm.ctempdirtb.Text

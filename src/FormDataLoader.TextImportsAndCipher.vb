@@ -84,10 +84,10 @@ Partial Module FormDataLoader
                             sqlq = "INSERT INTO blz (blz, bezeichnung, plz, ort, kurzbezeichnung, pan, bic, pruefziffer, aenderung, loeschung, nachfolgeblz, merkmal) "
                             sqlq += "VALUES ('"
                             sqlq += sqlrpl(1) & StringDecoder.Decode("$ĮȦ")
-                            sqlq += sqlrpl(3) & StringDecoder.Decode("$ĮȦ")
+                            sqlq += sqlrpl(3).Replace("'", "''") & StringDecoder.Decode("$ĮȦ")
                             sqlq += sqlrpl(4) & StringDecoder.Decode("$ĮȦ")
-                            sqlq += sqlrpl(5) & StringDecoder.Decode("$ĮȦ")
-                            sqlq += sqlrpl(6) & StringDecoder.Decode("$ĮȦ")
+                            sqlq += sqlrpl(5).Replace("'", "''") & StringDecoder.Decode("$ĮȦ")
+                            sqlq += sqlrpl(6).Replace("'", "''") & StringDecoder.Decode("$ĮȦ")
                             sqlq += sqlrpl(7) & StringDecoder.Decode("$ĮȦ")
                             sqlq += sqlrpl(8) & StringDecoder.Decode("$ĮȦ")
                             sqlq += sqlrpl(9) & StringDecoder.Decode("$ĮȦ")
@@ -161,10 +161,10 @@ Partial Module FormDataLoader
                         Dim sqlq As String
                         sqlq = "INSERT INTO importliste (spalte1, spalte2, spalte3, spalte4) "
                         sqlq += "VALUES ('"
-                        sqlq += sqlrpl(1) & StringDecoder.Decode("$ĮȦ")
-                        sqlq += sqlrpl(2) & StringDecoder.Decode("$ĮȦ")
-                        sqlq += sqlrpl(3) & StringDecoder.Decode("$ĮȦ")
-                        sqlq += sqlrpl(4) & StringDecoder.Decode("%Ĩ")
+                        sqlq += sqlrpl(1).Replace("'", "''") & StringDecoder.Decode("$ĮȦ")
+                        sqlq += sqlrpl(2).Replace("'", "''") & StringDecoder.Decode("$ĮȦ")
+                        sqlq += sqlrpl(3).Replace("'", "''") & StringDecoder.Decode("$ĮȦ")
+                        sqlq += sqlrpl(4).Replace("'", "''") & StringDecoder.Decode("%Ĩ")
                         sc = New SqlCommand(sqlq, sqlCon)
                         rezultat = sc.ExecuteNonQuery
                         AppendColoredLine(sqlrpl(1) & StringDecoder.Decode("#Ģȡ") & sqlrpl(2) & StringDecoder.Decode("#Ģȡ") & sqlrpl(3) & StringDecoder.Decode("#Ģȡ") & sqlrpl(4), Color.Lime, ContractForm.importrtb)

@@ -49,6 +49,10 @@ Public Class AdministrationJobTests
         Assert.True(main.KryptonCheckBox30.Checked)
         Assert.False(main.via02cb.Checked)
         Assert.True(main.ChoiceRadio2.Checked)
+        ' A folder chosen in the folder dialog (which fills the box without its own cleaning) keeps its apostrophe.
+        main.PathTextBox.Text = "/tmp/o'kopien"
+        Click("SaveOptionsAndHideButton")
+        Assert.Equal("/tmp/o'kopien", CStr(Verwaltung("SELECT doku_pfad FROM allgdaten")))
     End Sub
 
     ' Extras -> Einstellungen -> temporary folder "Anlegen": the system's temporary folder.

@@ -57,6 +57,9 @@ Public Class ContractJobTests
         Click("LoadContractDetails2")
         Assert.Equal("3,00", main.vertragartikelanzahlbox.Text)
         Assert.Equal("Ändern", main.vaendernbutton.Text)
+        ' A remark with an apostrophe is saved with a new contract.
+        NewContract("A0001", "1", "Kunde's Wunsch")
+        Assert.Equal("Kunde's Wunsch", CStr(Vertraege("SELECT bemerkung FROM vertrag WHERE vertrag_id = (SELECT MAX(vertrag_id) FROM vertrag)")))
     End Sub
 
     <Fact>

@@ -41,9 +41,11 @@ Public Class ImportTests
     <Fact>
     Public Sub I3_a_tab_separated_list_is_imported_from_its_first_field()
         Dim file = IO.Path.GetTempFileName()
-        IO.File.WriteAllText(file, "a" & vbTab & "b" & vbTab & "c" & vbTab & "d" & vbLf)
+        IO.File.WriteAllText(file, "a" & vbTab & "b" & vbTab & "c" & vbTab & "d" & vbLf & "O'Neill" & vbTab & "b" & vbTab & "c" & vbTab & "d" & vbLf)
         AnsweringYes(Sub() Click("RunMaintenanceStepTwo"), file)
         Assert.Equal("a", CStr(Import("select spalte1 from importliste")))
         Assert.Equal("d", CStr(Import("select spalte4 from importliste")))
+        ' A name with an apostrophe is imported as it stands in the file.
+        Assert.Equal(1L, CLng(Import("select count(*) from importliste where spalte1 = 'O''Neill'")))
     End Sub
 End Class

@@ -83,13 +83,14 @@ Friend Module Ui
     End Sub
 
     ' A contract of the current customer as the contract page makes it (K14): "Neu", the group, the article, the
-    ' quantity, "Speichern" (its box answered); it starts this month, runs the article's "Jahr" and is invoiced monthly.
-    Public Sub NewContract(number As String, quantity As String)
+    ' quantity and remark, "Speichern" (its box answered); it starts this month, runs the article's "Jahr" and is invoiced monthly.
+    Public Sub NewContract(number As String, quantity As String, Optional remark As String = "")
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
         Click("SaveContract")
         main.vertragartikelgruppecombo.SelectedItem = "Abos"
         main.vertragartikelcombo.SelectedItem = number
         main.vertragartikelanzahlbox.Text = quantity
+        main.vertragbemerkungsbox.Text = remark
         AnsweringYes(Sub() Click("SaveContract"))
     End Sub
 
