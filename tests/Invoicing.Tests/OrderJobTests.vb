@@ -260,4 +260,22 @@ Public Class OrderJobTests
             Assert.Equal("Krause", f.kdgv1.Rows(0).Cells(1).Value.ToString)
         End Using
     End Sub
+
+    ' A6 "Anschrift ändern" on a quote: the customer search finds a customer of the panel; a "!" in the search
+    ' text (which the search turns into a quote character) finds none and raises no error.
+    <Fact>
+    Public Sub A6_the_quote_customer_search_finds_a_customer_and_takes_an_exclamation_mark()
+        CustomerTests.NewCustomer("Krause", "Karl")
+        Using f As New CustomerSearchForm5
+            f.Show()
+            Search(f.KryptonTextBox1, f.ResultsGrid, "Krause")
+            Assert.Equal("Krause", f.ResultsGrid.Rows(0).Cells(1).Value.ToString)
+            f.KryptonTextBox1.Text = "Krause!"
+            Dim t = Now.AddSeconds(5)
+            Do While (f._searchPending OrElse f.ResultsGrid.RowCount > 0) AndAlso Now < t
+                System.Windows.Forms.Application.DoEvents()
+            Loop
+            Assert.StartsWith("0 ", f.KryptonLabel1.Values.Text)
+        End Using
+    End Sub
 End Class
