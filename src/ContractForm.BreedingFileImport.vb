@@ -58,7 +58,7 @@ Partial Public Class ContractForm
                         End If
                     Next
                     For t = 1 To 27
-                        item(t) = item(t).Substring(1, (item(t).Length - 2))
+                        item(t) = item(t).Substring(1, (item(t).Length - 2)).Replace("'", "''")
                     Next
 
                     count = "INSERT INTO pdftable (BLOB) VALUES ("

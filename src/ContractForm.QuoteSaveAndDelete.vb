@@ -312,9 +312,9 @@ Partial Public Class ContractForm
 
                     sqlstring = ""
                     sqlstring += "UPDATE AgghRgPos SET AhPostPreisProZaehler = " & FormDataLoader.ReplaceDashesWithSlash(row1.Cells(1).Value.ToString)
-                    sqlstring += ", AhPostRabattPosProzent = '" & row1.Cells(2).Value.ToString & StringDecoder.Decode("&")
-                    sqlstring += ", KunNachname = '" & row1.Cells(3).Value.ToString & StringDecoder.Decode("&")
-                    sqlstring += ", Gebäudenummer = '" & row1.Cells(7).Value.ToString & StringDecoder.Decode("&")
+                    sqlstring += ", AhPostRabattPosProzent = '" & row1.Cells(2).Value.ToString.Replace("'", "''") & StringDecoder.Decode("&")
+                    sqlstring += ", KunNachname = '" & row1.Cells(3).Value.ToString.Replace("'", "''") & StringDecoder.Decode("&")
+                    sqlstring += ", Gebäudenummer = '" & row1.Cells(7).Value.ToString.Replace("'", "''") & StringDecoder.Decode("&")
                     sqlstring += ", AhPostSteuerSatz = " & FormDataLoader.ReplaceDashesWithSlash(row1.Cells(8).Value.ToString)
                     sqlstring += ", AhPostRabatt3Prozent = " & FormDataLoader.ReplaceDashesWithSlash(row1.Cells(9).Value.ToString)
                     sqlstring += ", AhPostRabatt1Prozent = " & FormDataLoader.ReplaceDashesWithSlash(row1.Cells(10).Value.ToString)
@@ -335,9 +335,9 @@ Partial Public Class ContractForm
 
                     sqlstring = "INSERT INTO AgghRgPos (AhPostPreisProZaehler, AhPostRabattPosProzent, KunNachname, Gebäudenummer, AhPostSteuerSatz, AhPostRabatt3Prozent, AhPostRabatt1Prozent, AhPostRabatt2Prozent, AhPostFaktor, AhPostRgkID) VALUES ("
                     sqlstring += FormDataLoader.ReplaceDashesWithSlash(row1.Cells(1).Value.ToString)
-                    sqlstring += StringDecoder.Decode(".Ħ") & row1.Cells(2).Value.ToString & StringDecoder.Decode("&")
-                    sqlstring += StringDecoder.Decode(".Ħ") & row1.Cells(3).Value.ToString & StringDecoder.Decode("&")
-                    sqlstring += StringDecoder.Decode(".Ħ") & row1.Cells(7).Value.ToString & StringDecoder.Decode("&")
+                    sqlstring += StringDecoder.Decode(".Ħ") & row1.Cells(2).Value.ToString.Replace("'", "''") & StringDecoder.Decode("&")
+                    sqlstring += StringDecoder.Decode(".Ħ") & row1.Cells(3).Value.ToString.Replace("'", "''") & StringDecoder.Decode("&")
+                    sqlstring += StringDecoder.Decode(".Ħ") & row1.Cells(7).Value.ToString.Replace("'", "''") & StringDecoder.Decode("&")
                     sqlstring += StringDecoder.Decode("-") & FormDataLoader.ReplaceDashesWithSlash(row1.Cells(8).Value.ToString)
                     sqlstring += StringDecoder.Decode("-") & FormDataLoader.ReplaceDashesWithSlash(row1.Cells(9).Value.ToString)
                     sqlstring += StringDecoder.Decode("-") & FormDataLoader.ReplaceDashesWithSlash(row1.Cells(10).Value.ToString)

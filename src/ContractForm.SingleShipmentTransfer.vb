@@ -96,17 +96,17 @@ Partial Public Class ContractForm
                     End Select
 
                     sqlText = StringDecoder.Decode("C5")
-                    sqlText = sqlText & StringDecoder.Decode("&") & value1 & StringDecoder.Decode("%ĭ")
-                    sqlText = sqlText & StringDecoder.Decode("&") & value2 & StringDecoder.Decode("%ĭ")
-                    sqlText = sqlText & StringDecoder.Decode("&") & value3 & StringDecoder.Decode("%ĭ")
-                    sqlText = sqlText & StringDecoder.Decode("&") & value4 & StringDecoder.Decode("%ĭ")
-                    sqlText = sqlText & StringDecoder.Decode("&") & value5 & StringDecoder.Decode("']")
+                    sqlText = sqlText & StringDecoder.Decode("&") & value1.Replace("'", "''") & StringDecoder.Decode("%ĭ")
+                    sqlText = sqlText & StringDecoder.Decode("&") & value2.Replace("'", "''") & StringDecoder.Decode("%ĭ")
+                    sqlText = sqlText & StringDecoder.Decode("&") & value3.Replace("'", "''") & StringDecoder.Decode("%ĭ")
+                    sqlText = sqlText & StringDecoder.Decode("&") & value4.Replace("'", "''") & StringDecoder.Decode("%ĭ")
+                    sqlText = sqlText & StringDecoder.Decode("&") & value5.Replace("'", "''") & StringDecoder.Decode("']")
                     If vorhanden Then
                         sqlText = sqlText & StringDecoder.Decode("'Ưǒƕ")
                     Else
                         sqlText = sqlText & StringDecoder.Decode("'Ǝƕ")
                     End If
-                    sqlText = sqlText + (StringDecoder.Decode("&") & groupKey & StringDecoder.Decode("$ĮȦ") + reader(StringDecoder.Decode("0406=")) + StringDecoder.Decode("&"))
+                    sqlText = sqlText + (StringDecoder.Decode("&") & groupKey.Replace("'", "''") & StringDecoder.Decode("$ĮȦ") + reader(StringDecoder.Decode("0406=")) + StringDecoder.Decode("&"))
                     If modeZero Then
                         sqlText = sqlText & StringDecoder.Decode("']")
                     Else

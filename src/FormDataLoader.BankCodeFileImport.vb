@@ -78,10 +78,10 @@ Partial Module FormDataLoader
                         sql = "INSERT INTO blz (blz, bezeichnung, plz, ort, kurzbezeichnung, pan, bic, pruefziffer, aenderung, loeschung, nachfolgeblz, merkmal) VALUES ("
                         sql += "'"
                         sql = sql + f(1) + StringDecoder.Decode("$ĮȦ")
-                        sql = sql + f(3) + StringDecoder.Decode("$ĮȦ")
+                        sql = sql + f(3).Replace("'", "''") + StringDecoder.Decode("$ĮȦ")
                         sql = sql + f(4) + StringDecoder.Decode("$ĮȦ")
-                        sql = sql + f(5) + StringDecoder.Decode("$ĮȦ")
-                        sql = sql + f(6) + StringDecoder.Decode("$ĮȦ")
+                        sql = sql + f(5).Replace("'", "''") + StringDecoder.Decode("$ĮȦ")
+                        sql = sql + f(6).Replace("'", "''") + StringDecoder.Decode("$ĮȦ")
                         sql = sql + f(7) + StringDecoder.Decode("$ĮȦ")
                         sql = sql + f(8) + StringDecoder.Decode("$ĮȦ")
                         sql = sql + f(9) + StringDecoder.Decode("$ĮȦ")

@@ -18,9 +18,9 @@ Partial Module FormDataLoader
             Dim sql As String
 
             sql = "UPDATE firma SET "
-            sql &= "mahn1='" & ContractForm.mahntextbox1.Text
-            sql &= "', mahn2='" & ContractForm.mahntextbox2.Text
-            sql &= "', stasteuer='" & ContractForm.KryptonTextBox25.Text
+            sql &= "mahn1=@mahn1"
+            sql &= ", mahn2=@mahn2"
+            sql &= ", stasteuer='" & ContractForm.KryptonTextBox25.Text
             sql &= "', stasteuernr='" & ContractForm.KryptonTextBox26.Text
             sql &= "', stvoranmeldung='" & ContractForm.KryptonTextBox29.Text
             sql &= "', lastzz='" & ContractForm.stammdatenruecklastzztb.Text
@@ -28,6 +28,8 @@ Partial Module FormDataLoader
             sql &= "', volksbank=" & ReplaceDashesWithSlash(ContractForm.KryptonTextBox27.Text)
             sql &= ", sparda=" & ReplaceDashesWithSlash(ContractForm.KryptonTextBox28.Text)
             com = New SqlClient.SqlCommand(sql, con)
+            com.Parameters.AddWithValue("@mahn1", ContractForm.mahntextbox1.Text)
+            com.Parameters.AddWithValue("@mahn2", ContractForm.mahntextbox2.Text)
             sql = com.ExecuteNonQuery
 
 

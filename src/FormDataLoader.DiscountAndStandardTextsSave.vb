@@ -62,7 +62,8 @@ Partial Module FormDataLoader
 
             insertquery = mydbcommand.ExecuteNonQuery
 
-            mydbcommand = New SqlCommand("select mwst from firma where name = '" & ContractForm.KryptonLabel78.Text & "' order by id desc", mydbconnection)
+            mydbcommand = New SqlCommand("select mwst from firma where name = @name order by id desc", mydbconnection)
+            mydbcommand.Parameters.AddWithValue("@name", ContractForm.KryptonLabel78.Text)
             Id = mydbcommand.ExecuteScalar()
 
             'Insert Standardkonto
@@ -226,7 +227,8 @@ Partial Module FormDataLoader
 
             If ContractForm.DatabaseMode = 1 Then
                 'Id aus Firma bestimmma abholen
-                mydbcommand = New SqlCommand("select mwst from firma where name = '" & ContractForm.KryptonLabel78.Text & "' order by id desc", mydbconnection)
+                mydbcommand = New SqlCommand("select mwst from firma where name = @name order by id desc", mydbconnection)
+                mydbcommand.Parameters.AddWithValue("@name", ContractForm.KryptonLabel78.Text)
                 Id = mydbcommand.ExecuteScalar()
             End If
 

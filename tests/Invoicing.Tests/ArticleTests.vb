@@ -164,10 +164,12 @@ Public Class ArticleTests
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
         FormDataLoader.LoadInvoiceForm()
         main.mahntextbox1.Text = "Bitte zahlen Sie binnen 7 Tagen."
+        main.mahntextbox2.Text = "Geht's nicht? Rufen Sie uns an." ' the dunning texts are not cleaned of quotes on leaving
         main.KryptonTextBox27.Text = "3,50"
         main.stammdatenruecklasttb.Text = "5"
         Click("SaveDunningData")
         Assert.Equal("Bitte zahlen Sie binnen 7 Tagen.", CStr(Artikel("SELECT mahn1 FROM firma")))
+        Assert.Equal("Geht's nicht? Rufen Sie uns an.", CStr(Artikel("SELECT mahn2 FROM firma")))
         Assert.Equal(3.5D, Decimal.Parse(CStr(Artikel("SELECT volksbank FROM firma")), Globalization.CultureInfo.InvariantCulture))
         Assert.Equal(5, CInt(Artikel("SELECT lzz FROM firma")))
     End Sub

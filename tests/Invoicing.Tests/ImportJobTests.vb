@@ -1,6 +1,6 @@
 ' Breeding import jobs (Z1-Z3) through the program's own code: the breeding panel that the ribbon
 ' button "Zuchtimport" opens (shown when ContractMode is not 0) starts cleared, with the buttons of
-' Z2 and Z3 hidden until an import (Z1) has run. Z1 opens a file dialog, Z2 and Z3 a Yes/No box
+' Z2 and Z3 hidden until an import (Z1) has run; Z1 through its file dialog. Z2 and Z3 open a Yes/No box
 ' first, and the dispatch panel (X1/X2) reports its loader's failure in a message box: no path
 ' without a modal window.
 Imports Xunit
@@ -32,5 +32,16 @@ Public Class ImportJobTests
                                Click("CloseBreedingPanel")
                                Assert.False(panel.Visible)
                            End Sub)
+    End Sub
+
+    ' Z1: each line after the first of a *.hk file (":"-separated, each field in quotes) becomes a label row, a name with an apostrophe included.
+    <Fact>
+    Public Sub Z1_a_breeding_file_is_imported_as_labels()
+        Dim fields = Enumerable.Range(1, 27).Select(Function(i) If(i = 16, "O'Neill", "f" & i)).Select(Function(f) Chr(34) & f & Chr(34))
+        Dim file = IO.Path.GetTempFileName()
+        IO.File.WriteAllText(file, "Kopf" & vbLf & String.Join(":", fields) & vbLf)
+        Dim before = CInt(db.Query("zucht", "SELECT COUNT(*) FROM pdftable"))
+        AnsweringYes(Sub() Click("ImportBreedFile"), file)
+        Assert.Equal(before + 1, CInt(db.Query("zucht", "SELECT COUNT(*) FROM pdftable")))
     End Sub
 End Class

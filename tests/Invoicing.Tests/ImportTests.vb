@@ -1,7 +1,6 @@
 ' Import jobs through the program's own code against the SQL Server stand-in: the built-in bank-code
 ' list (I2) as the new-database path loads it without asking, and the coloured lines of the import
-' log that every import writes, and I3's list import through its file dialog and boxes. I1 opens a file dialog and message boxes first and has no
-' path without them.
+' log that every import writes, and the file imports of I1 (bank-code file) and I3 (list) through their file dialog and boxes.
 Imports Xunit
 
 <Collection("SqlServer")>
@@ -35,6 +34,17 @@ Public Class ImportTests
         FormDataLoader.AppendColoredLine("", Drawing.Color.Lime, box)
         FormDataLoader.AppendColoredLine("5", Drawing.Color.Lime, box)
         Assert.Contains("5", box.Text)
+    End Sub
+
+    ' I1 "BLZ importieren": each fixed-width line of a bank-code file becomes a row of blz, a bank name with an apostrophe as it stands.
+    <Fact>
+    Public Sub I1_a_bank_code_file_is_imported_line_by_line()
+        Dim file = IO.Path.GetTempFileName()
+        Dim line = "99990001" & "1" & "Bank O'Brien".PadRight(58) & "10115" & "Berlin".PadRight(35) & "O'Brien Berlin".PadRight(27) & "12345" & "BSPLDEX1OBR" & "09" & "000001" & "A" & "0" & "00000000"
+        IO.File.WriteAllText(file, line & vbLf)
+        AnsweringYes(Sub() Click("RunMaintenanceStepOne"), file)
+        Assert.Equal("Bank O'Brien", CStr(Import("select bezeichnung from blz where blz = '99990001'")).Trim())
+        Assert.Equal("BSPLDEX1OBR", CStr(Import("select bic from blz where blz = '99990001'")))
     End Sub
 
     ' I3 "Liste importieren": each tab-separated field of a line lands in its column, from the first on.

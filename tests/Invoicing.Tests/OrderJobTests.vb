@@ -37,11 +37,13 @@ Public Class OrderJobTests
         Invoke("HandleQuantityChanged") ' "Menge" of the new, second position
         Assert.StartsWith("3", CStr(main.PositionGrid.Rows(1).Cells(1).Value))
         Assert.False(CStr(main.PositionGrid.Rows(0).Cells(1).Value).StartsWith("3"))
+        main.PositionGrid.Rows(0).Cells(3).Value = "Heft 'Sommer'" ' the name typed into the grid's cell
         Invoke("SaveInvoice")
         Using c = db.Open("auftragjobs"), cmd As New System.Data.SqlClient.SqlCommand("SELECT COUNT(*) FROM AgghRgPos WHERE AhPostRgkID = @q", c)
             cmd.Parameters.AddWithValue("@q", quote)
             Assert.Equal(2, CInt(cmd.ExecuteScalar()))
         End Using
+        Assert.Equal(1, CInt(Value("SELECT COUNT(*) FROM AgghRgPos WHERE KunNachname = 'Heft ''Sommer''' AND AhPostRgkID = " & quote)))
         Dim row = main.agkgrid.Rows.Cast(Of DataGridViewRow).First(Function(r) CLng(r.Cells(0).Value) = quote)
         Assert.StartsWith("Schulz", row.Cells(4).Value.ToString)
         Assert.True(CDbl(row.Cells(5).Value) > 0)
