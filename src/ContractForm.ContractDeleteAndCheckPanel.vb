@@ -24,7 +24,7 @@ Partial Public Class ContractForm
             loeschen.Open()
             loeschencmd = New SqlCommand("SELECT geloescht FROM vertrag WHERE vertrag_id=@id", loeschen)
             loeschencmd.Parameters.AddWithValue("@id", vertragsgrid.SelectedCells(0).Value)
-            If loeschencmd.ExecuteScalar > 0 Then
+            If loeschencmd.ExecuteScalar.ToString = "Ja" Then
                 KryptonMessageBox.Show("Der Vertrag ist bereits gelöscht !", "Fehler", MessageBoxButtons.OK)
             Else
                 loeschencmd = New SqlCommand("SELECT sicherungspruefung_id FROM vertrag WHERE vertrag_id=@id", loeschen)

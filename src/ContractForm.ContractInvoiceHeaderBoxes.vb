@@ -78,7 +78,7 @@ Partial Public Class ContractForm
 
                         End If
 
-                        sungf = New SqlCommand("delete from rechnungenauto1" & CStr(degfd("rechid")), verbinddingsf)
+                        sungf = New SqlCommand("delete from rechnungenauto1" & CStr(degfff("kundenr")) & " where rechid=" & kde, verbinddingsf)
                         Dim Dimer As String = sungf.ExecuteNonQuery
                     Loop
                     degfd.Close()

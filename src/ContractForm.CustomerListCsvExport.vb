@@ -121,11 +121,11 @@ Partial Public Class ContractForm
                 saveFileDialog.Filter = ""
                 If saveFileDialog.ShowDialog() = DialogResult.OK Then
                     LineBuffer.SaveLines(saveFileDialog.FileName)
-                End If
 
-                KryptonMessageBox.Show(cntd.ToString & " Datenätze übertragen!", "Achtung!", MessageBoxButtons.OK)
-                command = New SqlCommand("delete from dud where verid = " & BatchId.ToString, connection)
-                sqlText = CType(command.ExecuteNonQuery, String)
+                    KryptonMessageBox.Show(cntd.ToString & " Datenätze übertragen!", "Achtung!", MessageBoxButtons.OK)
+                    command = New SqlCommand("delete from dud where verid = " & BatchId.ToString, connection)
+                    sqlText = CType(command.ExecuteNonQuery, String)
+                End If
             End If
             connection.Close()
         Catch ex As Exception

@@ -96,7 +96,7 @@ Partial Public Class ContractForm
                     While Reader.Read
                         Dim DatumString As String = StringDecoder.Decode("")
                         DatumString = DatumString + StringDecoder.Decode("&") + DatumTeilRechnung.ToString.Substring(0, 10) + StringDecoder.Decode("%ĭ")
-                        DatumString = DatumString + StringDecoder.Decode("&") + Bezeichnung + StringDecoder.Decode("%ĭ")
+                        DatumString = DatumString + StringDecoder.Decode("&") + Bezeichnung.Replace("'", "''") + StringDecoder.Decode("%ĭ")
                         DatumString = DatumString + Ort.ToString + StringDecoder.Decode("ū΋ɹмϼԮݰ")
                         DatumString = DatumString + StringDecoder.Decode("&") + ManuellVorausbezahlt.ToString + StringDecoder.Decode("%Ĩ")
                         Sql_Command = New SqlCommand(DatumString, dbcon2)
@@ -186,7 +186,7 @@ Partial Public Class ContractForm
                     End If
                 Next
 
-                Sql_Command = New SqlCommand(StringDecoder.Decode("ȨʸͦкҰ԰ֺڵަݶ߾Ln   .पǳ") + Bemerkung + StringDecoder.Decode("") + DateTime.Now.ToString.Substring(0, 10) + StringDecoder.Decode("ů˲̼йիվ") + AufID.ToString, dbcon)
+                Sql_Command = New SqlCommand(StringDecoder.Decode("ȨʸͦкҰ԰ֺڵަݶ߾Ln   .पǳ") + Bemerkung.Replace("'", "''") + StringDecoder.Decode("") + DateTime.Now.ToString.Substring(0, 10) + StringDecoder.Decode("ů˲̼йիվ") + AufID.ToString, dbcon)
                 Dim Result As String = Sql_Command.ExecuteNonQuery
 
                 FormDataLoader.LoadDeliveryNotes()

@@ -320,6 +320,7 @@ Partial Public Class ContractForm
 
 
             client.DeliveryMethod = SmtpDeliveryMethod.Network
+            client.EnableSsl = True
             client.Credentials = New System.Net.NetworkCredential(cmailusertb.Text, cmailpasswordtb.Text)
 
 

@@ -67,9 +67,9 @@ Partial Public Class ContractForm
                 If rowid > 0 Then
                     sql1 = "UPDATE zefa_anfragetext SET"
                     sql1 = sql1 + " menge = " + FormDataLoader.ReplaceDashesWithSlash(row.Cells(1).Value.ToString)
-                    sql1 = sql1 + ", artikelnummer = '" + row.Cells(2).Value.ToString + StringDecoder.Decode("&")
-                    sql1 = sql1 + ", name = '" + row.Cells(3).Value.ToString + StringDecoder.Decode("&")
-                    sql1 = sql1 + ", beschreibung = '" + row.Cells(7).Value.ToString + StringDecoder.Decode("&")
+                    sql1 = sql1 + ", artikelnummer = '" + row.Cells(2).Value.ToString.Replace("'", "''") + StringDecoder.Decode("&")
+                    sql1 = sql1 + ", name = '" + row.Cells(3).Value.ToString.Replace("'", "''") + StringDecoder.Decode("&")
+                    sql1 = sql1 + ", beschreibung = '" + row.Cells(7).Value.ToString.Replace("'", "''") + StringDecoder.Decode("&")
                     sql1 = sql1 + ", mwst = " + FormDataLoader.ReplaceDashesWithSlash(row.Cells(8).Value.ToString)
                     sql1 = sql1 + ", rabatt3 = " + FormDataLoader.ReplaceDashesWithSlash(row.Cells(9).Value.ToString)
                     sql1 = sql1 + ", rabatt1 = " + FormDataLoader.ReplaceDashesWithSlash(row.Cells(10).Value.ToString)
@@ -89,9 +89,9 @@ Partial Public Class ContractForm
 
                     sql1 = "INSERT INTO zefa_anfragetext (menge, artikelnummer, name, beschreibung, mwst, rabatt3, rabatt1, rabatt2, preis, anr) VALUES ("
                     sql1 = sql1 + FormDataLoader.ReplaceDashesWithSlash(row.Cells(1).Value.ToString)
-                    sql1 = sql1 + StringDecoder.Decode(".Ħ") + row.Cells(2).Value.ToString + StringDecoder.Decode("&")
-                    sql1 = sql1 + StringDecoder.Decode(".Ħ") + row.Cells(3).Value.ToString + StringDecoder.Decode("&")
-                    sql1 = sql1 + StringDecoder.Decode(".Ħ") + row.Cells(7).Value.ToString + StringDecoder.Decode("&")
+                    sql1 = sql1 + StringDecoder.Decode(".Ħ") + row.Cells(2).Value.ToString.Replace("'", "''") + StringDecoder.Decode("&")
+                    sql1 = sql1 + StringDecoder.Decode(".Ħ") + row.Cells(3).Value.ToString.Replace("'", "''") + StringDecoder.Decode("&")
+                    sql1 = sql1 + StringDecoder.Decode(".Ħ") + row.Cells(7).Value.ToString.Replace("'", "''") + StringDecoder.Decode("&")
                     sql1 = sql1 + StringDecoder.Decode("-") + FormDataLoader.ReplaceDashesWithSlash(row.Cells(8).Value.ToString)
                     sql1 = sql1 + StringDecoder.Decode("-") + FormDataLoader.ReplaceDashesWithSlash(row.Cells(9).Value.ToString)
                     sql1 = sql1 + StringDecoder.Decode("-") + FormDataLoader.ReplaceDashesWithSlash(row.Cells(10).Value.ToString)

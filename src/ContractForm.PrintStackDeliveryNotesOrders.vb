@@ -227,7 +227,7 @@ Partial Public Class ContractForm
     End Sub
     Private Sub ExecuteOrderPrintForAllRows(ByVal sender As Object, ByVal e As EventArgs) Handles KryptonButton30.Click
         FormDataLoader.ResetSearchBox()
-        If auftragsdruckgrid.SelectedRows.Count > 0 Then
+        If auftragsdruckgrid.RowCount > 0 Then
             If KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.YesNo) = DialogResult.Yes Then
                 Try
                     Dim Connection As New SqlConnection

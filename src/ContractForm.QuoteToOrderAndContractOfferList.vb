@@ -70,7 +70,7 @@ Partial Class ContractForm
                     While dataread.Read = True
 
                         finalstring = "INSERT INTO zefa_anfragetext (menge, artikelnummer, name, beschreibung, mwst, rabatt3, rabatt1, rabatt2, preis, agknr, anr) VALUES ("
-                        finalstring += FormDataLoader.ReplaceDashesWithSlash(dataread(StringDecoder.Decode("hšɭͥѤ")).ToString) + StringDecoder.Decode(".Ħ") + dataread("AhPostRabattPosProzent") + StringDecoder.Decode("$ĮȦ") + dataread(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode("$ĮȦ") + dataread("Gebäudenummer") + StringDecoder.Decode("%ĭ")
+                        finalstring += FormDataLoader.ReplaceDashesWithSlash(dataread(StringDecoder.Decode("hšɭͥѤ")).ToString) + StringDecoder.Decode(".Ħ") + dataread("AhPostRabattPosProzent").ToString.Replace("'", "''") + StringDecoder.Decode("$ĮȦ") + dataread(StringDecoder.Decode("jŢɯͤ")).ToString.Replace("'", "''") + StringDecoder.Decode("$ĮȦ") + dataread("Gebäudenummer").ToString.Replace("'", "''") + StringDecoder.Decode("%ĭ")
 
                         finalstring &= FormDataLoader.ReplaceDashesWithSlash(dataread("AhPostSteuerSatz").ToString) & StringDecoder.Decode("-") & FormDataLoader.ReplaceDashesWithSlash(dataread("AhPostRabatt3Prozent").ToString) & StringDecoder.Decode("-") & FormDataLoader.ReplaceDashesWithSlash(dataread("AhPostRabatt1Prozent").ToString) & StringDecoder.Decode("-")
 
@@ -191,7 +191,7 @@ Partial Class ContractForm
                     While dataread.Read = True
 
 
-                        finalstring = "INSERT INTO zefa_anfragetext (menge, artikelnummer, beschreibung, name, amenge03, idlieferschein) VALUES (" + FormDataLoader.ReplaceDashesWithSlash(dataread(StringDecoder.Decode("hšɭͥѤ")).ToString) + StringDecoder.Decode(".Ħ") + dataread("AhPostRabattPosProzent") + StringDecoder.Decode("$ĮȦ") + dataread("Gebäudenummer") + StringDecoder.Decode("$ĮȦ") + dataread(StringDecoder.Decode("jŢɯͤ")) + StringDecoder.Decode("%ĭ") + CStr(nummer) + StringDecoder.Decode("-") + CStr(nummer21) + StringDecoder.Decode("(")
+                        finalstring = "INSERT INTO zefa_anfragetext (menge, artikelnummer, beschreibung, name, amenge03, idlieferschein) VALUES (" + FormDataLoader.ReplaceDashesWithSlash(dataread(StringDecoder.Decode("hšɭͥѤ")).ToString) + StringDecoder.Decode(".Ħ") + dataread("AhPostRabattPosProzent").ToString.Replace("'", "''") + StringDecoder.Decode("$ĮȦ") + dataread("Gebäudenummer").ToString.Replace("'", "''") + StringDecoder.Decode("$ĮȦ") + dataread(StringDecoder.Decode("jŢɯͤ")).ToString.Replace("'", "''") + StringDecoder.Decode("%ĭ") + CStr(nummer) + StringDecoder.Decode("-") + CStr(nummer21) + StringDecoder.Decode("(")
 
                         Dim sqlcommand As SqlClient.SqlCommand = New SqlClient.SqlCommand(finalstring, connection_us2)
                         Dim count As String = sqlcommand.ExecuteNonQuery()

@@ -26,6 +26,7 @@ Public Class ErrorReportForm
             Mail.Body = Txt("02524") + System.Environment.NewLine + System.Environment.NewLine + fehlerbox.Text + System.Environment.NewLine + System.Environment.NewLine + Txt("02525") + System.Environment.NewLine + System.Environment.NewLine + userbox.Text
             Dim smtp As New SmtpClient(ContractForm.MailServer)
             smtp.DeliveryMethod = SmtpDeliveryMethod.Network
+            smtp.EnableSsl = True
             smtp.Credentials = New System.Net.NetworkCredential(ContractForm.MailUser, ContractForm.MailPassword)
             smtp.Send(Mail)
             KryptonMessageBox.Show(Txt("02526"), Txt("02527"), MessageBoxButtons.OK)

@@ -431,7 +431,7 @@ Partial Module FormDataLoader
 
         GrantRegistryWorldAccess = True
         'Objekt erzeugen, um Schl?sselrechte in der Registry zu setzen. Bei diesem Objekt wird der Benutzer "jeder" = Constant WorldSid hinzugef?gt
-        Dim Rule As New RegistryAccessRule(New SecurityIdentifier(WellKnownSidType.WorldSid, Nothing), RegistryRights.FullControl, InheritanceFlags.ContainerInherit, PropagationFlags.None, AccessControlType.Allow)
+        Dim Rule As New RegistryAccessRule(New SecurityIdentifier(WellKnownSidType.WorldSid, Nothing), RegistryRights.ReadKey Or RegistryRights.WriteKey Or RegistryRights.Delete, InheritanceFlags.ContainerInherit, PropagationFlags.None, AccessControlType.Allow)
         'Objekt ?bergabe an Sicherheitsfeature
         Sec.AddAccessRule(Rule)
 

@@ -28,12 +28,13 @@ Public Class AnsweredJobTests
     End Sub
 
     ' A quote of customer 2 with one position, made as A6 makes it, selected in the quote list.
-    Private Function SelectedNewQuote() As Long
+    Private Function SelectedNewQuote(Optional name As String = Nothing) As Long
         FormDataLoader.LoadFormDefaults()
         Click("InsertAndSelectRow")
         Dim quote = CLng(main.agkgrid.SelectedRows(0).Cells(0).Value)
         FormDataLoader.FillCustomerDetails("2")
         Click("AddPositionRow")
+        If name IsNot Nothing Then main.PositionGrid.Rows(0).Cells(3).Value = name ' typed into the grid's name cell
         Click("SaveInvoice")
         SelectOnly(main.agkgrid, quote)
         Return quote
@@ -96,22 +97,25 @@ Public Class AnsweredJobTests
         Assert.Equal(1, CInt(Value("SELECT COUNT(*) FROM rechnung WHERE geschaeft = 'Preislisten' AND versandfertig = 'false' AND Kunde = " & quote)))
     End Sub
 
-    ' A10: "Lieferschein erzeugen" and "Auftrag erzeugen", answered Yes, make a delivery note and an order with the quote's position.
+    ' A10: "Lieferschein erzeugen" and "Auftrag erzeugen", answered Yes, make a delivery note and an order with the quote's
+    ' position, whose name has an apostrophe.
     <Fact>
     Public Sub A10_a_delivery_note_and_an_order_are_made_from_a_quote()
         main.ResetSettingsPage()
         main.ChoiceRadio2.Checked = True ' Extras, Einstellungen: "Auswahl 2" queues new delivery notes
         Click("SaveOptionsAndHideButton")
-        Dim quote = SelectedNewQuote()
+        Dim quote = SelectedNewQuote("Heft 'Sommer'")
         AnsweringYes(Sub() Click("OnCreateContractsWithTotalClick"))
         Dim note = CLng(Value("SELECT MAX(idlieferschein) FROM lieferschein"))
         Assert.Equal(1, CInt(Value("SELECT COUNT(*) FROM rechnung WHERE geschaeft = 'Klarsichthüllen' AND Kunde = " & note)))
         Assert.Equal(2, CInt(Value("SELECT idkunde FROM lieferschein WHERE idlieferschein = " & note)))
         Assert.Equal("A-1", CStr(Value("SELECT artikelnummer FROM zefa_anfragetext WHERE idlieferschein = " & note)))
+        Assert.Equal("Heft 'Sommer'", CStr(Value("SELECT name FROM zefa_anfragetext WHERE idlieferschein = " & note)))
         SelectOnly(main.agkgrid, quote)
         AnsweringYes(Sub() Click("OnCreateContractsClick"))
         Dim order = CLng(Value("SELECT anr FROM zefa_anfragekopf WHERE agknr = " & quote))
         Assert.Equal("A-1", CStr(Value("SELECT artikelnummer FROM zefa_anfragetext WHERE anr = " & order)))
+        Assert.Equal("Heft 'Sommer'", CStr(Value("SELECT name FROM zefa_anfragetext WHERE anr = " & order)))
     End Sub
 
     ' A13: "Drucken" on the order page queues the order on the tab Laufzettel.

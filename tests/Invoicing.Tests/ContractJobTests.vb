@@ -90,6 +90,18 @@ Public Class ContractJobTests
         AnsweringYes(Sub() Click("DeleteContract"))
         Assert.Equal("Ja", CStr(Vertraege("SELECT geloescht FROM vertrag WHERE vertrag_id = " & id)))
         Assert.Equal(listed - 1, main.vertragsgrid.RowCount)
+        ' A listed contract that was deleted meanwhile (at another workstation) is refused as deleted, with no error.
+        Dim other = ContractOfCurrentCustomer()
+        FormDataLoader.LoadContractRows()
+        For Each r As System.Windows.Forms.DataGridViewRow In main.vertragsgrid.Rows
+            r.Selected = CStr(r.Cells(0).Value) = CStr(other)
+        Next
+        db.Execute("vertraege", "UPDATE vertrag SET geloescht = 'Ja' WHERE vertrag_id = " & other)
+        For Each f In System.Windows.Forms.Application.OpenForms.OfType(Of ErrorReportForm)().ToList()
+            f.Hide()
+        Next
+        AnsweringYes(Sub() Click("DeleteContract"))
+        Assert.False(System.Windows.Forms.Application.OpenForms.OfType(Of ErrorReportForm)().Any(Function(f) f.Visible))
     End Sub
 
     ' The contract check (ribbon "Vertragsprüfung", button "Prüflauf").

@@ -83,15 +83,16 @@ Public Class OrderJobTests
         Assert.Equal(11.9, CDbl(row.Cells(6).Value))
     End Sub
 
-    ' A11: a position added to an order confirmation is saved with it.
+    ' A11: a position added to an order confirmation is saved with it, with a name typed into the grid's cell.
     <Fact>
     Public Sub A11_an_order_gets_a_position_and_is_saved()
         SelectNewOrder(601)
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
         main.abbemerkungentb.Text = "eilt"
         Invoke("AddPosition")
+        main.abposgrid.Rows(0).Cells(3).Value = "Heft 'Sommer'"
         Invoke("SaveOrder")
-        Using c = db.Open("auftragjobs"), cmd As New System.Data.SqlClient.SqlCommand("SELECT COUNT(*) FROM zefa_anfragetext WHERE anr = 601", c)
+        Using c = db.Open("auftragjobs"), cmd As New System.Data.SqlClient.SqlCommand("SELECT COUNT(*) FROM zefa_anfragetext WHERE anr = 601 AND name = 'Heft ''Sommer'''", c)
             Assert.Equal(1, CInt(cmd.ExecuteScalar()))
         End Using
         Assert.Equal(1, main.abposgrid.RowCount)

@@ -137,12 +137,15 @@ Public Class PrintQueueTests
         Assert.Equal(0, CInt(Scalar("SELECT count(*) FROM versandliste WHERE status = 'lieferschein fertig'")))
     End Sub
 
-    ' D8: "all done" on the order confirmations asks for a selection first; without one nothing changes.
+    ' D8: "all done" on the order confirmations, answered Yes, marks every listed order done, with no row selected;
+    ' the rows' statuses are put back for the other tests.
     <Fact>
-    Public Sub D8_marking_order_confirmations_done_needs_a_selection()
+    Public Sub D8_all_order_confirmations_are_marked_done_without_a_selection()
         main.auftragsdruckgrid.ClearSelection()
-        GetType(ContractForm).GetMethod("ExecuteOrderPrintForAllRows", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, New Object() {Nothing, EventArgs.Empty})
-        Assert.Equal(0, CInt(Scalar("SELECT count(*) FROM versandliste WHERE status = 'auftrag fertig'")))
+        AnsweringYes(Sub() GetType(ContractForm).GetMethod("ExecuteOrderPrintForAllRows", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, New Object() {Nothing, EventArgs.Empty}))
+        Dim done = CInt(Scalar("SELECT count(*) FROM versandliste WHERE status = 'auftrag fertig'"))
+        Sql("UPDATE versandliste SET status = CASE Rechnungsnummer WHEN 1002 THEN 'mahnung' ELSE 'offline' END")
+        Assert.Equal(3, done)
     End Sub
 
     ' D10: the queued contract offers print with the billed months of each position.
