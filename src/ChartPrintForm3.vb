@@ -45,6 +45,7 @@ Public Class ChartPrintForm3
     End Sub
 
     Public Sub DrawBillingChart(ByVal sender As Object, ByVal ev As PrintPageEventArgs) Handles PrintDocument1.PrintPage
+        Dim myConnection As New SqlClient.SqlConnection()
         Try
             Dim myGraphics As Graphics = ev.Graphics
             Dim pgSettings As PageSettings = ev.PageSettings
@@ -70,7 +71,6 @@ Public Class ChartPrintForm3
             Dim drawarr(150) As Decimal
             Dim arrazeit(15) As String
             Dim arrunderterstrich(15) As String
-            Dim myConnection As New SqlClient.SqlConnection()
             Dim builder As New SqlClient.SqlConnectionStringBuilder()
             builder.DataSource = My.Forms.ContractForm.ServerName
             builder.InitialCatalog = My.Forms.ContractForm.DatabaseName
@@ -213,6 +213,8 @@ Public Class ChartPrintForm3
             myGraphics.DrawRectangle(Pens.Transparent, cr)
         Catch ex As Exception
             FormDataLoader.ReportError(ex)
+        Finally
+            myConnection.Close()
         End Try
     End Sub
 

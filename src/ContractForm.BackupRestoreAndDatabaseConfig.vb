@@ -33,7 +33,7 @@ Private Sub RestoreBackup(sender As System.Object, e As System.EventArgs) Handle
             Command = New SqlCommand("drop database [" + Replace(DatabaseName, "]", "]]") + "]", sqlverb)
             SQLcount = Command.ExecuteNonQuery
 
-            Dim sqlcom As String = "insert into dbo.dbuserconfig (logindescription, loginname, logincredentials, server, database, lastversion) values ('stdloginname', @loginname, @logincredentials)"
+            Dim sqlcom As String = "insert into dbo.dbuserconfig (logindescription, loginname, logincredentials) values ('stdloginname', @loginname, @logincredentials)"
 
             Command = New SqlCommand(sqlcom, sqlverb)
             Command.Parameters.AddWithValue("@loginname", DatabaseName)

@@ -7,6 +7,7 @@ Partial Public Class ContractForm
 
         IsWrapped = True
 
+        Dim connection As New SqlConnection
         Try
 
             If CBool(vertragsgrid.SelectedCells(7).Value) = True Then
@@ -33,7 +34,6 @@ Partial Public Class ContractForm
 
             vneubutton.Text = StringDecoder.Decode("mŧɴ")
 
-            Dim connection As New SqlConnection
 
             Dim builder As New SqlConnectionStringBuilder
 
@@ -715,10 +715,10 @@ Partial Public Class ContractForm
 
             FormDataLoader.FillContractGrid(vertragsgrid.SelectedCells(0).Value)
 
-            connection.Close()
-
         Catch ex As Exception
 
+        Finally
+            connection.Close()
         End Try
 
         If vertragsgrid.RowCount = 0 Then

@@ -238,7 +238,7 @@ Partial Public Class ContractForm
                     Dim ct As Long = 1
                     Do
                         zrastart = CStr(ct)
-                        If ct < 10 Then zrastart = "1" & zrastart
+                        If ct < 10 Then zrastart = "0" & zrastart
                         cmid = New SqlCommand("UPDATE ZRAEntry SET Ueberschrift=Ueberschrift+(SELECT Ueberschrift FROM Zeitraum WHERE Monat ='" & zrastart _
                                             & "'), Pos=Pos+(SELECT Pos FROM Zeitraum WHERE Monat ='" & zrastart _
                                             & "'), Monat='" & zrastart _

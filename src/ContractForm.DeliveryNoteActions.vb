@@ -74,9 +74,9 @@ Partial Public Class ContractForm
         Call FormDataLoader.ResetSearchBox()
         Dim j As String
         Dim lsinsertedn As Long
+        Dim con As SqlConnection = New SqlConnection()
         Try
             lsinsertedn = 0
-            Dim con As SqlConnection = New SqlConnection()
             Dim builder As SqlConnectionStringBuilder = New SqlConnectionStringBuilder()
             builder.DataSource = ServerName
             builder.InitialCatalog = DatabaseName
@@ -99,14 +99,16 @@ Partial Public Class ContractForm
             Call FormDataLoader.LoadDeliveryNotes()
         Catch ex As Exception
             Call FormDataLoader.ReportError(ex)
+        Finally
+            con.Close()
         End Try
     End Sub
 
     Private Sub UpdateSelectedDeliveryNotes(sender As Object, e As EventArgs) Handles lssperrenbutton.Click
         Call FormDataLoader.ResetSearchBox()
         Dim j As String
+        Dim con As SqlConnection = New SqlConnection()
         Try
-            Dim con As SqlConnection = New SqlConnection()
             Dim builder As SqlConnectionStringBuilder = New SqlConnectionStringBuilder()
             builder.DataSource = ServerName
             builder.InitialCatalog = DatabaseName
@@ -130,6 +132,8 @@ Partial Public Class ContractForm
             Call FormDataLoader.LoadDeliveryNotes()
         Catch ex As Exception
             Call FormDataLoader.ReportError(ex)
+        Finally
+            con.Close()
         End Try
     End Sub
 
@@ -137,10 +141,10 @@ Partial Public Class ContractForm
         Call FormDataLoader.ResetSearchBox()
         Dim lsdeletedn As Long
         If ComponentFactory.Krypton.Toolkit.KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.YesNo) = DialogResult.Yes Then
+            Dim con As SqlConnection = New SqlConnection()
             Try
                 lsdeletedn = 0
                 Dim j As String
-                Dim con As SqlConnection = New SqlConnection()
                 Dim builder As SqlConnectionStringBuilder = New SqlConnectionStringBuilder()
                 builder.DataSource = ServerName
                 builder.InitialCatalog = DatabaseName
@@ -178,6 +182,8 @@ Partial Public Class ContractForm
                 Call FormDataLoader.RefreshRibbonCounts()
             Catch ex As Exception
                 Call FormDataLoader.ReportError(ex)
+            Finally
+                con.Close()
             End Try
         End If
     End Sub

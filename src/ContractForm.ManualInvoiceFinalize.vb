@@ -79,9 +79,10 @@ Partial Public Class ContractForm
                                 Else
                                     bvar = cmda.ExecuteScalar + 1
                                 End If
-                                cmda = New SqlClient.SqlCommand("UPDATE sc_counter SET ncounter=@ncounter WHERE frecid=@recid", cnsource)
+                                cmda = New SqlClient.SqlCommand("UPDATE sc_counter SET ncounter=@ncounter WHERE nyear=@nyear AND nmonth=@nmonth", cnsource)
                                 cmda.Parameters.AddWithValue("@ncounter", bvar)
-                                cmda.Parameters.AddWithValue("@recid", recid)
+                                cmda.Parameters.AddWithValue("@nyear", jatuhtempo.Year)
+                                cmda.Parameters.AddWithValue("@nmonth", jatuhtempo.Month)
                                 status = cmda.ExecuteNonQuery
                                 'penge buat kode unik 
                                 FormDataLoader.AppendDatedNote(recid, "")
@@ -209,9 +210,10 @@ Partial Public Class ContractForm
                                 Else
                                     bvar = cmda.ExecuteScalar + 1
                                 End If
-                                cmda = New SqlClient.SqlCommand("UPDATE sc_counter SET ncounter=@ncounter WHERE frecid=@recid", cnsource)
+                                cmda = New SqlClient.SqlCommand("UPDATE sc_counter SET ncounter=@ncounter WHERE nyear=@nyear AND nmonth=@nmonth", cnsource)
                                 cmda.Parameters.AddWithValue("@ncounter", bvar)
-                                cmda.Parameters.AddWithValue("@recid", recid)
+                                cmda.Parameters.AddWithValue("@nyear", jatuhtempo.Year)
+                                cmda.Parameters.AddWithValue("@nmonth", jatuhtempo.Month)
                                 status = cmda.ExecuteNonQuery
                                 'penge buat kode unik 
                                 FormDataLoader.AppendDatedNote(recid, "")

@@ -144,10 +144,10 @@ Partial Public Class ContractForm
     Private Sub DeleteOrders(sender As Object, e As EventArgs) Handles abloeschenbutton.Click
         FormDataLoader.ResetSearchBox()
         If KryptonMessageBox.Show(StringDecoder.Decode(""), StringDecoder.Decode("!"), MessageBoxButtons.YesNo) = DialogResult.Yes Then
+            Dim con As New SqlClient.SqlConnection
             Try
                 Dim loeschanzahl As Long = 0
                 ' Datenbankverbindung
-                Dim con As New SqlClient.SqlConnection
                 Dim constr As New SqlClient.SqlConnectionStringBuilder
                 constr.DataSource = ServerName
                 constr.InitialCatalog = DatabaseName
@@ -181,6 +181,8 @@ Partial Public Class ContractForm
                 FormDataLoader.RefreshRibbonCounts()
             Catch ex As Exception
                 FormDataLoader.ReportError(ex)
+            Finally
+                con.Close()
             End Try
         End If
     End Sub

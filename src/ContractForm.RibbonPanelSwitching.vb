@@ -377,7 +377,7 @@ Partial Public Class ContractForm
         End If
         zeitungsmonatstring = zeitungsmonat.ToString
         If zeitungsmonatstring.Length = 1 Then
-            zeitungsmonatstring = "1" & zeitungsmonatstring
+            zeitungsmonatstring = "0" & zeitungsmonatstring
         End If
         zeitungsmonatstring = zeitungsmonatstring & ".0" & zeitungsjahr.ToString
         zeitungsnummerbox.Text = zeitungsmonatstring

@@ -23,11 +23,11 @@ Partial Module FormDataLoader
                 yearPart = CDate(reader("datum")).Year.ToString
                 monthPart = CDate(reader("datum")).Month.ToString
                 If monthPart.Length = 1 Then
-                    monthPart = 1 & monthPart
+                    monthPart = 0 & monthPart
                 End If
                 counterPart = reader("nr").ToString
                 While counterPart.Length < 5
-                    counterPart = "1" & counterPart
+                    counterPart = "0" & counterPart
                 End While
 
             End While

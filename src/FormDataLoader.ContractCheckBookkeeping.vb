@@ -104,7 +104,7 @@ Partial Module FormDataLoader
                     periodText = headerReader("DatumIsporukeObvezZag").ToString
                 End If
                 If periodText.Length = 1 Then
-                    periodText = "1" & periodText
+                    periodText = "0" & periodText
                 End If
                 command = New SqlClient.SqlCommand("SELECT * FROM ObvezStav Where ObvezStav.ObvDokumentID = " & partnerId, writeConnection)
                 itemReader = command.ExecuteReader
@@ -360,7 +360,7 @@ Partial Module FormDataLoader
             For monthIndex As Long = 1 To 12
                 loopMonth = monthIndex
                 If loopMonth.Length = 1 Then
-                    loopMonth = "1" & loopMonth
+                    loopMonth = "0" & loopMonth
                 End If
                 sql = "Select * from ObvezZag Where Month(ObvezZag.DatumIsporukeObvezZag) = '" & loopMonth & "' And Month(ObvezZag.DatumIsporukeObvezZag) = '" & loopMonth & "'"
                 readCommand = New SqlClient.SqlCommand(sql, readConnection)

@@ -89,7 +89,7 @@ Partial Module FormDataLoader
                             End If
 
                             monderung = Math.Round(CalculateBalance(CLng(datenreader(StringDecoder.Decode("kť")))), 2)
-                            monderungminus = Math.Round(datenreader("Port"), 2)
+                            monderungminus = If(isnull, 0, Math.Round(datenreader("Port"), 2))
                             gesamtmonderung = Math.Round(datenreader(""), 2)
                             kalkgesrest = monderung - monderungminus - gesamtmonderung
 

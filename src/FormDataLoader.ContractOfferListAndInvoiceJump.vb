@@ -27,7 +27,7 @@ Partial Module FormDataLoader
                 rwbcommand.Parameters.AddWithValue("@Monat", CLng(invoiceNumber.Substring(4, 2)))
                 rwbcommand.Parameters.AddWithValue("@Tag", CLng(invoiceNumber.Substring(6, 5)))
                 rwndungid = CLng(rwbcommand.ExecuteScalar)
-                rwbcommand = New SqlCommand("SELECT Jahr, Monat, Tag FROM Rechnungen WHERE Rechnungnummer = " & rwndungid.ToString, rwbverbindung)
+                rwbcommand = New SqlCommand("SELECT Jahr, Monat, Tag, date FROM Rechnungen WHERE Rechnungnummer = " & rwndungid.ToString, rwbverbindung)
                 rwbreader = rwbcommand.ExecuteReader
                 While rwbreader.Read
                     rwndatum = CDate(rwbreader("date"))

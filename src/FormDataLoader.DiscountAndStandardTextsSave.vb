@@ -56,9 +56,10 @@ Partial Module FormDataLoader
             insertquery = mydbcommand.ExecuteNonQuery
 
             'Update Firma
-            insertquery = "update firma set zahlungsart = " & ReplaceDashesWithSlash(ContractForm.stammdatenruecklasttb.Text) & ";"
+            insertquery = "update firma set zahlungsart = " & ReplaceDashesWithSlash(ContractForm.stammdatenruecklasttb.Text) & " where name = @name;"
 
             mydbcommand = New SqlCommand(insertquery, mydbconnection)
+            mydbcommand.Parameters.AddWithValue("@name", ContractForm.KryptonLabel78.Text)
 
             insertquery = mydbcommand.ExecuteNonQuery
 

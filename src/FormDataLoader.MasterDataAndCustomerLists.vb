@@ -214,7 +214,7 @@ Partial Module FormDataLoader
             End Select
             bcmd = New SqlCommand("SELECT aktbuch from users where username =@username", bcon)
             bcmd.Parameters.AddWithValue("@username", FilterUserName())
-            aktbuch = bcmd.ExecuteScalar
+            If IsDBNull(bcmd.ExecuteScalar) Then aktbuch = 1 Else aktbuch = bcmd.ExecuteScalar
             If aktbuch = 0 Then
                 ContractForm.AutoRefresh = False
                 ContractForm.filterbutton.Values.Text = ""

@@ -395,11 +395,11 @@ Partial Module FormDataLoader
 
     Public Sub ClampInvoiceTextBoxes()
         My.Forms.ContractForm.KryptonTextBox41.Text = ExtractDigitsKey(My.Forms.ContractForm.KryptonTextBox41.Text)
-        If CInt(My.Forms.ContractForm.KryptonTextBox41.Text) < 1 Then My.Forms.ContractForm.KryptonTextBox41.Text = StringDecoder.Decode("0")
-        If CInt(My.Forms.ContractForm.KryptonTextBox41.Text) > 120 Then My.Forms.ContractForm.KryptonTextBox41.Text = StringDecoder.Decode("2İȱ")
+        If CLng(My.Forms.ContractForm.KryptonTextBox41.Text) < 1 Then My.Forms.ContractForm.KryptonTextBox41.Text = StringDecoder.Decode("0")
+        If CLng(My.Forms.ContractForm.KryptonTextBox41.Text) > 120 Then My.Forms.ContractForm.KryptonTextBox41.Text = StringDecoder.Decode("2İȱ")
 
         My.Forms.ContractForm.KryptonTextBox42.Text = ExtractDigitsKey(My.Forms.ContractForm.KryptonTextBox42.Text)
-        If CInt(My.Forms.ContractForm.KryptonTextBox42.Text) < 0 Then My.Forms.ContractForm.KryptonTextBox42.Text = StringDecoder.Decode("1")
-        If CInt(My.Forms.ContractForm.KryptonTextBox42.Text) > 3 Then My.Forms.ContractForm.KryptonTextBox42.Text = StringDecoder.Decode("2")
+        If CLng(My.Forms.ContractForm.KryptonTextBox42.Text) < 0 Then My.Forms.ContractForm.KryptonTextBox42.Text = StringDecoder.Decode("1")
+        If CLng(My.Forms.ContractForm.KryptonTextBox42.Text) > 3 Then My.Forms.ContractForm.KryptonTextBox42.Text = StringDecoder.Decode("2")
     End Sub
 End Module

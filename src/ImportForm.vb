@@ -42,7 +42,7 @@ Public Class ImportForm
                 ImportLog.Text &= "" & Environment.NewLine
                 ImportLog.Text &= "" & Environment.NewLine
 
-                For f0 As Integer = 10 To 105
+                For f0 As Integer = 10 To Math.Min(105, maxrec)
 
                     For f2 As Integer = 1 To 5
                         c0(f2) = ""

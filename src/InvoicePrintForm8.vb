@@ -288,12 +288,12 @@ Public Class InvoicePrintForm8
                     dtStart = CDate(dataReader(StringDecoder.Decode(""))).Date
                     dtEnd = CDate(dataReader(StringDecoder.Decode(""))).Date
                     dcAmount = dataReader(StringDecoder.Decode(""))
-                    While dtTglToday <= dtTgl
-                        Dim TotalHari As Integer = Date.DaysInMonth(dtTglToday.Year, dtTglToday.Month)
+                    While dtStart <= dtEnd
+                        Dim TotalHari As Integer = Date.DaysInMonth(dtStart.Year, dtStart.Month)
                         untungCrossing(7, 1) += dcAmount / TotalHari
                         untungCrossing(7, 3) += dcDiscount / TotalHari
                         untungCrossing(7, 2) += dcQuantity / TotalHari
-                        dtTglToday = dtTglToday.AddDays(1)
+                        dtStart = dtStart.AddDays(1)
                     End While
                 End While
                 dataReader.Close()

@@ -318,7 +318,7 @@ Public Class PrintableInvoiceForm
                         _lineItems(_lineCount, 3) = (DBReader("fldADDR1")).ToString
                         _lineItems(_lineCount, 4) = (DBReader("fldCITY")).ToString
                         _lineItems(_lineCount, 5) = (DBReader("fldPOST")).ToString
-                        If DBReader("fldBranch") <> "" Then
+                        If DBReader("fldBranch").ToString <> "" Then
                             _lineItems(_lineCount, 6) = "Filiaal: " & (DBReader("fldBranch")).ToString
                         Else
                             _lineItems(_lineCount, 6) = ""
@@ -341,7 +341,7 @@ Public Class PrintableInvoiceForm
                         _lineItems(_lineCount, 3) = (DBReader("fldADDR1")).ToString
                         _lineItems(_lineCount, 4) = (DBReader("fldCITY")).ToString
                         _lineItems(_lineCount, 5) = (DBReader("fldPOST")).ToString
-                        If DBReader("fldBranch") <> "" Then
+                        If DBReader("fldBranch").ToString <> "" Then
                             _lineItems(_lineCount, 6) = "Filiaal: " & (DBReader("fldBranch")).ToString
                         Else
                             _lineItems(_lineCount, 6) = ""

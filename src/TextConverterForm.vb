@@ -40,8 +40,8 @@ Public Class TextConverterForm
         Dim ini As String
         ini = inputbox.Text
         Dim i As Integer = 1
-        Dim output(inputbox.Lines.Length * 5) As String
-        Dim blocks(inputbox.Lines.Length) As String
+        Dim output(inputbox.Lines.Length * 5 + 10) As String
+        Dim blocks(inputbox.Lines.Length + 1) As String
 
         ProgressBar1.Visible = True
 

@@ -21,7 +21,7 @@ Public Class AdministrationJobTests
     Public Sub O1_the_program_options_are_saved_and_read_back()
         Dim main = Global.Invoicing.My.MyProject.Forms.ContractForm
         main.ResetSettingsPage()
-        main.KryptonTextBox41.Text = "500"
+        main.KryptonTextBox41.Text = "50000000000"
         main.PathTextBox.Text = "/tmp/kopien"
         main.BackupPathTextBox.Text = "/tmp/sicherungen"
         main.ctempdirtb.Text = "/tmp/temp"

@@ -25,4 +25,14 @@ Public Class PartsTests
             console.Close()
         End Try
     End Sub
+
+    ' TextConverterForm: a single line without a marker line is one block.
+    <Fact>
+    Public Sub The_text_converter_takes_a_single_line()
+        Using converter As New TextConverterForm()
+            converter.inputbox.Text = "eine Zeile"
+            GetType(TextConverterForm).GetMethod("Button1_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(converter, New Object() {Nothing, EventArgs.Empty})
+            Assert.Contains("eine Zeile", converter.outputbox.Text)
+        End Using
+    End Sub
 End Class

@@ -79,6 +79,9 @@ Public Class PrintQueueTests
     ' D12: the bundle slips and the slip list print one slip per bundle of the queued bundle deliveries.
     <Fact>
     Public Sub D12_the_bundle_slips_print()
+        ' Ribbon "Druckstapel": next month's issue number is offered, its month in two digits.
+        Click("ShowDispatchStackPanel")
+        Assert.StartsWith(Date.Now.AddMonths(1).ToString("MM") & ".", main.zeitungsnummerbox.Text)
         Assert.Equal("1", main.bundexemplarebox.Text)
         Dim slips As New InvoicePrintForm()
         AnsweringYes(Sub() slips.Show())

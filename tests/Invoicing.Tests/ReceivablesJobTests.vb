@@ -61,7 +61,7 @@ Public Class ReceivablesJobTests
     <Fact>
     Public Sub W3_the_document_number_of_the_log_is_built_from_the_invoice_date_and_number()
         OpenInvoice(7)
-        Assert.Equal("2026121111" & "7", FormDataLoader.GenerateDocumentNumber(20001))
+        Assert.Equal("202612" & "00007", FormDataLoader.GenerateDocumentNumber(20001))
     End Sub
 
     <Fact>
