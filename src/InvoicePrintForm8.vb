@@ -158,7 +158,6 @@ Public Class InvoicePrintForm8
 
     Sub LoadReportData()
         Dim dcAmount, dcQuantity, dcDiscount As Decimal
-        Dim dtTgl, dtTglToday As Date
         Dim dtStart, dtEnd As Date
         Dim rowIsiLawan As SqlCommand
         Dim hiegustau As SqlConnectionStringBuilder
